@@ -1,0 +1,3 @@
+Partial Class mySplitPanel
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class ColorSelector
+    Inherits System.Windows.Controls.UserControl
+
+End Class

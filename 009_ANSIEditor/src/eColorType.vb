@@ -1,0 +1,7 @@
+''' <summary>
+''' BackColor is 0, so an unset value means BackColor.
+''' </summary>
+Public Enum eColorType
+    ForeColor = 1
+    BackColor = 0
+End Enum

@@ -1,0 +1,28 @@
+''' <summary>
+''' Values are implicit, from PageUp 0 to Backspace 22; reordering shifts every later value.
+''' </summary>
+Public Enum eControlKeys
+    PageUp
+    PageDown
+    Home
+    [End]
+    Up
+    Down
+    Space
+    [Enter]
+    Esc
+    Left
+    Right
+    [Delete]
+    [Insert]
+    Pause
+    Print
+    Scroll
+    Numlock
+    Ctrl
+    Alt
+    Shift
+    Capslock
+    Tab
+    Backspace
+End Enum

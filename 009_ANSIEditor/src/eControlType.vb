@@ -1,0 +1,7 @@
+''' <summary>
+''' No member is 0, so a default variable of this type matches neither.
+''' </summary>
+Public Enum eControlType
+    Mouse = 1
+    Keyboard = 2
+End Enum

@@ -1,0 +1,7 @@
+''' <summary>
+''' No values are given, so Auto is 0 and is the default.
+''' </summary>
+Public Enum eVideoSize
+    Auto
+    Fill
+End Enum

@@ -1,0 +1,9 @@
+''' <summary>
+''' It starts at 1, so 0 matches no view mode.
+''' </summary>
+Public Enum eViewMode
+    Details = 1
+    List = 2
+    SmallIcons = 3
+    LargeIcons = 4
+End Enum
