@@ -87,7 +87,7 @@ Partial Public Class AnsiEditor
 
         Select Case CInt(param(0))
             Case eExportTypes.AnimatedGif
-                oAns.CreateAnimGif = True
+                oAns.CreateANIGif = True
 
             Case eExportTypes.Video
                 oAns.CreateAVI = True

@@ -39,6 +39,17 @@ Public Class LightCanvas
 
     Private _FileName As String
 
+    ''' <summary>
+    ''' A page of w x h cells in the editor's current code-page font and palette.
+    ''' </summary>
+    Public Sub New(w As Integer, h As Integer)
+        _Font = Fonts.FntMgr.CurrFont
+        _Palette = Fonts.FntMgr.Palette
+        _FontSize = New MySize(_Font.Width, _Font.Height)
+        mCharRec = New Rectangle(0, 0, _Font.Width, _Font.Height)
+        _PageSize = New MySize(w, h)
+        ResizePage()
+    End Sub
 
 
     Public Sub DrawChar(g As Graphics, pos As Point, c As Byte, fc As Byte, bc As Byte)

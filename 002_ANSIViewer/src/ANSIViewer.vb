@@ -239,13 +239,13 @@ Public Class ANSIViewer
         ' start position stays.
         If oSettings.DefaultViewerScreen <> -1 Then
 
-            Dim v As Screen
+            Dim v As Windows.Forms.Screen
             ' If the saved screen index no longer exists, for example after a monitor was removed,
             ' the first screen is used.
-            If Screen.AllScreens.Length < (oSettings.DefaultViewerScreen + 1) Then
-                v = Screen.AllScreens(0)
+            If Windows.Forms.Screen.AllScreens.Length < (oSettings.DefaultViewerScreen + 1) Then
+                v = Windows.Forms.Screen.AllScreens(0)
             Else
-                v = Screen.AllScreens(oSettings.DefaultViewerScreen)
+                v = Windows.Forms.Screen.AllScreens(oSettings.DefaultViewerScreen)
             End If
 
             Dim prevLocation As New Point(oSettings.DefaultViewerPosX, oSettings.DefaultViewerPosY)
@@ -391,8 +391,8 @@ Public Class ANSIViewer
 
         ' Runs even when the close was cancelled, so the screen index and position are saved
         ' either way.
-        For s As Integer = 0 To Screen.AllScreens.Length - 1
-            If Screen.AllScreens(s).DeviceName.ToString = Screen.FromControl(Me).DeviceName.ToString Then
+        For s As Integer = 0 To Windows.Forms.Screen.AllScreens.Length - 1
+            If Windows.Forms.Screen.AllScreens(s).DeviceName.ToString = Windows.Forms.Screen.FromControl(Me).DeviceName.ToString Then
                 oSettings.DefaultViewerScreen = s
                 Exit For
             End If

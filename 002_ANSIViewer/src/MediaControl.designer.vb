@@ -59,7 +59,7 @@ Partial Class MediaControl
         Me.MediaPositionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.CloseFullScreen = New System.Windows.Forms.ToolStripMenuItem()
         Me.VidScreenBox = New System.Windows.Forms.PictureBox()
-        Me.MC = New ANSI_Viewer.MediaControlBar()
+        Me.MC = New NorviVio.MediaControlBar()
         Me.Wrap = New System.Windows.Forms.Panel()
         Me.TAB = New System.Windows.Forms.TableLayoutPanel()
         Me.Menu.SuspendLayout()
@@ -313,7 +313,7 @@ Partial Class MediaControl
         Me.MC.Position = CType(50, Long)
         Me.MC.Size = New System.Drawing.Size(594, 45)
         Me.MC.SpeedFactor = 1
-        Me.MC.State = ANSI_Viewer.MediaControlBar.MediaControlState.Stopped
+        Me.MC.State = NorviVio.MediaControlBar.MediaControlState.Stopped
         Me.MC.TabIndex = 0
         Me.MC.Volume = 50
         '
@@ -394,7 +394,7 @@ Partial Class MediaControl
     Friend WithEvents CustomToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MediaPositionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents VidScreenBox As System.Windows.Forms.PictureBox
-    Friend WithEvents MC As ANSI_Viewer.MediaControlBar
+    Friend WithEvents MC As NorviVio.MediaControlBar
     Friend WithEvents TAB As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents CloseFullScreen As System.Windows.Forms.ToolStripMenuItem
 End Class

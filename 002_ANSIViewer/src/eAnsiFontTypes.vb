@@ -5,4 +5,6 @@ Public Enum eAnsiFontTypes
     ''' </summary>
     AnsiFont = 1
     AsciiFont = 2
+    FT_ANSIFONT = AnsiFont
+    FT_ANSIIMAGE = 3
 End Enum

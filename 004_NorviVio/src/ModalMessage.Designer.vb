@@ -301,7 +301,7 @@ Partial Class ModalMessage
         Me.btnOkay_pOkOnly.ClickedColorB = System.Drawing.Color.Gray
         Me.btnOkay_pOkOnly.ClickedForeColor = System.Drawing.Color.Blue
         Me.btnOkay_pOkOnly.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.btnOkay_pOkOnly.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.btnOkay_pOkOnly.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btnOkay_pOkOnly.DisabledBorderColor = System.Drawing.Color.Black
         Me.btnOkay_pOkOnly.DisabledColorA = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
         Me.btnOkay_pOkOnly.DisabledColorB = System.Drawing.Color.Gray

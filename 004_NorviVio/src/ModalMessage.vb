@@ -15,6 +15,8 @@ Public Class ModalMessage
         Duplicate = 1
         OkOnly = 2
         YesNo = 3
+        YesNoIgnoreRetryAbort = Duplicate
+        Ok = OkOnly
     End Enum
     ''' <summary>
     ''' Values are used as ImageList indices, matching the key order icoBlank, icoInfo, icoWarning,
@@ -26,6 +28,7 @@ Public Class ModalMessage
         Warning = 2
         Question = 3
         Cancel = 4
+        Information = Info
     End Enum
 #End Region
 

@@ -310,9 +310,8 @@ Imports IWshRuntimeLibrary
 
             If sWorkDir = "" Then sWorkDir = System.IO.Path.GetDirectoryName(sTarget)
             If sIcon = "" Then sIcon = sTarget
-            ' The shell object is created from this CLSID and used as a WshShell.
-            Dim vDOCMENUPATH_CLSID As Guid = New System.Guid("72C24DD5-D70A-438B-8A42-98424B88AFB8")
-            oWSH = System.Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(vDOCMENUPATH_CLSID))
+            ' The shell object is created from its ProgId and used as a WshShell.
+            oWSH = CreateObject("WScript.Shell")
             ' In WSH, "StartMenu" is the per-user Start menu, so the shortcuts land there even for
             ' an all-users install.
             sMenuPath = oWSH.SpecialFolders.Item("StartMenu")
@@ -346,9 +345,8 @@ Imports IWshRuntimeLibrary
         Dim sDelPath As String
         Try
             Dim oWSH As WshShell
-            Dim vDOCMENUPATH_CLSID As Guid = New System.Guid("72C24DD5-D70A-438B-8A42-98424B88AFB8")
 
-            oWSH = System.Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(vDOCMENUPATH_CLSID))
+            oWSH = CreateObject("WScript.Shell")
             sMenuPath = oWSH.SpecialFolders.Item("StartMenu")
 
             sDelPath = sMenuPath & sLocation

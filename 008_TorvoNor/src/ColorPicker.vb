@@ -76,8 +76,8 @@ Public Class ColorPicker
         RaiseEvent ColorChanged(Me, CurrColor.BackColor)
     End Sub
 
-    Private Sub ColorPicker_Load(sender As Object, e As EventArgs)
-
+    Private Sub ColorPicker_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        InitSelectors()
     End Sub
 
     Private Sub InitSelectors()
@@ -90,7 +90,7 @@ Public Class ColorPicker
             For h = 0 To 255
                 ' Hue runs along x, and the second value is 255 - s, so it falls from the top row
                 ' to the bottom row. The third value is always 128.
-                newScreenCol = New HSL(h, 255 - s, 128)
+                newScreenCol = New HSL(CByte(h), CByte(255 - s), CByte(128))
                 newCol = newScreenCol.Color
                 ' A new 32bpp ARGB bitmap starts fully transparent, so alpha must be set to 255 or
                 ' the field would not show.
@@ -122,7 +122,7 @@ Public Class ColorPicker
 #Region "Selector Control Properties and Mouse Events" '{ Selector Controls...
 
     Private HueSatPos As New Point
-    Private LightPos As Integer
+    Private LightPos As Integer = 128
     Private Sub HueSatSel_Action(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles HueSatSel.MouseClick, HueSatSel.MouseMove
         If e.Button = Windows.Forms.MouseButtons.Left Then
             Dim x As Integer = e.X
@@ -161,6 +161,27 @@ Public Class ColorPicker
             LightPos = x
             RecalculateHSL()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Makes the colour from the point picked in the hue/saturation field (stored mirrored) and
+    ''' the lightness bar, on the same 0..255 scales InitSelectors drew them with, and shows it in
+    ''' the HSL and RGB boxes and in the swatch, which raises ColorChanged.
+    ''' </summary>
+    Private Sub RecalculateHSL()
+        Dim h As Byte = CByte(255 - HueSatPos.X)
+        Dim s As Byte = CByte(HueSatPos.Y)
+        Dim l As Byte = CByte(LightPos)
+        _HSL = New HSL(h, s, l)
+        _Color = _HSL.Color
+        HSL_HValue.Text = h
+        HSL_SValue.Text = s
+        HSL_LValue.Text = l
+        RValue.Text = _Color.R
+        GValue.Text = _Color.G
+        BValue.Text = _Color.B
+        CurrColor.BackColor = _Color
+        pLightSel.Invalidate()
     End Sub
 
 #End Region
@@ -343,9 +364,8 @@ Public Class ColorPicker
 #Region "Code for drawing arrows on the Slider Controls" '{ Code to Draw Arrows for Slider Controls...
 
     Private Sub DrawArrow(ByVal Canvas As Control, ByVal X As Double, ByVal Y As Double, ByVal Direction As Integer, ByVal Length As Double, ByVal Col As Color)
-        ' The DC from GetWindowDC covers the whole window, so points are relative to its top-left
-        ' corner. The Graphics is disposed before ReleaseDC returns the DC.
-        Dim hWindowDC As IntPtr = GetWindowDC(Canvas.Handle)
+        ' The canvas has no border, so its client area is the whole window and points are
+        ' relative to its top-left corner (user32's GetWindowDC is not to be had here).
 
         Dim pts(2) As Point
         ' The tip is always at (X, Y), and the base lies Length away: 1 below (points up), 2 left
@@ -383,11 +403,10 @@ Public Class ColorPicker
         End Select
 
 
-        Using g As Graphics = Graphics.FromHdc(hWindowDC)
+        Using g As Graphics = Canvas.CreateGraphics()
             Dim br As Brush = New SolidBrush(Col)
             g.DrawPolygon(New Pen(br, 1), pts)
         End Using
-        ReleaseDC(Canvas.Handle, hWindowDC)
     End Sub
 
     Private Sub pLightSel_Paint(sender As Object, e As PaintEventArgs) Handles pLightSel.Paint

@@ -123,8 +123,17 @@ Public Class EnumDropDownBox
 
         Dim aType As Type = Nothing
 
-        For Each myType As Type In x.GetTypes
-            If myType.IsEnum = True Then
+        ' A type that cannot be loaded here (the WPF ColorSelector under Mono) makes GetTypes
+        ' throw; the types that did load are searched.
+        Dim allTypes() As Type
+        Try
+            allTypes = x.GetTypes
+        Catch ex As ReflectionTypeLoadException
+            allTypes = ex.Types
+        End Try
+
+        For Each myType As Type In allTypes
+            If myType IsNot Nothing AndAlso myType.IsEnum = True Then
                 aType = myType
 
                 If myType.Name = name Then

@@ -63,10 +63,11 @@ Public Class InputOutputDirectory
     <Category("Folder Dialog")> _
     Public Property RootFolder As String
         Get
-            Return _BrowseFolder.RootFolder
+            Return _BrowseFolder.RootFolder.ToString
         End Get
         Set(value As String)
-            _BrowseFolder.RootFolder = value
+            ' The folder is given by its Environment.SpecialFolder name, such as "Desktop".
+            _BrowseFolder.RootFolder = [Enum].Parse(GetType(Environment.SpecialFolder), value)
         End Set
     End Property
     <Category("Folder Dialog")> _

@@ -21,7 +21,7 @@ Partial Public Class SpecialButton
         If Not CanSelect Then Exit Sub
         _State = States.Clicked
         Invalidate()
-        MyBase.OnClick(EventArgs.Empty)
+        OnClick(EventArgs.Empty)
 
     End Sub
     Private Sub IButtonControl_PerformClick() Implements IButtonControl.PerformClick
@@ -122,7 +122,7 @@ Partial Public Class SpecialButton
 #End Region
 
 #Region "Events"
-    Protected Sub Me_CheckChanged(Sender As Object, e As EventArgs)
+    Protected Sub Me_CheckChanged(Sender As Object, e As EventArgs) Handles Me.CheckChanged
         GetPoints()
         Invalidate()
 
@@ -145,7 +145,7 @@ Partial Public Class SpecialButton
         ' Floors through a string round trip, so 3.7 gives 3 and -3.7 gives -4.
         Return Decimal.ToInt32(Decimal.Floor(Decimal.Parse(value.ToString)))
     End Function
-    Protected Sub Me_EnabledChanged(Sender As Object, e As EventArgs)
+    Protected Sub Me_EnabledChanged(Sender As Object, e As EventArgs) Handles Me.EnabledChanged
         If Enabled = True Then
             ' Enabled buttons show the hand cursor and allow the chrome effect.
             _Cursor = Cursors.Hand
@@ -374,10 +374,10 @@ Partial Public Class SpecialButton
         cD = DimTheColor(_NormalColorA, -_ChromeIntensity)
         ' Alphas scale with intensity and cap at 255. Example: intensity 50 gives 100 for cL and
         ' 150 for cG and cD.
-        cL = Color.FromArgb(Math.Min(255, _ChromeIntensity * 2), _ChromeLightBaseColor.R, _ChromeLightBaseColor.G, _ChromeLightBaseColor.B)
+        cL = Color.FromArgb(System.Math.Min(255, _ChromeIntensity * 2), _ChromeLightBaseColor.R, _ChromeLightBaseColor.G, _ChromeLightBaseColor.B)
         cG = DimTheColor(cL, -_ChromeIntensity)
-        cG = Color.FromArgb(Math.Min(255, _ChromeIntensity * 3), cG.R, cG.G, cG.B)
-        cD = Color.FromArgb(Math.Min(255, _ChromeIntensity * 3), cD.R, cD.G, cD.B)
+        cG = Color.FromArgb(System.Math.Min(255, _ChromeIntensity * 3), cG.R, cG.G, cG.B)
+        cD = Color.FromArgb(System.Math.Min(255, _ChromeIntensity * 3), cD.R, cD.G, cD.B)
 
         pthGrBrush.SurroundColors = {cD}
         pthGrBrush.CenterColor = cL

@@ -181,7 +181,7 @@ Partial Public Class SpecialButton
 
 #Region "ControlEvents"
 
-    Private Sub EnabledStateChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub EnabledStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.EnabledChanged, Me.VisibleChanged
         ''moves back to normal state when disabled while pressed
         If ((Me.Enabled = False) Or (Me.Visible = False)) And _State = States.Clicked Then
             _State = States.Normal

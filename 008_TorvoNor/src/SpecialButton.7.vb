@@ -42,6 +42,7 @@ Partial Public Class SpecialButton
         ForwardDiagonal
         BackwardDiagonal
         GradientPath
+        Normal = Vertical
     End Enum
 
     Public Enum eMouseDrawState
@@ -92,12 +93,21 @@ Partial Public Class SpecialButton
         Glass = 4
         SimpleGlass = 5
         Chrome = 6  ' Chrome button style
+        RoundrRect = RoundedCorners
+        badgeButton = Rectangle
+        Standard = Rectangle
+        Button = Rectangle
     End Enum
 
     <Flags()> Public Enum eControlStyle
         Button
         RadioButton
         CheckBox
+        CheckableButton = RadioButton
+        Toggle = CheckBox
+        BorderColorable = Button
+        Image = Button
+        Flat = Button
     End Enum
 
     <Flags()> Public Enum StringFormats As Integer
@@ -158,7 +168,6 @@ Partial Public Class SpecialButton
     End Class
 End Class
 
-Namespace TorvoNor
     Public Class XPTabPage
         Inherits TabPage
         Private Shared _isXP As Boolean = False
@@ -240,7 +249,6 @@ Namespace TorvoNor
 
     End Class
 
-End Namespace
 
 #Region " -> Class to hold the design stages and the items shown "
 

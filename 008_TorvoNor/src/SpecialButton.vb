@@ -1,5 +1,4 @@
 Imports System.ComponentModel
-Imports System.Windows.Forms.VisualStyles
 Imports RentaZa.Helper
 Imports RentaZa.ErrorHandler
 Imports RentaZa.ACG
@@ -1107,6 +1106,32 @@ Partial Public Class SpecialButton
     Private components As System.ComponentModel.IContainer
 
     Private resources As System.ComponentModel.ComponentResourceManager
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>
+    ''' Creates the resources (the chrome and glass overlays), sets the paint styles and gives
+    ''' every property the default that its DefaultValue or Reset method names.
+    ''' </summary>
+    Private Sub InitializeComponent()
+        components = New System.ComponentModel.Container()
+        resources = New System.ComponentModel.ComponentResourceManager(GetType(SpecialButton))
+        SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or _
+                 ControlStyles.ResizeRedraw Or ControlStyles.SupportsTransparentBackColor, True)
+        StringFormatFlag = StringFormats.FitBlackBox
+        ChromeIntensity = 20
+        ControlStyle = eControlStyle.Flat
+        ResetTextImageRelation() : ResetImageAlign() : ResetTextAlign() : ResetUseMnemonic()
+        ResetText() : ResetBorderRadius() : ResetBorderwidth() : ResetActive()
+        ResetTextDropShadow() : ResetTextShadowColor() : ResetTextDropShadowSize() : ResetGradientStyle()
+        ResetButtonStyle() : ResetLightSourcePosition() : ResetSmoothingMode() : ResetTextRenderingHint()
+        ResetNormalBorderColor() : ResetNormalNormalColorA() : ResetNormalNormalColorB() : ResetHoverBorderColor()
+        ResetHoverHoverColorA() : ResetHoverHoverColorB() : ResetFocusBorderColor() : ResetBackgroundImageAlign()
+        ResetChromeLightBaseColor() : ResetCheckedImageAlign() : ResetForeColor() : ResetBackColor()
+    End Sub
 
 #End Region
 

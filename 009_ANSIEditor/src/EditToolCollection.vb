@@ -145,14 +145,22 @@ Public Class EditToolCollection
                     tAssembly = System.Reflection.Assembly.Load(yourAssemblyName)
 
                     _Plugins.Add(tAssembly)
-                    assemblyLoaded = True
+                    ' A copy of this program's own assembly holds no plugin, only the template.
+                    assemblyLoaded = tAssembly IsNot ea
                 Catch ex As Exception
                     assemblyLoaded = False
                 End Try
                 If assemblyLoaded Then
                     ' The last entry in _Plugins is the assembly loaded just above, because
                     ' Add ran only on success.
-                    For Each t As Type In _Plugins.Item(_Plugins.Count - 1).GetTypes
+                    Dim tTypes As Type() = Nothing
+                    Try
+                        tTypes = _Plugins.Item(_Plugins.Count - 1).GetTypes
+                    Catch ex As ReflectionTypeLoadException
+                        ' The types that could be loaded are still tried; the others are Nothing.
+                        tTypes = ex.Types
+                    End Try
+                    For Each t As Type In tTypes
                         Try
                             Dim IsPlugin As Boolean = False
 
@@ -235,7 +243,7 @@ Public Class EditToolCollection
                         If v.GetGenericArguments().Length > 0 Then
                             IsList = True
                             Try
-                                sValue = String.Join(",", New Object() {propvalue})
+                                sValue = String.Join(",", CType(propvalue, IEnumerable).Cast(Of Object))
                             Catch ex As Exception
                                 sValue = "Error. Unable to handle Value Type."
                             End Try
@@ -256,23 +264,23 @@ Public Class EditToolCollection
                     Else
                         If Not IsList Then
                             ' CTypeDynamic turns the stored text into the property's runtime
-                            ' type. A failed conversion is not caught here and leaves the
-                            ' method.
-                            rv.Add(propname, CTypeDynamic(sValueLoaded, v))
+                            ' type, an enum is parsed from its name. A failed conversion is not
+                            ' caught here and leaves the method.
+                            rv.Add(propname, If(v.IsEnum, [Enum].Parse(v, sValueLoaded), CTypeDynamic(sValueLoaded, v)))
                         Else
                             Dim lenumeratedtype = v.GetGenericArguments()(0)
                             ' Elements are split on commas, so an element whose text holds a
                             ' comma is split apart.
-                            Dim lvalues = sValueLoaded.ToString.Split(",").Select(Function(s) s).ToList
+                            Dim lvalues = sValueLoaded.ToString.Split({","c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(s) s).ToList
                             If lvalues.Count > 0 Then
-                                Dim lArray As Array = Array.CreateInstance(lenumeratedtype, lvalues.Count - 1)
+                                Dim lArray As Array = Array.CreateInstance(lenumeratedtype, lvalues.Count)
                                 For iv As Integer = 0 To lArray.Length - 1
                                     lArray(iv) = CTypeDynamic(lvalues(iv), lenumeratedtype)
                                 Next
                                 If v.IsArray Then
                                     rv.Add(propname, lArray)
                                 Else
-                                    rv.Add(propname, Enumerable.Cast(Of Object)(lArray).Select(Function(x) x).ToList)
+                                    rv.Add(propname, Activator.CreateInstance(v, lArray))
                                 End If
                             End If
                         End If
@@ -312,7 +320,7 @@ Public Class EditToolCollection
                         If v.GetGenericArguments().Length > 0 Then
                             IsList = True
                             Try
-                                sValue = String.Join(",", New Object() {propvalue})
+                                sValue = String.Join(",", CType(propvalue, IEnumerable).Cast(Of Object))
                             Catch ex As Exception
                                 sValue = "Error. Unable to handle Value Type."
                             End Try

@@ -134,7 +134,7 @@ Public Class EditToolTemplate
     <EditorBrowsable(EditorBrowsableState.Always)> _
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)> _
     <Browsable(True)> _
-    Public Overloads Property Height As Integer
+    Public Overloads Property Height As Integer Implements IEditTool.Height
         Get
             Return _Size.Height
         End Get

@@ -201,9 +201,9 @@ Partial Public Class FileTypeANS
 
     Private _CreateAVI As Boolean = False
     Private _AVIFileName As String = ""
-    Private oAVI As AviImageWriter = Nothing
+    Private oAVI As Object = Nothing
     Private _CreateANIGif As Boolean = False
-    Private oGif As AnimatedGifEncoder = Nothing
+    Private oGif As Object = Nothing
     Private _Yoffset As Integer = 0
     Private Colors() As Color
     Private oldAnsiAttr As New AnsiAttr      'Attribut component that will keep track of the last changes in the Attribs when processing through the ANSI
@@ -275,8 +275,8 @@ Partial Public Class FileTypeANS
         Else
             str = f
         End If
-        isAnsiAni = (str.Instr(1, "/(\u001B\[\d*B)|(\u001B\[[us])/g", CompareMethod.Binary) > 0) Or
-            ((str.Instr(1, "/(\u001B\[\d+;\d+[Hf])/g", CompareMethod.Binary) > 0) And (str.Instr(1, "/(\u001B\[\d*[ABD])/g", CompareMethod.Binary) > 0))
+        isAnsiAni = (RentaZa.Data.StringExtensions.Instr(str, 1, "/(\u001B\[\d*B)|(\u001B\[[us])/g", CompareMethod.Binary) > 0) Or
+            ((RentaZa.Data.StringExtensions.Instr(str, 1, "/(\u001B\[\d+;\d+[Hf])/g", CompareMethod.Binary) > 0) And (RentaZa.Data.StringExtensions.Instr(str, 1, "/(\u001B\[\d*[ABD])/g", CompareMethod.Binary) > 0))
         str = ""
     End Function
     Public Function Load(ByVal sFile As String, Optional oCanvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
@@ -615,7 +615,7 @@ Partial Public Class FileTypeANS
                                         Select Case ii
                                             Case 0
                                                 ' Clear Screen from Cursor on
-                                                RaiseEvent NewAnsiCommand(enumAnsiCommands.ClearScreenFromCursor, enumAttributeValueTypes.Position, -1, New Point(XPos, Ypos), "", Nothing)
+                                                RaiseEvent NewAnsiCommand(enumAnsiCommands.EraseToEOS, enumAttributeValueTypes.Position, -1, New Point(XPos, Ypos), "", Nothing)
                                                 ocan.Scr.ClearLineFromCursor(Ypos, XPos, Nothing)
                                                 PerformPaintAction(PaintAction.ClearLineFromCursor, XPos, Ypos, ocan.Scr.Width, ocan.Scr.Height)
                                                 'rest
@@ -627,7 +627,7 @@ Partial Public Class FileTypeANS
                                                 End If
                                             Case 1
                                                 ' Clear Screen to Cursor
-                                                RaiseEvent NewAnsiCommand(enumAnsiCommands.ClearScreenToCursor, enumAttributeValueTypes.Position, -1, New Point(XPos, Ypos), "", Nothing)
+                                                RaiseEvent NewAnsiCommand(enumAnsiCommands.EraseFromBOS, enumAttributeValueTypes.Position, -1, New Point(XPos, Ypos), "", Nothing)
                                                 ocan.Scr.ClearLineToCursor(Ypos, XPos, Nothing)
                                                 PerformPaintAction(PaintAction.ClearLineToCursor, XPos, Ypos, ocan.Scr.Width, ocan.Scr.Height)
                                                 'rest
@@ -757,11 +757,11 @@ Partial Public Class FileTypeANS
                                         If iParCount > 0 Then iKod = ChkNum(aPar(1))
                                         Select Case iKod
                                             Case 0
-                                                RaiseEvent NewAnsiCommand(enumAnsiCommands.ClearLine_FromCursor, enumAttributeValueTypes.Position, -1, New Point(XPos, Ypos), "", Nothing)
+                                                RaiseEvent NewAnsiCommand(enumAnsiCommands.EraseToEOL, enumAttributeValueTypes.Position, -1, New Point(XPos, Ypos), "", Nothing)
                                                 ocan.Scr.ClearLineFromCursor(Ypos, XPos, Nothing)
                                                 PerformPaintAction(PaintAction.ClearLineFromCursor, XPos, Ypos, ocan.Scr.Width, ocan.Scr.Height)
                                             Case 1
-                                                RaiseEvent NewAnsiCommand(enumAnsiCommands.ClearLine_ToCursor, enumAttributeValueTypes.Position, -1, New Point(XPos, Ypos), "", Nothing)
+                                                RaiseEvent NewAnsiCommand(enumAnsiCommands.EraseFromBOL, enumAttributeValueTypes.Position, -1, New Point(XPos, Ypos), "", Nothing)
                                                 ocan.Scr.ClearLineToCursor(Ypos, XPos, Nothing)
                                                 PerformPaintAction(PaintAction.ClearLineToCursor, XPos, Ypos, ocan.Scr.Width, ocan.Scr.Height)
                                             Case 2 'esc[2k clear line
@@ -777,13 +777,13 @@ Partial Public Class FileTypeANS
                                     Case "s" ' Save Cursor Pos
                                         StoreX = XPos
                                         StoreY = Ypos - YOffset
-                                        RaiseEvent NewAnsiCommand(enumAnsiCommands.StoreCursorPos, enumAttributeValueTypes.Position, -1, New Point(XPos, Ypos), "", Nothing)
+                                        RaiseEvent NewAnsiCommand(enumAnsiCommands.SaveCursorPos, enumAttributeValueTypes.Position, -1, New Point(XPos, Ypos), "", Nothing)
                                     Case "u" ' Restore Cursor
                                         XPos = StoreX
                                         Ypos = StoreY + YOffset
                                         RaiseEvent NewAnsiCommand(enumAnsiCommands.RestoreCursorPos, enumAttributeValueTypes.Position, -1, New Point(XPos, Ypos), "", Nothing)
                                     Case "n"
-                                        RaiseEvent NewAnsiCommand(enumAnsiCommands.DeviceStatusReport, enumAttributeValueTypes.Position, -1, New Point(XPos, Ypos), "", Nothing)
+                                        RaiseEvent NewAnsiCommand(enumAnsiCommands.ReportCursorPos, enumAttributeValueTypes.Position, -1, New Point(XPos, Ypos), "", Nothing)
                                     Case "h" ' turn Line Wrap on
                                         ' Only mode 7 (line wrap), with or without the '?' prefix,
                                         ' is handled. Other modes are ignored and raise no event.
@@ -803,7 +803,7 @@ Partial Public Class FileTypeANS
                                     Case Else
                                         ' Reports the final byte, its code and the raw parameter
                                         ' list, including the placeholder "0" at index 0.
-                                        RaiseEvent NewAnsiCommand(enumAnsiCommands.UnknownEscSequence, enumAttributeValueTypes.Undefined, -1, Nothing, Chr(CurChr) & " (" & CurChr.ToString & ") Params: " & Join(aPar, "|").ToString, Nothing)
+                                        RaiseEvent NewAnsiCommand(enumAnsiCommands.Undefined, enumAttributeValueTypes.StringData, -1, Nothing, Chr(CurChr) & " (" & CurChr.ToString & ") Params: " & Join(aPar, "|").ToString, Nothing)
                                 End Select
                                 ' Every dispatched sequence ends here. Nothing is drawn for it,
                                 ' and the parser returns to text mode.
@@ -933,7 +933,7 @@ Ende:
                 Application.DoEvents()
             End If
         End If
-        If CreateAVI And (Not AVIFileName = "") Then
+        If (CreateAVI Or CreateANIGif) And (Not AVIFileName = "") Then
             ' ffmpeg.exe is expected in the application folder. The video size is 80 x 25 cells in
             ' pixels, for example 640 x 400 for an 8 x 16 font, which matches the window
             ' CutoffFrame cuts.
@@ -1074,7 +1074,7 @@ Ende:
                 End SyncLock
             End SyncLock
             BackgroundImage = _LastFrame
-            If CreateAVI And (Not AVIFileName = "") Then
+            If (CreateAVI Or CreateANIGif) And (Not AVIFileName = "") Then
                 ' Right with five digits pads the counter, so frame 7 becomes 00007. From frame
                 ' 100000 on only the last five digits remain, so names repeat.
                 Dim tempfile As String = IO.Path.Combine(TempVideoFolder, IO.Path.GetFileNameWithoutExtension(AVIFileName) & "_" & Microsoft.VisualBasic.Right("00000" & iFramesCount.ToString, 5) & ".GIF")
@@ -1088,7 +1088,7 @@ Ende:
             ' Listeners get their own clone. _LastFrame stays owned here and is disposed on the
             ' next change.
             RaiseEvent FrameCreated(Me, CType(_LastFrame.Clone, Bitmap))
-        ElseIf CreateAVI And (Not AVIFileName = "") Then
+        ElseIf (CreateAVI Or CreateANIGif) And (Not AVIFileName = "") Then
             Dim tempfile As String = IO.Path.Combine(TempVideoFolder, IO.Path.GetFileNameWithoutExtension(AVIFileName) & "_" & Microsoft.VisualBasic.Right("00000" & iFramesCount.ToString, 5) & ".Gif")
             BackgroundImage.Save(tempfile, Imaging.ImageFormat.Gif)
         End If

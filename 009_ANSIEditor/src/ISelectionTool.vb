@@ -18,6 +18,7 @@ Public Interface ISelectionTool
     ''' Unlike ID, this can be set; EmptySelectionCheck, below, receives the page and the settings.
     ''' </summary>
     Property CanProcessEmptySelection As Boolean
+    Property SelectionToolProcessState As SelectionToolTemplate.enumSelectionToolProcessState
 
     Sub GlobalInit()
     Sub PreWork()

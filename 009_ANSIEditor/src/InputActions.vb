@@ -4,6 +4,9 @@
 Public Enum KeyboardAction
     Make = 1
     Break = 2
+    ' The names the editor's keyboard dispatch uses for the same two states:
+    KeyDown = Make
+    KeyUp = Break
 End Enum
 
 Public Enum MouseAction
@@ -14,4 +17,18 @@ Public Enum MouseAction
     Enter = 5
     Leave = 6
     Hover = 7
+    ' The names the edit tools use, joined to the codes the page sends:
+    Mousedown = Down
+    PRESS = Down
+    LeftMouseButtonDown = Down
+    RightMouseButtonDown = Down
+    Mouseup = Up
+    RELEASE = Up
+    Mousemove = Move
+    Mousedrag = Move
+    MouseLeave = Leave
+    ' No page sends these:
+    DoubleClick = 8
+    MouseWheel = 9
+    MouseUpOtherElement = 10
 End Enum

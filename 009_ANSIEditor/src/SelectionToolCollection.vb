@@ -122,7 +122,8 @@ Public Class SelectionToolCollection
 					' The assembly is recorded before its types are scanned, because the loop
 					' below reads the last entry of _Plugins.
 					_Plugins.Add(newAssembly)
-					loadedAssembly = True
+					' A copy of this program's own assembly holds no plugin.
+					loadedAssembly = newAssembly IsNot exeAssembly
 
 
 				Catch ex As Exception
@@ -130,7 +131,14 @@ Public Class SelectionToolCollection
 				End Try
 
 				If loadedAssembly Then
-					For Each t As Type In _Plugins(_Plugins.Count - 1).GetTypes()
+					Dim assemblyTypes As Type() = Nothing
+					Try
+						assemblyTypes = _Plugins(_Plugins.Count - 1).GetTypes()
+					Catch ex As Reflection.ReflectionTypeLoadException
+						' The types that could be loaded are still tried; the others are Nothing.
+						assemblyTypes = ex.Types
+					End Try
+					For Each t As Type In assemblyTypes
 
 						Try
 							Dim typeFound As Boolean = False

@@ -1275,11 +1275,11 @@ ORDER BY SystemName DESC, SubTypeName DESC,
                                     ' Keeps the high nibble and replaces the low one. Byte shifts
                                     ' drop the upper bits, so for bCur = &H3A the kept part is
                                     ' &H30, and index 7 gives &H37.
-                                    aPix(iIdx) = (bCur - ((bCur << 4) >> 4)) + IIf(ANSI_Viewer.Bin.BinFunctions.ExamineBit(lstChars(iChr)(iRow, iByte), bBit), bFore, bBack)
+                                    aPix(iIdx) = (bCur - ((bCur << 4) >> 4)) + IIf(Bin.BinFunctions.ExamineBit(lstChars(iChr)(iRow, iByte), bBit), bFore, bBack)
                                 Else
                                     ' Keeps the low nibble and writes the new index into the high
                                     ' one; for bCur = &H3A and index 7 the result is &H7A.
-                                    aPix(iIdx) = (bCur - (bCur >> 4) * 16) + IIf(ANSI_Viewer.Bin.BinFunctions.ExamineBit(lstChars(iChr)(iRow, iByte), bBit), bFore, bBack) * 16
+                                    aPix(iIdx) = (bCur - (bCur >> 4) * 16) + IIf(Bin.BinFunctions.ExamineBit(lstChars(iChr)(iRow, iByte), bBit), bFore, bBack) * 16
                                 End If
                             Next
                         Next

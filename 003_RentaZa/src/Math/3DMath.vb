@@ -45,6 +45,15 @@ Namespace Math
             RightHand = 2
         End Enum
 
+        ''' <summary>
+        ''' The Axis argument of TransformationRotate: pitch turns about X, yaw about Y, roll about Z.
+        ''' </summary>
+        Public Enum TransformRotate
+            Pitch = 1
+            Yaw = 2
+            Roll = 3
+        End Enum
+
 #End Region
 
 #Region " Constants "

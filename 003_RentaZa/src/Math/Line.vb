@@ -277,6 +277,35 @@ Partial Public Class Line
         If points.Length > 1 Then _P2 = points(1)
         Recalc()
     End Sub
+    ''' <summary>
+    ''' Constructor
+    ''' </summary>
+    Public Sub New(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer)
+        MyClass.New(New System.Drawing.Point(x1, y1), New System.Drawing.Point(x2, y2))
+    End Sub
+    ''' <summary>
+    ''' Constructor from the text form "X1,Y1/X2,Y2" that ToString writes
+    ''' </summary>
+    Public Sub New(ByVal s As String)
+        Dim p() As String = s.Split("/"c)
+        Dim a() As String = p(0).Split(","c)
+        Dim b() As String = p(1).Split(","c)
+        _P1 = New System.Drawing.Point(CInt(a(0)), CInt(a(1)))
+        _P2 = New System.Drawing.Point(CInt(b(0)), CInt(b(1)))
+        Recalc()
+    End Sub
+
+    ''' <summary>
+    ''' Derives Length, MinV, MaxV, SizeV, CenterOff (the negated centre) and Direction from P1 and P2.
+    ''' </summary>
+    Private Sub Recalc()
+        _Length = System.Math.Sqrt(Dist2(_P1, _P2))
+        _MinV = New System.Drawing.Point(System.Math.Min(_P1.X, _P2.X), System.Math.Min(_P1.Y, _P2.Y))
+        _MaxV = New System.Drawing.Point(System.Math.Max(_P1.X, _P2.X), System.Math.Max(_P1.Y, _P2.Y))
+        _SizeV = New System.Drawing.Point(_MaxV.X - _MinV.X, _MaxV.Y - _MinV.Y)
+        _CenterOff = New System.Drawing.Point(-(_MinV.X + _SizeV.X \ 2), -(_MinV.Y + _SizeV.Y \ 2))
+        _Direction = New System.Drawing.Point(_P2.X - _P1.X, _P2.Y - _P1.Y)
+    End Sub
 
 #Region "Operators"
     ''' <summary>

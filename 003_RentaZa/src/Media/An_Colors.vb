@@ -183,7 +183,7 @@ Public Module ColorRoutines
 #Region "Conversion"
     Public Function ColorHexToLong(ByVal A As String) As Long
         ' return a color long from a color hex
-        ColorHexToLong = RGB((CLng(A) And &HFF0000) / 65536, (CLng(A) And &HFF00&) / 256, CLng(A) And &HFF&)
+        ColorHexToLong = Information.RGB((CLng(A) And &HFF0000) / 65536, (CLng(A) And &HFF00&) / 256, CLng(A) And &HFF&)
     End Function
 
     Public Function ColorAlphaFromColorHex(ByVal A As String) As Single
@@ -254,12 +254,12 @@ Public Module ColorRoutines
 
     Public Function ColorRGBToHex(ByVal A As ColorRGB) As String
         ' return the equivalent hex value
-        ColorRGBToHex = Hex(RGB(A.R, A.G, A.B))
+        ColorRGBToHex = Hex(Information.RGB(A.R, A.G, A.B))
     End Function
 
     Public Function ColorRGBToLong(ByVal A As ColorRGB) As Long
         ' returns the color as a long
-        ColorRGBToLong = RGB(A.R, A.G, A.B)
+        ColorRGBToLong = Information.RGB(A.R, A.G, A.B)
     End Function
 
     Public Function ColorRGBToDrawingColor(ByVal A As ColorRGB) As System.Drawing.Color

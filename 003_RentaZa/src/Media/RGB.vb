@@ -254,7 +254,7 @@ Namespace Media
         ''' <remarks>Used to calculate Light, Sat and Hue values</remarks>
         Public ReadOnly Property Min() As Integer
             Get
-                Return Math.Min(Math.Min(_R, _G), _B)
+                Return System.Math.Min(System.Math.Min(_R, _G), _B)
             End Get
         End Property
         ''' <summary>
@@ -264,7 +264,7 @@ Namespace Media
         ''' <remarks>Used to calculate Light, Sat and Hue values</remarks>
         Public ReadOnly Property Max() As Integer
             Get
-                Return Math.Max(Math.Max(_R, _G), _B)
+                Return System.Math.Max(System.Math.Max(_R, _G), _B)
             End Get
         End Property
         ''' <summary>
@@ -296,9 +296,9 @@ Namespace Media
 
                 ' IIf evaluates both arms on every call and returns Object, which is converted
                 ' back to Double.
-                Dim sR As Double = IIf(red <= 0.03928, red / 12.92, Math.Pow((red + 0.055) / 1.055, 2.4))
-                Dim sG As Double = IIf(green <= 0.03928, green / 12.92, Math.Pow((green + 0.055) / 1.055, 2.4))
-                Dim sB As Double = IIf(blue <= 0.03928, blue / 12.92, Math.Pow((blue + 0.055) / 1.055, 2.4))
+                Dim sR As Double = IIf(red <= 0.03928, red / 12.92, System.Math.Pow((red + 0.055) / 1.055, 2.4))
+                Dim sG As Double = IIf(green <= 0.03928, green / 12.92, System.Math.Pow((green + 0.055) / 1.055, 2.4))
+                Dim sB As Double = IIf(blue <= 0.03928, blue / 12.92, System.Math.Pow((blue + 0.055) / 1.055, 2.4))
 
                 Return 0.2126 * sR + 0.7152 * sG + 0.0722 * sB
             End Get
@@ -327,7 +327,7 @@ Namespace Media
                 End If
                 S = S * 100
 
-                S = Math.Round(S, 1)
+                S = System.Math.Round(S, 1)
                 Return S
             End Get
         End Property
@@ -352,11 +352,11 @@ Namespace Media
                 If C = 0 Then
                     S = 0
                 Else
-                    S = C / (1 - Math.Abs(2 * L - 1))
+                    S = C / (1 - System.Math.Abs(2 * L - 1))
                 End If
                 S = S * 100
 
-                S = Math.Round(S, 1)
+                S = System.Math.Round(S, 1)
                 Return S
             End Get
         End Property
@@ -373,7 +373,7 @@ Namespace Media
                 ' Mean of max and min as a percentage. For example, (200,100,100) gives 58.8.
                 L = ((Min / 255.0F + Max / 255.0F) / 2.0F) * 100.0F
 
-                Return Math.Round(L, 1)
+                Return System.Math.Round(L, 1)
             End Get
         End Property
         ''' <summary>
@@ -412,7 +412,7 @@ Namespace Media
                 End If
 
                 ' Rounding can return 360 for a hue just under it.
-                Return Math.Round(H, 0)
+                Return System.Math.Round(H, 0)
             End Get
         End Property
         ''' <summary>
@@ -424,7 +424,7 @@ Namespace Media
         Public ReadOnly Property Value() As Double
             Get
                 ' For example, max 128 gives 50.2.
-                Return Math.Round(Max / 255.0 * 100.0, 1)
+                Return System.Math.Round(Max / 255.0 * 100.0, 1)
             End Get
         End Property
 
@@ -647,7 +647,7 @@ Namespace Media
             ' For example, h=120, s=100, v=50 gives C=0.5, X=0, m=0, so the result is (0,128,0).
             Dim C As Double = clampedvalue * clampedsaturation ' Chroma
             Dim h2 As Double = clampedhue / 60
-            Dim X As Double = C * (1 - Math.Abs((h2 Mod 2) - 1))
+            Dim X As Double = C * (1 - System.Math.Abs((h2 Mod 2) - 1))
             Dim m As Double = clampedvalue - C
             Dim r1 As Double = 0
             Dim g1 As Double = 0
@@ -678,10 +678,10 @@ Namespace Media
             b1 = b1 + m
 
             Dim clr As New RGB()
-            ' Math.Round rounds halves to even, so 127.5 gives 128.
-            clr.R = Math.Round(r1 * 255)
-            clr.G = Math.Round(g1 * 255)
-            clr.B = Math.Round(b1 * 255)
+            ' System.Math.Round rounds halves to even, so 127.5 gives 128.
+            clr.R = System.Math.Round(r1 * 255)
+            clr.G = System.Math.Round(g1 * 255)
+            clr.B = System.Math.Round(b1 * 255)
 
             Return clr
 
@@ -705,9 +705,9 @@ Namespace Media
 
             ' Only the low 12 bits are read, and each digit d becomes d * 16. For example, "0xFFF"
             ' gives (240,240,240) and "0x123" gives (16,32,48).
-            R1 = Math.Round(((CLng(s) \ (16 * 16) And 15) * 16.0), 0)
-            G1 = Math.Round(((CLng(s) \ 16 And 15) * 16.0), 0)
-            B1 = Math.Round(((CLng(s) And 15) * 16.0), 0)
+            R1 = System.Math.Round(((CLng(s) \ (16 * 16) And 15) * 16.0), 0)
+            G1 = System.Math.Round(((CLng(s) \ 16 And 15) * 16.0), 0)
+            B1 = System.Math.Round(((CLng(s) And 15) * 16.0), 0)
 
             Dim clr As New RGB(R1, G1, B1)
             Return clr
@@ -787,9 +787,9 @@ Namespace Media
         Public Shared Function Similar(c1 As RGB, c2 As RGB, tolerance As Byte) As Boolean
             Dim diff As New RGB()
             'gets the difference between the colors
-            diff.R = CByte(Math.Abs(c1.R - c2.R))
-            diff.G = CByte(Math.Abs(c1.G - c2.G))
-            diff.B = CByte(Math.Abs(c1.B - c2.B))
+            diff.R = CByte(System.Math.Abs(c1.R - c2.R))
+            diff.G = CByte(System.Math.Abs(c1.G - c2.G))
+            diff.B = CByte(System.Math.Abs(c1.B - c2.B))
 
             ' Tolerance is inclusive per channel. For example, (10,10,10) against (15,8,10) with
             ' tolerance 5 gives True.
@@ -969,11 +969,11 @@ Namespace Media
         ''' <remarks></remarks>
         Public Shared Function Average(Color1 As RGB, Color As RGB) As RGB
             Dim clr As New RGB()
-            ' Math.Round rounds halves to even. For example, 1 and 2 average to 2, and 2 and 3
+            ' System.Math.Round rounds halves to even. For example, 1 and 2 average to 2, and 2 and 3
             ' average to 2.
-            clr.R = Math.Round((Color.R + Color1.R) / 2, 0)
-            clr.G = Math.Round((Color.G + Color1.G) / 2, 0)
-            clr.B = Math.Round((Color.B + Color1.B) / 2, 0)
+            clr.R = System.Math.Round((Color.R + Color1.R) / 2, 0)
+            clr.G = System.Math.Round((Color.G + Color1.G) / 2, 0)
+            clr.B = System.Math.Round((Color.B + Color1.B) / 2, 0)
             Return clr
 
         End Function
@@ -988,9 +988,9 @@ Namespace Media
 
             ' A zero divisor leaves the function without a Return, giving (0,0,0).
             If Divisor <> 0 Then
-                clr.R = Math.Round(Color1.R / Divisor, 0)
-                clr.G = Math.Round(Color1.G / Divisor, 0)
-                clr.B = Math.Round(Color1.B / Divisor, 0)
+                clr.R = System.Math.Round(Color1.R / Divisor, 0)
+                clr.G = System.Math.Round(Color1.G / Divisor, 0)
+                clr.B = System.Math.Round(Color1.B / Divisor, 0)
                 Return clr
             End If
 
@@ -1004,9 +1004,9 @@ Namespace Media
         Public Shared Function Divide(Color1 As RGB, color As RGB) As RGB
             Dim clr As New RGB()
             ' A zero channel in color gives 0 for that channel. For example, 200 / 3 gives 67.
-            clr.R = If(color.R <> 0, CInt(Math.Round(Color1.R / color.R, 0)), 0)
-            clr.G = If(color.G <> 0, CInt(Math.Round(Color1.G / color.G, 0)), 0)
-            clr.B = If(color.B <> 0, CInt(Math.Round(Color1.B / color.B, 0)), 0)
+            clr.R = If(color.R <> 0, CInt(System.Math.Round(Color1.R / color.R, 0)), 0)
+            clr.G = If(color.G <> 0, CInt(System.Math.Round(Color1.G / color.G, 0)), 0)
+            clr.B = If(color.B <> 0, CInt(System.Math.Round(Color1.B / color.B, 0)), 0)
             Return clr
 
         End Function
@@ -1149,9 +1149,9 @@ Namespace Media
         Public Function Closer(CurrNearCol As RGB, CompColor As RGB) As Boolean
             ' True when this colour is at least as near to CompColor as CurrNearCol is, by squared
             ' RGB distance. Ties return True.
-            Return ((Math.Pow((CurrNearCol.R - CompColor.R), 2.0) + Math.Pow((CurrNearCol.G - CompColor.G), 2.0) _
-                       + Math.Pow((CurrNearCol.B - CompColor.B), 2.0)) >= (Math.Pow((_R - CompColor.R), 2.0) _
-                           + Math.Pow((_G - CompColor.G), 2.0) + Math.Pow((_B - CompColor.B), 2.0)))
+            Return ((System.Math.Pow((CurrNearCol.R - CompColor.R), 2.0) + System.Math.Pow((CurrNearCol.G - CompColor.G), 2.0) _
+                       + System.Math.Pow((CurrNearCol.B - CompColor.B), 2.0)) >= (System.Math.Pow((_R - CompColor.R), 2.0) _
+                           + System.Math.Pow((_G - CompColor.G), 2.0) + System.Math.Pow((_B - CompColor.B), 2.0)))
 
         End Function
 
@@ -1303,9 +1303,9 @@ Namespace Media
             VBMath.Randomize()
             ' Rnd is in [0,1), so the result is 0 to 255, with 0 and 255 about half as likely as
             ' other values.
-            R = Math.Round(255 * Rnd(), 0)
-            G = Math.Round(255 * Rnd(), 0)
-            B = Math.Round(255 * Rnd(), 0)
+            R = System.Math.Round(255 * Rnd(), 0)
+            G = System.Math.Round(255 * Rnd(), 0)
+            B = System.Math.Round(255 * Rnd(), 0)
 
         End Sub
 
@@ -1368,9 +1368,9 @@ Namespace Media
         ''' <remarks></remarks>
         Public Sub Average(Color As RGB)
             ' Halves round to even, as in the shared Average.
-            R = Math.Round((Color.R + _R) / 2, 0)
-            G = Math.Round((Color.G + _G) / 2, 0)
-            B = Math.Round((Color.B + _B) / 2, 0)
+            R = System.Math.Round((Color.R + _R) / 2, 0)
+            G = System.Math.Round((Color.G + _G) / 2, 0)
+            B = System.Math.Round((Color.B + _B) / 2, 0)
 
         End Sub
 
@@ -1383,9 +1383,9 @@ Namespace Media
             ' A zero divisor leaves the colour unchanged, whereas the shared Divide returns
             ' (0,0,0).
             If Divisor <> 0 Then
-                R = Math.Round(_R / Divisor, 0)
-                G = Math.Round(_G / Divisor, 0)
-                B = Math.Round(_B / Divisor, 0)
+                R = System.Math.Round(_R / Divisor, 0)
+                G = System.Math.Round(_G / Divisor, 0)
+                B = System.Math.Round(_B / Divisor, 0)
             End If
 
         End Sub
@@ -1398,9 +1398,9 @@ Namespace Media
         Public Sub Divide(Color As RGB)
             ' A zero channel leaves that channel unchanged, whereas the shared Divide sets it to
             ' 0.
-            If Color.R <> 0 Then R = Math.Round(_R / Color.R, 0)
-            If Color.G <> 0 Then G = Math.Round(_G / Color.G, 0)
-            If Color.B <> 0 Then B = Math.Round(_B / Color.B, 0)
+            If Color.R <> 0 Then R = System.Math.Round(_R / Color.R, 0)
+            If Color.G <> 0 Then G = System.Math.Round(_G / Color.G, 0)
+            If Color.B <> 0 Then B = System.Math.Round(_B / Color.B, 0)
 
         End Sub
 
