@@ -453,7 +453,7 @@ Public Class ATEFontList
                             fl.dUpdated = CDate(rdr.Item("DateChanged"))
                             ' Any FontTyp other than "ANSIFONT", in any case, is treated as a
                             ' binary font, including an empty value.
-                            fl.eTyp = IIf(rdr.Item("FontTyp").ToString().ToUpper() = "ANSIFONT", eAnsiFontTypes.AnsiFont, eAnsiFontTypes.BinaryFont)
+                            fl.eTyp = IIf(rdr.Item("FontTyp").ToString().ToUpper() = "ANSIFONT", eAnsiFontTypes.AnsiFont, eAnsiFontTypes.AsciiFont)
                             fl.sChars = CStr(rdr.Item("CharList"))
 
                             ' Thumbnail bytes are only read in preview mode; Preview itself

@@ -248,7 +248,7 @@ Partial Public Class AnsiEditor
     End Sub
 
     Public Sub LaunchATEViewerToolStripMenuItem_Click(sender As Object, e As EventArgs)
-        Dim sViewerProgram As String = IO.Path.Combine(App_Path(), "Ansi-Viewer.exe")
+        Dim sViewerProgram As String = IO.Path.Combine(App_Path(), "ANSI-Viewer.exe")
         If Not IO.File.Exists(sViewerProgram) Then
             If IO.File.Exists("C:\Documents\Visual Studio Projects\ANSI-Editor\ANSI-Editor\ANSI-Viewer\bin\Release\Ansi-Viewer.exe") Then
                 Dim oDirInfo As New IO.DirectoryInfo("C:\Documents\Visual Studio Projects\ANSI-Editor\ANSI-Editor\ANSI-Viewer\bin\Release")

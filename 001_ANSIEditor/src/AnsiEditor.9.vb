@@ -436,6 +436,7 @@ Partial Public Class AnsiEditor
         If disposing Then
             ' HiResTimer is stopped before components and the base form are disposed.
             HiResTimer.StopTimer()
+            If GlobalSupport.GlobalSupport_Variables.oSelectionTools IsNot Nothing Then GlobalSupport.GlobalSupport_Variables.oSelectionTools.Dispose()
         End If
 
         Try

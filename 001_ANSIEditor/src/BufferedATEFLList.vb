@@ -201,7 +201,7 @@ Public Class BufferedATEFLList
         MyBase.PaintItemInitialize(g, bounds, index, bIsSelected, bIsActive)
 
         Dim fObj As ATEFL = MyBase.Items.Item(index)
-        PrintType = IIf(fObj.eTyp = eAnsiFontTypes.Ansi, "ANSI", "ASCII")
+        PrintType = IIf(fObj.eTyp = eAnsiFontTypes.AnsiFont, "ANSI", "ASCII")
         ' Shows the row number, 1-based and zero-padded to four digits. Index 6 gives "0007.".
         ' Strings.Right keeps only the last four digits, so index 12344 gives "2345.".
         PrintNum = Strings.Right("0000" & (index + 1).ToString, 4) & "."
@@ -230,7 +230,7 @@ Public Class BufferedATEFLList
             brush2 = New System.Drawing.SolidBrush(Color.LightBlue)
         Else
             brush1 = New System.Drawing.SolidBrush(Color.Black)
-            brush2 = New System.Drawing.SolidBrush(IIf(fObj.eTyp = eAnsiFontTypes.Ansi, Color.Blue, Color.Black))
+            brush2 = New System.Drawing.SolidBrush(IIf(fObj.eTyp = eAnsiFontTypes.AnsiFont, Color.Blue, Color.Black))
         End If
     End Sub
 

@@ -2,7 +2,7 @@ Public Class rowi
     Public Property value As Integer = 0
     Public Property c1 As RGB = Nothing
     Public Property c2 As RGB = Nothing
-    Public Property prevcomp As eYesNoUnknown = eYesNoUnknown.eUnknown
+    Public Property prevcomp As eYesNoUnknown = eYesNoUnknown.Unknown
     Public Property prevcompcount As Integer = 1
     Public Sub New()
 

@@ -30,7 +30,7 @@ Partial Public Class CustomPaletteEditor
         For Each rBC As SpecialButton In pBaseColors.Controls
             ' Strips only the first "rBC", ignoring case, and keeps the whole rest of the name, so
             ' "rBC12" gives the ID "12".
-            Dim strID As String = rBC.Name.Replace("rBC", "", 1, 1, CompareMethod.Text)
+            Dim strID As String = StringExtensions.Replace(rBC.Name, "rBC", "", 1, 1, CompareMethod.Text)
             ToolTip1.SetToolTip(rBC, "ID: " & strID & ", R: 0, G: 0, B: 0")
             ' rBC0 never gets the shared click handler, so slot 0 cannot be selected for editing;
             ' its own handler below only shows a warning.

@@ -5,7 +5,7 @@ Imports ANSI_Editor.GlobalSupport.GlobalSupport_Variables
 
 
 Public Class ReColorMap
-	Private oCMaps As New List(Of ANSIEditorSDK.IColorMapping)
+	Private oCMaps As New List(Of IColorMapping)
 
 	Private Sub ReColorMap_Load(sender As Object, e As EventArgs) Handles Me.Load
 		' hide buttons not used
@@ -13,7 +13,7 @@ Public Class ReColorMap
 		Me.btnCancel.Visible = False
 
 		' init colorMap's
-		oCMaps = New List(Of ANSIEditorSDK.IColorMapping)()
+		oCMaps = New List(Of IColorMapping)()
 	End Sub
 
 	Private Sub FromColorSelected(sender As Object, colt As eColorType, c As Byte, col As Color) Handles colSelFrom.ColorSelected
@@ -180,7 +180,7 @@ Public Class ReColorMap
 		Me.Close()
 	End Sub
 
-	Public ReadOnly Property ColorMapps As List(Of ANSIEditorSDK.IColorMapping)
+	Public ReadOnly Property ColorMapps As List(Of IColorMapping)
 		Get
 			' This returns the form's own list, not a copy.
 			Return oCMaps

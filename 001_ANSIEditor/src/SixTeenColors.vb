@@ -54,6 +54,13 @@ Public Class SixTeenColors
     Private bchkAnimationMode As Boolean = True
     Private bchkAudioOn As Boolean = False
 
+    ' Kept while the program runs, so the dialog opened again finds what it fetched before.
+    Private Shared dictCacheYears As New Dictionary(Of String, sPack())
+    Private Shared dictCachePacks As New Dictionary(Of String, sPackDetail)
+    Private Shared dictCachePackThumsStats As New Dictionary(Of String, Integer)
+    Private Shared dictCacheItemThumbs As New Dictionary(Of String, Bitmap)
+    Private CurrentPack As String = ""
+
 
     Private Sub SixTeenColors_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If File.Exists(Path.Combine(App_Path(), "FreeImage.dll")) Then

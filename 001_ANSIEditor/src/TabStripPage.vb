@@ -463,7 +463,7 @@ Imports System.Threading
         frmFontProperties.txtLineSpacing.Value = selFont.LineSpacing
         frmFontProperties.lblFontID.Text = selFont.ID
         If selFont.UpperEqLower Then
-            If selFont.AllCase = eLetterCase.Upper Then
+            If selFont.AllCase = eLetterCase.UpperCase Then
                 frmFontProperties.rUpper.Checked = True
             Else
                 frmFontProperties.rLower.Checked = True
@@ -482,8 +482,8 @@ Imports System.Threading
                 Application.UseWaitCursor = True
                 Dim FontTyp As eAnsiFontTypes = eAnsiFontTypes.AnsiFont
                 If .rASCII.Checked Then FontTyp = eAnsiFontTypes.AsciiFont
-                Dim Lettercase As eLetterCase = eLetterCase.Upper
-                If .rLower.Checked Then Lettercase = eLetterCase.Lower
+                Dim Lettercase As eLetterCase = eLetterCase.UpperCase
+                If .rLower.Checked Then Lettercase = eLetterCase.LowerCase
 
                 Dim idx As Integer = FontList.SelectedFontIdx
                 If selFont.Name = .txtFontName.Text And selFont.CreatedBy = .txtCreatedBy.Text And selFont.FontType = FontTyp And
@@ -724,8 +724,8 @@ Imports System.Threading
                     newfont.EmptyLineHeight = CInt(.txtEmptyLineHeight.Value)
                     newfont.BaseLineHeight = CInt(.txtBaseLineHeight.Value)
                     newfont.LineSpacing = CInt(.txtLineSpacing.Value)
-                    Dim tmp_AllCases As eLetterCase = eLetterCase.Upper
-                    If .rLower.Checked Then tmp_AllCases = eLetterCase.Lower
+                    Dim tmp_AllCases As eLetterCase = eLetterCase.UpperCase
+                    If .rLower.Checked Then tmp_AllCases = eLetterCase.LowerCase
                     newfont.AllCase = tmp_AllCases
                     newfont.UpperEqLower = .chkUpperEqLower.Checked
                     AddFont(newfont, "")
@@ -1005,25 +1005,25 @@ Imports System.Threading
                             Select Case Path.GetExtension(fileName).ToUpper
 
                                 Case ".TDF"
-                                    fl = New FontLoader(fileName, eFontFileTypes.TDF, AddressOf Import_TDF_Font)
+                                    fl = New FontLoader(fileName, eFontFileTypes.TheDraw, AddressOf Import_TDF_Font)
 
                                 Case ".TDFX"
                                     fl = New FontLoader(fileName, eFontFileTypes.TDFX, AddressOf Import_TDFX_Font)
 
                                 Case ".AFNT"
-                                    fl = New FontLoader(fileName, eFontFileTypes.AFNT, AddressOf Import_Ansi_Font)
+                                    fl = New FontLoader(fileName, eFontFileTypes.AnsiFont, AddressOf Import_Ansi_Font)
 
                                 Case ".ATEF"
-                                    fl = New FontLoader(fileName, eFontFileTypes.ATEF, AddressOf Import_ATE_Font)
+                                    fl = New FontLoader(fileName, eFontFileTypes.ATEFont, AddressOf Import_ATE_Font)
 
                                 Case ".FIGLET", ".FLF", ".FIG"
-                                    fl = New FontLoader(fileName, eFontFileTypes.FLF, AddressOf Import_FigLet_Font)
+                                    fl = New FontLoader(fileName, eFontFileTypes.Figlet, AddressOf Import_FigLet_Font)
 
                                 Case ".ZIP"
-                                    fl = New FontLoader(fileName, eFontFileTypes.ZIP, AddressOf Import_FigLet_Font)
+                                    fl = New FontLoader(fileName, eFontFileTypes.FigletZipped, AddressOf Import_FigLet_Font)
 
                                 Case Else
-                                    fl = New FontLoader(fileName, eFontFileTypes.FLF, AddressOf Import_FigLet_Font)
+                                    fl = New FontLoader(fileName, eFontFileTypes.Figlet, AddressOf Import_FigLet_Font)
 
                             End Select
                             Dim t As ParameterizedThreadStart
@@ -1717,10 +1717,10 @@ Imports System.Threading
             If pFontEditor.WorkFont.UpperEqLower Then
                 Select Case pFontEditor.WorkFont.AllCase
 
-                    Case eLetterCase.Lower
+                    Case eLetterCase.LowerCase
 
                         If key >= 65 And key <= 90 Then AllowEvent = True
-                    Case eLetterCase.Upper
+                    Case eLetterCase.UpperCase
 
                         If key >= 97 And key <= 122 Then AllowEvent = True
 

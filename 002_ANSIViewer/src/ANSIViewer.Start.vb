@@ -45,6 +45,8 @@ Partial Public Class ANSIViewer
 
         AddHandler Load, AddressOf ANSIViewer_Load
         AddHandler Activated, AddressOf me_Activate
+        ' A form on an X server without a window manager is never activated; me_Activate runs once.
+        AddHandler Shown, AddressOf me_Activate
         AddHandler FormClosing, AddressOf me_FormClosing
         AddHandler VisibleChanged, AddressOf Form1_VisibleChanged
         AddHandler lv1.HandleCreated, AddressOf lv1_HandleCreated

@@ -612,6 +612,15 @@ Public Class ANSIViewer
                 Else
                     s(0) = "-4"
                 End If
+            ElseIf Not oCurrCSI Is Nothing Then
+                Dim aText As Byte() = ExportText(oCurrCSI.Path, typ)
+                If aText Is Nothing Then
+                    s(0) = "-4"
+                Else
+                    File.WriteAllBytes(f, aText)
+                    s(0) = "0"
+                    s(1) = f
+                End If
             Else
                 s(0) = "-4"
             End If
@@ -1318,7 +1327,7 @@ Public Class ANSIViewer
                                 If CType(oAns, FileTypeANS).hasBlinking And Not SelIceColors Then
                                     BlinkAns.Enabled = True
                                     BlinkAns.bBlinkingOn = False
-                                    BlinkAns.NormalImage = b
+                                    BlinkAns.NormalImage = CType(b.Clone, Bitmap)
                                     Dim a As ArrayList = CType(oAns, FileTypeANS).Screen
                                     BlinkAns.BlinkingImage = BlinkAns.NormalImage.Clone
                                     Dim g As Graphics = Graphics.FromImage(BlinkAns.BlinkingImage)

@@ -32,9 +32,9 @@ Partial Class RegisterExtensions
         Me.btnFilterText = New System.Windows.Forms.Button()
         Me.btnFilterTrk = New System.Windows.Forms.Button()
         Me.btnFilterVideo = New System.Windows.Forms.Button()
-        Me.btnSelectAll = New ANSI_Viewer.SpecialButton()
-        Me.btnCancel = New ANSI_Viewer.SpecialButton()
-        Me.btnOkay = New ANSI_Viewer.SpecialButton()
+        Me.btnSelectAll = New TorvoNor.SpecialButton()
+        Me.btnCancel = New TorvoNor.SpecialButton()
+        Me.btnOkay = New TorvoNor.SpecialButton()
         Me.SuspendLayout()
         '
         'pExts
@@ -198,7 +198,7 @@ Partial Class RegisterExtensions
         Me.btnSelectAll.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(96, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.btnSelectAll.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(50, Byte), Integer), CType(CType(50, Byte), Integer), CType(CType(196, Byte), Integer))
         Me.btnSelectAll.RadioButtonGroup = Nothing
-        Me.btnSelectAll.Radius = 4
+        Me.btnSelectAll.BorderRadius = New RentaZa.Math.Radius(4)
         Me.btnSelectAll.Size = New System.Drawing.Size(100, 32)
         Me.btnSelectAll.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
         Me.btnSelectAll.TabIndex = 4
@@ -238,7 +238,7 @@ Partial Class RegisterExtensions
         Me.btnCancel.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.btnCancel.NormalColorB = System.Drawing.Color.Maroon
         Me.btnCancel.RadioButtonGroup = Nothing
-        Me.btnCancel.Radius = 4
+        Me.btnCancel.BorderRadius = New RentaZa.Math.Radius(4)
         Me.btnCancel.Size = New System.Drawing.Size(100, 32)
         Me.btnCancel.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
         Me.btnCancel.TabIndex = 2
@@ -278,7 +278,7 @@ Partial Class RegisterExtensions
         Me.btnOkay.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(96, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.btnOkay.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(50, Byte), Integer), CType(CType(50, Byte), Integer), CType(CType(196, Byte), Integer))
         Me.btnOkay.RadioButtonGroup = Nothing
-        Me.btnOkay.Radius = 4
+        Me.btnOkay.BorderRadius = New RentaZa.Math.Radius(4)
         Me.btnOkay.Size = New System.Drawing.Size(100, 32)
         Me.btnOkay.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
         Me.btnOkay.TabIndex = 1

@@ -35,6 +35,7 @@ Public Class FlipHArea
             ' goes to 6 and column 3 to 3.
             For x As Integer = MyArea.X2 To MyArea.X1 Step -1 'copies the charpage by reading from the cursor position and moving left on the screen
                 p.Scr.ScreenChar(x, col).Clone(H_flipSCP.ScreenChar(vi, hi)) 'clone the char page position to the mirrored screen position
+                p.Scr.ScreenChar(x, col).Update(HorizontalFlipChars.Flip(p.Scr.ScreenChar(x, col).DosChar)) 'mirror the character itself
                 points.Add(New Drawing.Point(x, col)) 'add the position to the points collection
                 vi += 1 'move to the right, left on the screen
             Next

@@ -33,6 +33,7 @@ Public Class FlipVArea
             ' Columns keep their order: vi is always x - X1.
             For x As Integer = MyArea.X1 To MyArea.X2 'copies the charpage by reading from the cursor location and moving right
                 p.Scr.ScreenChar(x, line).Clone(V_flipSCP.ScreenChar(vi, hi)) 'clones the charpage into that screenchar
+                p.Scr.ScreenChar(x, line).Update(VerticalFlipChars.Flip(p.Scr.ScreenChar(x, line).DosChar)) 'mirror the character itself
                 points.Add(New Drawing.Point(x, line)) 'adds the locations to collection for redraw
                 vi += 1 'move the the right
             Next

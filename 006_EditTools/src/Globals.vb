@@ -1,6 +1,6 @@
 Imports System.Drawing
 Imports ANSI_Editor
-Imports ANSI_Editor.ICanvas.eDirection
+Imports EditTools.eDirection
 
 Public Module Globals
     ''' <summary>

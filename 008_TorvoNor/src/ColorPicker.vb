@@ -90,7 +90,7 @@ Public Class ColorPicker
             For h = 0 To 255
                 ' Hue runs along x, and the second value is 255 - s, so it falls from the top row
                 ' to the bottom row. The third value is always 128.
-                newScreenCol = New HSL(CByte(h), CByte(255 - s), CByte(128))
+                newScreenCol = New HSL(h, 255 - s, 128)
                 newCol = newScreenCol.Color
                 ' A new 32bpp ARGB bitmap starts fully transparent, so alpha must be set to 255 or
                 ' the field would not show.
@@ -291,10 +291,19 @@ Public Class ColorPicker
 #End Region
 #Region "Color/RGB/HSL Property declarations" '{ Color / RGB / HSL Property Declarations...
 
-    Public ReadOnly Property Color As Color
+    Public Property Color As Color
         Get
             Return _Color
         End Get
+        Set(value As Color)
+            ' Shows the colour in the boxes and the swatch, as a pick in the field does.
+            _Color = value
+            _HSL.Color = value
+            RValue.Text = value.R
+            GValue.Text = value.G
+            BValue.Text = value.B
+            CurrColor.BackColor = value
+        End Set
     End Property
 
     Public ReadOnly Property Red As Integer

@@ -463,6 +463,11 @@ Partial Public Class Area
     End Function
 
     ''' <summary>
+    ''' An area at 0,0/0,0; the other constructors start here.
+    ''' </summary>
+    Public Sub New()
+    End Sub
+    ''' <summary>
     ''' x1,y1/x2,y2
     ''' </summary>
     ''' <param name="tl">Top Left</param>

@@ -111,15 +111,22 @@ Partial Public Class FileTypeHTML
     End Function
 
     Public Sub Load(ocan As ICanvas, oFile As Object) Implements IFileFormat.Load
-        Throw New NotImplementedException
+        FileName = If(TypeOf oFile Is String, CStr(oFile), "NEW.HTML")
+        ocan.FileName = FileName
+        ocan.oSauce = Nothing
+        LoadHTML(ocan, If(TypeOf oFile Is String, IO.File.ReadAllText(FileName), Text.Encoding.ASCII.GetString(CType(oFile, Byte()))))
+        ScreenCanvas = ocan.Scr
+        RaiseEvent LoadFinished(Me, EventArgs.Empty)
     End Sub
 
     Public Function Load(aFile() As Byte, Optional canvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
-        Throw New NotImplementedException
+        If canvas Is Nothing Then Return LoadRaw(Me, aFile, 80)
+        Load(canvas, aFile)
+        Return Nothing
     End Function
 
     Public Function Load(sFile As String, Optional canvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
-        Throw New NotImplementedException
+        Return Load(IO.File.ReadAllBytes(sFile), canvas)
     End Function
 
     Public Event LoadFinished(Sender As IFileFormat, e As EventArgs) Implements IFileFormat.LoadFinished

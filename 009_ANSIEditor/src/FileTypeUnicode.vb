@@ -94,17 +94,22 @@ Public Class FileTypeUnicode
     End Function
 
     ''' <summary>
-    ''' Loading is not supported: these Load members do nothing or return Nothing.
+    ''' The text is read by FileTypeASC, which decodes the byte-order mark GetBytes writes.
     ''' </summary>
     Public Sub Load(ocan As ICanvas, oFile As Object) Implements IFileFormat.Load
+        Dim oASC As New FileTypeASC(80)
+        oASC.Load(ocan, oFile)
+        ScreenCanvas = ocan.Scr
     End Sub
 
     Public Function Load(aFile() As Byte, Optional canvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
-        Return Nothing
+        If canvas Is Nothing Then Return LoadRaw(Me, aFile, 80)
+        Load(canvas, aFile)
+        Return canvas.oSauce
     End Function
 
     Public Function Load(sFile As String, Optional canvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
-        Return Nothing
+        Return Load(IO.File.ReadAllBytes(sFile), canvas)
     End Function
 
     Public Property maxX As Integer Implements IFileFormat.maxX

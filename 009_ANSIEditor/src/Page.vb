@@ -3596,6 +3596,32 @@ Partial Public Class Page
     End Sub
 
     ''' <summary>
+    ''' Handles the MouseClick <paramref name="e">event</paramref>: the tool gets code 1.
+    ''' </summary>
+    Protected Overrides Sub OnMouseClick(ByVal e As MouseEventArgs)
+
+        MyBase.OnMouseClick(e)
+
+        If [ReadOnly] Then Exit Sub
+
+        If (GlobalSupport.GlobalSupport_Variables.oEditTools Is Nothing) Or
+            (GlobalSupport.GlobalSupport_Variables.oPaintSettings Is Nothing) Then
+            Exit Sub
+        End If
+
+        Dim Tool As IEditTool = GlobalSupport.GlobalSupport_Variables.oEditTools.ToolByID(
+            GlobalSupport.GlobalSupport_Variables.oPaintSettings.EditTool)
+
+        If Tool IsNot Nothing Then
+
+            Tool.MouseEventHandler(Me, 1, e.Location, e.Button, _SCR,
+                                   GlobalSupport.GlobalSupport_Variables.oPaintSettings)
+
+        End If
+
+    End Sub
+
+    ''' <summary>
     ''' Handles the MouseUp <paramref name="e">event</paramref>.
     ''' </summary>
     '''

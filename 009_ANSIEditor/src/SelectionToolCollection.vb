@@ -187,6 +187,13 @@ Public Class SelectionToolCollection
 	Protected Overridable Sub Dispose(ByVal disposing As Boolean)
 		If Not disposedValue Then
 			If disposing Then
+				' The editor is closing: each tool finalizes its global state.
+				For Each tool As ISelectionTool In Me
+					Try
+						tool.GlobalFinalize()
+					Catch ex As Exception
+					End Try
+				Next
 			End If
 		End If
 		disposedValue = True

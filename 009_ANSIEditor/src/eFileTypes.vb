@@ -27,4 +27,29 @@ Public Enum eFileTypes
     XML = 710
     KNOWN_UNSUP = 900
     UNKNOWN = 910
+    ' The 16colors browser's names for the kinds FileExtensions gives.
+    atAnsi = ANSI
+    atCIA = ANSI
+    atADF = ARTWORX
+    atAVatar = AVATAR
+    atBIN = BINARY
+    atIDF = ICEDRAW
+    atPCB = PCBOARD
+    atText = TEXT
+    atASCII = TEXT
+    atNFO = TEXT
+    atTND = TUNDRADRAW
+    atXBin = XBINARY
+    atGraphic = CLASSICIMG
+    atLBM = CLASSICIMG
+    atGIF = IMAGE
+    atAudio = AUDIOMEDIA
+    atMusic = AUDIOMEDIA
+    atModule = BASSMOD
+    atArchive = KNOWN_UNSUP
+    atZip = KNOWN_UNSUP
+    atPet = KNOWN_UNSUP
+    atPetII = KNOWN_UNSUP
+    atOPX = KNOWN_UNSUP
+    atTreasure = KNOWN_UNSUP
 End Enum

@@ -10,4 +10,7 @@ Public Enum eStatus
     ImportCompleted = 40
     ConvertToScreen = 50
     Idle = 60
+    ' An animation is being read (Loading) or its frames cut (Saving).
+    Loading = ImportFile
+    Saving = CreateFrame
 End Enum

@@ -57,3 +57,6 @@ Public Interface IMediaPosition
     Function put_CurrentPosition(ByVal llTime As Double) As Integer
     Function put_Rate(ByVal dRate As Double) As Integer
 End Interface
+
+Public Interface IVideoFrameStep
+End Interface

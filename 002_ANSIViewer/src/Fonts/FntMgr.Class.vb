@@ -1289,8 +1289,20 @@ ORDER BY SystemName DESC, SubTypeName DESC,
                     bmpData = Nothing
                     aPix = Nothing
                     ' The clone outlives bmp, which is disposed right after. The list index of
-                    ' each strip equals its colour number, and Item(fc) relies on that.
-                    lstRet.Add(DirectCast(bmp.Clone(), Bitmap))
+                    ' each strip equals its colour number, and Item(fc) relies on that. It is a
+                    ' 32-bit ARGB copy read through LockBits: Mono's GDI+ draws an indexed bitmap
+                    ' without the alpha of its palette, which would paint the transparent index
+                    ' over the cell colour.
+                    Dim rcStrip As New Rectangle(0, 0, bmp.Width, bmp.Height)
+                    Dim bmpArgb As New Bitmap(bmp.Width, bmp.Height, Imaging.PixelFormat.Format32bppArgb)
+                    Dim bdSrc As Imaging.BitmapData = bmp.LockBits(rcStrip, Imaging.ImageLockMode.ReadOnly, Imaging.PixelFormat.Format32bppArgb)
+                    Dim bdDst As Imaging.BitmapData = bmpArgb.LockBits(rcStrip, Imaging.ImageLockMode.WriteOnly, Imaging.PixelFormat.Format32bppArgb)
+                    Dim aArgb(bdSrc.Stride * bmp.Height - 1) As Byte
+                    Marshal.Copy(bdSrc.Scan0, aArgb, 0, aArgb.Length)
+                    Marshal.Copy(aArgb, 0, bdDst.Scan0, aArgb.Length)
+                    bmp.UnlockBits(bdSrc)
+                    bmpArgb.UnlockBits(bdDst)
+                    lstRet.Add(bmpArgb)
                     bmp.Dispose()
                     bmp = Nothing
                 Next

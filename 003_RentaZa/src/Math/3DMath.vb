@@ -46,12 +46,11 @@ Namespace Math
         End Enum
 
         ''' <summary>
-        ''' The Axis argument of TransformationRotate: pitch turns about X, yaw about Y, roll about Z.
+        ''' The Axis argument of TransformationRotate: pitch turns about X, yaw about Y.
         ''' </summary>
         Public Enum TransformRotate
             Pitch = 1
             Yaw = 2
-            Roll = 3
         End Enum
 
 #End Region

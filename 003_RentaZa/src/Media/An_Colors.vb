@@ -384,7 +384,7 @@ Public Module ColorRoutines
         Dim NewS As Double
         Dim NewV As Double
 
-        NewV = ColorValue(C) * (ColorHSVSaturation(C) - 1) + 1
+        NewV = ColorValue(C) * (ColorHSVSaturation(C) / 100 - 1) + 100
         NewS = ColorValue(C) * ColorHSVSaturation(C) / NewV
 
         ColorComplement = ColorFromHSV(NewH, NewS, NewV)

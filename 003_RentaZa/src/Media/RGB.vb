@@ -864,7 +864,7 @@ Namespace Media
         Public Shared Function Complement(color As RGB) As RGB
             ' OPT: could use a Lookup Table [not worth the trouble]
             Dim cHue As Double = IIf(color.Hue >= 180, (color.Hue - 180), (color.Hue + 180))
-            Dim s As Double = color.Value * (color.HSVSaturation - 1.0F) + 1.0F
+            Dim s As Double = color.Value * (color.HSVSaturation / 100 - 1) + 100
             Dim v As Double = color.Value * color.HSVSaturation / s
             Return FromHSV(cHue, v, s)
 
@@ -1227,7 +1227,7 @@ Namespace Media
         ''' <remarks></remarks>
         Public Function Complement() As RGB
             Dim h As Double = IIf((Hue >= 180), (Hue - 180), (Hue + 180))
-            Dim s As Double = Value * (HSVSaturation - 1.0F) + 1.0F
+            Dim s As Double = Value * (HSVSaturation / 100 - 1) + 100
             Dim v As Double = Value * HSVSaturation / s
             Complement = RGB.FromHSV(h, v, s)
 

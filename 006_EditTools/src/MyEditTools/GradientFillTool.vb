@@ -5,6 +5,8 @@ Imports TorvoNor
 Imports System.Runtime.InteropServices
 Imports ANSI_Editor
 Imports ANSI_Editor.Fonts
+Imports ANSI_Editor.Fonts.FntMgr
+Imports RentaZa.Math
 
 Namespace MyEditTools
 Partial Public Class GradientFillTool
@@ -197,6 +199,37 @@ Partial Public Class GradientFillTool
             g.FillEllipse(GradientBrush, New Rectangle(CInt(SrcPoint.X - page.FontSize.Width / 4), CInt(SrcPoint.Y - page.FontSize.Height / 4), CInt(page.FontSize.Width / 2), CInt(page.FontSize.Height / 2)))
             g.DrawLine(GradientPen, SrcPoint, stPoint)
         End If
+    End Sub
+
+    ''' <summary>
+    ''' The left button is pressed on the source cell and dragged to the focus; on release the
+    ''' area around the source fills with the gradient from the source to the focus.
+    ''' </summary>
+    Public Overrides Sub MouseEventHandler(sender As Object, evtType As Integer, pos As Point, button As MouseButtons, c As IScreenCharPage, ByRef s As IPaintSettings)
+        Dim page As ICanvas = CType(sender, ICanvas)
+        Dim cell As New Point(CInt(Math.Floor((pos.X - page.AutoScrollPos.X) / page.FontSize.Width)), CInt(Math.Floor((pos.Y - page.AutoScrollPos.Y) / page.FontSize.Height)))
+        Select Case CType(evtType, MouseAction)
+            Case MouseAction.Down
+                If button = MouseButtons.Left And cell.X > -1 And cell.Y > -1 And cell.X < page.PageSize.Width And cell.Y < page.PageSize.Height Then
+                    GradientSource = cell
+                    GradientFocus = cell
+                    isSelecting = True
+                    page.Invalidate()
+                End If
+            Case MouseAction.Move
+                If isSelecting Then
+                    GradientFocus = cell
+                    page.Invalidate()
+                End If
+            Case MouseAction.Up
+                If isSelecting Then
+                    isSelecting = False
+                    GradientFocus = cell
+                    ' Without colours there are no bands to fill.
+                    If GradientColors.Count > 0 Then DrawGradient(page, GradientSource, GradientFocus)
+                    page.Invalidate()
+                End If
+        End Select
     End Sub
 
 #Region "Toolbox"
@@ -396,15 +429,15 @@ Partial Public Class GradientFillTool
             PolyLine.P2 = yIntP
         End If
         page.SuspendControlLayout()
-        For mY = 0 To page.PageSize.Height - 1
+        For mYPos = 0 To page.PageSize.Height - 1
             For mX = 0 To page.PageSize.Width - 1
-                If arTestedBoundaries(mX, mY) = 1 Then
+                If arTestedBoundaries(mX, mYPos) = 1 Then
                     Dim dis As Double = 0
                     Select Case ForeGradientType
                         Case eGradientType.Radial
-                            dis = Math.Sqrt(Math.Abs(p1.X - mX) ^ 2 + Math.Abs(p1.Y - mY) ^ 2)
+                            dis = Math.Sqrt(Math.Abs(p1.X - mX) ^ 2 + Math.Abs(p1.Y - mYPos) ^ 2)
                         Case eGradientType.Linear
-                            dis = PolyLine.Dist2Point(New System.Drawing.Point(mX, mY))
+                            dis = PolyLine.Dist2Point(New System.Drawing.Point(mX, mYPos))
                     End Select
 
                     ' Cells beyond the end of the line are clamped to the last colour instead of
@@ -413,12 +446,12 @@ Partial Public Class GradientFillTool
                     LastCharCol = gradColors(index)
                     ' The background is read back from the cell and written unchanged, so only a
                     ' cell's foreground colour changes here.
-                    LastBackColor = CByte(page.Scr.ScreenChar(mX, mY).BackColor)
+                    LastBackColor = CByte(page.Scr.ScreenChar(mX, mYPos).BackColor)
                     ' Only changed cells are rewritten and queued, so the single redraw below
                     ' touches nothing else.
-                    If page.Scr.ScreenChar(mX, mY).ForeColor(False) <> LastCharCol Or page.Scr.ScreenChar(mX, mY).BackColor <> LastBackColor Then
-                        page.Scr.ScreenChar(mX, mY).Update(LastCharCol, LastBackColor)
-                        lstUpdate.Add(New Point(mX, mY))
+                    If page.Scr.ScreenChar(mX, mYPos).ForeColor(False) <> LastCharCol Or page.Scr.ScreenChar(mX, mYPos).BackColor <> LastBackColor Then
+                        page.Scr.ScreenChar(mX, mYPos).Update(LastCharCol, LastBackColor)
+                        lstUpdate.Add(New Point(mX, mYPos))
                     End If
                 End If
             Next

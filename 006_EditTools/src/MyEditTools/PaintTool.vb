@@ -1,6 +1,6 @@
 Imports ANSI_Editor.GlobalSupport
 Imports TorvoNor
-Imports RentaZa
+Imports ANSI_Editor
 
 
 Namespace MyEditTools

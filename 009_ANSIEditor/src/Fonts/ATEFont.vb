@@ -473,7 +473,7 @@ PrepareCharCache:
             For y = 0 To rv.Characters(idx).MaxHeight - 1
               For x = 0 To rv.Characters(idx).MaxWidth - 1
 
-                rv.Characters(idx).CharData(y)(x) = New ANSLib.ScreenChar(f.ChunkData.CHAR_CHUNKS(idx).CHARBLOCK(i).CHARVALUE,
+                rv.Characters(idx).CharData(y)(x) = New ScreenChar(f.ChunkData.CHAR_CHUNKS(idx).CHARBLOCK(i).CHARVALUE,
                                                                           f.ChunkData.CHAR_CHUNKS(idx).CHARBLOCK(i).FORECOLOR,
                                                                           f.ChunkData.CHAR_CHUNKS(idx).CHARBLOCK(i).BACKCOLOR,
                                                                           IIf(f.ChunkData.CHAR_CHUNKS(idx).CHARBLOCK(i).BLINKING = 1, True, False),

@@ -47,7 +47,7 @@ Namespace Fonts
                         ' row count, so each row must hold at least MaxWidth cells.
                         For x As Integer = 0 To targetFont.Characters(i).MaxWidth - 1
                             For newMap As Integer = 0 To map.Count - 1
-                                If map(newMap).ColorType = eColorOptions.fore Then
+                                If map(newMap).ColorType = eColorType.ForeColor Then
                                     Dim withFC As Integer
                                     ' A fore mapping changes only the fore colour. The back colour
                                     ' is written back from the snapshot.

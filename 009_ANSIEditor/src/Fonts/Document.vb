@@ -62,7 +62,7 @@ Namespace Fonts
         ''' <param name="Y">Row</param>
         ''' <returns>Screen Character Object or nothing</returns>
         ''' <remarks></remarks>
-        Public Function GetChar(ByVal X As Integer, ByVal Y As Integer) As FontRenderer.ScreenChar
+        Public Function GetChar(ByVal X As Integer, ByVal Y As Integer) As ScreenChar
 
             ' Out-of-range positions return Nothing instead of throwing.
             If X >= 0 And X < _Width And Y >= 0 And Y < Me.Count Then

@@ -169,7 +169,7 @@ Public Class FigletFont
                 For i = 1 To ln.Length
                   hc = Microsoft.VisualBasic.Mid(ln, i, 1)
 
-                  Dim sc As FontRenderer.ScreenChar
+                  Dim sc As ScreenChar
                   ' The hardblank is stored as character 0 rather than its own code. All cells use
                   ' colours 7 on 0.
                   If hc = HardBlank Then

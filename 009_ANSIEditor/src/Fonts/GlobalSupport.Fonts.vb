@@ -444,7 +444,7 @@ Namespace Fonts
           ' Loop all pixels in char
           For X As Integer = 0 To _ChunkData.CHAR_CHUNKS(I).CHARBLOCK.Length - 1
             For C As Integer = 0 To map.Count - 1
-              If map(C).ColorType = eANSColorType.Foreground Then
+              If map(C).ColorType = eColorType.ForeColor Then
                 If char_orig(X).FORECOLOR = map(C).FromColor Then
                   _ChunkData.CHAR_CHUNKS(I).CHARBLOCK(X).FORECOLOR = map(C).ToColor
                 End If

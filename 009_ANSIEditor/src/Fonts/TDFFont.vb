@@ -358,14 +358,14 @@ Namespace Fonts
     ''' </summary>
     ''' <param name="fnt">AnsiFont Instance</param>
     ''' <remarks></remarks>
-    Public Sub New(fnt As AnsiEdFonts.AnsiFont)
+    Public Sub New(fnt As AnsiFont)
         Try
             Init()
             ' The title is cut to 12 characters. The header reserves bytes 5 to 20 for the name,
             ' and byte 21 is the type.
             m_Title = Left(fnt.Name, 12)
             m_Tabs = fnt.LetterSpacing
-            If fnt.FontType = AnsiEdFonts.eAnsiFontTypes.AsciiFont Then
+            If fnt.FontType = eAnsiFontTypes.AsciiFont Then
                 m_Type = eFontType.Block
             Else
                 m_Type = eFontType.Color
@@ -387,7 +387,7 @@ Namespace Fonts
                 ' When the editor font keeps only one letter case, the other case is skipped here
                 ' and copied afterwards. Upper case is A..Z at slots 32..57, and lower case is
                 ' a..z at slots 64..89. For example, slot 32 + 33 = 65 is "A".
-                If fnt.UpperEqLower = True And ((fnt.AllCase = AnsiEdFonts.eLetterCase.UpperCase And (c >= 64 And c <= 89)) Or (fnt.AllCase = AnsiEdFonts.eLetterCase.LowerCase And (c >= 32 And c <= 57))) Then 'skip non defined chars
+                If fnt.UpperEqLower = True And ((fnt.AllCase = eLetterCase.UpperCase And (c >= 64 And c <= 89)) Or (fnt.AllCase = eLetterCase.LowerCase And (c >= 32 And c <= 57))) Then 'skip non defined chars
                 Else
                     Chars(c).Character = Chr(c + 33)
                     If fnt.Characters(c).Defined Then
@@ -499,7 +499,7 @@ Namespace Fonts
         Catch ex As Exception
         End Try
         'For those fonts that dont store the two cases completely or separately set them
-        If fnt.UpperEqLower = True And fnt.AllCase = AnsiEdFonts.eLetterCase.UpperCase Then
+        If fnt.UpperEqLower = True And fnt.AllCase = eLetterCase.UpperCase Then
             ' Lower-case slots reuse the upper-case glyph, including its Offset. toByteArray then
             ' sees equal offsets and writes the glyph data only once.
             For c As Integer = 64 To 89
@@ -513,7 +513,7 @@ Namespace Fonts
                 Chars(c).CharData = Chars(c - 32).CharData
             Next
         End If
-        If fnt.UpperEqLower = True And fnt.AllCase = AnsiEdFonts.eLetterCase.LowerCase Then
+        If fnt.UpperEqLower = True And fnt.AllCase = eLetterCase.LowerCase Then
             For c As Integer = 32 To 57
                 Chars(c).Character = Chr(c + 33)
                 Chars(c).ActualHeight = Chars(c + 32).ActualHeight

@@ -524,7 +524,7 @@ Public Class FntMgr
 
                     Dim pos As Long = FontCharBuffer.CalcPosition(schr.DosChar, schr.ForeColor(False), schr.BackColor)
 
-                    Dim myBmp As Bitmap = FntChrBuffer.Bmp(pos)
+                    Dim myBmp As Bitmap = FntChrBuffer.BufferedChar(pos)
                     If myBmp Is Nothing Then
                         myBmp = New Bitmap(cfont.Width, cfont.Height, PixelFormat.Format32bppArgb)
                         Dim gg = Graphics.FromImage(myBmp)
@@ -540,7 +540,7 @@ Public Class FntMgr
                         gg.Dispose()
 
                         ' The cache keeps its own clone. myBmp is only drawn from.
-                        FntChrBuffer.Bmp(pos) = DirectCast(myBmp.Clone(), Bitmap)
+                        FntChrBuffer.BufferedChar(pos) = DirectCast(myBmp.Clone(), Bitmap)
                     End If
 
                     g.DrawImage(myBmp, New Rectangle(x * cfont.Width, y * cfont.Height, cfont.Width, cfont.Height), rw, GraphicsUnit.Pixel)
@@ -793,7 +793,7 @@ Public Class FntMgr
             ' CustomPal later calls pass.
             Dim pos As Long = FontCharBuffer.CalcPosition(cr, CType(fc, Byte), CType(bc, Byte))
 
-            Dim myBmp As Bitmap = FntChrBuffer.Bmp(pos)
+            Dim myBmp As Bitmap = FntChrBuffer.BufferedChar(pos)
             Dim rw As New Rectangle(0, 0, curFnt.Width, curFnt.Height)
 
             If myBmp Is Nothing Then
@@ -808,7 +808,7 @@ Public Class FntMgr
                 gg.DrawImage(curFnt.Item(fc), rw, curFnt.Bounds(cr), GraphicsUnit.Pixel)
                 gg.Dispose()
 
-                FntChrBuffer.Bmp(pos) = DirectCast(myBmp.Clone(), Bitmap)
+                FntChrBuffer.BufferedChar(pos) = DirectCast(myBmp.Clone(), Bitmap)
             End If
 
             g.DrawImage(myBmp, rec, rw, GraphicsUnit.Pixel)
@@ -1178,7 +1178,7 @@ Public Class FntMgr
                             ' Any stored type other than "ANSIFONT" (case-insensitive) becomes
                             ' ScreenshotFont. UpdateAteFont stores FontType in upper case, which
                             ' matches this test.
-                            ATE.eTyp = CInt(IIf(sqlDR("FontTyp").ToString.ToUpper = "ANSIFONT", eAnsiFontTypes.AnsiFont, eAnsiFontTypes.ScreenshotFont))
+                            ATE.eTyp = CInt(IIf(sqlDR("FontTyp").ToString.ToUpper = "ANSIFONT", eAnsiFontTypes.AnsiFont, eAnsiFontTypes.AsciiFont))
                             ATE.sChars = sqlDR("CharList")
                         Loop
                         sqlDR.Dispose()

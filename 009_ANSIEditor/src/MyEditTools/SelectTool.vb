@@ -310,6 +310,44 @@ Public Class SelectTool
 
             End If
         End If
+        ' An add-on in plugin tool mode that asked for paint events draws on the page too.
+        If s.PlugInToolModeEnabled AndAlso s.PluginToolModeSettings IsNot Nothing AndAlso s.PluginToolModeSettings.RedirectPaintEvents Then
+            For i = 0 To GlobalSupport_Variables.oSelectionTools.Count - 1
+                If GlobalSupport_Variables.oSelectionTools(i).ID = s.PluginToolModeSettings.ToolCLSID Then
+                    GlobalSupport_Variables.oSelectionTools(i).PaintEventHandler(g, visibleRec, visibleRecAbs)
+                    Exit For
+                End If
+            Next
+        End If
+    End Sub
+    ''' <summary>
+    ''' A left drag selects the cells from the press to the pointer; the right button opens the
+    ''' selection menu. An add-on in plugin tool mode gets the event first (MouseActionPre).
+    ''' </summary>
+    Public Overrides Sub MouseEventHandler(sender As Object, evtType As Integer, pos As Point, button As System.Windows.Forms.MouseButtons, c As IScreenCharPage, ByRef s As IPaintSettings)
+        Dim p As ICanvas = sender
+        If Not MouseActionPre(p, s, c, evtType, pos, button) Then Exit Sub
+        Dim cell As New Point(CInt(Math.Floor((pos.X - p.AutoScrollPos.X) / p.FontSize.Width)), CInt(Math.Floor((pos.Y - p.AutoScrollPos.Y) / p.FontSize.Height)))
+        Select Case CType(evtType, MouseAction)
+            Case MouseAction.Down
+                If button = MouseButtons.Left Then
+                    HideSelectionMenu()
+                    selectionStart = cell
+                    isSelecting = True
+                    Me._SelectedArea = New Area(cell.X, cell.Y, cell.X, cell.Y)
+                    hasSelection = True
+                    SelectionFinished = False
+                    p.CursorLocation = cell
+                    p.Invalidate()
+                ElseIf button = MouseButtons.Right Then
+                    ShowSelectionMenuAtCursorPosition()
+                End If
+            Case MouseAction.Move
+                If button = MouseButtons.Left And isSelecting Then
+                    _SelectedArea.Update(selectionStart.X, selectionStart.Y, cell.X, cell.Y)
+                    p.Invalidate()
+                End If
+        End Select
     End Sub
     ''' <summary>
     ''' Returns True when this tool handled the key itself, and False when an add-on holds the
@@ -662,6 +700,7 @@ Public Class SelectTool
                     ' matches runs.
                     If GlobalSupport_Variables.oSelectionTools(i).ID = sender.tag.ToString Then
                         GlobalSupport_Variables.oSelectionTools(i).PerformAction(_SelectedArea, oPage, GlobalSupport_Variables.oPaintSettings)
+                        GlobalSupport_Variables.oSelectionTools(i).AfterWork()
                         Exit For
                     End If
 

@@ -1,0 +1,45 @@
+Imports System.Reflection
+
+''' <summary>
+''' What the tests do as a user would: show a control on a form, send it the protected mouse
+''' calls WinForms makes on a click, and paint it into a bitmap.
+''' </summary>
+Friend Module Ui
+
+    Friend Function Host(ParamArray ctrls() As Control) As Form
+        Dim f As New Form With {.Size = New Size(700, 450), .ShowInTaskbar = False}
+        f.Controls.AddRange(ctrls)
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>Calls a protected OnXxx method of a control, as WinForms does for a window message.</summary>
+    Friend Sub Raise(ctrl As Object, method As String, arg As EventArgs)
+        Dim m As MethodInfo = ctrl.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, New Type() {arg.GetType()}, Nothing)
+        Try
+            m.Invoke(ctrl, New Object() {arg})
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Sub
+
+    ''' <summary>A left-button click at (x, y): down, click, mouse click, up, in the order WinForms sends them.</summary>
+    Friend Sub Click(ctrl As Control, x As Integer, y As Integer)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)
+        Raise(ctrl, "OnMouseDown", e)
+        Raise(ctrl, "OnClick", e)
+        Raise(ctrl, "OnMouseClick", e)
+        Raise(ctrl, "OnMouseUp", e)
+    End Sub
+
+    Friend Function Paint(ctrl As Control) As Bitmap
+        Dim bmp As New Bitmap(ctrl.Width, ctrl.Height)
+        ctrl.DrawToBitmap(bmp, New Rectangle(0, 0, ctrl.Width, ctrl.Height))
+        Return bmp
+    End Function
+
+    Friend Function Find(Of T As Control)(parent As Control, name As String) As T
+        Return CType(parent.Controls.Find(name, True)(0), T)
+    End Function
+End Module
