@@ -139,7 +139,7 @@ Partial Public Class AnsiEditor
     ofrm.txtSauceDefaultArtist.Text = oSettings.SauceDefaultArtist
     ofrm.txtSauceDefaultGroup.Text = oSettings.SauceDefaultGroup
     ' A stored size above 36 is shown as 36, and pressing OK saves the capped value back.
-    ofrm.txtMruSize.Value = Math.Min(36, oSettings.MruSize)
+    ofrm.txtMruSize.Value = System.Math.Min(36, oSettings.MruSize)
     ofrm.txtFontsBackupLocation.Text = oSettings.FontsBackupLocation
     ' Every control in pOL must be a SpecialButton with a non-null Tag, or this loop throws.
     For Each ctrl As TorvoNor.SpecialButton In ofrm.pOL.Controls
@@ -320,8 +320,8 @@ Partial Public Class AnsiEditor
     ' existing record keeps its stored values, and the editor receives the current counts.
     If ActiveCanvas.oSauce Is Nothing Then
       ActiveCanvas.oSauce = New SauceMeta
-      ActiveCanvas.oSauce.DataType = eSauceDataType.Character
-      ActiveCanvas.oSauce.FileType = eSauceFileType.ANS_ANSi
+      ActiveCanvas.oSauce.DataType = SauceMetaTags.DataTypes.Character
+      ActiveCanvas.oSauce.FileType = SauceMetaTags.CharacterFileTypes.ANSI
       ActiveCanvas.oSauce.TInfo1 = iMaxColumn
       ActiveCanvas.oSauce.TInfo2 = iMaxLine
       If oSettings.SauceDefaultArtist <> "" Then
@@ -333,7 +333,7 @@ Partial Public Class AnsiEditor
       If oSettings.SauceAutoToday Then
         ' Month and day are zero-padded to two digits: month 3 and day 5 give "03/05/" followed by
         ' the four-digit year.
-        ActiveCanvas.oSauce.CreatedDate = Strings.Right("0" & Month(Now), 2) & "/" & Strings.Right("0" & Day(Now), 2) & "/" & Year(Now)
+        ActiveCanvas.oSauce.CreatedDate = Strings.Right("0" & Month(Now), 2) & "/" & Strings.Right("0" & DateAndTime.Day(Now), 2) & "/" & Year(Now)
       End If
     End If
     Dim oEdit As New SauceMetaEditor(ActiveCanvas.oSauce, ActiveCanvas.FileName, iMaxColumn, iMaxLine)

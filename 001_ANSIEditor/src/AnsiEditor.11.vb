@@ -219,6 +219,7 @@ Partial Public Class AnsiEditor
 
         If oPaintSettings.FontManagerActive Then
             toolmnuRealTimePreview.Checked = Not toolmnuRealTimePreview.Checked
+            oSettings.RealtimeFontsPreview = toolmnuRealTimePreview.Checked
             oSettings.Save()
         End If
 

@@ -21,7 +21,7 @@ Partial Public Class AnsiEditor
 
         oCursorLocation = ActiveCanvas.CursorLocation
         ' Every key, handled or not, switches the canvas to data entry before dispatch.
-        ActiveCanvas.CtrlType = CtrlTypes.DataEntry
+        ActiveCanvas.CtrlType = eControlType.DataEntry
         ' In Visual Basic a Nothing string compares equal to "", so a Nothing c also takes the
         ' virtual key path.
         If c <> "" Then
@@ -794,10 +794,10 @@ Partial Public Class AnsiEditor
                         If alt = False Then
                             'Only if command mode is not enabled and we are busy editing on the catvas
                             If shift = False Then
-                                ' Delete calls BackSpaceDelete without the argument Backspace
-                                ' passes. It has no font draw branch, so it acts the same in font
+                                ' Delete removes the character at the cursor (Backspace passes
+                                ' True). It has no font draw branch, so it acts the same in font
                                 ' draw mode.
-                                ActiveCanvas.BackSpaceDelete()
+                                ActiveCanvas.BackSpaceDelete(False)
                                 ActiveCanvas.Invalidate()
                             End If
                         End If

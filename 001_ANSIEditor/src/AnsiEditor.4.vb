@@ -334,6 +334,7 @@ Partial Class AnsiEditor
     End Sub
 
     Private Sub FontDBIndexUpdate_FileCheckDeleteFont_Exec(curr As Integer, total As Integer, sID As String)
+        SendFadeMessage("Font " & sID & " removed from the fonts index: its file is missing", False)
     End Sub
 
     Private Sub FontDBIndexUpdate_FontCheckAddFont(curr As Integer, total As Integer, sID As String, sName As String)
@@ -342,6 +343,7 @@ Partial Class AnsiEditor
     End Sub
 
     Private Sub FontDBIndexUpdate_FontCheckAddFont_Exec(curr As Integer, total As Integer, sID As String, sName As String)
+        SendFadeMessage("Font '" & sName & "' added to the fonts index", False)
     End Sub
 
     Private Sub FontDBIndexUpdate_FontCheckUpdateFont(curr As Integer, total As Integer, sID As String, sName As String)
@@ -350,6 +352,7 @@ Partial Class AnsiEditor
     End Sub
 
     Private Sub FontDBIndexUpdate_FontCheckUpdateFont_Exec(curr As Integer, total As Integer, sID As String, sName As String)
+        SendFadeMessage("Font '" & sName & "' updated in the fonts index", False)
     End Sub
 
     Private Sub FontDBIndexUpdateStep1Finished()

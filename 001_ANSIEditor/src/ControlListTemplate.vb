@@ -292,7 +292,7 @@ Public Class ControlListTemplate
     End If
   End Sub
 
-  Public Sub ScrollItemIntoView(ByVal idx As Integer)
+  Public Sub ScrollItemIntoView(ByVal idx As Integer) Implements IContainerControl.ScrollItemIntoView
     Dim myt As Integer = 0
     Dim myb As Integer = 0
 

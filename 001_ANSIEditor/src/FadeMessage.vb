@@ -1,5 +1,6 @@
 Option Explicit On
 
+Namespace Global.TorvoNor
 Public Class FadeMessage
     Public Property Message As String
     Public Property isError As Boolean = False
@@ -16,3 +17,4 @@ Public Class FadeMessage
         _isError = bError
     End Sub
 End Class
+End Namespace

@@ -306,6 +306,8 @@ Public Module FileProcessing
         Return ret
     End Function
 
+    Private clsZip As clsZipFolder
+
     Public Function ZIPFolder(ByVal sZipFile As String, ByVal sDirPath As String) As Integer
         '// Return Values
         '//============================

@@ -83,9 +83,9 @@ Public Class FontItem
         If Me.DataGridView IsNot Nothing Then
             If Me.DataGridView.FindForm IsNot Nothing Then
 
-                ' The grid's form must be a FontSelector, or the cast throws. _Index is 1-based
+                ' The grid's form must be a FontSelection, or the cast throws. _Index is 1-based
                 ' while SelectedIndex is 0-based, so row 1 matches index 0.
-                If DirectCast(Me.DataGridView.FindForm, FontSelector).SelectedIndex = _Index - 1 Then retBool = True
+                If DirectCast(Me.DataGridView.FindForm, FontSelection).SelectedIndex = _Index - 1 Then retBool = True
             End If
         End If
         Return retBool
@@ -99,12 +99,12 @@ Public Class FontItem
 
                 ' Nothing happens when this row is already selected, so a repeated click raises no
                 ' FontSelected.
-                If DirectCast(Me.DataGridView.FindForm, FontSelector).SelectedIndex <> _Index - 1 Then
-                    DirectCast(Me.DataGridView.FindForm, FontSelector).SelectedIndex = _Index - 1
-                    DirectCast(Me.DataGridView.FindForm, FontSelector).lblMsgNoFonts.Visible = True
-                    DirectCast(Me.DataGridView.FindForm, FontSelector).lblMsgNoFonts.Text = "Selected Font: " & _item.Name
-                    DirectCast(Me.DataGridView.FindForm, FontSelector).lblMsgNoFonts.ForeColor = Color.White
-                    DirectCast(Me.DataGridView.FindForm, FontSelector).lblMsgNoFonts.Invalidate()
+                If DirectCast(Me.DataGridView.FindForm, FontSelection).SelectedIndex <> _Index - 1 Then
+                    DirectCast(Me.DataGridView.FindForm, FontSelection).SelectedIndex = _Index - 1
+                    DirectCast(Me.DataGridView.FindForm, FontSelection).lblMsgNoFonts.Visible = True
+                    DirectCast(Me.DataGridView.FindForm, FontSelection).lblMsgNoFonts.Text = "Selected Font: " & _item.Name
+                    DirectCast(Me.DataGridView.FindForm, FontSelection).lblMsgNoFonts.ForeColor = Color.White
+                    DirectCast(Me.DataGridView.FindForm, FontSelection).lblMsgNoFonts.Invalidate()
                     InvalidateMe()
                     If Me.DataGridView IsNot Nothing Then
                         Me.DataGridView.Invalidate()

@@ -253,7 +253,7 @@ Public Class FontSelection
                                 ' is treated as an ASCII font.
                                 itm.Type = IIf(oRD("FontTyp").ToString.ToUpper = "ANSIFONT", eAnsiFontTypes.AnsiFont, eAnsiFontTypes.ASCIIFont)
                                 itm.AvailableCharList = oRD("CharList")
-                                itm.PreviewImage = MediaFiles.ByteArrayToBitmap(oRD("SmallPreview"))
+                                itm.PreviewImage = Bin.BinFunctions.ByteArrayToBitmap(oRD("SmallPreview"))
                                 If InitFont IsNot Nothing Then
                                     If InitFont.ID = oRD("CLSID") Then
                                         selIdx = idx

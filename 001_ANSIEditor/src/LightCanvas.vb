@@ -52,7 +52,7 @@ Public Class LightCanvas
     End Sub
 
 
-    Public Sub DrawChar(g As Graphics, pos As Point, c As Byte, fc As Byte, bc As Byte)
+    Public Sub DrawChar(g As Graphics, pos As Point, c As Byte, fc As Byte, bc As Byte) Implements ICanvas.DrawChar
         ' This is the target cell in control pixels. For example, a font of 8x16 and pos
         ' (10,3) give the rectangle (80,48,8,16).
         Dim rcc As New Rectangle(pos.X * _FontSize.Width, pos.Y * _FontSize.Height, _FontSize.Width, _FontSize.Height)
@@ -182,7 +182,7 @@ Public Class LightCanvas
         End Set
     End Property
 
-    Public Event AnsiResolutionChanged(sender As Object, NewSize As MySize) Implements ICanvas.AnsiResolutionChanged
+    Public Event AnsiResolutionChanged(sender As Object, e As EventArgs) Implements ICanvas.AnsiResolutionChanged
     Public Shadows Property AnsiSize As Point Implements ICanvas.AnsiSize
         Get
             Return New Point(PageSize.Width, PageSize.Height)
@@ -311,7 +311,7 @@ Public Class LightCanvas
 
 
     Public Property CursorLocation As Point Implements ICanvas.CursorLocation
-    Public Event CursorUpdated(oScr As ICanvas, cur As Point) Implements ICanvas.CursorUpdated
+    Public Event CursorUpdated(sender As Object, pos As Point) Implements ICanvas.CursorUpdated
 
     Public Property CustomFont As ISystemFont Implements ICanvas.CustomFont
 
@@ -342,7 +342,7 @@ Public Class LightCanvas
 
     Public Shadows Property Enabled As Boolean Implements ICanvas.Enabled
 
-    Public Sub evt_FrameCreated(Sender As Object, Frame As Bitmap) Implements ICanvas.evt_FrameCreated
+    Public Sub evt_FrameCreated(Sender As Object, Frame As Bitmap)
 
     End Sub
 
@@ -367,22 +367,25 @@ Public Class LightCanvas
     End Property
 
 
-    Public ReadOnly Property FontSize As IMySize Implements ICanvas.FontSize
+    Public Property FontSize As IMySize Implements ICanvas.FontSize
         Get
             Return _FontSize
         End Get
+        Set(value As IMySize)
+            _FontSize = value
+        End Set
     End Property
 
 
-    Public Function GetVisibleRC() As Rectangle Implements ICanvas.GetVisibleRC
+    Public Function GetVisibleRC() As Rectangle
 
     End Function
 
-    Public Function GetVisibleRCAbs() As Rectangle Implements ICanvas.GetVisibleRCAbs
+    Public Function GetVisibleRCAbs() As Rectangle
 
     End Function
 
-    Public Event ImageUpdated(sender As Object, OutImage As Image) Implements ICanvas.ImageUpdated
+    Public Event ImageUpdated(sender As Object, e As EventArgs) Implements ICanvas.ImageUpdated
 
     Public Sub IncrementCursorPosition(Optional pos As Integer = 1) Implements ICanvas.IncrementCursorPosition
 
@@ -427,12 +430,12 @@ Public Class LightCanvas
         Return _SCR.LinesUsed(bForceUpdate)
     End Function
 
-    Public Sub LoadAteFont(fnt As Object) Implements ICanvas.LoadAteFont
+    Public Sub LoadAteFont(fnt As Object)
     End Sub
 
-    Public Event Loaded(sender As Object, oImg As Image) Implements ICanvas.Loaded
+    Public Event Loaded(sender As Object, sFile As String) Implements ICanvas.Loaded
 
-    Public Sub LoadFromBytes(bte() As Byte, FileName As String, Optional typ As eFileTypes = eFileTypes.Ansi) Implements ICanvas.LoadFromBytes
+    Public Sub LoadFromBytes(bte() As Byte, FileName As String, Optional typ As eFileTypes = eFileTypes.UNKNOWN) Implements ICanvas.LoadFromBytes
 
     End Sub
 
@@ -478,10 +481,14 @@ Public Class LightCanvas
     End Sub
 
 
-    Public ReadOnly Property PageSize As IMySize Implements ICanvas.PageSize
+    Public Property PageSize As IMySize Implements ICanvas.PageSize
         Get
             Return _PageSize
         End Get
+        Set(value As IMySize)
+            _PageSize = value
+            ResizePage()
+        End Set
     End Property
 
     Public Shadows Property PageSizeAbs As IMySize Implements ICanvas.PageSizeAbs
@@ -491,7 +498,7 @@ Public Class LightCanvas
     End Sub
 
 
-    Public Sub PasteArea(rc As IArea) Implements ICanvas.PasteArea
+    Public Sub PasteArea(Optional rc As IArea = Nothing) Implements ICanvas.PasteArea
 
     End Sub
 
@@ -547,7 +554,7 @@ Public Class LightCanvas
     End Sub
 
 
-    Public Event Saved(sender As Object, File As String) Implements ICanvas.Saved
+    Public Event Saved(sender As Object, sFile As String, sMessage As String, iResult As Integer) Implements ICanvas.Saved
     ''' <summary>
     ''' Returns three empty strings and writes nothing to sFile.
     ''' </summary>
@@ -578,7 +585,7 @@ Public Class LightCanvas
 
     End Sub
 
-    Public Function toANS(Optional opt As eANSIOption = eANSIOption.Clean) As Byte() Implements ICanvas.toANS
+    Public Function toANS(Optional opt As eANSIOption = eANSIOption.None) As Byte() Implements ICanvas.toANS
         Return {}
     End Function
 
@@ -628,7 +635,7 @@ Public Class LightCanvas
         End Get
     End Property
 
-    Public Event UndoRedoCountsChanged(ByVal sender As Object, ByVal ch As System.Drawing.Point) Implements ICanvas.UndoRedoCountsChanged
+    Public Event UndoRedoCountsChanged(ByVal sender As Object, undocount As Integer, redocount As Integer) Implements ICanvas.UndoRedoCountsChanged
     Public Property UnsavedChanges As Boolean Implements ICanvas.UnsavedChanges
     Public Event UnsavedChangesChanged(ByVal sender As Object, ByVal HasChanges As Boolean) Implements ICanvas.UnsavedChangesChanged
     Public Shadows Property Visible As Boolean Implements ICanvas.Visible
@@ -674,5 +681,43 @@ Public Class LightCanvas
             Return False
         End Get
     End Property
+
+    Public Property BlinkStatus As eBlinkStatus Implements ICanvas.BlinkStatus
+    Public Property trapUndo As Boolean Implements ICanvas.trapUndo
+    Public Property UndoStack As UndoCollection Implements ICanvas.UndoStack
+    Public Property RedoStack As UndoCollection Implements ICanvas.RedoStack
+    Public Property isLoading As Boolean Implements ICanvas.isLoading
+    Public Property LoadingImage As Bitmap Implements ICanvas.LoadingImage
+    Public Property oAnsi As FileTypeANS Implements ICanvas.oAnsi
+
+    Public Function Open(Obj As Object, Typ As eFileTypes) As Boolean Implements ICanvas.Open
+        Return False
+    End Function
+
+    Public Function CreateALine(Optional newwidth As Integer = -1) As ArrayList Implements ICanvas.CreateALine
+        Return Nothing
+    End Function
+
+    Public Sub ConverttoAnsiCanvas(ans As FileTypeANS, ByRef scr As ICanvas) Implements ICanvas.ConverttoAnsiCanvas
+    End Sub
+
+    Public Sub UpdateScrollBars(pos As Point) Implements ICanvas.UpdateScrollBars
+    End Sub
+
+    Public Function CursorInVisibleArea() As Boolean Implements ICanvas.CursorInVisibleArea
+        Return False
+    End Function
+
+    Public Function ColorsUsed() As Byte(,) Implements ICanvas.ColorsUsed
+        Return Nothing
+    End Function
+
+    Public Function CalcXSmush(ByVal phSmush() As Fonts.ATEFont.CHAR_SMUSH, ByVal phOffset As Integer, ByVal phLen As Integer, ByVal chSmush() As Fonts.ATEFont.CHAR_SMUSH, ByVal chOffset As Integer, ByVal chLen As Integer, ByVal lspc As Integer) As Integer Implements ICanvas.CalcXSmush
+        Return 0
+    End Function
+
+    Public Function CalcXSmush(ByVal phSmush() As Fonts.SmushPoint, ByVal chSmush() As Fonts.SmushPoint, ByVal lspc As Integer) As Integer Implements ICanvas.CalcXSmush
+        Return 0
+    End Function
 
 End Class

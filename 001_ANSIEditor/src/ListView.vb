@@ -392,7 +392,7 @@ End Class
 Public Class SortableObservableCollectionOfATEFL
     Inherits ObservableCollection(Of ATEFL)
 
-    Public Sub Sort(Optional field As ATEFLSorter.eSortBy = ATEFLSorter.eSortBy.FileName, Optional dir As ATEFLSorter.eSortDir = ATEFLSorter.eSortDir.ASC)
+    Public Sub Sort(Optional field As ATEFLSorter.eSortBy = ATEFLSorter.eSortBy.Name, Optional dir As ATEFLSorter.eSortDir = ATEFLSorter.eSortDir.ASC)
         Dim sortableList = Me.ToList()
         sortableList.Sort(New ATEFLSorter(field, dir))
         For Each entry In sortableList

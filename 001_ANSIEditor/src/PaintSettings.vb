@@ -191,7 +191,7 @@ Public Class PaintSettings
             End If
         End Set
     End Property
-    Private _EditTool As String
+    Private _EditTool As String = ""
     Public Property EditTool As String Implements IPaintSettings.EditTool
         Get
             Return _EditTool
@@ -431,7 +431,7 @@ Public Class PaintSettings
         End Set
     End Property
     Private _FontManagerActive As Boolean
-    Public Property FontManagerActive As Boolean
+    Public Property FontManagerActive As Boolean Implements IPaintSettings.FontManagerActive
         Get
             Return _FontManagerActive
         End Get
@@ -445,7 +445,7 @@ Public Class PaintSettings
         End Set
     End Property
     Private _FontManagerEditMode As Boolean
-    Public Property FontManagerEditMode As Boolean
+    Public Property FontManagerEditMode As Boolean Implements IPaintSettings.FontManagerEditMode
         Get
             Return _FontManagerEditMode
         End Get

@@ -289,7 +289,7 @@ Partial Class ReColorMap
 		Me.colSelFrom.AutoHideAfterSelection = True
 		Me.colSelFrom.BackColor = System.Drawing.Color.Transparent
 		Me.colSelFrom.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-		Me.colSelFrom.ColorType = LibANSIEditor.eColorType.Foreground
+		Me.colSelFrom.ColorType = eColorType.Foreground
 		Me.colSelFrom.HalfSize = False
 		Me.colSelFrom.Location = New System.Drawing.Point(250, 322)
 		Me.colSelFrom.Name = "colSelFrom"
@@ -302,7 +302,7 @@ Partial Class ReColorMap
 		Me.ColSelTo.AutoHideAfterSelection = True
 		Me.ColSelTo.BackColor = System.Drawing.Color.Transparent
 		Me.ColSelTo.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-		Me.ColSelTo.ColorType = LibANSIEditor.eColorType.Foreground
+		Me.ColSelTo.ColorType = eColorType.Foreground
 		Me.ColSelTo.HalfSize = False
 		Me.ColSelTo.Location = New System.Drawing.Point(390, 322)
 		Me.ColSelTo.Name = "ColSelTo"

@@ -63,6 +63,40 @@ Public Class SauceMetaEditor
         btnCancel.Visible = False
     End Sub
 
+    ''' <summary>
+    ''' Shows the record of the file for editing; cols and lines are the page's current counts.
+    ''' </summary>
+    Public Sub New(ByVal sauce As ISauceMeta, ByVal file As String, ByVal cols As Integer, ByVal lines As Integer)
+        Me.New()
+        oSauce = CType(sauce, SauceMeta)
+        sFile = file
+        sbar.Text = "File: " & IO.Path.GetFileName(file) & " (" & cols & " x " & lines & ")"
+        txtID.Text = oSauce.ID
+        txtVersion.Text = oSauce.ByteArrayToString(oSauce.Version)
+        txtTitle.Text = oSauce.Title
+        txtAuthor.Text = oSauce.Author
+        txtGroup.Text = oSauce.Group
+        ' Stored as CCYYMMDD; a date typed as MM/DD/YYYY is shown in the same YYYY-MM-DD form.
+        Dim d As DateTime
+        If DateTime.TryParseExact(oSauce.CreatedDate, {"yyyyMMdd", "MM/dd/yyyy"}, CultureInfo.InvariantCulture, DateTimeStyles.None, d) Then
+            txtDate.Text = d.ToString("yyyy-MM-dd")
+        Else
+            txtDate.Text = oSauce.CreatedDate
+        End If
+        txtTinfo1.Text = oSauce.TInfo1.ToString
+        txtTinfo2.Text = oSauce.TInfo2.ToString
+        txtTinfo3.Text = oSauce.TInfo3.ToString
+        chkIceColors.Checked = oSauce.ExamineBit(oSauce.Flags, 0)
+        m_Controls.AddRange({txtTitle, txtAuthor, txtGroup, txtDate, txtTinfo1, txtTinfo2, txtTinfo3})
+        eDt = oSauce.DataType
+        eFT = oSauce.FileType
+        oSauce.BindDataTypesToComboBox(cboDataType)
+        cboDataType.SelectedValue = eDt
+        PropsCheck(eDt, eFT)
+        AddHandler cboDataType.SelectedIndexChanged, AddressOf cboDataType_SelectedIndexChanged
+        AddHandler cboFileType.SelectedIndexChanged, AddressOf cboFileType_SelectedIndexChanged
+    End Sub
+
 #End Region 'Default Constructor
 
 #Region "Events"

@@ -1331,7 +1331,7 @@ Public Class SixTeenColors
             Dim oNewImg As Image = Nothing
 
             If TypeOf img Is Byte() Then
-                oNewImg = MediaFiles.ByteArrayToBitmap(CType(img, Byte()))
+                oNewImg = Bin.BinFunctions.ByteArrayToBitmap(CType(img, Byte()))
             ElseIf TypeOf img Is Bitmap Then
                 oNewImg = CType(img, Bitmap)
             End If

@@ -90,7 +90,7 @@ Public Class ColorPicker
             For h = 0 To 255
                 ' Hue runs along x, and the second value is 255 - s, so it falls from the top row
                 ' to the bottom row. The third value is always 128.
-                newScreenCol = New HSL(h, 255 - s, 128)
+                newScreenCol = New HSL(CByte(h), CByte(255 - s), CByte(128))
                 newCol = newScreenCol.Color
                 ' A new 32bpp ARGB bitmap starts fully transparent, so alpha must be set to 255 or
                 ' the field would not show.

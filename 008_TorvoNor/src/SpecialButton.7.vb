@@ -43,6 +43,7 @@ Partial Public Class SpecialButton
         BackwardDiagonal
         GradientPath
         Normal = Vertical
+        Half = Vertical
     End Enum
 
     Public Enum eMouseDrawState
@@ -97,6 +98,8 @@ Partial Public Class SpecialButton
         badgeButton = Rectangle
         Standard = Rectangle
         Button = Rectangle
+        Rectangular = Rectangle
+        Style1 = Rectangle
     End Enum
 
     <Flags()> Public Enum eControlStyle
@@ -108,6 +111,7 @@ Partial Public Class SpecialButton
         BorderColorable = Button
         Image = Button
         Flat = Button
+        BasicOpaque = Button
     End Enum
 
     <Flags()> Public Enum StringFormats As Integer

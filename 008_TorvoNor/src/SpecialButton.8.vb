@@ -149,7 +149,7 @@ Partial Public Class SpecialButton
         ' Like a Button, a DialogResult other than None is handed to the form, which closes a modal
         ' form.
         Dim frm As Form = FindForm()
-        If frm IsNot Nothing AndAlso myDialogResult <> System.Windows.Forms.DialogResult.None Then Dim unused = 0
+        If frm IsNot Nothing AndAlso myDialogResult <> System.Windows.Forms.DialogResult.None Then frm.DialogResult = myDialogResult
         MyBase.OnClick(e)
         ' Clicking a radio-style button only ever checks it. Clicking a check-box style toggles
         ' it.

@@ -20,7 +20,7 @@ Partial Public Class Area
     <Browsable(False)>
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
     <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
-    Public Property Boundary As Rectangle
+    Public Property Boundary As Rectangle Implements IArea.Boundary
         Get
             Return _Boundary
         End Get
@@ -40,7 +40,7 @@ Partial Public Class Area
     <Browsable(False)>
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
     <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
-    Public Property TopLeft As Point
+    Public Property TopLeft As Point Implements IArea.TopLeft
         Get
             Return New Point(_X1, _Y1)
         End Get
@@ -74,7 +74,7 @@ Partial Public Class Area
     <Browsable(False)>
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
     <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
-    Public Property BottomRight As Point
+    Public Property BottomRight As Point Implements IArea.BottomRight
         Get
             Return New Point(_X2, _Y2)
         End Get
@@ -103,7 +103,7 @@ Partial Public Class Area
     <Browsable(True)>
     <[ReadOnly](True)>
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
-    Public ReadOnly Property Width As Integer
+    Public ReadOnly Property Width As Integer Implements IArea.Width
         Get
             ' Abs keeps these non-negative even inside a batch, before the corners are ordered.
             Return Math.Abs(_X2 - _X1)
@@ -112,7 +112,7 @@ Partial Public Class Area
     <Browsable(True)>
     <[ReadOnly](True)>
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
-    Public ReadOnly Property Height As Integer
+    Public ReadOnly Property Height As Integer Implements IArea.Height
         Get
             Return Math.Abs(_Y2 - _Y1)
         End Get
@@ -120,7 +120,7 @@ Partial Public Class Area
     <Browsable(False)>
     <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
-    Public ReadOnly Property FillSize As Integer 'width * Height
+    Public ReadOnly Property FillSize As Integer Implements IArea.FillSize 'width * Height
         Get
             Return Height * Width
         End Get
@@ -242,14 +242,14 @@ Partial Public Class Area
     End Property
 #End Region
 
-    Public Overloads Sub BeginInit() Implements IArea.BeginInit
+    Public Overloads Sub BeginInit()
         _isInit = True
     End Sub
     ''' <summary>
     ''' EndInit always clears the flag, so batches do not nest. EndInit(True) orients and clamps but
     ''' never raises AreaChanged.
     ''' </summary>
-    Public Overloads Sub EndInit(Optional refresh As Boolean = True) Implements IArea.EndInit
+    Public Overloads Sub EndInit(Optional refresh As Boolean = True)
         _isInit = False
         If refresh Then CheckRectangleOrientation(_X1, _Y1, _X2, _Y2)
     End Sub
@@ -423,14 +423,14 @@ Partial Public Class Area
         Return New RectangleF(_X1, _Y1, Width, Height)
     End Function
 
-    Public Overrides Function ToString() As String
+    Public Overrides Function ToString() As String Implements IArea.ToString
         ' The format matches what New(String) parses. An empty area gives "0,0;0,0", which parses
         ' back to an empty area.
         If isEmpty Then Return "0,0;0,0"
         Return String.Format("{0},{1};{2},{3}", _X1, _Y1, _X2, _Y2)
     End Function
 
-    Public Overrides Function Equals(obj As Object) As Boolean
+    Public Overrides Function Equals(obj As Object) As Boolean Implements IArea.Equals
         If obj IsNot Nothing Then
             If TypeOf obj Is Area Then
                 ' Two empty areas are equal whatever their coordinates. An empty area never equals

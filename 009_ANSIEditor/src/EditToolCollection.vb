@@ -223,7 +223,7 @@ Public Class EditToolCollection
         Try
             ' Any failure reading "TrackedPropertes" leaves proparray as Nothing. The method
             ' then returns Nothing rather than an empty dictionary.
-            proparray = GlobalSupport.GlobalSupport_Interface.GetPropertyFromPropertyName("TrackedPropertes", t, Nothing)
+            proparray = InterfaceRoutines.GetPropertyFromPropertyName("TrackedPropertes", t, Nothing)
         Catch ex As Exception
 
         End Try
@@ -231,7 +231,7 @@ Public Class EditToolCollection
             rv = New Dictionary(Of String, Object)
             For i As Integer = 0 To DirectCast(proparray, Object()).Length - 1
                 Dim propname As String = DirectCast(proparray, Object())(i).ToString
-                Dim propvalue As Object = GlobalSupport.GlobalSupport_Interface.GetPropertyFromPropertyName(propname, t, Nothing)
+                Dim propvalue As Object = InterfaceRoutines.GetPropertyFromPropertyName(propname, t, Nothing)
                 ' Tracked properties whose value is Nothing are left out of the result and are
                 ' never saved.
                 If Not propvalue Is Nothing Then
@@ -303,14 +303,14 @@ Public Class EditToolCollection
     Public Sub SavePropertiesForTool(ByVal t As IEditTool)
         Dim proparray As Object = Nothing
         Try
-            proparray = GlobalSupport.GlobalSupport_Interface.GetPropertyFromPropertyName("TrackedPropertes", t, Nothing)
+            proparray = InterfaceRoutines.GetPropertyFromPropertyName("TrackedPropertes", t, Nothing)
         Catch ex As Exception
 
         End Try
         If Not proparray Is Nothing AndAlso IsArray(proparray) Then
             For i As Integer = 0 To DirectCast(proparray, Object()).Length - 1
                 Dim propname As String = DirectCast(proparray, Object())(i).ToString
-                Dim propvalue As Object = GlobalSupport.GlobalSupport_Interface.GetPropertyFromPropertyName(propname, t, Nothing)
+                Dim propvalue As Object = InterfaceRoutines.GetPropertyFromPropertyName(propname, t, Nothing)
                 If Not propvalue Is Nothing Then
                     'Not Null
                     Dim sValue As String = ""

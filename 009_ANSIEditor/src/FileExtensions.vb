@@ -91,6 +91,8 @@ Public Class FileExtensions
         Call Add(".HIP", eFileTypes.KNOWN_UNSUP)
         Call Add(".HMG", eFileTypes.ANSI)
         Call Add(".HPE", eFileTypes.ANSI)
+        Call Add(".HTM", eFileTypes.HTML)
+        Call Add(".HTML", eFileTypes.HTML)
         Call Add(".HYP", eFileTypes.ANSI)
         Call Add(".ICE", eFileTypes.ANSI)
         Call Add(".ICO", eFileTypes.IMAGE)

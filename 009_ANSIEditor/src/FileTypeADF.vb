@@ -24,7 +24,7 @@ Public Class FileTypeADF
     Public XPos As Integer = 1
     Public Ypos As Integer = 1
 
-    Public Event ProgressChanged(ByVal sender As Object, ByVal PercentDone As Integer) Implements IFileFormat.ProgressChanged
+    Public Event ProgressChanged(ByVal sender As IFileFormat, ByVal PercentDone As Integer) Implements IFileFormat.ProgressChanged
     Public Event LoadFinished(ByVal sender As IFileFormat, ByVal e As EventArgs) Implements IFileFormat.LoadFinished
     Public Event StateChanged(sender As IFileFormat, State As eStatus) Implements IFileFormat.StateChanged
 
@@ -82,14 +82,14 @@ Public Class FileTypeADF
 
         If File.Exists(sFile) Then
             buf = BinFunctions.ReadBinaryFile(sFile)
-            oSauce = Load(BinFunctions.MergeByteArrays(BinFunctions.NullByteArray, buf))
+            oSauce = LoadPadded(Me, BinFunctions.MergeByteArrays(BinFunctions.NullByteArray, buf), maxX)
         End If
         Return oSauce
 
     End Function
     Public Function Load(ByVal aFile As Byte()) As SauceMeta
         _FileName = "New.ADF"
-        Return Load(BinFunctions.MergeByteArrays(BinFunctions.NullByteArray, aFile))
+        Return LoadPadded(Me, BinFunctions.MergeByteArrays(BinFunctions.NullByteArray, aFile), maxX)
     End Function
 
     Public Function Load(ByVal sFile As String, Optional canvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
@@ -98,7 +98,7 @@ Public Class FileTypeADF
         If Not canvas Is Nothing Then
             Load(canvas, sFile)
         Else
-            Throw New NotImplementedException("Load(ByVal sFile As String, Optional ByVal canvas As ICanvas = Nothing) As ISauceMeta")
+            Return Load(sFile)
         End If
 
         Return oSauce
@@ -109,7 +109,7 @@ Public Class FileTypeADF
         If Not canvas Is Nothing Then
             Load(canvas, aFile)
         Else
-            Throw New NotImplementedException("Load(ByVal aFile As Byte(), Optional ByVal canvas As ICanvas = Nothing) As ISauceMeta")
+            Return Load(aFile)
         End If
 
         Return oSauce
@@ -327,6 +327,7 @@ Public Class FileTypeADF
         p1 = BinFunctions.MergeByteArrays(p1, p4)
 
         'Now write sauce information if applicable
+        oSauce = oCan.oSauce
         If oSauce IsNot Nothing Then
             ' FileSize counts only the bytes before the SAUCE record. Example: 80×25 gives 1 + 192
             ' + 4096 + 4000 = 8289.
@@ -350,7 +351,7 @@ Public Class FileTypeADF
         Return GetBytes(oScr, oScr.HardSpace, oScr.EndMarker, spcchar, opt)
     End Function
 
-    Public Function GetBytes(ByVal oScr As IScreenCharPage, ByVal hardspc As Byte, ByVal endchar As Byte, ByVal spcchar As Byte, Optional opt As Object = Nothing) As Byte()
+    Public Function GetBytes(ByVal oScr As IScreenCharPage, ByVal hardspc As Byte, ByVal endchar As Byte, ByVal spcchar As Byte, Optional opt As Object = Nothing) As Byte() Implements IFileFormat.GetBytes
 
         ' Always 80 columns; columns beyond oScr.Width are padded with spcchar. With no used
         ' lines, yLen is −1 and no cell bytes are written.

@@ -25,7 +25,7 @@ Partial Public Class FileTypeANS
             Return _CanSave
         End Get
     End Property
-    Public Property RunsInBackground As Boolean Implements IFileFormat.RunsInBackground
+    Public Property RunsInBackground As Boolean
         Get
             Return _RunsInBackGround
         End Get
@@ -50,7 +50,7 @@ Partial Public Class FileTypeANS
             _ScreenCanvas = value
         End Set
     End Property
-    Public Property CreateAVI As Boolean Implements IFileFormat.CreateAVI
+    Public Property CreateAVI As Boolean
         Get
             Return _CreateAVI
         End Get
@@ -58,7 +58,7 @@ Partial Public Class FileTypeANS
             _CreateAVI = value
         End Set
     End Property
-    Public Property CreateANIGif As Boolean Implements IFileFormat.CreateANIGif
+    Public Property CreateANIGif As Boolean
         Get
             Return _CreateANIGif
         End Get
@@ -66,7 +66,7 @@ Partial Public Class FileTypeANS
             _CreateANIGif = value
         End Set
     End Property
-    Public Property AVICreatedSuccessfully As Boolean Implements IFileFormat.AVICreatedSuccessfully
+    Public Property AVICreatedSuccessfully As Boolean
         Get
             Return _AVICreatedSuccessfully
         End Get
@@ -74,7 +74,7 @@ Partial Public Class FileTypeANS
             _AVICreatedSuccessfully = value
         End Set
     End Property
-    Public Property AVIFileName As String Implements IFileFormat.AVIFileName
+    Public Property AVIFileName As String
         Get
             Return _AVIFileName
         End Get
@@ -92,7 +92,7 @@ Partial Public Class FileTypeANS
             End If
         End Set
     End Property
-    Public Property YOffset As Integer Implements IFileFormat.YOffset
+    Public Property YOffset As Integer
         Get
             Return _Yoffset
         End Get
@@ -110,7 +110,7 @@ Partial Public Class FileTypeANS
             _oSauce = value
         End Set
     End Property
-    Public Property bHasSauce As Boolean
+    Public Property bHasSauce As Boolean Implements IFileFormat.bHasSauce
         Get
             Return _bHasSauce
         End Get
@@ -120,7 +120,7 @@ Partial Public Class FileTypeANS
             End If
         End Set
     End Property
-    Public Property FileName As String
+    Public Property FileName As String Implements IFileFormat.FileName
         Get
             Return _FileName
         End Get
@@ -160,7 +160,7 @@ Partial Public Class FileTypeANS
             End If
         End Set
     End Property
-    Public Property FontSize As MySize Implements IFileFormat.FontSize
+    Public Property FontSize As MySize
         Get
             ' Both parts stay -1 until set here or until Load copies the canvas font size.
             Return New MySize(_FontWidth, _FontHeight)
@@ -186,7 +186,7 @@ Partial Public Class FileTypeANS
         End Get
     End Property
 
-    Public ReadOnly Property CurrentProgress As Integer Implements IFileFormat.CurrentProgress
+    Public ReadOnly Property CurrentProgress As Integer
         Get
             Return CurrProgress
         End Get
@@ -293,9 +293,9 @@ Partial Public Class FileTypeANS
         Return os
     End Function
     Public Function Load(ByVal aFile() As Byte, Optional oCanvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
-        ' Without a canvas there is nothing to load into, so Nothing is returned. Otherwise the
-        ' result is the canvas's oSauce, which is Nothing when the data had no SAUCE record.
-        If oCanvas Is Nothing Then Return Nothing
+        ' Without a canvas the data is read into a page of its own (ScreenCanvas). The result is
+        ' the canvas's oSauce, which is Nothing when the data had no SAUCE record.
+        If oCanvas Is Nothing Then Return LoadAnsi(aFile)
 
         bCancel = False
         FileName = "New.ANS"
@@ -1089,7 +1089,7 @@ Ende:
             ' next change.
             RaiseEvent FrameCreated(Me, CType(_LastFrame.Clone, Bitmap))
         ElseIf (CreateAVI Or CreateANIGif) And (Not AVIFileName = "") Then
-            Dim tempfile As String = IO.Path.Combine(TempVideoFolder, IO.Path.GetFileNameWithoutExtension(AVIFileName) & "_" & Microsoft.VisualBasic.Right("00000" & iFramesCount.ToString, 5) & ".Gif")
+            Dim tempfile As String = IO.Path.Combine(TempVideoFolder, IO.Path.GetFileNameWithoutExtension(AVIFileName) & "_" & Microsoft.VisualBasic.Right("00000" & iFramesCount.ToString, 5) & ".GIF")
             BackgroundImage.Save(tempfile, Imaging.ImageFormat.Gif)
         End If
         iFramesCount += 1
@@ -1098,7 +1098,7 @@ Ende:
 
     End Sub
 
-    Public Sub CancelAnimation() Implements IFileFormat.CancelAnimation
+    Public Sub CancelAnimation()
         bCancel = True
     End Sub
     Public Function NotZero(ByVal iVal As Integer) As Integer
@@ -1490,7 +1490,8 @@ Ende:
         Dim aBy() As Byte = GetBytes(oCan.Scr, oCan.CustomFont.Font.HardSpace, oCan.CustomFont.Font.EndMarker, 32, opt)
 
         ' The trailer records the size of the ANSI data without itself, a fixed width of 80 and
-        ' the used line count. This changes this object's oSauce.
+        ' the used line count. This changes the page's oSauce, which the file keeps.
+        oSauce = oCan.oSauce
         If Not (oSauce Is Nothing) Then
             oSauce.FileSize = aBy.Length
             oSauce.TInfo1 = CShort(x)

@@ -10,7 +10,7 @@ Partial Public Class FileTypeASC
     Public iLoop As Integer = 0
     Public MinX As Integer = 0
     Public MinY As Integer = 0
-    Public Property maxX As Integer = 80
+    Public Property maxX As Integer = 80 Implements IFileFormat.maxX
     Public ForeColor As Byte = 7
     Public BackColor As Byte = 0
     Public LineWrap As Boolean = True
@@ -407,6 +407,7 @@ Partial Public Class FileTypeASC
         Dim iRows As Long = oCan.LinesUsed(False)
 
         Dim yRev As Byte() = GetBytes(oCan.Scr, oCan.CustomFont.Font.HardSpace, oCan.CustomFont.Font.EndMarker, 32)
+        oSauce = oCan.oSauce
         If oSauce IsNot Nothing Then
             ' FileSize is the text length measured before the record is appended, so it never
             ' includes the record itself.
@@ -427,7 +428,7 @@ Partial Public Class FileTypeASC
     End Function
 
 #Region "Exporter helper functions"
-    Public Function GetBytes(ByVal oScr As IScreenCharPage, Optional opt As Object = Nothing) As Byte()
+    Public Function GetBytes(ByVal oScr As IScreenCharPage, Optional opt As Object = Nothing) As Byte() Implements IFileFormat.GetBytes
         Return GetBytes(oScr, oScr.HardSpace, oScr.EndMarker, 32, opt)
     End Function
 
@@ -437,7 +438,7 @@ Partial Public Class FileTypeASC
     ''' <param name="oScr">screen class to convert</param>
     ''' <returns>array of bytes</returns>
     ''' <remarks></remarks>
-    Public Function GetBytes(ByVal oScr As IScreenCharPage, ByVal spcchar As Byte, Optional opt As Object = Nothing) As Byte()
+    Public Function GetBytes(ByVal oScr As IScreenCharPage, ByVal spcchar As Byte, Optional opt As Object = Nothing) As Byte() Implements IFileFormat.GetBytes
         Return GetBytes(oScr, oScr.HardSpace, oScr.EndMarker, spcchar, opt)
     End Function
 
@@ -453,7 +454,7 @@ Partial Public Class FileTypeASC
     ''' <returns>array of bytes</returns>
     ''' <remarks></remarks>
     Public Function GetBytes(ByVal oScr As IScreenCharPage,
-                       ByVal hardspc As Byte, ByVal endchar As Byte, ByVal spcchar As Byte, Optional opt As Object = Nothing) As Byte()
+                       ByVal hardspc As Byte, ByVal endchar As Byte, ByVal spcchar As Byte, Optional opt As Object = Nothing) As Byte() Implements IFileFormat.GetBytes
         Dim lLen As Integer
         Dim lLine As Integer
         Dim lLpos As Integer

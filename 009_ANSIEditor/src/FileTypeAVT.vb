@@ -6,14 +6,14 @@ Imports ANSI_Editor.GlobalSupport.GlobalSupport_Variables
 Public Class FileTypeAVT
     Implements IFileFormat
 
-    Public Property ScreenCanvas As IScreenCharPage = Nothing
-    Public Event ProgressChanged(sender As Object, iPercentComplete As Integer) Implements IFileFormat.ProgressChanged
-    Public Event LoadFinished(sender As Object, e As EventArgs) Implements IFileFormat.LoadFinished
+    Public Property ScreenCanvas As IScreenCharPage = Nothing Implements IFileFormat.ScreenCanvas
+    Public Event ProgressChanged(sender As IFileFormat, iPercentComplete As Integer) Implements IFileFormat.ProgressChanged
+    Public Event LoadFinished(sender As IFileFormat, e As EventArgs) Implements IFileFormat.LoadFinished
 
     Public iLoop As Integer = 0
     Public MinX As Integer = 0
     Public MinY As Integer = 0
-    Public Property maxX As Integer = 80
+    Public Property maxX As Integer = 80 Implements IFileFormat.maxX
     Public ForeColor As Byte = 7
     Public BackColor As Byte = 0
     Public LineWrap As Boolean = True
@@ -24,17 +24,17 @@ Public Class FileTypeAVT
     Public XPos As Integer = 1
     Public Ypos As Integer = 1
     Private WithEvents _oSauce As New SauceMeta
-    Public Property bHasSauce As Boolean = False
-    Public Property FileName As String = ""
+    Public Property bHasSauce As Boolean = False Implements IFileFormat.bHasSauce
+    Public Property FileName As String = "" Implements IFileFormat.FileName
     Public LinesUsed As Integer = -1 ' No lines used....
 
     Private Colors() As Drawing.Color
     Private multiplier As Double = 0
     Private iLastPos As Integer = 0
 
-    Public Event StateChanged(sender As Object, NewState As eStatus) Implements IFileFormat.StateChanged
+    Public Event StateChanged(sender As IFileFormat, NewState As eStatus) Implements IFileFormat.StateChanged
 
-    Public Property oSauce As ISauceMeta
+    Public Property oSauce As ISauceMeta Implements IFileFormat.oSauce
         Get
             Return _oSauce
         End Get
@@ -328,7 +328,7 @@ Public Class FileTypeAVT
     End Sub
 
     Private Function LoadAVT(ByVal aAnsi() As Byte) As SauceMeta
-        Throw New NotImplementedException("Function LoadAnsi(ByVal aAnsi As Byte()) As SauceMeta")
+        Return LoadPadded(Me, aAnsi, maxX)
     End Function
 
     Public Function CreateNewLine() As ScreenChar()
@@ -461,6 +461,7 @@ Public Class FileTypeAVT
         aAnsi = GetBytes(oCan.Scr, oCan.CustomFont.Font.HardSpace, oCan.CustomFont.Font.EndMarker, 32S, opt)
 
         ' oSauce Block writing
+        oSauce = oCan.oSauce
         If Not Me.oSauce Is Nothing Then
             ' Sauce Code needs to be appended to file
             Me.oSauce.FileSize = aAnsi.Length
@@ -478,17 +479,17 @@ Public Class FileTypeAVT
 
     End Function
 
-    Public Overloads Function GetBytes(ByVal oScr As IScreenCharPage, Optional ByVal opt As Object = Nothing) As Byte()
+    Public Overloads Function GetBytes(ByVal oScr As IScreenCharPage, Optional ByVal opt As Object = Nothing) As Byte() Implements IFileFormat.GetBytes
         ' This sub is just so old programs using FileTypeX.GetBytes(scr) will still work.
         Return GetBytes(oScr, oScr.HardSpace, oScr.EndMarker, 32S, opt)
 
     End Function
 
-    Public Overloads Function GetBytes(ByVal oScr As IScreenCharPage, ByVal spcchar As Byte, Optional ByVal opt As Object = Nothing) As Byte()
+    Public Overloads Function GetBytes(ByVal oScr As IScreenCharPage, ByVal spcchar As Byte, Optional ByVal opt As Object = Nothing) As Byte() Implements IFileFormat.GetBytes
         Return GetBytes(oScr, oScr.HardSpace, oScr.EndMarker, spcchar, opt)
     End Function
 
-    Public Overloads Function GetBytes(ByVal oScr As IScreenCharPage, ByVal hardspc As Byte, ByVal endchar As Byte, ByVal spcchar As Byte, Optional ByVal opt As Object = Nothing) As Byte()
+    Public Overloads Function GetBytes(ByVal oScr As IScreenCharPage, ByVal hardspc As Byte, ByVal endchar As Byte, ByVal spcchar As Byte, Optional ByVal opt As Object = Nothing) As Byte() Implements IFileFormat.GetBytes
         Dim aAnsi() As Byte
         Dim MaxCol As Long = oScr.ColumnsUsed(True)
         Dim MaxLine As Long = oScr.LinesUsed(False)
@@ -526,9 +527,9 @@ Public Class FileTypeAVT
                     Exit For
                 Else
                     ' Text Character
-                    If Not oldFC = Ch(False) Or Not oldBC = Ch.BackColor Then
+                    If Not oldFC = Ch.ForeColor(False) Or Not oldBC = Ch.BackColor Then
                         ' New Color
-                        oldFC = Ch(False)
+                        oldFC = Ch.ForeColor(False)
                         oldBC = Ch.BackColor
                         'Add/Replace Color Code
                         aAnsi(CInt(lctr)) = 22
@@ -559,7 +560,7 @@ Public Class FileTypeAVT
 
     End Function
 
-    Public Function SaveFile(ByVal ocan As ICanvas, ByVal sFile As String, Optional ByVal opt As Object = Nothing) As Boolean
+    Public Function SaveFile(ByVal ocan As ICanvas, ByVal sFile As String, Optional ByVal opt As Object = Nothing) As Boolean Implements IFileFormat.SaveFile
 
         Dim aAnsi() As Byte
         ' Get a byte Array from the oCan

@@ -44,10 +44,10 @@ Public Class FileTypeBIN
     Public Event ProgressChanged(Sender As IFileFormat, iPos As Integer) Implements IFileFormat.ProgressChanged
     Public Event LoadFinished(Sender As IFileFormat, e As EventArgs) Implements IFileFormat.LoadFinished
     Public Event StateChanged(Sender As IFileFormat, state As eStatus) Implements IFileFormat.StateChanged
-    Public Property FontWidth As Integer = -1
-    Public Property FontHeight As Integer = -1
+    Public Property FontWidth As Integer = -1 Implements IFileFormat.FontWidth
+    Public Property FontHeight As Integer = -1 Implements IFileFormat.FontHeight
     Private _State As eStatus = eStatus.NewObject
-    Public ReadOnly Property State As eStatus
+    Public ReadOnly Property State As eStatus Implements IFileFormat.State
         Get
             Return _State
         End Get
@@ -234,7 +234,7 @@ Public Class FileTypeBIN
     End Sub
 
     Private Function LoadBIN(ByVal aAnsi() As Byte) As SauceMeta
-        Throw New NotImplementedException("Function LoadAnsi(ByVal aAnsi As Byte()) As SauceMeta")
+        Return LoadPadded(Me, aAnsi, maxX)
     End Function
 
     ''' <summary>
@@ -373,6 +373,7 @@ Public Class FileTypeBIN
 
         ' FileSize counts only the pair data, taken before the record is appended. TInfo1 is the
         ' 160 columns each row is written with, and TInfo2 the used line count.
+        oSauce = oCan.oSauce
         If Not Me.oSauce Is Nothing Then
             Me.oSauce.FileSize = buffer.Length
             Me.oSauce.TInfo1 = lMaxX
@@ -417,7 +418,7 @@ Public Class FileTypeBIN
                     If Xpos < oScr.Width Then
                         oChar = oScr(Xpos, Ypos)
                         BackColor = oChar.BackColor
-                        ForeColor = oChar(False)
+                        ForeColor = oChar.ForeColor(False)
                         chr = oChar.DosChar
                         ' Hard spaces and end markers are written as spcchar.
                         If chr = hardspc Or chr = endchar Then chr = spcchar

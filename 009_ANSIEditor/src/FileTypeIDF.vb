@@ -1,5 +1,4 @@
 Imports System.IO.Path
-Imports ANSI_Editor.IFileFormat
 Imports System.Drawing
 Imports System.Windows.Forms
 Public Class FileTypeIDF
@@ -114,25 +113,25 @@ Public Class FileTypeIDF
         Dim oSau As SauceMeta = Nothing
         If (System.IO.File.Exists(sFile) = True) Then
             aFile = Bin.ReadBinaryFile(sFile)
-            oSau = Me.Load(Bin.MergeByteArrays(Bin.NullByteArray, aFile))
+            oSau = LoadPadded(Me, Bin.MergeByteArrays(Bin.NullByteArray, aFile), maxX)
         End If
         Return oSau
     End Function
     Public Function Load(aFile As Byte()) As SauceMeta
         _FileName = "New.ADF"
-        Return Me.Load(Bin.MergeByteArrays(Bin.NullByteArray, aFile))
+        Return LoadPadded(Me, Bin.MergeByteArrays(Bin.NullByteArray, aFile), maxX)
     End Function
 
     Public Function Load(sFile As String, Optional ByVal canvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
         _FileName = sFile
         If Not canvas Is Nothing Then Load(canvas, sFile) Else _
-            Throw New NotImplementedException("Load(ByVal sFile As String, Optional ByVal canvas As ICanvas = Nothing) As ISauceMeta")
+            Return Load(sFile)
         Return _oSauce
     End Function
     Public Function Load(aFile As Byte(), Optional ByVal canvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
         FileName = "New.IDF"
         If Not canvas Is Nothing Then Load(canvas, aFile) Else _
-            Throw New NotImplementedException("Load(ByVal aFile As Byte(), Optional ByVal canvas As ICanvas = Nothing) As ISauceMeta")
+            Return Load(aFile)
         Return _oSauce
     End Function
 
@@ -161,7 +160,7 @@ Public Class FileTypeIDF
         Dim tmp As Byte()
 
 
-        If oSauce.HasSauce(aFile, eDataType.Character, eFileType.Ansi) = True Then
+        If oSauce.HasSauce(aFile) = True Then
             ocan.oSauce = oSauce
             '-- Remove Sauce Data
             tmp = oSauce.StripOffSauceTag(aFile, oSauce.SauceStart, oSauce.SauceLength)
@@ -405,6 +404,7 @@ Public Class FileTypeIDF
 
         aBytes = Bin.MergeByteArrays(aBytes, aFont)
         aBytes = Bin.MergeByteArrays(aBytes, aPal)
+        oSauce = oCan.oSauce
         If Not oSauce Is Nothing Then
             oSauce.FileSize = aBytes.Length
             oSauce.TInfo1 = _maxX

@@ -26,6 +26,22 @@ Friend Module FileTypeLoaders
 End Module
 
 Partial Public Class FileTypeANS
+    Public Property FontWidth As Integer Implements IFileFormat.FontWidth
+        Get
+            Return _FontWidth
+        End Get
+        Set(value As Integer)
+            _FontWidth = value
+        End Set
+    End Property
+    Public Property FontHeight As Integer Implements IFileFormat.FontHeight
+        Get
+            Return _FontHeight
+        End Get
+        Set(value As Integer)
+            _FontHeight = value
+        End Set
+    End Property
     Private Function LoadAnsi(aFile As Byte()) As SauceMeta
         Return LoadRaw(Me, aFile, maxX)
     End Function
@@ -52,6 +68,9 @@ End Class
 Partial Public Class FileTypeHTML
 
     Private sCSS As String = ""
+    Public Property FontWidth As Integer = -1 Implements IFileFormat.FontWidth
+    Public Property FontHeight As Integer = -1 Implements IFileFormat.FontHeight
+    Public ReadOnly Property State As eStatus = eStatus.NewObject Implements IFileFormat.State
 
     Public Sub New()
         FontSize = New System.Drawing.Size(Fonts.FntMgr.CurrFont.Width, Fonts.FntMgr.CurrFont.Height)

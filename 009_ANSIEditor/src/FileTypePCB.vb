@@ -4,11 +4,11 @@ Imports ANSI_Editor.GlobalSupport
 Public Class FileTypePCB
     Implements IFileFormat
 
-    Public Property ScreenCanvas As IScreenCharPage = Nothing
+    Public Property ScreenCanvas As IScreenCharPage = Nothing Implements IFileFormat.ScreenCanvas
     Public iLoop As Integer = 0
     Public MinX As Integer = 0
     Public MinY As Integer = 0
-    Public Property maxX As Integer = 80
+    Public Property maxX As Integer = 80 Implements IFileFormat.maxX
 
     Public ForeColor As Byte = 7
     Public BackColor As Byte = 0
@@ -37,9 +37,9 @@ Public Class FileTypePCB
     Private multiplier As Double = 0.0
     Private iLastPos As Integer = 0
 
-    Public Event ProgressChanged(sender As Object, iProgress As Integer) Implements IFileFormat.ProgressChanged
-    Public Event LoadFinished(sender As Object, e As EventArgs) Implements IFileFormat.LoadFinished
-    Public Event StateChanged(sender As Object, newState As eStatus) Implements IFileFormat.StateChanged
+    Public Event ProgressChanged(sender As IFileFormat, iProgress As Integer) Implements IFileFormat.ProgressChanged
+    Public Event LoadFinished(sender As IFileFormat, e As EventArgs) Implements IFileFormat.LoadFinished
+    Public Event StateChanged(sender As IFileFormat, newState As eStatus) Implements IFileFormat.StateChanged
 
     Public Property FontWidth As Integer = -1 Implements IFileFormat.FontWidth
     Public Property FontHeight As Integer = -1 Implements IFileFormat.FontHeight
@@ -315,7 +315,7 @@ Public Class FileTypePCB
     End Sub
 
     Private Function LoadPCB(ByVal aAnsi As Byte()) As SauceMeta
-        Throw New NotImplementedException("Function LoadAnsi(ByVal aAnsi As Byte()) As SauceMeta")
+        Return LoadPadded(Me, aAnsi, maxX)
     End Function
 
     Public Function CreateNewLine() As ScreenChar()
@@ -425,7 +425,7 @@ Public Class FileTypePCB
         Return result
     End Function
 
-    Public Sub toAnsiCanvas(ByRef scr As ICanvas) Implements IFileFormat.toAnsiCanvas
+    Public Sub toAnsiCanvas(ByRef scr As ICanvas)
         ' Does nothing until a load has set ScreenCanvas.
         If ScreenCanvas Is Nothing Then
             Exit Sub
@@ -456,6 +456,7 @@ Public Class FileTypePCB
         y = oCan.LinesUsed(False)
         Dim aPCB As Byte() = oCan.Scr.toPCB(oCan.CustomFont.Font.HardSpace, oCan.CustomFont.Font.EndMarker, 32)
 
+        oSauce = oCan.oSauce
         If oSauce IsNot Nothing Then
             ' FileSize counts only the PCB data, measured before the SAUCE record is appended.
             ' This updates the shared oSauce object.
@@ -527,8 +528,8 @@ Public Class FileTypePCB
                         If objChar.DosChar = hardspc Then objChar.Update(spcchar)
                         ' A colour code is written only when the foreground or background
                         ' changes. A cell with background 1 and value 14 writes "@X1E".
-                        If objChar(False) <> lastfc Or objChar.BackColor <> lastBackColor Then
-                            lastfc = objChar(False)
+                        If objChar.ForeColor(False) <> lastfc Or objChar.BackColor <> lastBackColor Then
+                            lastfc = objChar.ForeColor(False)
                             lastBackColor = objChar.BackColor
                             bin.AddRange(New Byte() {&H40, &H58, Asc(Hex(lastBackColor).ToString.ToUpper()), Asc(Hex(lastfc).ToString.ToUpper())})
                         End If

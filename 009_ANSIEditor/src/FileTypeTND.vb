@@ -67,22 +67,22 @@ Public Class FileTypeTND
         FileName = sFile     'Store the Filename
         If File.Exists(sFile) Then
             abData = BinFunctions.ReadBinaryFile(sFile)
-            oSauce = Load(BinFunctions.MergeByteArrays(BinFunctions.NullByteArray, abData))    'MergeByteArrays is for padding out for better SAUCE location
+            oSauce = LoadPadded(Me, BinFunctions.MergeByteArrays(BinFunctions.NullByteArray, abData), maxX)    'MergeByteArrays is for padding out for better SAUCE location
         End If
         Return oSauce
     End Function
     Public Function Load(ByVal aFile() As Byte) As SauceMeta
         FileName = "New.TND"     'Store the Filename
-        Return Load(BinFunctions.MergeByteArrays(BinFunctions.NullByteArray, aFile))    'MergeByteArrays is for padding out for better SAUCE location
+        Return LoadPadded(Me, BinFunctions.MergeByteArrays(BinFunctions.NullByteArray, aFile), maxX)    'MergeByteArrays is for padding out for better SAUCE location
     End Function
     Public Function Load(ByVal sFile As String, Optional canvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
         FileName = sFile
-        If canvas IsNot Nothing Then Load(canvas, sFile) Else Throw New NotImplementedException("Load(ByVal sFile As String, Optional ByVal canvas As ICanvas = Nothing) As ISauceMeta")
+        If canvas IsNot Nothing Then Load(canvas, sFile) Else Return Load(sFile)
         Return oSauce
     End Function
     Public Function Load(ByVal aFile() As Byte, Optional canvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
         FileName = "New.TND"
-        If canvas IsNot Nothing Then Load(canvas, aFile) Else Throw New NotImplementedException("Load(ByVal aFile As Byte(), Optional ByVal canvas As ICanvas = Nothing) As ISauceMeta")
+        If canvas IsNot Nothing Then Load(canvas, aFile) Else Return Load(aFile)
         Return oSauce
     End Function
     Public Sub Load(ocan As ICanvas, oFile As Object) Implements IFileFormat.Load
@@ -389,6 +389,7 @@ Public Class FileTypeTND
         arrAnsi = GetBytes(oCan.Scr, oCan.CustomFont.Font.HardSpace, oCan.CustomFont.Font.EndMarker, 32)
         arrReturn = BinFunctions.MergeByteArrays(arrReturn, arrAnsi)
 
+        oSauce = oCan.oSauce
         If Not Me.oSauce Is Nothing Then
             Me.oSauce.FileSize = arrReturn.Length
             Me.oSauce.TInfo1 = maxX
@@ -431,7 +432,7 @@ Public Class FileTypeTND
                     If j < oScr.Width Then
                         Dim s As IScreenChar = oScr(j, i)
                         bg = CByte(s.BackColor)
-                        fg = CByte(s(False))
+                        fg = CByte(s.ForeColor(False))
                         ch = s.DosChar
                         If ch = hardspc Or ch = endchar Then ch = spcchar
                     End If

@@ -5,12 +5,15 @@ Public Class FileTypeUnicode
 
     Private _bHasSauce As Boolean
     Private _FileName As String
-    Public Event LoadFinished(oFormat As IFileFormat) Implements IFileFormat.LoadFinished
+    Public Event LoadFinished(sender As IFileFormat, e As EventArgs) Implements IFileFormat.LoadFinished
     Private _maxX As Integer
     Private _oSauce As ISauceMeta
-    Public Event ProgressChanged(value As Integer, max As Integer) Implements IFileFormat.ProgressChanged
+    Public Event ProgressChanged(sender As IFileFormat, value As Integer) Implements IFileFormat.ProgressChanged
     Private _ScreenCanvas As IScreenCharPage
-    Public Event StateChanged(value As Integer) Implements IFileFormat.StateChanged
+    Public Event StateChanged(sender As IFileFormat, state As eStatus) Implements IFileFormat.StateChanged
+    Public Property FontWidth As Integer = -1 Implements IFileFormat.FontWidth
+    Public Property FontHeight As Integer = -1 Implements IFileFormat.FontHeight
+    Public ReadOnly Property State As eStatus = eStatus.NewObject Implements IFileFormat.State
 
     Public Property bHasSauce As Boolean Implements IFileFormat.bHasSauce
         Get
@@ -57,7 +60,7 @@ Public Class FileTypeUnicode
         End If
     End Function
 
-    Public Function GetBytes(ByVal oScr As IScreenCharPage, ByVal hardspc As Byte, ByVal endchar As Byte, ByVal spcchar As Byte, Optional ByVal opt As Object = Nothing) As Byte()
+    Public Function GetBytes(ByVal oScr As IScreenCharPage, ByVal hardspc As Byte, ByVal endchar As Byte, ByVal spcchar As Byte, Optional ByVal opt As Object = Nothing) As Byte() Implements IFileFormat.GetBytes
         Dim obin = New FileTypeASC
         Dim utf16 As Boolean = True
         ' Only a Boolean in opt is honoured: False selects UTF-8. Nothing or any other type keeps
@@ -89,7 +92,7 @@ Public Class FileTypeUnicode
         Return GetBytes(oScr, oScr.HardSpace, oScr.EndMarker, 32, opt)
     End Function
 
-    Public Function GetBytes(ByVal oScr As IScreenCharPage, ByVal spcchar As Byte, Optional ByVal opt As Object = Nothing) As Byte()
+    Public Function GetBytes(ByVal oScr As IScreenCharPage, ByVal spcchar As Byte, Optional ByVal opt As Object = Nothing) As Byte() Implements IFileFormat.GetBytes
         Return GetBytes(oScr, oScr.HardSpace, oScr.EndMarker, spcchar, opt)
     End Function
 

@@ -13,7 +13,7 @@ Partial Public Class FileTypeWC2
     Public iLoop As Integer = 0
     Public MinX As Integer = 0 'min x output position
     Public MinY As Integer = 0 'min y output position
-    Public Property maxX As Integer = 80 'max x output position
+    Public Property maxX As Integer = 80 Implements IFileFormat.maxX 'max x output position
     Public ForeColor As Byte = 7 'basic text attributes
     Public BackColor As Byte = 0
     Public LineWrap As Boolean = True
@@ -519,7 +519,7 @@ Partial Public Class FileTypeWC2
         Return Right("0000" & Decimal2BaseN(iNum, 16), 4)
     End Function
 
-    Public Sub toAnsiCanvas(ByRef scr As ICanvas) Implements IFileFormat.toAnsiCanvas
+    Public Sub toAnsiCanvas(ByRef scr As ICanvas)
         ' Does nothing until a Load has stored a page. Layout is suspended while the page is
         ' swapped in.
         If ScreenCanvas IsNot Nothing Then
@@ -559,6 +559,7 @@ Partial Public Class FileTypeWC2
 
         bRet = GetBytes(oCan.Scr, oCan.CustomFont.Font.HardSpace, oCan.CustomFont.Font.EndMarker, 32, opt)
         'Do SAUCE stuff (return ANSi file +SAUCE, SAUCE Is optional)
+        oSauce = oCan.oSauce
         If oSauce IsNot Nothing Then
 
             ' FileSize counts only the art bytes, not the 128-byte record appended next.
@@ -644,8 +645,8 @@ Partial Public Class FileTypeWC2
                 ' ones written. The state carries over from row to row. Foregrounds above 7
                 ' are split into a bright flag and a base colour; for example, 12 becomes flag
                 ' 1 and colour 4.
-                If r(False) <> iFore Or r.BackColor <> iBack Then
-                    iFore = r(False)
+                If r.ForeColor(False) <> iFore Or r.BackColor <> iBack Then
+                    iFore = r.ForeColor(False)
                     If iFore > 7 Then
                         Fore2 = 8
                         iFore -= 8

@@ -13,11 +13,15 @@ Public Class FileTypeWC3
     ''' </summary>
     Dim oPCB As FileTypePCB
 
-    Event ProgressChanged(CurRow As Integer, MaxRows As Integer) Implements IFileFormat.ProgressChanged
+    Event ProgressChanged(sender As IFileFormat, value As Integer) Implements IFileFormat.ProgressChanged
 
-    Event LoadFinished(instance As IFileFormat, success As Boolean) Implements IFileFormat.LoadFinished
+    Event LoadFinished(sender As IFileFormat, e As EventArgs) Implements IFileFormat.LoadFinished
 
-    Event StateChanged(instance As IFileFormat, ByVal state As IFileFormat.State_TYPE) Implements IFileFormat.StateChanged
+    Event StateChanged(sender As IFileFormat, state As eStatus) Implements IFileFormat.StateChanged
+
+    Property FontWidth As Integer = -1 Implements IFileFormat.FontWidth
+    Property FontHeight As Integer = -1 Implements IFileFormat.FontHeight
+    ReadOnly Property State As eStatus = eStatus.NewObject Implements IFileFormat.State
 
     Property maxX As Integer Implements IFileFormat.maxX
         Get
@@ -117,7 +121,7 @@ Public Class FileTypeWC3
 #End Region
 
 
-    Sub toAnsiCanvas(ByRef scr As ICanvas) Implements IFileFormat.copyTo
+    Sub toAnsiCanvas(ByRef scr As ICanvas)
         oPCB.toAnsiCanvas(scr)
     End Sub
 

@@ -147,7 +147,7 @@ Partial Public Class FileTypeXBIN
     Public Property ScreenCanvas As IScreenCharPage Implements IFileFormat.ScreenCanvas
     Public LinesUsed As Integer
 
-    Public Property maxX As Integer
+    Public Property maxX As Integer Implements IFileFormat.maxX
 
     Dim Colors As Color()
     Dim multiplier As Double = 0.0
@@ -185,7 +185,7 @@ Partial Public Class FileTypeXBIN
         Return LoadAnsi(Bin.BinFunctions.MergeByteArrays(Bin.BinFunctions.NullByteArray, aFile))
     End Function
 
-    Public Sub Load(ocan As ICanvas, oFile As Object)
+    Public Sub Load(ocan As ICanvas, oFile As Object) Implements IFileFormat.Load
         SetState(eStatus.LoadFile)
         Dim a As Byte()
         Dim aImp() As Byte = {}
@@ -562,6 +562,7 @@ Partial Public Class FileTypeXBIN
         buff = GetBytes(oCan.Scr, oCan.CustomFont.Font.HardSpace, oCan.CustomFont.Font.EndMarker, 32)
         r = Bin.BinFunctions.MergeByteArrays(r, buff)
 
+        oSauce = oCan.oSauce
         If oSauce IsNot Nothing Then
             oSauce.FileSize = r.Length
             oSauce.TInfo1 = maxX
@@ -603,7 +604,7 @@ Partial Public Class FileTypeXBIN
     Public Function GetBytes(oScr As IScreenCharPage, Optional opt As Object = Nothing) As Byte() Implements IFileFormat.GetBytes
         Return GetBytes(oScr, oScr.HardSpace, oScr.EndMarker, 32, opt)
     End Function
-    Public Function GetBytes(oScr As IScreenCharPage, spcchar As Byte, Optional opt As Object = Nothing) As Byte()
+    Public Function GetBytes(oScr As IScreenCharPage, spcchar As Byte, Optional opt As Object = Nothing) As Byte() Implements IFileFormat.GetBytes
         Return GetBytes(oScr, oScr.HardSpace, oScr.EndMarker, spcchar, opt)
     End Function
 
@@ -616,7 +617,7 @@ Partial Public Class FileTypeXBIN
         SetState(eStatus.LoadFile)
         If IO.File.Exists(sFile) Then
             a = Bin.BinFunctions.ReadBinaryFile(sFile)
-            oSauce = LoadAnsi(a)
+            oSauce = LoadAnsi(Bin.BinFunctions.MergeByteArrays(Bin.BinFunctions.NullByteArray, a))
         End If
         Return oSauce
 
@@ -624,7 +625,7 @@ Partial Public Class FileTypeXBIN
 
     Public Function Load(aFile As Byte(), Optional canvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
 
-        If canvas Is Nothing Then Return Nothing
+        If canvas Is Nothing Then Return Load(aFile)
         FileName = "New.ANS"
         SetState(eStatus.LoadFile)
 
@@ -648,9 +649,9 @@ Partial Public Class FileTypeXBIN
     End Function
 
 
-    Public Shadows Property FontWidth As Integer = -1
+    Public Shadows Property FontWidth As Integer = -1 Implements IFileFormat.FontWidth
 
-    Public Shadows Property FontHeight As Integer = -1
+    Public Shadows Property FontHeight As Integer = -1 Implements IFileFormat.FontHeight
 
 
     Private _State As eStatus = eStatus.NewObject

@@ -4,7 +4,9 @@ Public Interface IScreenChar
     ''' </summary>
     Event Changed(ByVal sc As IScreenChar)
     ReadOnly Property hasChanged As Boolean
+    ReadOnly Property ForeColor(Optional ByVal blinkon As Boolean = False) As Integer
     ReadOnly Property BackColor As Integer
+    Property image As Bitmap
     ReadOnly Property DosChar As Byte
     Property Blink As Boolean
     Property Reversed As Boolean

@@ -12,6 +12,13 @@ Public Interface IScreenCharPage
     ''' </summary>
     Delegate Sub UndoRedoCountsChangedEventHandler(ByVal Sender As Object, ByVal UndoCount As Integer, ByVal RedoCount As Integer)
 
+    Event PageSizeChanged As PageSizeChangedEventHandler
+    Event UpdateCursorLocation As UpdateCursorLocationEventHandler
+    Event RefreshRedrawRequired As RefreshRedrawRequiredEventHandler
+    Event UnsavedChangesChanged As UnsavedChangesChangedEventHandler
+    Event UndoRedoCountsChanged As UndoRedoCountsChangedEventHandler
+
+    Property ScreenChar(ByVal x As Integer, ByVal y As Integer) As IScreenChar
     ReadOnly Property Count As Integer
     Property HardSpace As Byte
     Property EndMarker As Byte
@@ -40,7 +47,8 @@ Public Interface IScreenCharPage
     ''' <summary>
     ''' Item is typed as Object, while Add and CreateALine work with IScreenCharLine.
     ''' </summary>
-    Property Item(ByVal index As Integer) As Object
+    Default Property Item(ByVal index As Integer) As Object
+    Default Property Item(ByVal x As Integer, ByVal y As Integer) As IScreenChar
     ReadOnly Property SyncMe As Object
 
     Sub PageSaved()

@@ -26,7 +26,7 @@ Public Interface ISelectionTool
     ''' The arguments are the area, the canvas and the paint settings; the Boolean result goes back
     ''' to the caller.
     ''' </summary>
-    Function PerformAction(a As ANSI_Editor.IArea, p As ANSI_Editor.ICanvas, s As ANSI_Editor.IPaintSettings) As Boolean
+    Function PerformAction(a As IArea, p As ANSI_Editor.ICanvas, s As ANSI_Editor.IPaintSettings) As Boolean
     Sub AfterWork()
     Sub GlobalFinalize()
     ''' <summary>

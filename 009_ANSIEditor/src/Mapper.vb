@@ -297,8 +297,8 @@ Public Class clsZipFolder
 
         ' A copy beside the executable is used in preference to the embedded resource, and
         ' blnUseFile keeps that copy from being deleted at the end.
-        If File.Exists(IO.Path.Combine(App_Path(), "Ionic.Zip.Reduced.dll")) Then
-            zipControlAssemblyDLL = IO.Path.Combine(App_Path(), "Ionic.Zip.Reduced.dll")
+        If File.Exists(IO.Path.Combine(App_Path(), "DotNetZip.dll")) Then
+            zipControlAssemblyDLL = IO.Path.Combine(App_Path(), "DotNetZip.dll")
             blnUseFile = True
         End If
 

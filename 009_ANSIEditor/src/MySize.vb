@@ -2,7 +2,7 @@
 ''' Width-and-height pair. The converter lets a property grid show and edit it as "w,h" text and
 ''' expand it into fields.
 ''' </summary>
-<System.ComponentModel.TypeConverter(GetType(MySizeConverter))> Public Class MySize
+<System.ComponentModel.TypeConverter(GetType(MySize.MySizeConverter))> Public Class MySize
     Implements IMySize
     Private _Width As Integer = 0
     Private _Height As Integer = 0
@@ -47,7 +47,7 @@
         End Set
     End Property
     <System.ComponentModel.Browsable(False), System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never), ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
-    Public ReadOnly Property Area As Integer
+    Public ReadOnly Property Area As Integer Implements IMySize.Area
         Get
             ' The comparison operators order sizes by this product. For example 3x4 gives 12.
             Return Width * Height
@@ -191,7 +191,7 @@
     Public Overloads Sub SetMin(s As Point)
         SetMin(s.X, s.Y)
     End Sub
-    Public Overloads Sub SetMin(s As IMySize)
+    Public Overloads Sub SetMin(s As IMySize) Implements IMySize.SetMin
         SetMin(s.Width, s.Height)
     End Sub
     ''' <summary>

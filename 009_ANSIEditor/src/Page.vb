@@ -299,10 +299,13 @@ Partial Public Class Page
     ''' New Size to use for font display
     ''' </value>
     <RefreshProperties(System.ComponentModel.RefreshProperties.All)>
-    Public ReadOnly Property FontSize As IMySize Implements ICanvas.FontSize
+    Public Property FontSize As IMySize Implements ICanvas.FontSize
         Get
             Return _FontSize
         End Get
+        Set(value As IMySize)
+            _FontSize = value
+        End Set
     End Property
 
     ''' <summary>
@@ -331,10 +334,13 @@ Partial Public Class Page
     ''' </summary>
     ''' <remarks>Any setting of this property will be used as ANSi Texel Size!</remarks>
     <RefreshProperties(RefreshProperties.All)>
-    Public ReadOnly Property PageSize As IMySize Implements ICanvas.PageSize
+    Public Property PageSize As IMySize Implements ICanvas.PageSize
         Get
             Return _PageSize
         End Get
+        Set(value As IMySize)
+            ResizePage(New MySize(value.Width, value.Height))
+        End Set
     End Property
 
 
@@ -385,6 +391,7 @@ Partial Public Class Page
         End Get
         Set(value As Point)
             _CursorLocation = value
+            RaiseEvent CursorUpdated(Me, value)
         End Set
     End Property
 
@@ -514,7 +521,7 @@ Partial Public Class Page
     ''' </summary>
     ''' <value>a 3 bit values indicating 1 2 and 4 as the control type</value>
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), Browsable(False), [ReadOnly](True), EditorBrowsable(EditorBrowsableState.Never)>
-    Public Property CtrlType As eControlType
+    Public Property CtrlType As eControlType Implements ICanvas.CtrlType
         Get
             Return _CtrlType
         End Get
@@ -884,7 +891,7 @@ Partial Public Class Page
         End Set
     End Property
 
-    Public Overloads Property Cursor As Cursor
+    Public Overloads Property Cursor As Cursor Implements ICanvas.Cursor
         Get
             Return MyBase.Cursor
         End Get
@@ -1709,6 +1716,14 @@ Partial Public Class Page
 
                 Return True
 
+            Case eFileTypes.HTML
+
+                Dim oFile As New FileTypeHTML
+
+                oFile.Load(Me, Obj)
+
+                Return True
+
 
             ' ANSI and UNKNOWN both end up here. Assigning oAnsi first wires its FrameCreated
             ' event, so animation frames reach this page during Load.
@@ -1860,7 +1875,7 @@ Partial Public Class Page
 
                 Select Case fnt.AllCase
 
-                    Case Fonts.ATEFont.eLetterCase.UpperCase
+                    Case eLetterCase.UpperCase
 
                         If (i >= 64 And i <= 89) Then
 
@@ -1868,7 +1883,7 @@ Partial Public Class Page
 
                         End If
 
-                    Case Fonts.ATEFont.eLetterCase.LowerCase
+                    Case eLetterCase.LowerCase
 
                         If (i >= 32 And i <= 57) Then
 
@@ -2506,7 +2521,7 @@ Partial Public Class Page
     ''' <param name="fc">the foreground color (Attribute)</param>
     ''' <param name="bc">the background color (Attribute)</param>
     ''' <remarks>Getting the color values from the Font class will convert the color values automaticly</remarks>
-    Public Sub DrawChar(g As Graphics, pos As Point, c As Byte, fc As Byte, bc As Byte)
+    Public Sub DrawChar(g As Graphics, pos As Point, c As Byte, fc As Byte, bc As Byte) Implements ICanvas.DrawChar
 
         Dim R As New Rectangle(pos.X * _FontSize.Width, pos.Y * _FontSize.Height, _FontSize.Width, _FontSize.Height)
 
@@ -3205,7 +3220,7 @@ Partial Public Class Page
 
     End Sub
 
-    Public Shadows Function PointToScreen(p As Point) As Point
+    Public Shadows Function PointToScreen(p As Point) As Point Implements ICanvas.PointToScreen
 
         Return MyBase.PointToScreen(p)
 
@@ -3997,7 +4012,7 @@ Partial Public Class Page
     ''' </summary>
     ''' <param name="rc">The Canvas Area to be pasted from</param>
     ''' <remarks></remarks>
-    Public Sub PasteArea(rc As IArea) Implements ICanvas.PasteArea
+    Public Sub PasteArea(Optional rc As IArea = Nothing) Implements ICanvas.PasteArea
 
         Try
 

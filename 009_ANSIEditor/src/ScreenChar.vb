@@ -149,7 +149,7 @@ Imports System.Runtime.Serialization
         _hasChanged = True
     End Sub
 
-    Public Sub Update(ByVal c As Byte)
+    Public Sub Update(ByVal c As Byte) Implements IScreenChar.Update
         If Not _DosChar.Equals(c) Then
             Backup()
             _DosChar = c
@@ -164,7 +164,7 @@ Imports System.Runtime.Serialization
         End If
     End Sub
 
-    Public Sub Update(ByVal fc As Integer, ByVal bc As Integer)
+    Public Sub Update(ByVal fc As Integer, ByVal bc As Integer) Implements IScreenChar.Update
         ' Or is not short-circuited, so every field is compared. A difference in either colour
         ' counts as a change.
         If Not _ForeColor.Equals(fc) Or Not _BackColor.Equals(bc) Then
@@ -178,7 +178,7 @@ Imports System.Runtime.Serialization
         End If
     End Sub
 
-    Public Sub Update(ByVal c As Byte, ByVal fc As Integer, ByVal bc As Integer)
+    Public Sub Update(ByVal c As Byte, ByVal fc As Integer, ByVal bc As Integer) Implements IScreenChar.Update
         If Not _DosChar.Equals(c) Or Not _ForeColor.Equals(fc) Or Not _BackColor.Equals(bc) Then
             Backup()
             _DosChar = c
@@ -190,7 +190,7 @@ Imports System.Runtime.Serialization
             _hasChanged = False
         End If
     End Sub
-    Public Sub Update(c As Byte, fc As Integer, bc As Integer, bl As Boolean)
+    Public Sub Update(c As Byte, fc As Integer, bc As Integer, bl As Boolean) Implements IScreenChar.Update
         If Not _DosChar.Equals(c) Or Not _ForeColor.Equals(fc) Or Not _BackColor.Equals(bc) Or Not _Blink.Equals(bl) Then
             Backup()
             _DosChar = c
@@ -203,7 +203,7 @@ Imports System.Runtime.Serialization
             _hasChanged = False
         End If
     End Sub
-    Public Sub Reset()
+    Public Sub Reset() Implements IScreenChar.Reset
         ' The strict test is used so that a blank cell with a non-default foreground is still
         ' reset to 7 on 0.
         If Not isInit(True) Then
@@ -221,7 +221,7 @@ Imports System.Runtime.Serialization
 
     End Sub
 
-    Public Sub Clone(ByVal sc As IScreenChar)
+    Public Sub Clone(ByVal sc As IScreenChar) Implements IScreenChar.Clone
         ' Reversed is not compared. A source that differs only in Reversed is treated as
         ' unchanged, and Reversed is then not copied.
         If Not _BackColor = sc.BackColor Or Not _ForeColor = sc.ForeColor Or Not _DosChar = sc.DosChar Or Not _Blink = sc.Blink Then
@@ -240,7 +240,7 @@ Imports System.Runtime.Serialization
         End If
     End Sub
 
-    Public Function isInit(Optional ByVal bStrict As Boolean = False) As Boolean
+    Public Function isInit(Optional ByVal bStrict As Boolean = False) As Boolean Implements IScreenChar.isInit
         If bStrict Then
             ' The strict check also requires foreground 7, which is the exact default state.
             If (_DosChar = 32 Or _DosChar = GlobalSupport.GlobalSupport_Variables.EndMarker) And _ForeColor = 7 And _BackColor = 0 And _Blink = False And _Reversed = False Then Return True
@@ -251,7 +251,7 @@ Imports System.Runtime.Serialization
         If (_DosChar = 32 Or _DosChar = GlobalSupport.GlobalSupport_Variables.EndMarker) And _BackColor = 0 And _Blink = False And _Reversed = False Then Return True
         Return False
     End Function
-    Public Function toPCB(Optional ByVal previousSC As Object = Nothing) As String
+    Public Function toPCB(Optional ByVal previousSC As Object = Nothing) As String Implements IScreenChar.toPCB
         Dim iTmpFC As Integer
         Dim iTmpBC As Integer
         Dim cPrevFC As Integer
@@ -289,7 +289,7 @@ Imports System.Runtime.Serialization
         Return tempcolor
     End Function
 
-    Public Function toANSI(Optional ByVal previousSC As Object = Nothing) As String
+    Public Function toANSI(Optional ByVal previousSC As Object = Nothing) As String Implements IScreenChar.toANSI
 
         'Add return string
         Dim colorstr As String = ""
@@ -438,7 +438,7 @@ Imports System.Runtime.Serialization
         Return colorstr
     End Function
 
-    Public Function toBytes() As Byte()
+    Public Function toBytes() As Byte() Implements IScreenChar.toBytes
         ' This is a fixed 8-byte record: char, fore, back, blink, reversed, then three bytes that
         ' are always zero.
         Dim bytArr(7) As Byte
@@ -510,7 +510,7 @@ End Class
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Overrides ReadOnly Property Count As Integer
+    Public Overrides ReadOnly Property Count As Integer Implements IScreenCharLine.Count
         Get
             Return MyBase.Count
         End Get
@@ -520,7 +520,7 @@ End Class
     ''' The getter casts to ScreenChar, so an element of any other type throws an
     ''' InvalidCastException.
     ''' </summary>
-    Public Overloads Overrides Property Item(ByVal index As Integer) As Object
+    Public Overloads Overrides Property Item(ByVal index As Integer) As Object Implements IScreenCharLine.Item
         Get
             Return CType(MyBase.Item(index), ScreenChar)
         End Get
@@ -673,7 +673,7 @@ End Class
     ''' <param name="fc">Color 0 - 15</param>
     ''' <param name="c">Byte color 0 - 255</param>
     ''' <remarks></remarks>
-    Public Sub ClearLine(ByVal bc As Byte, ByVal fc As Byte, ByVal c As Byte)
+    Public Sub ClearLine(ByVal bc As Byte, ByVal fc As Byte, ByVal c As Byte) Implements IScreenCharLine.ClearLine
         If Count = 0 Then Exit Sub
         For i As Integer = 0 To Count - 1
             CType(Me(i), ScreenChar).Update(c, fc, bc)
@@ -684,7 +684,7 @@ End Class
     ''' Reset all chars in line to default state
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub ResetLine()
+    Public Sub ResetLine() Implements IScreenCharLine.ResetLine
         If Count = 0 Then Exit Sub
         For i As Integer = 0 To Count - 1
             CType(Me(i), ScreenChar).Reset()

@@ -62,7 +62,7 @@ Public Class ScreenCharPage
     End Property
 
 
-    Public Property DefaultChar As Byte
+    Public Property DefaultChar As Byte Implements IScreenCharPage.DefaultChar
         Get
             Return _DefaultChar
         End Get
@@ -73,7 +73,7 @@ Public Class ScreenCharPage
         End Set
     End Property
 
-    Public Property DefaultForeColor As Byte
+    Public Property DefaultForeColor As Byte Implements IScreenCharPage.DefaultForeColor
         Get
             Return _DefaultForeColor
         End Get
@@ -84,7 +84,7 @@ Public Class ScreenCharPage
         End Set
     End Property
 
-    Public Property DefaultBackColor As Byte
+    Public Property DefaultBackColor As Byte Implements IScreenCharPage.DefaultBackColor
         Get
             Return _DefaultBackColor
         End Get
@@ -99,7 +99,7 @@ Public Class ScreenCharPage
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     <System.ComponentModel.Browsable(False)> _
     <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)> _
-    Public Property trapUndo() As Boolean
+    Public Property trapUndo() As Boolean Implements IScreenCharPage.trapUndo
         Get
             Return _trapUndo
         End Get
@@ -114,7 +114,7 @@ Public Class ScreenCharPage
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     <System.ComponentModel.Browsable(False)> _
     <System.ComponentModel.ReadOnly(True)> _
-    Public Property NeverSaved() As Boolean
+    Public Property NeverSaved() As Boolean Implements IScreenCharPage.NeverSaved
         Get
             Return _NeverSaved
         End Get
@@ -153,7 +153,7 @@ Public Class ScreenCharPage
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     <System.ComponentModel.Browsable(False)> _
     <System.ComponentModel.ReadOnly(True)> _
-    Public ReadOnly Property RedoCount As Integer
+    Public ReadOnly Property RedoCount As Integer Implements IScreenCharPage.RedoCount
         Get
             Return _RedoStack.Count
         End Get
@@ -163,7 +163,7 @@ Public Class ScreenCharPage
     <System.ComponentModel.Browsable(False)> _
     <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)> _
     <System.ComponentModel.ReadOnly(True)> _
-    Public ReadOnly Property UndoCount As Integer
+    Public ReadOnly Property UndoCount As Integer Implements IScreenCharPage.UndoCount
         Get
             Return _UndoStack.Count
         End Get
@@ -261,7 +261,7 @@ Public Class ScreenCharPage
     End Property
 
     Default Public Property ScreenChar(ByVal x As Integer, ByVal y As Integer
-                                      ) As IScreenChar Implements IScreenCharPage.ScreenChar
+                                      ) As IScreenChar Implements IScreenCharPage.ScreenChar, IScreenCharPage.Item
         Get
             Try
                 ' Any failure, including an index out of range, comes back as an ArgumentException
@@ -299,7 +299,7 @@ Public Class ScreenCharPage
     ''' Values are cast to IScreenCharLine both ways, so setting a value that is not a line fails.
     ''' </summary>
     Public Overrides Property Item(index As Integer
-                          ) As Object
+                          ) As Object Implements IScreenCharPage.Item
         Get
             Return CType(MyBase.Item(index), IScreenCharLine)
         End Get
@@ -443,7 +443,7 @@ Public Class ScreenCharPage
     ''' o's size keep the default char and colours written by ClearPage. trapUndo is off during the
     ''' copy, so the clear records nothing, and it is always True afterwards.
     ''' </summary>
-    Public Sub Reset(o As IScreenCharPage, Optional minsize As IMySize = Nothing)
+    Public Sub Reset(o As IScreenCharPage, Optional minsize As IMySize = Nothing) Implements IScreenCharPage.Reset
         If o Is Nothing Then Exit Sub
         If o.Count = 0 Then Exit Sub
         Dim size As MySize
@@ -492,7 +492,7 @@ Public Class ScreenCharPage
     ''' Both stacks are cleared with trapUndo off. UndoRedoCountsChanged is raised once afterwards,
     ''' and only when either stack held entries.
     ''' </summary>
-    Public Sub PageSaved()
+    Public Sub PageSaved() Implements IScreenCharPage.PageSaved
         Dim countsChanged As Boolean = False
         If Me.UndoCount > 0 Or Me.RedoCount > 0 Then
             countsChanged = True
@@ -513,7 +513,7 @@ Public Class ScreenCharPage
     ''' Row 0 flags foreground colours and row 1 background colours, indexed 0..15, with 1 meaning
     ''' used. A cell holding DefaultChar, HardSpace or EndMarker counts only its background.
     ''' </summary>
-    Public Function ColorsUsed() As Byte(,)
+    Public Function ColorsUsed() As Byte(,) Implements IScreenCharPage.ColorsUsed
         Dim usesascii(1, 15) As Byte
         If (Me.Height > 0 And Me.Width > 0) Then
 
@@ -606,7 +606,7 @@ Public Class ScreenCharPage
     ''' records no undo entry of its own. An unknown action returns early and leaves the entry where
     ''' it is.
     ''' </summary>
-    Public Sub Undo()
+    Public Sub Undo() Implements IScreenCharPage.Undo
         If Me._UndoStack.Count > 0 Then
             Dim FromStack As UndoObject = Me._UndoStack.Item(Me._UndoStack.Count - 1)
 
@@ -673,7 +673,7 @@ Public Class ScreenCharPage
             Me._RedoStack.Add(FromStack)
         End If
     End Sub
-    Public Sub RequestCursorLocationUpdate(cl As System.Drawing.Point)
+    Public Sub RequestCursorLocationUpdate(cl As System.Drawing.Point) Implements IScreenCharPage.RequestCursorLocationUpdate
         RaiseEvent UpdateCursorLocation(Me, cl)
     End Sub
     ''' <summary>
@@ -681,7 +681,7 @@ Public Class ScreenCharPage
     ''' stored map, and Reset is replayed by Clear, which resets every line. Redo does not change
     ''' UnsavedChanges.
     ''' </summary>
-    Public Sub Redo()
+    Public Sub Redo() Implements IScreenCharPage.Redo
         If Me._RedoStack.Count > 0 Then
             Dim FromStack As UndoObject = Me._RedoStack.Item(Me._RedoStack.Count - 1)
             Select Case FromStack.Action
@@ -738,7 +738,7 @@ Public Class ScreenCharPage
     ''' The undo entry holding the page is pushed before clearing. ClearLine takes (bc, fc, C), the
     ''' reverse of this method's argument order.
     ''' </summary>
-    Public Sub ClearPage(C As Byte, fc As Byte, bc As Byte, Optional cl As Object = Nothing)
+    Public Sub ClearPage(C As Byte, fc As Byte, bc As Byte, Optional cl As Object = Nothing) Implements IScreenCharPage.ClearPage
         If Me.Count = 0 Then Exit Sub
 
         If Me.trapUndo Then Me._UndoStack.Add(New UndoObject(CObj(Me), cl))
@@ -749,7 +749,7 @@ Public Class ScreenCharPage
         Me.UnsavedChanges = True
         RaiseEvent RefreshRedrawRequired(Me, EventArgs.Empty)
     End Sub
-    Public Sub ResetPage(Optional cl As Object = Nothing)
+    Public Sub ResetPage(Optional cl As Object = Nothing) Implements IScreenCharPage.ResetPage
         If Me.Count = 0 Then Exit Sub
         ' The undo entry is pushed before the lines are reset.
         If Me.trapUndo Then Me._UndoStack.Add(New UndoObject(Me, False, Nothing, cl))
@@ -765,7 +765,7 @@ Public Class ScreenCharPage
     ''' reset. Example: width 80, backspace at x=10 moves cells 10..79 to 9..78, resets 79 and
     ''' reports 71 points.
     ''' </summary>
-    Public Sub BackSpaceDelete(ypos As Integer, xPos As Integer, bIsBS As Boolean, Optional cl As Object = Nothing)
+    Public Sub BackSpaceDelete(ypos As Integer, xPos As Integer, bIsBS As Boolean, Optional cl As Object = Nothing) Implements IScreenCharPage.BackSpaceDelete
         'when on end of line, actual character(backspace)
         Dim bdoit As Boolean = True
         Dim StartPos As Long = 0
@@ -796,7 +796,7 @@ Public Class ScreenCharPage
     ''' In insert mode, cells from xPos to Width-2 move right one place before writing, so the last
     ''' column's content is lost. Example: width 80, x=5 moves 5..78 to 6..79.
     ''' </summary>
-    Public Sub CharAtCursorPosition(ypos As Integer, xPos As Integer, C As Byte, fc As Byte, bc As Byte, blink As Boolean, Optional bInsertOn As Boolean = False, Optional cl As Object = Nothing)
+    Public Sub CharAtCursorPosition(ypos As Integer, xPos As Integer, C As Byte, fc As Byte, bc As Byte, blink As Boolean, Optional bInsertOn As Boolean = False, Optional cl As Object = Nothing) Implements IScreenCharPage.CharAtCursorPosition
         Dim lst As New List(Of System.Drawing.Point)
         Dim i As Integer
         If bInsertOn Then
@@ -812,7 +812,7 @@ Public Class ScreenCharPage
         lst.Add(New System.Drawing.Point(xPos, ypos))
         Me.RedrawCollection(lst, cl)
     End Sub
-    Public Sub BreakNewLine(ypos As Integer, Optional cl As Object = Nothing)
+    Public Sub BreakNewLine(ypos As Integer, Optional cl As Object = Nothing) Implements IScreenCharPage.BreakNewLine
 
         ' The page only grows when the break is on the last row.
         If ypos = Me.Height - 1 Then
@@ -825,7 +825,7 @@ Public Class ScreenCharPage
     ''' The undo entry is pushed before the shift and stores -xpos, or Nothing when xpos is 0. Each
     ''' row moves right from xpos, drops its last cell and gets a default cell at xpos.
     ''' </summary>
-    Public Sub InsertColumn(xpos As Integer, Optional cl As Object = Nothing)
+    Public Sub InsertColumn(xpos As Integer, Optional cl As Object = Nothing) Implements IScreenCharPage.InsertColumn
         'all after the insertcolumn to the right
         Dim cnt As Object = Nothing
         If (xpos > 0) Then
@@ -846,7 +846,7 @@ Public Class ScreenCharPage
     ''' <summary>
     ''' The new line has the current width and goes in at ypos, pushing later lines down.
     ''' </summary>
-    Public Sub InsertLine(ypos As Integer, Optional cl As Object = Nothing)
+    Public Sub InsertLine(ypos As Integer, Optional cl As Object = Nothing) Implements IScreenCharPage.InsertLine
         If Me.trapUndo Then Me._UndoStack.Add(New UndoObject(CObj(ypos), cl))
 
         Me.Capacity += 1
@@ -858,7 +858,7 @@ Public Class ScreenCharPage
     ''' Each removed cell is copied into rw before its row shifts left, so the undo entry pushed
     ''' afterwards still holds the removed column. The last column gets a default cell.
     ''' </summary>
-    Public Sub DeleteColumn(xpos As Integer, Optional cl As Object = Nothing)
+    Public Sub DeleteColumn(xpos As Integer, Optional cl As Object = Nothing) Implements IScreenCharPage.DeleteColumn
         Dim rw As IScreenChar()
 
         Dim cnt As Object = Nothing
@@ -884,7 +884,7 @@ Public Class ScreenCharPage
     ''' An empty list does nothing: no UnsavedChanges, no undo entry and no redraw. UnsavedChanges
     ''' is set before the undo entry is pushed.
     ''' </summary>
-    Public Sub RedrawCollection(lst As List(Of System.Drawing.Point), Optional cl As Object = Nothing)
+    Public Sub RedrawCollection(lst As List(Of System.Drawing.Point), Optional cl As Object = Nothing) Implements IScreenCharPage.RedrawCollection
         If lst.Count > 0 Then
             Try
                 Me.UnsavedChanges = True
@@ -899,10 +899,10 @@ Public Class ScreenCharPage
     ''' <summary>
     ''' Goes through RemoveAt, so the removed line is recorded for undo.
     ''' </summary>
-    Public Sub DeleteLine(ypos As Integer, Optional cl As Object = Nothing)
+    Public Sub DeleteLine(ypos As Integer, Optional cl As Object = Nothing) Implements IScreenCharPage.DeleteLine
         RemoveAt(ypos)
     End Sub
-    Public Sub ClearLine(ypos As Integer, Optional cl As Object = Nothing)
+    Public Sub ClearLine(ypos As Integer, Optional cl As Object = Nothing) Implements IScreenCharPage.ClearLine
         Dim lst As New List(Of System.Drawing.Point)
         For x = 0 To Me.Width - 1
             lst.Add(New System.Drawing.Point(x, ypos))
@@ -910,7 +910,7 @@ Public Class ScreenCharPage
         CType(Me.Item(ypos), ScreenCharLine).ResetLine()
         Me.RedrawCollection(lst, cl)
     End Sub
-    Public Sub ClearLineFromCursor(ypos As Integer, xPos As Integer, Optional cl As Object = Nothing)
+    Public Sub ClearLineFromCursor(ypos As Integer, xPos As Integer, Optional cl As Object = Nothing) Implements IScreenCharPage.ClearLineFromCursor
         Dim lst As New List(Of System.Drawing.Point)
         For x = xPos To Me.Width - 1
             Me.ScreenChar(x, ypos).Reset()
@@ -918,7 +918,7 @@ Public Class ScreenCharPage
         Next
         Me.RedrawCollection(lst, cl)
     End Sub
-    Public Sub ClearLineToCursor(ypos As Integer, xPos As Integer, Optional cl As Object = Nothing)
+    Public Sub ClearLineToCursor(ypos As Integer, xPos As Integer, Optional cl As Object = Nothing) Implements IScreenCharPage.ClearLineToCursor
         Dim lst As New List(Of System.Drawing.Point)
         ' Includes xPos, so xPos = 4 clears five cells.
         For x = 0 To xPos
@@ -932,7 +932,7 @@ Public Class ScreenCharPage
     ''' becomes 7 with the background kept. A background above 15 becomes 0 with the current
     ''' foreground kept.
     ''' </summary>
-    Public Sub ResetToStandardColors(Optional cl As Object = Nothing)
+    Public Sub ResetToStandardColors(Optional cl As Object = Nothing) Implements IScreenCharPage.ResetToStandardColors
         Me.UnsavedChanges = True
         If Me.trapUndo Then Me._UndoStack.Add(New UndoObject(Me, True, Nothing, cl))
         Dim screencopy As New ScreenCharPage(Me)
@@ -966,7 +966,7 @@ Public Class ScreenCharPage
     ''' cell that was 1 ends as 2, not 3. When two mappings share a FromColor, the later one in the
     ''' list wins, because both match the original colour.
     ''' </summary>
-    Public Sub ColorReMap(map As List(Of IColorMapping), Optional cl As Object = Nothing)
+    Public Sub ColorReMap(map As List(Of IColorMapping), Optional cl As Object = Nothing) Implements IScreenCharPage.ColorReMap
         Me.UnsavedChanges = True
         If Me.trapUndo Then Me._UndoStack.Add(New UndoObject(Me, True, map, cl))
         Dim screencopy As New ScreenCharPage(Me)
@@ -1009,7 +1009,7 @@ Public Class ScreenCharPage
     ''' Overridden to reset every line in place. The line count and width stay the same and an undo
     ''' entry is recorded; the list is never emptied.
     ''' </summary>
-    Public Overrides Sub Clear()
+    Public Overrides Sub Clear() Implements IScreenCharPage.Clear
         Me.ResetPage()
     End Sub
 
@@ -1022,7 +1022,7 @@ Public Class ScreenCharPage
     ''' The removed line and its index are pushed before removal so Undo can put it back. With
     ''' trapUndo off, nothing is recorded.
     ''' </summary>
-    Public Overrides Sub RemoveAt(index As Integer)
+    Public Overrides Sub RemoveAt(index As Integer) Implements IScreenCharPage.RemoveAt
         If Me.trapUndo Then Me._UndoStack.Add(New UndoObject(CObj(index), CType(CType(Me.Item(index), ScreenCharLine), IScreenChar()), Nothing))
         MyBase.RemoveAt(index)
         Me.UnsavedChanges = True
@@ -1250,7 +1250,7 @@ Public Class ScreenCharPage
     End Sub
 
     <System.Security.Permissions.SecurityPermissionAttribute(System.Security.Permissions.SecurityAction.LinkDemand, Flags:=System.Security.Permissions.SecurityPermissionFlag.SerializationFormatter)> _
-    Public Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
+    Public Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext) Implements System.Runtime.Serialization.ISerializable.GetObjectData
         'sub for serializing
         info.AddValue("DC", _DefaultChar)
         info.AddValue("DFC", _DefaultForeColor)
@@ -1276,19 +1276,19 @@ Public Class ScreenCharPage
 
 #Region "Save functions"
     'only page
-    Public Function toUni(Optional bUni16 As Boolean = True) As Byte()
+    Public Function toUni(Optional bUni16 As Boolean = True) As Byte() Implements IScreenCharPage.toUni
         ' The shorter overloads fill in this page's HardSpace and EndMarker, and 32 for spcchar.
         Return toUni(_HardSpace, _EndMarker, 32, bUni16)
     End Function
 
     'only page
-    Public Function toUni(spcchar As Byte, Optional bUni16 As Boolean = True) As Byte()
+    Public Function toUni(spcchar As Byte, Optional bUni16 As Boolean = True) As Byte() Implements IScreenCharPage.toUni
         Return toUni(_HardSpace, _EndMarker, spcchar, bUni16)
 
     End Function
 
     'only page
-    Public Function toUni(hardspc As Byte, endchar As Byte, spcchar As Byte, Optional bUni16 As Boolean = True) As Byte()
+    Public Function toUni(hardspc As Byte, endchar As Byte, spcchar As Byte, Optional bUni16 As Boolean = True) As Byte() Implements IScreenCharPage.toUni
 
         Dim ft As New FileTypeUnicode
         Return ft.GetBytes(Me, hardspc, endchar, spcchar, bUni16)
@@ -1296,18 +1296,18 @@ Public Class ScreenCharPage
     End Function
 
     'only page
-    Public Function toAvt() As Byte()
+    Public Function toAvt() As Byte() Implements IScreenCharPage.toAvt
         Return toAvt(_HardSpace, _EndMarker, 32)
     End Function
 
     'only page
-    Public Function toAvt(spcchar As Byte) As Byte()
+    Public Function toAvt(spcchar As Byte) As Byte() Implements IScreenCharPage.toAvt
         Return toAvt(_HardSpace, _EndMarker, spcchar)
 
     End Function
 
     'only page
-    Public Function toAvt(hardspc As Byte, endchar As Byte, spcchar As Byte) As Byte()
+    Public Function toAvt(hardspc As Byte, endchar As Byte, spcchar As Byte) As Byte() Implements IScreenCharPage.toAvt
 
         Dim ft As New FileTypeAVT
         Return ft.GetBytes(Me, hardspc, endchar, spcchar, Nothing)
@@ -1315,18 +1315,18 @@ Public Class ScreenCharPage
     End Function
 
     'only page
-    Public Function toBin() As Byte()
+    Public Function toBin() As Byte() Implements IScreenCharPage.toBin
         Return toBin(_HardSpace, _EndMarker, 32)
     End Function
 
     'only page
-    Public Function toBin(spcchar As Byte) As Byte()
+    Public Function toBin(spcchar As Byte) As Byte() Implements IScreenCharPage.toBin
         Return toBin(_HardSpace, _EndMarker, spcchar)
 
     End Function
 
     'only page
-    Public Function toBin(hardspc As Byte, endchar As Byte, spcchar As Byte) As Byte()
+    Public Function toBin(hardspc As Byte, endchar As Byte, spcchar As Byte) As Byte() Implements IScreenCharPage.toBin
 
         Dim ft As New FileTypeBIN
         Return ft.GetBytes(Me, hardspc, endchar, spcchar, Nothing)
@@ -1334,18 +1334,18 @@ Public Class ScreenCharPage
     End Function
 
     'only page
-    Public Function toPCB() As Byte()
+    Public Function toPCB() As Byte() Implements IScreenCharPage.toPCB
         Return toPCB(_HardSpace, _EndMarker, 32)
     End Function
 
     'only page
-    Public Function toPCB(spcchar As Byte) As Byte()
+    Public Function toPCB(spcchar As Byte) As Byte() Implements IScreenCharPage.toPCB
         Return toPCB(_HardSpace, _EndMarker, spcchar)
 
     End Function
 
     'only page
-    Public Function toPCB(hardspc As Byte, endchar As Byte, spcchar As Byte) As Byte()
+    Public Function toPCB(hardspc As Byte, endchar As Byte, spcchar As Byte) As Byte() Implements IScreenCharPage.toPCB
 
         Dim ft As New FileTypePCB
         Return ft.GetBytes(Me, hardspc, endchar, spcchar, Nothing)
@@ -1353,18 +1353,18 @@ Public Class ScreenCharPage
     End Function
 
     'only page
-    Public Function toWC2() As Byte()
+    Public Function toWC2() As Byte() Implements IScreenCharPage.toWC2
         Return toWC2(_HardSpace, _EndMarker, 32)
     End Function
 
     'only page
-    Public Function toWC2(spcchar As Byte) As Byte()
+    Public Function toWC2(spcchar As Byte) As Byte() Implements IScreenCharPage.toWC2
         Return toWC2(_HardSpace, _EndMarker, spcchar)
 
     End Function
 
     'only page
-    Public Function toWC2(hardspc As Byte, endchar As Byte, spcchar As Byte) As Byte()
+    Public Function toWC2(hardspc As Byte, endchar As Byte, spcchar As Byte) As Byte() Implements IScreenCharPage.toWC2
 
         Dim ft As New FileTypeWC2
         Return ft.GetBytes(Me, hardspc, endchar, spcchar, Nothing)
@@ -1372,18 +1372,18 @@ Public Class ScreenCharPage
     End Function
 
     'only page
-    Public Function toWC3() As Byte()
+    Public Function toWC3() As Byte() Implements IScreenCharPage.toWC3
         Return toWC3(_HardSpace, _EndMarker, 32)
     End Function
 
     'only page
-    Public Function toWC3(spcchar As Byte) As Byte()
+    Public Function toWC3(spcchar As Byte) As Byte() Implements IScreenCharPage.toWC3
         Return toWC3(_HardSpace, _EndMarker, spcchar)
 
     End Function
 
     'only page
-    Public Function toWC3(hardspc As Byte, endchar As Byte, spcchar As Byte) As Byte()
+    Public Function toWC3(hardspc As Byte, endchar As Byte, spcchar As Byte) As Byte() Implements IScreenCharPage.toWC3
 
         Dim ft As New FileTypeWC3
         Return ft.GetBytes(Me, hardspc, endchar, spcchar, Nothing)
@@ -1391,18 +1391,18 @@ Public Class ScreenCharPage
     End Function
 
     'only page
-    Public Function toHTML() As Byte()
+    Public Function toHTML() As Byte() Implements IScreenCharPage.toHTML
         Return toHTML(_HardSpace, _EndMarker, 32)
     End Function
 
     'only page
-    Public Function toHTML(spcchar As Byte) As Byte()
+    Public Function toHTML(spcchar As Byte) As Byte() Implements IScreenCharPage.toHTML
         Return toHTML(_HardSpace, _EndMarker, spcchar)
 
     End Function
 
     'only page
-    Public Function toHTML(hardspc As Byte, endchar As Byte, spcchar As Byte) As Byte()
+    Public Function toHTML(hardspc As Byte, endchar As Byte, spcchar As Byte) As Byte() Implements IScreenCharPage.toHTML
 
         Dim ft As New FileTypeHTML
         Return ft.GetBytes(Me, hardspc, endchar, spcchar, Nothing)
@@ -1410,18 +1410,18 @@ Public Class ScreenCharPage
     End Function
 
     'only page
-    Public Function toASC() As Byte()
+    Public Function toASC() As Byte() Implements IScreenCharPage.toASC
         Return toASC(_HardSpace, _EndMarker, 32)
     End Function
 
     'only page
-    Public Function toASC(spcchar As Byte) As Byte()
+    Public Function toASC(spcchar As Byte) As Byte() Implements IScreenCharPage.toASC
         Return toASC(_HardSpace, _EndMarker, spcchar)
 
     End Function
 
     'only page
-    Public Function toASC(hardspc As Byte, endchar As Byte, spcchar As Byte) As Byte()
+    Public Function toASC(hardspc As Byte, endchar As Byte, spcchar As Byte) As Byte() Implements IScreenCharPage.toASC
 
         Dim ft As New FileTypeASC
         Return ft.GetBytes(Me, hardspc, endchar, spcchar, Nothing)
@@ -1429,18 +1429,18 @@ Public Class ScreenCharPage
     End Function
 
 
-    Public Function toANS(Optional opt As eANSIOption = eANSIOption.None) As Byte()
+    Public Function toANS(Optional opt As eANSIOption = eANSIOption.None) As Byte() Implements IScreenCharPage.toANS
         Return toANS(_HardSpace, _EndMarker, 32, opt)
     End Function
 
     'only page
-    Public Function toANS(spcchar As Byte, Optional opt As eANSIOption = eANSIOption.None) As Byte()
+    Public Function toANS(spcchar As Byte, Optional opt As eANSIOption = eANSIOption.None) As Byte() Implements IScreenCharPage.toANS
         Return toANS(_HardSpace, _EndMarker, spcchar, opt)
 
     End Function
 
     'only page
-    Public Function toANS(hardspc As Byte, endchar As Byte, spcchar As Byte, Optional opt As eANSIOption = eANSIOption.None) As Byte()
+    Public Function toANS(hardspc As Byte, endchar As Byte, spcchar As Byte, Optional opt As eANSIOption = eANSIOption.None) As Byte() Implements IScreenCharPage.toANS
 
         Dim ft As New FileTypeANS
         Return ft.GetBytes(Me, hardspc, endchar, spcchar, opt)

@@ -10,4 +10,6 @@ Public Enum eAnimSpeeds
     s28___8K_BPS = 5
     s38___4K_BPS = 6
     s54___6K_BPS = 7
+    ' The settings' default: the fastest speed.
+    Fast = s54___6K_BPS
 End Enum

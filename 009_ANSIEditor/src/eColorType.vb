@@ -4,4 +4,6 @@
 Public Enum eColorType
     ForeColor = 1
     BackColor = 0
+    Foreground = ForeColor
+    Background = BackColor
 End Enum

@@ -25,4 +25,11 @@ Public Enum eControlKeys
     Capslock
     Tab
     Backspace
+    KeyPageUp = PageUp
+    KeyPageDown = PageDown
+    KeyHome = Home
+    KeyEnd = [End]
+    KeyArrowUp = Up
+    KeyArrowDown = Down
+    KeySpace = Space
 End Enum

@@ -4,4 +4,7 @@
 Public Enum eControlType
     Mouse = 1
     Keyboard = 2
+    Keys = Keyboard
+    ' The canvas takes typed data (AnsiEditor.KeyProcessing).
+    DataEntry = 4
 End Enum

@@ -4,4 +4,6 @@
 Public Enum eDosFont
     DOS80x25
     DOS80x50
+    ' The settings' default display mode: the ANSI code-page font.
+    ANSI
 End Enum

@@ -5,4 +5,5 @@ Public Enum eGradientType
     Undetermined = -1
     Linear = 0
     Radial = 1
+    Left2Right = Linear
 End Enum

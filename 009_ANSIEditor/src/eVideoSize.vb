@@ -4,4 +4,6 @@
 Public Enum eVideoSize
     Auto
     Fill
+    ' Standard definition (480 lines).
+    SD
 End Enum

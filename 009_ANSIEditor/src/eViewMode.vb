@@ -6,4 +6,5 @@ Public Enum eViewMode
     List = 2
     SmallIcons = 3
     LargeIcons = 4
+    Normal = Details
 End Enum

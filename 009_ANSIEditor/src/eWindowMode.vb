@@ -4,4 +4,8 @@
 Public Enum eWindowMode
     Window = 1
     FullScreen = 2
+    ' The settings' names of the two modes.
+    Normal = Window
+    Windowed = Window
+    Maximized = FullScreen
 End Enum

@@ -6,5 +6,6 @@
 Module Program
     Sub Main()
         RentaZaExample.Run()
+        ControlsExample.Run()
     End Sub
 End Module

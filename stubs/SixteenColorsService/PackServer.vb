@@ -2,8 +2,9 @@
 ' api.sixteencolors.net (years, a year's packs, a pack's details with its files, as JSON) and
 ' sixteencolors.net (the files and the pack archives). It serves the packs held under its data
 ' folder: data/<year>/<pack>/<files>, with data/<year>/<pack>.info ("month=.." and
-' "groups=a,b" lines). Programs reach it as an HTTP proxy (http_proxy=http://127.0.0.1:<port>),
-' so the addresses in their code stay as they are; plain requests to it are answered the same.
+' "groups=a,b" lines). The addresses in the programs' code stay as they are: a hosts-file entry
+' naming 127.0.0.1 for both hosts brings their requests here (port 80); requests sent to it as
+' an HTTP proxy (http_proxy=http://127.0.0.1:<port>) are answered the same.
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.IO.Compression

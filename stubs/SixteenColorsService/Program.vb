@@ -1,9 +1,9 @@
 ' Stand-in for the art-pack site of the editor's 16colors browser (see PackServer.vb).
-'   mono SixteenColorsService.exe [port] [data folder]      (port 8016, data beside the exe)
-' then start the editor with http_proxy=http://127.0.0.1:<port>.
+'   mono SixteenColorsService.exe [port] [data folder]      (port 80, data beside the exe)
+' with the machine's hosts file naming 127.0.0.1 for api.sixteencolors.net and sixteencolors.net.
 Public Module Program
     Public Sub Main(ByVal args() As String)
-        Dim nPort As Integer = If(args.Length > 0, CInt(args(0)), 8016)
+        Dim nPort As Integer = If(args.Length > 0, CInt(args(0)), 80)
         Dim sData As String = If(args.Length > 1, args(1), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data"))
         Dim server As New PackServer(sData)
         server.Start(nPort)

@@ -5,8 +5,7 @@ Imports System.Reflection
 Public Class ModalMessageTests
 
     Private Shared Function Answer(msg As ModalMessage, buttonName As String) As DialogResult
-        AddHandler msg.Shown, Sub() Click(Find(Of Control)(msg, buttonName), 5, 5)
-        Return msg.ShowDialog()
+        Return ShowDialog(msg, Sub() Click(Find(Of Control)(msg, buttonName), 5, 5))
     End Function
 
     <Fact>

@@ -20,8 +20,7 @@ Public Class SpecialButtonTests
         Dim b As New SpecialButton With {.DialogResult = DialogResult.OK}
         Dim f As New Form With {.AcceptButton = b, .ShowInTaskbar = False}
         f.Controls.Add(b)
-        AddHandler f.Shown, Sub() CType(b, IButtonControl).PerformClick()
-        Assert.Equal(DialogResult.OK, f.ShowDialog())
+        Assert.Equal(DialogResult.OK, ShowDialog(f, Sub() CType(b, IButtonControl).PerformClick()))
     End Sub
 
     <Fact>
@@ -109,7 +108,7 @@ Public Class SpecialButtonTests
     End Sub
 
     <Fact>
-    Public Sub ButtonStyleNoneLeavesTheFormsDialogResult()
+    Public Sub DialogResultNoneLeavesTheFormAndUnknownValuesAreDropped()
         Dim b As New SpecialButton
         Using f = Host(b)
             Click(b, 5, 5)
@@ -117,6 +116,20 @@ Public Class SpecialButtonTests
         End Using
         b.DialogResult = CType(99, DialogResult)
         Assert.Equal(DialogResult.None, b.DialogResult)
+    End Sub
+
+    <Fact>
+    Public Sub MnemonicLetterClicksTheButton()
+        Dim b As New SpecialButton With {.Text = "&Go", .DialogResult = DialogResult.Retry}
+        Dim processMnemonic = GetType(SpecialButton).GetMethod("ProcessMnemonic", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Using f = Host(b)
+            Assert.False(CBool(processMnemonic.Invoke(b, New Object() {"x"c})))
+            Assert.Equal(DialogResult.None, f.DialogResult)
+            Assert.True(CBool(processMnemonic.Invoke(b, New Object() {"G"c})))
+            Assert.Equal(DialogResult.Retry, f.DialogResult)
+        End Using
+        b.Text = "Go&"
+        Assert.False(CBool(processMnemonic.Invoke(b, New Object() {"g"c})))
     End Sub
 
     <Fact>
@@ -221,14 +234,22 @@ Public Class InputControlTests
     End Sub
 
     <Fact>
-    Public Sub ButtonWithBorderAndXPTabPagePaint()
-        Dim bwb As New ButtonWithBorder With {.Text = "x", .Size = New Size(40, 20)}
+    Public Sub ButtonWithBorderDrawsItsSingleBorderInItsColour()
+        Dim bwb As New ButtonWithBorder With {.Text = "x", .Size = New Size(40, 20), .BorderStyle = BorderStyle.FixedSingle,
+            .ButtonBorderStyle = ButtonBorderStyle.Solid, .BorderColor = Color.Red}
+        Using Host(bwb)
+            Assert.Equal(Color.Red.ToArgb(), Paint(bwb).GetPixel(0, 10).ToArgb())
+            bwb.BorderStyle = BorderStyle.None
+            Assert.NotEqual(Color.Red.ToArgb(), Paint(bwb).GetPixel(0, 10).ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub XPTabPagePaintsOffWindows()
         Dim tabs As New TabControl With {.Size = New Size(100, 80)}
-        Dim page As New XPTabPage With {.Text = "one"}
-        tabs.TabPages.Add(page)
-        Using Host(bwb, tabs)
-            Paint(bwb).Dispose()
-            Paint(tabs).Dispose()
+        tabs.TabPages.Add(New XPTabPage With {.Text = "one", .BackColor = Color.Lime})
+        Using Host(tabs)
+            Assert.Equal(Color.Lime.ToArgb(), Paint(tabs.TabPages(0)).GetPixel(10, 10).ToArgb())
         End Using
     End Sub
 End Class

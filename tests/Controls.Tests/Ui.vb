@@ -33,6 +33,25 @@ Friend Module Ui
         Raise(ctrl, "OnMouseUp", e)
     End Sub
 
+    ''' <summary>
+    ''' Shows a form modally and runs answer once it is up; a form still open after five seconds
+    ''' is closed, so a broken answer fails the test instead of hanging it.
+    ''' </summary>
+    Friend Function ShowDialog(f As Form, answer As Action) As DialogResult
+        Dim guard As New Timer With {.Interval = 5000}
+        AddHandler guard.Tick, Sub()
+                                   guard.Stop()
+                                   f.Close()
+                               End Sub
+        AddHandler f.Shown, Sub()
+                                guard.Start()
+                                answer()
+                            End Sub
+        Dim r = f.ShowDialog()
+        guard.Stop()
+        Return r
+    End Function
+
     Friend Function Paint(ctrl As Control) As Bitmap
         Dim bmp As New Bitmap(ctrl.Width, ctrl.Height)
         ctrl.DrawToBitmap(bmp, New Rectangle(0, 0, ctrl.Width, ctrl.Height))

@@ -28,9 +28,9 @@ Public Interface ICanvas
     Property ShowHardSpaces As Boolean
     Property ASCIIMode As Boolean
     Property MinCanvasSize As IMySize
-    ReadOnly Property FontSize As IMySize
+    Property FontSize As IMySize
     Property PageSizeAbs As IMySize
-    ReadOnly Property PageSize As IMySize
+    Property PageSize As IMySize
     Property AutoScrollOff As Point
     Property AutoScrollPos As Point
     Property CursorLocation As Point
@@ -101,8 +101,9 @@ Public Interface ICanvas
     Sub ClearLineToCursor(ByVal iLine As Integer, ByVal ipos As Integer)
     Sub ClearScreen()
     Sub ColorReMap(map As List(Of IColorMapping))
-    Sub PasteArea(rc As IArea)
+    Sub PasteArea(Optional rc As IArea = Nothing)
     Sub InsertText(t As String)
+    Sub DrawChar(g As Graphics, pos As Point, c As Byte, fc As Byte, bc As Byte)
     Function CalcXSmush(ByVal phSmush() As Fonts.ATEFont.CHAR_SMUSH, ByVal phOffset As Integer, ByVal phLen As Integer, ByVal chSmush() As Fonts.ATEFont.CHAR_SMUSH, ByVal chOffset As Integer, ByVal chLen As Integer, ByVal lspc As Integer) As Integer
     Function CalcXSmush(ByVal phSmush() As Fonts.SmushPoint, ByVal chSmush() As Fonts.SmushPoint, ByVal lspc As Integer) As Integer
     Function StringToImage(sText As String, Optional fc As Short = 7, Optional bc As Short = 0, Optional padding As Byte = 3) As Bitmap
@@ -135,6 +136,10 @@ Public Interface ICanvas
     Property AllowDrop As Boolean
     Property Enabled As Boolean
     Property Visible As Boolean
+    Property Cursor As Cursor
+    Property CtrlType As eControlType
+    Function PointToScreen(p As Point) As Point
+    Sub DrawCharFromFont(fnt As Object, c As Byte)
     Event KeyDown(sender As Object, e As KeyEventArgs)
     Event DragDrop(sender As Object, e As DragEventArgs)
     Event DragEnter(sender As Object, e As DragEventArgs)

@@ -7,5 +7,7 @@ Public Interface IMySize
     Property Height As Integer
     Property X As Integer
     Property Y As Integer
+    ReadOnly Property Area As Integer
+    Sub SetMin(s As IMySize)
 
 End Interface

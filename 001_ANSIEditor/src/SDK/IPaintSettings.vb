@@ -48,6 +48,8 @@ Public Interface IPaintSettings
     Property ShiftKeyHoldDown As Boolean
     Property FontManagerCopyCharMode As Boolean
     Property Transparency As Boolean
+    Property FontManagerActive As Boolean
+    Property FontManagerEditMode As Boolean
     Sub UpdatePaintSettingsFromProgramSettings(s As Object)
     Function CopyInterface() As IPaintSettings
 

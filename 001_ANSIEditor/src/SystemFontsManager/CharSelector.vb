@@ -91,7 +91,7 @@ Public Class CharSelector
 		Dim curImg As Bitmap = Fonts.FntMgr.CharToImage(c, IIf(checked, 4, 0), 7, 2, _SysFont)
 		' Pixels in palette colour 7 become transparent so the button's fill (white, or yellow
 		' when selected) shows behind the glyph.
-		ChangeImageColor(curImg, Fonts.FntMgr.aColors(7), Color.Transparent)
+		GlobalSupport.GlobalSupport_Media.ChangeImageColor(curImg, Fonts.FntMgr.aColors(7), Color.Transparent)
 
 		Return curImg
 	End Function

@@ -87,8 +87,8 @@ Public Class CharSetsManager
                 Do While rdr.Read()
                     ' Each list gets its own LineItem, so a rename or delete has to update both
                     ' lists.
-                    lstSubTypes.Items.Add(New LineItem(rdr.Item("Id"), rdr.Item("Name").ToString))
-                    lstCharsetSubType.Items.Add(New LineItem(rdr.Item("Id"), rdr.Item("Name").ToString))
+                    lstSubTypes.Items.Add(New LineItem(CInt(rdr.Item("Id")), rdr.Item("Name").ToString))
+                    lstCharsetSubType.Items.Add(New LineItem(CInt(rdr.Item("Id")), rdr.Item("Name").ToString))
                 Loop
                 rdr.Dispose()
             End Using
@@ -101,7 +101,7 @@ Public Class CharSetsManager
             Using rdr
                 Do While rdr.Read()
 
-                    iconImage = MediaFiles.ByteArrayToBitmap(rdr.Item("IconImage"))
+                    iconImage = Bin.BinFunctions.ByteArrayToBitmap(rdr.Item("IconImage"))
                     If Not iconImage Is Nothing Then
                         ' Every system gets an image under its ID key. A fallback icon is used
                         ' when the stored image is missing or unreadable, so the key used by the
@@ -249,7 +249,7 @@ Public Class CharSetsManager
                 Dim iconImage As Image
                 Do While rdr.Read()
                     If bFirstEntry Then
-                        iconImage = MediaFiles.ByteArrayToBitmap(rdr.Item("IconImage"))
+                        iconImage = Bin.BinFunctions.ByteArrayToBitmap(rdr.Item("IconImage"))
                         If iconImage Is Nothing Then
                             iconImage = My.Resources.icoNewFile
                         End If
@@ -278,7 +278,7 @@ Public Class CharSetsManager
                         nTypLev2 = New TreeNode
                         nTypLev2 = nDoc.Nodes.Add("st-" & rdr.Item("SubType") & "|" & rdr.Item("SubTypeName"), rdr.Item("SubTypeName"), "subt", "subt")
 
-                        iconImage = MediaFiles.ByteArrayToBitmap(rdr.Item("IconImage"))
+                        iconImage = Bin.BinFunctions.ByteArrayToBitmap(rdr.Item("IconImage"))
                         If iconImage Is Nothing Then iconImage = My.Resources.icoNewFile
                         ' Each system's icon is added once, when its first row is read.
                         oImages.Images.Add(rdr.Item("SystemName"), iconImage)
@@ -640,7 +640,7 @@ Public Class CharSetsManager
                 If lnSystemId > 0 Then
                     ' The icon goes into the statement as a hex literal, or Null when there is no
                     ' icon. Only the name is a parameter.
-                    qry = "Insert Into [Systems] (ID,Name,IconImage) Values (" & lnSystemId & ",@name, " & IIf(oFrm.iconImage.Image Is Nothing, "Null", "0x" & Bin.BinFunctions.ConvertByteArrayToHex(MediaFiles.BitmapToByteArray(oFrm.iconImage.Image), "")) & ");"
+                    qry = "Insert Into [Systems] (ID,Name,IconImage) Values (" & lnSystemId & ",@name, " & If(oFrm.iconImage.Image Is Nothing, "Null", "0x" & Bin.BinFunctions.ConvertByteArrayToHex(Bin.BinFunctions.BitmapToByteArray(oFrm.iconImage.Image), "")) & ");"
                     cmd = New SqlCeCommand(qry, conIndex)
                     cmd.Parameters.Add("@name", oFrm.txtName.Text)
                     lnRows = cmd.ExecuteNonQuery()
@@ -681,7 +681,7 @@ Public Class CharSetsManager
                     Dim cmd As New SqlCeCommand(qry, conIndex)
 
                     cmd.Parameters.Add("@name", oFrm.txtName.Text)
-                    cmd.Parameters.Add("@iconimage", MediaFiles.BitmapToByteArray(oFrm.iconImage.Image))
+                    cmd.Parameters.Add("@iconimage", Bin.BinFunctions.BitmapToByteArray(oFrm.iconImage.Image))
                     cmd.Parameters.Add("@id", lnSysId)
 
                     cmd.ExecuteNonQuery()

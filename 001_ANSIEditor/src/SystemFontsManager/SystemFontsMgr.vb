@@ -146,7 +146,7 @@ Public Module SystemFontsMgr
 
             Dim posX As Integer = 0
             Dim posY As Integer = 0
-            Dim blkX As Integer = Math.Max(30, fntWidth + 4)
+            Dim blkX As Integer = System.Math.Max(30, fntWidth + 4)
             Dim blkY As Integer = fntHeight + 4 + 16
 
             For x As Integer = 0 To lstChars.Count - 1
@@ -176,7 +176,7 @@ Public Module SystemFontsMgr
                 l.Cursor = Cursors.Hand
                 AddHandler l.Click, AddressOf EditCharacter
                 Try
-                    pan.FindForm.ToolTip1.SetToolTip(l, "Edit Character " + x.ToString + " (" + toChar(x) + ")")
+                    DirectCast(pan.FindForm, CharSetsManager).ToolTip1.SetToolTip(l, "Edit Character " + x.ToString + " (" + toChar(x) + ")")
                 Catch ex As Exception
                 End Try
 
@@ -193,7 +193,7 @@ Public Module SystemFontsMgr
                 b.Cursor = Cursors.Hand
                 AddHandler b.Click, AddressOf EditCharacter
                 Try
-                    pan.FindForm.ToolTip1.SetToolTip(b, "Edit Character " + x.ToString + " (" + toChar(x) + ")")
+                    DirectCast(pan.FindForm, CharSetsManager).ToolTip1.SetToolTip(b, "Edit Character " + x.ToString + " (" + toChar(x) + ")")
                 Catch ex As Exception
                 End Try
 
@@ -219,8 +219,8 @@ Public Module SystemFontsMgr
 
                 For ny As Integer = 0 To fntHeight - 1
                     For nx As Integer = 0 To fntWidth - 1
-                        i4Bit = Math.Floor((ny * bmpdata.Stride) + (nx / 2))
-                        d4Bit = Math.Floor(nx / 8)
+                        i4Bit = System.Math.Floor((ny * bmpdata.Stride) + (nx / 2))
+                        d4Bit = System.Math.Floor(nx / 8)
                         curByte = 8 - (nx - (d4Bit * 8))
 
                         nbyte = alignedData(i4Bit)
@@ -297,8 +297,8 @@ Public Module SystemFontsMgr
 
         For ny As Integer = 0 To EditFontHeight - 1
             For nx As Integer = 0 To EditFontWidth - 1
-                i4Bit = Math.Floor((ny * bmpdata.Stride) + (nx / 2))
-                d4Bit = Math.Floor(nx / 8)
+                i4Bit = System.Math.Floor((ny * bmpdata.Stride) + (nx / 2))
+                d4Bit = System.Math.Floor(nx / 8)
                 curByte = 8 - (nx - (d4Bit * 8))
 
                 nbyte = alignedData(i4Bit)

@@ -48,7 +48,7 @@ Public Class FigletFont
         ff = UnZip(f)
       ElseIf isFiglet(f.FullName) Then
 
-        ff = ANSI_Editor.Bin.BinFunctions.ConvertByteArrayToString(ReadTextFile(f), "ascii")
+        ff = Bin.BinFunctions.ConvertByteArrayToString(ReadTextFile(f), "ascii")
       End If
 
     End If
@@ -229,7 +229,7 @@ Public Class FigletFont
     Dim zfile As String = f.FullName
     Dim g As New Guid("13709620-C279-11CE-A49E-444553540000")
 
-    s = CType(Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(g)), Shell32.Shell)
+    s = New Shell32.Shell
     Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
     IO.Directory.CreateDirectory(path)
     ' Files without a .zip extension are copied under a .ZIP name so the shell can open them as an

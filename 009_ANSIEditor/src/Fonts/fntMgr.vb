@@ -589,7 +589,7 @@ Public Class FntMgr
                 For x As Long = 0 To ColsMax - 1
 
                     dirtyVal0 = scr.Scr(x, y).DosChar
-                    curForeColor = scr.Scr(x, y)(False)
+                    curForeColor = scr.Scr(x, y).ForeColor(False)
                     curBackColor = scr.Scr(x, y).BackColor
 
                     imgChar = imgCharArray(curForeColor, curBackColor, dirtyVal0)
@@ -1359,7 +1359,7 @@ Public Class FntMgr
         ''' Each item is one glyph strip in a single palette colour, with all characters side by
         ''' side. Item(c) draws the font in colour c.
         ''' </summary>
-        Public Overloads Property Item(idx As Integer) As Image
+        Public Overloads Property Item(idx As Integer) As Image Implements ISystemFont.Item
             Get
                 Return MyBase.Item(idx)
             End Get

@@ -226,6 +226,8 @@ Public Module GlobalSupport_Files
 
 #Region "ZIP"
 
+    Private clsZip As clsZipFolder
+
     ''' <summary>
     ''' Returns 0 on success, 1 when an existing archive cannot be deleted and 4 when zipping fails.
     ''' The old archive is removed first so the zip is built fresh.

@@ -4,6 +4,8 @@ Imports ANSI_Editor.GlobalSupport
 Namespace GlobalSupport
 Public Module GlobalSupport_General
 
+    Private ReadOnly executing_assembly As Reflection.Assembly = Reflection.Assembly.GetExecutingAssembly
+
     ''' <summary>
     ''' Returns Apps Path (Where the Executable is located)
     ''' </summary>

@@ -5,7 +5,10 @@ Imports ANSI_Editor.Fonts
 ''' <summary>
 ''' Turns pictures into ANSI cells of a screen page (File > Import, opening a .PNG).
 ''' </summary>
-Public Module PictureToAnsi
+Public Module Bitmap2AnsModule
+
+    ''' <summary>Largest difference per channel at which two colours count as the same.</summary>
+    Public colortolerance As Byte = 8
 
     ''' <summary>The shading characters, from empty to full: space, light, medium, dark shade, block.</summary>
     Private ReadOnly aShades As Byte() = {32, 176, 177, 178, 219}
@@ -118,6 +121,7 @@ Public Module PictureToAnsi
     Private Function NearestColor(pal As Color(), c As Color, n As Integer) As Byte
         Dim best As Integer = 0, bestD As Integer = Integer.MaxValue
         For i As Integer = 0 To n - 1
+            If Math.Abs(CInt(pal(i).R) - c.R) <= colortolerance AndAlso Math.Abs(CInt(pal(i).G) - c.G) <= colortolerance AndAlso Math.Abs(CInt(pal(i).B) - c.B) <= colortolerance Then Return CByte(i)
             Dim d As Integer = (CInt(pal(i).R) - c.R) ^ 2 + (CInt(pal(i).G) - c.G) ^ 2 + (CInt(pal(i).B) - c.B) ^ 2
             If d < bestD Then bestD = d : best = i
         Next

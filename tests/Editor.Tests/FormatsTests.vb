@@ -1,0 +1,326 @@
+Imports System.IO
+Imports ANSI_Editor
+Imports ANSI_Editor.GlobalSupport
+Imports ANSI_Editor.GlobalSupport.GlobalSupport_Variables
+
+''' <summary>
+''' The editor's file jobs as the program joins them: Page opens and saves through the FileType
+''' classes, SAUCE records, exports, picture import, opening a URL and backups.
+''' </summary>
+Public Class FormatsTests
+    Implements IDisposable
+
+    Private ReadOnly sDir As String = Path.Combine(Path.GetTempPath, "EditorFormatsTests_" & Guid.NewGuid.ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(sDir)
+        FormatsHome.Init()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            Directory.Delete(sDir, True)
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Function F(name As String) As String
+        Return Path.Combine(sDir, name)
+    End Function
+
+    ''' <summary>A page with coloured text on three rows, as a user would type it.</summary>
+    Private Shared Function SamplePage() As Page
+        Dim p As New Page(80, 25)
+        Write(p, 0, 0, "Hello ANSI", 14, 1)
+        Write(p, 5, 1, "ÜÄ" & ChrW(&H2588) & " box", 12, 0)
+        Write(p, 0, 2, "line three", 7, 4)
+        Return p
+    End Function
+
+    Private Shared Sub Write(p As Page, x As Integer, y As Integer, s As String, fc As Byte, bc As Byte)
+        Dim b As Byte() = Text.Encoding.GetEncoding(437).GetBytes(s)
+        For i As Integer = 0 To b.Length - 1
+            p.Scr(x + i, y).Update(b(i), fc, bc)
+        Next
+    End Sub
+
+    Private Shared Sub AssertSameCells(a As Page, b As Page, Optional bColours As Boolean = True)
+        For y As Integer = 0 To 2
+            For x As Integer = 0 To 15
+                Dim ca As IScreenChar = a.Scr(x, y), cb As IScreenChar = b.Scr(x, y)
+                Assert.True(ca.DosChar = cb.DosChar, String.Format("char at {0},{1}: {2} <> {3}", x, y, ca.DosChar, cb.DosChar))
+                If bColours AndAlso ca.DosChar <> 32 Then
+                    Assert.True(ca.ForeColor(False) = cb.ForeColor(False), String.Format("fore at {0},{1}", x, y))
+                End If
+                If bColours Then Assert.True(ca.BackColor = cb.BackColor, String.Format("back at {0},{1}", x, y))
+            Next
+        Next
+    End Sub
+
+    Private Shared Function Open(sFile As String) As Page
+        Dim p As New Page(80, 25)
+        p.LoadFromFile(sFile)
+        Return p
+    End Function
+
+    <Theory>
+    <InlineData(".ANS")>
+    <InlineData(".AVT")>
+    <InlineData(".BIN")>
+    <InlineData(".PCB")>
+    <InlineData(".WC2")>
+    <InlineData(".WC3")>
+    <InlineData(".XB")>
+    <InlineData(".ADF")>
+    <InlineData(".IDF")>
+    <InlineData(".TND")>
+    Public Sub SavedFileOpensAgainTheSame(ext As String)
+        Dim p As Page = SamplePage()
+        Dim r As String() = p.SaveToFile(F("art" & ext), 0, True)
+        Assert.NotEqual("-4", r(0))
+        AssertSameCells(p, Open(F("art" & ext)))
+    End Sub
+
+    <Fact>
+    Public Sub TextSaveKeepsTheCharacters()
+        Dim p As Page = SamplePage()
+        p.SaveToFile(F("art.ASC"), 0, True)
+        Dim p2 As Page = Open(F("art.ASC"))
+        AssertSameCells(p, p2, False)
+    End Sub
+
+    <Fact>
+    Public Sub HtmlAndUnicodeExportsOpenAgain()
+        Dim p As Page = SamplePage()
+        File.WriteAllBytes(F("art.html"), p.toHTML())
+        Dim sHtml As String = File.ReadAllText(F("art.html"))
+        Assert.Contains("<SPAN CLASS=""CE B1"">Hello&nbsp;ANSI", sHtml)
+        Assert.Contains("&Uuml;&Auml;", sHtml)
+        AssertSameCells(p, Open(F("art.html")))
+
+        File.WriteAllBytes(F("art.txt"), p.toUni(True))
+        Assert.Equal(&HFF, File.ReadAllBytes(F("art.txt"))(0))
+        Assert.Contains("ÜÄ" & ChrW(&H2588) & " box", File.ReadAllText(F("art.txt")))
+        AssertSameCells(p, Open(F("art.txt")), False)
+    End Sub
+
+    <Fact>
+    Public Sub SauceIsReadKeptOnSaveAndRemoved()
+        Dim p As Page = SamplePage()
+        p.oSauce = New SauceMeta With {.Title = "My Title", .Author = "Me", .Group = "Grp"}
+        p.SaveToFile(F("s.ans"), 0, True)
+
+        Dim p2 As Page = Open(F("s.ans"))
+        Assert.NotNull(p2.oSauce)
+        Assert.Equal("My Title", p2.oSauce.Title)
+        Assert.Equal("Grp", p2.oSauce.Group)
+
+        p2.oSauce.Author = "Someone"
+        p2.SaveToFile(F("s2.xb"), 0, True)
+        Dim p3 As Page = Open(F("s2.xb"))
+        Assert.Equal("My Title", p3.oSauce.Title)
+        Assert.Equal("Someone", p3.oSauce.Author)
+
+        p3.oSauce = Nothing
+        p3.SaveToFile(F("s3.xb"), 0, True)
+        Assert.False(New SauceMeta().HasSauce(F("s3.xb")))
+        Assert.Null(Open(F("s3.xb")).oSauce)
+    End Sub
+
+    <Fact>
+    Public Sub SauceEditorShowsAndStoresTheRecord()
+        Dim o As New SauceMeta With {.Title = "Old", .CreatedDate = "20240131", .TInfo1 = 80, .TInfo2 = 25}
+        Using ed As New SauceMetaEditor(o, F("x.ans"), 80, 25)
+            ed.Show()
+            Application.DoEvents()
+            Dim txt As Func(Of String, TextBox) = Function(n) CType(ed.Controls.Find(n, True)(0), TextBox)
+            Assert.Equal("Old", txt("txtTitle").Text)
+            Assert.Equal("2024-01-31", txt("txtDate").Text)
+            Assert.Equal("25", txt("txtTinfo2").Text)
+            txt("txtTitle").Text = "New"
+            txt("txtDate").Text = "2025-02-03"
+            Dim btn As Control = ed.Controls.Find("btnSaveMeta", True)(0)
+            btn.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(btn, {EventArgs.Empty})
+            Assert.Equal(DialogResult.OK, ed.DialogResult)
+        End Using
+        Assert.Equal("New", o.Title)
+        Assert.Equal("20250203", o.CreatedDate)
+        Assert.True(o.Exists)
+    End Sub
+
+    <Fact>
+    Public Sub SauceRecordRulesAndBadRecords()
+        Dim o As New SauceMeta With {.Title = "T", .TInfo1 = 80, .TInfo2 = 25}
+        o.AddComment("a comment")
+        Dim art As Byte() = Text.Encoding.ASCII.GetBytes("art")
+        Dim all As Byte() = o.AppendToByteArray(art)
+        Assert.Equal(3 + 1 + 5 + 64 + 128, all.Length)
+
+        Dim r As New SauceMeta
+        Assert.True(r.HasSauce(all))
+        Assert.Equal("a comment", r.aComments(0))
+        Assert.Equal(CShort(25), r.TInfo2)
+        Assert.Equal(3, r.SauceStart)
+        Assert.Equal(art, r.StripOffSauceTag(all, r.SauceStart, r.SauceLength))
+
+        ' A record cut short is no record; reading one raises SauceParseError.
+        Dim cut(all.Length - 11) As Byte
+        Array.Copy(all, cut, cut.Length)
+        Dim bad As New SauceMeta
+        Assert.False(bad.HasSauce(cut))
+        Dim bErr As Boolean = False
+        AddHandler bad.SauceParseError, Sub(ByRef s As Object, e As EventArgs) bErr = True
+        bad.GetFromByteArray(cut, cut.Length - 100)
+        Assert.True(bErr)
+        Assert.Equal(1, bad.ErrorStatus)
+    End Sub
+
+    <Fact>
+    Public Sub AnsiCommandsUnknownCodesAndTruncatedFiles()
+        Dim s As String = Chr(27) & "[1;33mAB" & Chr(27) & "[5zC" & Chr(27) & "[2CD" & vbCrLf & "E" & Chr(27) & "[1;3"
+        File.WriteAllBytes(F("cmd.ans"), Text.Encoding.GetEncoding(437).GetBytes(s))
+
+        Dim l As New AnsiCmdList
+        l.InitAnsFileTyp(F("cmd.ans"))
+        ' ESC[5z is unknown; the sequence cut off at the end is dispatched on its last byte, "3",
+        ' which is unknown too.
+        Assert.Equal(2, l.CountTyp(enumAnsiCommands.Undefined))
+        Assert.Equal(1, l.CountTyp(enumAnsiCommands.CursorRight))
+        Assert.Equal(1, l.CountTyp(enumAnsiCommands.LineBreak))
+        Assert.Equal(5, l.CountTyp(enumAnsiCommands.WriteChars))
+        Dim a As AnsiCmd = l(l.FindFirstTyp(enumAnsiCommands.SetAttributes))
+        Assert.Equal(33, a.Attributes.ForeColor)
+        Assert.True(a.Attributes.Bold)
+
+        ' The unknown code draws nothing; the sequence cut off at the end of the file neither.
+        Dim p As Page = Open(F("cmd.ans"))
+        Assert.Equal("ABC  D", Chars(p, 0, 6))
+        Assert.Equal(14, CInt(p.Scr(0, 0).ForeColor(False)))
+        Assert.Equal("E ", Chars(p, 1, 2))
+    End Sub
+
+    <Fact>
+    Public Sub BrokenSauceInAnsiIsDrawnAsText()
+        Dim b As New List(Of Byte)(Text.Encoding.ASCII.GetBytes("X"))
+        b.Add(26)
+        b.AddRange(Text.Encoding.ASCII.GetBytes("SAUCE00short"))
+        File.WriteAllBytes(F("bad.ans"), b.ToArray)
+        Dim p As Page = Open(F("bad.ans"))
+        Assert.Null(p.oSauce)
+        Assert.Equal("XSAUCE", Chars(p, 0, 6))
+    End Sub
+
+    Private Shared Function Chars(p As Page, y As Integer, n As Integer) As String
+        Dim s As String = ""
+        For x As Integer = 0 To n - 1
+            s &= Chr(p.Scr(x, y).DosChar)
+        Next
+        Return s
+    End Function
+
+    Private Function Animation() As String
+        Dim s As String = ""
+        For i As Integer = 1 To 6
+            s &= Chr(27) & "[1;" & i & "H" & Chr(27) & "[3" & (i Mod 8) & "m*" & Chr(27) & "[1B" & Chr(27) & "[D"
+        Next
+        File.WriteAllText(F("anim.ans"), s)
+        Return F("anim.ans")
+    End Function
+
+    <Fact>
+    Public Sub AnimationIsRecognised()
+        Assert.True(FileTypeANS.isAnsiAni(Animation()))
+        SamplePage().SaveToFile(F("still.ans"), 0, True)
+        Assert.False(FileTypeANS.isAnsiAni(F("still.ans")))
+    End Sub
+
+    <Theory>
+    <InlineData("anim.mp4")>
+    <InlineData("anim.gif")>
+    Public Sub AnimationExportsToVideoAndGif(sOut As String)
+        Dim oAns As New FileTypeANS With {.BPS = 56400, .RunsInBackground = True, .AVIFileName = F(sOut)}
+        If sOut.EndsWith(".gif") Then oAns.CreateANIGif = True Else oAns.CreateAVI = True
+        oAns.TempVideoFolder = F("frames")
+        oAns.Load(New LightCanvas(80, 25), Animation())
+        Assert.True(oAns.AVICreatedSuccessfully)
+        Assert.True(New FileInfo(F(sOut)).Length > 0)
+    End Sub
+
+    <Fact>
+    Public Sub PictureExportImportsBackAsTheSameCells()
+        Dim p As Page = SamplePage()
+        Dim r As String() = FileProcessing.ExportFile(p, F("pic.png"), 0, True, eExportTypes.Picture)
+        Assert.NotEqual("-4", r(0))
+        Dim p2 As New Page(80, 25)
+        Using bmp As New Bitmap(F("pic.png"))
+            Bitmap2AnsModule.ConvertBitmapToAnsi(p2.Scr, bmp)
+        End Using
+        AssertSameCells(p, p2)
+    End Sub
+
+    <Fact>
+    Public Sub PhotoBecomesEightyColumnsOfShades()
+        Dim p As New Page(80, 25)
+        Using bmp As New Bitmap(320, 80)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.FillRectangle(Brushes.Red, 0, 0, 160, 80)
+                g.FillRectangle(Brushes.Blue, 160, 0, 160, 80)
+            End Using
+            Bitmap2AnsModule.TransformPhotoToAnsi(p.Scr, bmp, 4)
+        End Using
+        Assert.Equal(80, p.Scr.Width)
+        Assert.Equal(10, p.Scr.Height)
+        Dim red As IScreenChar = p.Scr(10, 5), blue As IScreenChar = p.Scr(70, 5)
+        Assert.Contains(CInt(If(red.DosChar = 32, red.BackColor, red.ForeColor(False))), {4, 12})
+        Assert.Contains(CInt(If(blue.DosChar = 32, blue.BackColor, blue.ForeColor(False))), {1, 9})
+    End Sub
+
+    <Fact>
+    Public Sub OpensArtFromAUrl()
+        SamplePage().SaveToFile(F("web.ans"), 0, True)
+        Dim data As Byte() = File.ReadAllBytes(F("web.ans"))
+        Dim port As Integer = 18000 + New Random().Next(1000)
+        Using l As New Net.HttpListener
+            l.Prefixes.Add("http://127.0.0.1:" & port & "/")
+            l.Start()
+            Dim t As Threading.Tasks.Task = Threading.Tasks.Task.Run(
+                Sub()
+                    Dim c As Net.HttpListenerContext = l.GetContext()
+                    c.Response.OutputStream.Write(data, 0, data.Length)
+                    c.Response.Close()
+                End Sub)
+            Dim p As Page = Open("http://127.0.0.1:" & port & "/web.ans")
+            t.Wait(5000)
+            Assert.Equal("web.ans", p.FileName)
+            AssertSameCells(SamplePage(), p)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BackupZipsAFolder()
+        Directory.CreateDirectory(F("fonts"))
+        File.WriteAllText(Path.Combine(F("fonts"), "a.txt"), "abc")
+        Assert.Equal(0, GlobalSupport_Files.ZIPFolder(F("backup.zip"), F("fonts")))
+        Using z As IO.Compression.ZipArchive = IO.Compression.ZipFile.OpenRead(F("backup.zip"))
+            Assert.Contains(z.Entries, Function(e) e.Name = "a.txt")
+        End Using
+    End Sub
+
+End Class
+
+''' <summary>
+''' The globals the editor sets at its start (MainModule.Main, AnsiEditor.5): settings, paint
+''' settings and the code-page font manager with the fonts shipped beside the program.
+''' </summary>
+Friend Module FormatsHome
+    Private bDone As Boolean = False
+
+    Friend Sub Init()
+        If bDone Then Return
+        oSettings = New Settings
+        oSettings.CodePageFontsLocation = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CodePageFonts")
+        oPaintSettings = New PaintSettings
+        MainModule.oFntMgr = New Fonts.FntMgr(Nothing, -1)
+        bDone = True
+    End Sub
+End Module

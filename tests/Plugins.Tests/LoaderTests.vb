@@ -1,0 +1,42 @@
+Imports ANSI_Editor.GlobalSupport.GlobalSupport_Variables
+
+Public Class LoaderTests
+
+    <Fact>
+    Public Sub LoadsSelectAndThePluginToolsInPriorityOrder()
+        Editor.Start()
+        Assert.Equal({"Select", "Eraser", "Paint Roller", "Gradient Fill", "Color Picker"}, oEditTools.Take(5).Select(Function(t) t.ToolLabel))
+        Assert.Equal({"Fill Tool", "Paint Tool"}, oEditTools.Skip(5).Select(Function(t) t.ToolLabel).OrderBy(Function(s) s))
+        Assert.True(oEditTools.Skip(1).All(Function(t) t.ExternalAssemblyPath.EndsWith(IO.Path.Combine("Plugins", "EditTools.dll"))))
+        Assert.Equal({"&Fill", "&Copy", "C&lear", "Cu&t", "Flip &Horizontal", "Flip &Vertical"}, oSelectionTools.Select(Function(t) t.ContextMenuLabel))
+    End Sub
+
+    <Fact>
+    Public Sub ACopyOfTheEditorInPluginsAddsNoTool()
+        Editor.Start()
+        Dim copy As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins", "EditorCopy.dll")
+        IO.File.Copy(GetType(EditToolCollection).Assembly.Location, copy, True)
+        Try
+            Dim tools As New EditToolCollection
+            Assert.Equal(oEditTools.Select(Function(t) t.ID), tools.Select(Function(t) t.ID))
+            Assert.Equal(oSelectionTools.Count, New SelectionToolCollection().Count)
+        Finally
+            IO.File.Delete(copy)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TrackedListsAndEnumsComeBackAsTheyWereSaved()
+        Editor.Start()
+        Dim g As EditTools.MyEditTools.GradientFillTool = oEditTools.OfType(Of EditTools.MyEditTools.GradientFillTool).First
+        g.GradientColors = New List(Of Short) From {4, 12, 14}
+        g.GradientType = EditTools.eGradientType.Radial
+        oEditTools.SavePropertiesForTool(g)
+        g.GradientColors = New List(Of Short)({1})
+        g.GradientType = EditTools.eGradientType.Linear
+        Dim saved As Dictionary(Of String, Object) = oEditTools.GetSavedPropertiesForTool(g.ID)
+        Assert.Equal(New Short() {4, 12, 14}, CType(saved("GradientColors"), List(Of Short)))
+        Assert.Equal(EditTools.eGradientType.Radial, saved("GradientType"))
+    End Sub
+
+End Class
