@@ -101,8 +101,8 @@ Partial Public Class AnsiEditor
       ' rebuilt against the new font.
       Dim oTool As IEditTool = oEditTools.ToolByID(oPaintSettings.EditTool)
       If oTool IsNot Nothing Then
-        oTool.ToolDeSelected(_ActiveCanvas, oPaintSettings)
-        oTool.ToolSelected(_ActiveCanvas, oPaintSettings, oEditTools.GetSavedPropertiesForTool(oTool))
+        oTool.ToolDeSelected(ActiveCanvas, oPaintSettings)
+        oTool.ToolSelected(ActiveCanvas, oPaintSettings, oEditTools.GetSavedPropertiesForTool(oTool))
       End If
     End If
     Handler_CharSetChanged(0, oPaintSettings.CharSet)

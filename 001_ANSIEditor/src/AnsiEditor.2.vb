@@ -865,7 +865,7 @@ Partial Public Class AnsiEditor
         '
         'Status
         '
-        Me.Status.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.lblCoordX, Me.lblCoordY, Me.lblFClbl, Me.lblFC, Me.lblBClbl, Me.lblBC, Me.lblChars, Me.lblMouseX, Me.lblMouseY, Me.lblINS})
+        Me.Status.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.lblCoordX, Me.lblCoordY, Me.lblFClbl, Me.lblFC, Me.lblBClbl, Me.lblBC, Me.lblChars, Me.lblMouseX, Me.lblMouseY, Me.lblINS, Me.lblCanvasWidth, Me.lblCanvasHeight})
         Me.Status.Location = New System.Drawing.Point(0, 1023)
         Me.Status.Name = "Status"
         Me.Status.Size = New System.Drawing.Size(1248, 22)

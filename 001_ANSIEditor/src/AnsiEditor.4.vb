@@ -155,8 +155,8 @@ Partial Class AnsiEditor
         If oTool IsNot Nothing Then
             ' Deselecting and reselecting re-applies the current tool and its stored properties to
             ' the active canvas without changing the tool ID.
-            oTool.ToolDeSelected(_ActiveCanvas, oPaintSettings)
-            oTool.ToolSelected(_ActiveCanvas, oPaintSettings, oEditTools.GetSavedPropertiesForTool(oTool))
+            oTool.ToolDeSelected(ActiveCanvas, oPaintSettings)
+            oTool.ToolSelected(ActiveCanvas, oPaintSettings, oEditTools.GetSavedPropertiesForTool(oTool))
             pToolSelection.ToolPanel.Height = oTool.Height
             pToolSelection.ToolPanel.Visible = True
             pToolSelection.ToolPanel.BringToFront()

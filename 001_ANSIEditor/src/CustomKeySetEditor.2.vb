@@ -46,13 +46,13 @@ Partial Public Class CustomKeySetEditor
 
         For fno = 0 To 9
 
-            Dim p As Control = GlobalSupport_Interface.ControlByName("pCharsF" & (fno + 1), Me, 3)
-            Dim tb As LabeledTextBox = GlobalSupport_Interface.ControlByName("ToolTipTextF" & (fno + 1), Me, 3)
+            Dim p As Control = InterfaceRoutines.ControlByName("pCharsF" & (fno + 1), Me, 3)
+            Dim tb As LabeledTextBox = InterfaceRoutines.ControlByName("ToolTipTextF" & (fno + 1), Me, 3)
 
             AddHandler tb.TextChanged, AddressOf LabelChanged
 
             For cNo = 0 To 11
-                Dim pb As Control = GlobalSupport_Interface.ControlByName("F" & (fno + 1) & "imgF" & (cNo + 1), p, 3)
+                Dim pb As Control = InterfaceRoutines.ControlByName("F" & (fno + 1) & "imgF" & (cNo + 1), p, 3)
 
                 If pb IsNot Nothing Then
                     pb.Cursor = Cursors.Hand

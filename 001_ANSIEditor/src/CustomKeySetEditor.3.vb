@@ -45,19 +45,19 @@ Partial Public Class CustomKeySetEditor
                 'set the tooltip text
                 For t As Integer = 0 To 9
                     Dim strControlName As String = "ToolTipTextF" & (t + 1).ToString
-                    Dim FToolTipTextF As Control = GlobalSupport_Interface.ControlByName(strControlName, Me, 3)
+                    Dim FToolTipTextF As Control = InterfaceRoutines.ControlByName(strControlName, Me, 3)
                     ' A missing tooltip box is skipped, but any exception in the loop ends the
                     ' redraw early, leaving the remaining boxes as they were.
                     If FToolTipTextF IsNot Nothing Then DirectCast(FToolTipTextF, LabeledTextBox).Text = _CurrentKeysSet.Tooltips(t)
 
                     'draw the characters
                     strControlName = "pCharsF" & (t + 1).ToString
-                    Dim oTable As Control = GlobalSupport_Interface.ControlByName(strControlName, Me, 3)
+                    Dim oTable As Control = InterfaceRoutines.ControlByName(strControlName, Me, 3)
                     For c As Integer = 0 To 11
                         ' Names are one-based: t = 0, c = 0 gives "F1imgF1"; 10 keys with 12
                         ' characters each.
                         strControlName = "F" & (t + 1).ToString & "imgF" & (c + 1).ToString
-                        Dim oImg As Control = GlobalSupport_Interface.ControlByName(strControlName, oTable, 3)
+                        Dim oImg As Control = InterfaceRoutines.ControlByName(strControlName, oTable, 3)
                         ' Without a canvas, Nothing is passed for font and palette.
                         If oCanvas IsNot Nothing Then
                             DirectCast(oImg, PictureBox).Image = FntMgr.CharToImage(_CurrentKeysSet.Sets(t)(c), 0, 255, 3, oCanvas.CustomFont, oCanvas.CustomPal)

@@ -123,6 +123,17 @@ Namespace Global.TorvoNor
             Fade()
         End Sub
 
+        ''' <summary>
+        ''' A transparent label shows the colour of what holds it.
+        ''' </summary>
+        Protected Overrides Sub OnPaintBackground(e As PaintEventArgs)
+            If BackColor.A < 255 AndAlso Parent IsNot Nothing Then
+                e.Graphics.Clear(Parent.BackColor)
+            Else
+                MyBase.OnPaintBackground(e)
+            End If
+        End Sub
+
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)
             If Text = "" OrElse _Alpha = 0 Then Return

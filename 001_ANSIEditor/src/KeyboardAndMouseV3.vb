@@ -376,6 +376,10 @@ Public Class KeyboardAndMouseV3
         ' Reading Handle creates the window handle if needed; raw input is registered against that
         ' handle.
         _rawinput = New RawInput(Handle)
+        ' Keys are taken from the start, before the window is first activated (a window system
+        ' without a window manager never activates it).
+        _rawinput.AddMessageFilter()
+        AddHandler _rawinput.KeyPressed, AddressOf OnKeyPressed
     End Sub
 
     Public Sub StopKeyInput()
@@ -1143,6 +1147,31 @@ Public Class KeyboardAndMouseV3
         '<param name="virtualKey"></param>
         '<param name="isE0BitSet"></param>
         '<param name="makeCode"></param>
+        ''' <summary>
+        ''' A key message of the window system, where no raw input device reports (the global
+        ''' keyboard stands for it): handed on like raw input. Shift, Ctrl and Alt count as the left
+        ''' keys.
+        ''' </summary>
+        Public Function ProcessKeyMessage(ByVal m As Message) As Boolean
+            Dim keydevice As KeyPressEvent
+            SyncLock _padLock
+                If Not _deviceList.ContainsKey(IntPtr.Zero) Then Return False
+                keydevice = _deviceList(IntPtr.Zero)
+            End SyncLock
+            Dim key As Integer = m.WParam.ToInt32 And &HFF
+            Select Case key
+                Case MsgKbdMouseConstStructW32.VK_SHIFT : key = MsgKbdMouseConstStructW32.VK_LSHIFT
+                Case MsgKbdMouseConstStructW32.VK_CONTROL : key = MsgKbdMouseConstStructW32.VK_LCONTROL
+                Case MsgKbdMouseConstStructW32.VK_MENU : key = MsgKbdMouseConstStructW32.VK_LMENU
+            End Select
+            keydevice.KeyPressState = If(m.Msg = MsgKbdMouseConstStructW32.WM_KEYUP OrElse m.Msg = MsgKbdMouseConstStructW32.WM_SYSKEYUP, "BREAK", "MAKE")
+            keydevice.Message = m.Msg
+            keydevice.VKeyName = KeyMapper.GetKeyName(key).ToUpper()
+            keydevice.VKey = key
+            RaiseEvent KeyPressed(Me, New InputEventArg(keydevice))
+            Return True
+        End Function
+
         Private Shared Function VirtualKeyCorrection(ByVal virtualKey As Integer, _
             ByVal isE0BitSet As Boolean, _
             ByVal makeCode As Integer) As Integer
@@ -1329,6 +1358,14 @@ Public Class KeyboardAndMouseV3
         Private Class PreMessageFilter : Implements IMessageFilter
             Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
                 Const WM_INPUT As Integer = &HFF
+                ' Without raw input the keys come as the window system's key messages; they go on
+                ' to the window as well.
+                Select Case m.Msg
+                    Case MsgKbdMouseConstStructW32.WM_KEYDOWN, MsgKbdMouseConstStructW32.WM_KEYUP,
+                         MsgKbdMouseConstStructW32.WM_SYSKEYDOWN, MsgKbdMouseConstStructW32.WM_SYSKEYUP
+                        _keyboardDriver.ProcessKeyMessage(m)
+                        Return False
+                End Select
                 If m.Msg <> WM_INPUT Then
                     Return False
                 End If

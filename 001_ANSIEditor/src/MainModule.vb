@@ -17,15 +17,31 @@ Public Module MainModule
         Application.SetCompatibleTextRenderingDefault(False)
         Do
             bRestartInvoked = False
-            oSettings = New Settings
-            oSettings.Load()
-            oPaintSettings = New PaintSettings
-            oPaintSettings.UpdatePaintSettingsFromProgramSettings(oSettings)
-            oMain = New AnsiEditor
-            Application.Run(oMain)
+            Application.Run(StartEditor())
             oMain.Dispose()
         Loop While bRestartInvoked
     End Sub
+
+    ''' <summary>
+    ''' Loads the settings, sets the globals and creates the main window, which opens with a
+    ''' blank document.
+    ''' </summary>
+    Public Function StartEditor() As AnsiEditor
+        oSettings = New Settings
+        oSettings.Load()
+        ' The code-page fonts ship in the program's CodePageFonts folder. The fonts collection
+        ' keeps its own index (ATE-FontIndex.sdf); where none exists yet, the collection is the
+        ' program's folder with the empty index shipped there.
+        If oSettings.CodePageFontsLocation = "" Then oSettings.CodePageFontsLocation = IO.Path.Combine(AppFolder, "CodePageFonts")
+        If Not IO.File.Exists(IO.Path.Combine(oSettings.FontsCollectionPath, "ATE-FontIndex.sdf")) Then oSettings.FontsCollectionPath = AppFolder
+        My.MySettings.Default("ATE_FontIndexConnectionString") = "Data Source=" & IO.Path.Combine(oSettings.FontsCollectionPath, "ATE-FontIndex.sdf")
+        oPaintSettings = New PaintSettings
+        oPaintSettings.UpdatePaintSettingsFromProgramSettings(oSettings)
+        oMain = New AnsiEditor
+        ' The window opens with a blank document.
+        AddHandler oMain.Load, Sub(sender, e) oMain.AddNewAnsiFile()
+        Return oMain
+    End Function
 
     ''' <summary>
     ''' Tick of the main window's FadeTimer: one fade step of the status message.

@@ -1165,7 +1165,6 @@ Public Class SixTeenColors
                                         End If
 
                                         Dim t5 As Task = Task.Factory.StartNew(Sub()
-                                                                                   Thread.CurrentThread.Name = "Bass Volume Fade In"
                                                                                    Thread.Sleep(10)
                                                                                End Sub)
 
@@ -1389,7 +1388,6 @@ Public Class SixTeenColors
                     End If
 
                     Dim t5 As Task = Task.Factory.StartNew(Sub()
-                                                               Thread.CurrentThread.Name = "Bass Volume Fade Out"
                                                                Thread.Sleep(10)
                                                            End Sub)
 
@@ -1414,7 +1412,6 @@ Public Class SixTeenColors
 
 
                     Dim t5 As Task = Task.Factory.StartNew(Sub()
-                                                               Thread.CurrentThread.Name = "Bass Volume Fade In"
                                                                Thread.Sleep(10)
                                                            End Sub)
 

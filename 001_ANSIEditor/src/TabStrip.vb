@@ -37,14 +37,10 @@ Public Class TabStrip
     End Function
 
     ''' <summary>
-    ''' Removes the tab; when it was the selected one, the first remaining tab (or none) is
-    ''' selected before TabRemoved is raised.
+    ''' Removes the tab; the selection is left to the caller.
     ''' </summary>
     Public Sub RemoveTab(t As Tab)
         Items.Remove(t)
-        If _SelectedTab Is t Then
-            SelectedTab = If(Items.Count > 0, TryCast(Items(0), Tab), Nothing)
-        End If
         RaiseEvent TabRemoved(Me, t)
     End Sub
 
@@ -80,10 +76,19 @@ Public Class TabPageSwitcher
 
     Public Class TabPageSwitcherEventArgs
         Inherits EventArgs
-        ''' <summary>The tab selected after the change (Nothing when none is left).</summary>
-        Public Property Tab As Tab
+        Private ReadOnly _Strip As TabStrip
+        Public Sub New(strip As TabStrip, page As TabStripPage)
+            _Strip = strip
+            TabPage = page
+        End Sub
+        ''' <summary>The tab the strip has selected when this is read.</summary>
+        Public ReadOnly Property Tab As Tab
+            Get
+                Return _Strip.SelectedTab
+            End Get
+        End Property
         ''' <summary>The page that was removed.</summary>
-        Public Property TabPage As TabStripPage
+        Public ReadOnly Property TabPage As TabStripPage
     End Class
 
     Public Event TabRemoved(sender As Object, e As TabPageSwitcherEventArgs)
@@ -140,7 +145,7 @@ Public Class TabPageSwitcher
 
     Private Sub TabStrip_TabRemoved(sender As Object, t As Tab) Handles _TabStrip.TabRemoved
         Controls.Remove(t.TabStripPage)
-        RaiseEvent TabRemoved(Me, New TabPageSwitcherEventArgs With {.Tab = _TabStrip.SelectedTab, .TabPage = t.TabStripPage})
+        RaiseEvent TabRemoved(Me, New TabPageSwitcherEventArgs(_TabStrip, t.TabStripPage))
     End Sub
 
 End Class

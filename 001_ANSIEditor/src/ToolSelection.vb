@@ -30,6 +30,7 @@ Public Class ToolSelection
                 btn.Name = "tool_" & i
                 btn.Appearance = Appearance.Button
                 btn.AutoCheck = False
+                btn.FlatStyle = FlatStyle.Flat
                 btn.Image = tool.ToolboxIcon
                 btn.ImageAlign = ContentAlignment.MiddleLeft
                 btn.Text = tool.ToolLabel
@@ -56,6 +57,7 @@ Public Class ToolSelection
             _SelectedIndex = -1
             For i As Integer = 0 To ToolButtons.Count - 1
                 ToolButtons(i).Checked = (ToolButtons(i).Tag.ToString = value)
+                ToolButtons(i).BackColor = If(ToolButtons(i).Checked, SystemColors.Highlight, SystemColors.Control)
                 If ToolButtons(i).Checked Then _SelectedIndex = i
             Next
             ' A tool chosen here becomes the paint settings' edit tool, which switches the tool.

@@ -466,6 +466,8 @@ Partial Public Class Area
     ''' An area at 0,0/0,0; the other constructors start here.
     ''' </summary>
     Public Sub New()
+        ' All corners at 0: no cell is covered, so the area starts empty.
+        _isEmpty = True
     End Sub
     ''' <summary>
     ''' x1,y1/x2,y2

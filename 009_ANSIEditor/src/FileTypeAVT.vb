@@ -522,6 +522,8 @@ Public Class FileTypeAVT
                     ' If the last column is a space, the output rewinds to just after the last
                     ' non-blank character on the line.
                     lctr = StartLine + 1
+                    ' A colour code among the dropped bytes is gone too, so the next cell writes one.
+                    oldFC = -1
                     Exit For
                 ElseIf Ch.DosChar = hardspc Or Ch.DosChar = 13 Or Ch.DosChar = endchar Then
                     Exit For
@@ -546,7 +548,7 @@ Public Class FileTypeAVT
                 End If
             Next
             'No CR Needed if at end of Screen
-            If ipos < MaxCol - 1 Then
+            If ipos < oScr.Width Then
                 aAnsi(CInt(lctr)) = 13 'CR
                 aAnsi(CInt(lctr + 1)) = 10
                 lctr += 2

@@ -626,14 +626,13 @@ Partial Public Class FileTypeWC2
                 r = oScr.Item(ax, iX)
 
                 'always send SPACE, (LightBar) hardspc, CR, EndMarker
-                If Not r.DosChar = spcchar And Not r.DosChar = endchar And Not r.DosChar = hardspc Then
-                    bPos2 = bPos
-                End If
                 'chop trailing spaces
 
                 If ax = sauceX - 1 And r.DosChar = spcchar Then
                     c -= (bPos - bPos2 + 1)
                     bPos = bPos2 + 1
+                    ' A colour code among the dropped bytes is gone too, so the next cell writes one.
+                    iBack = -1
                     Exit For
                 End If
 
@@ -667,6 +666,11 @@ Partial Public Class FileTypeWC2
                     End If
                 End If
 
+                ' bPos2 marks the last character that is not blank, after its colour code, so
+                ' chopping the trailing spaces keeps it.
+                If Not r.DosChar = spcchar And Not r.DosChar = endchar And Not r.DosChar = hardspc Then
+                    bPos2 = bPos
+                End If
                 ra(bPos) = r.DosChar
                 bPos += 1
                 c += 1

@@ -40,7 +40,13 @@ Public Class HttpWebRequest_BeginGetResponse
             state.Request = request
             Dim h As New HttpWebRequest_BeginGetResponse
 
+            ' Mono's HttpWebRequest goes on with the request on the caller's SynchronizationContext,
+            ' and the window's thread waits below: the request starts without that context.
+            Dim uiContext As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
+            Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
+            allDone.Reset()
             reqResult = request.BeginGetResponse(New AsyncCallback(AddressOf RespCallback), state)
+            Threading.SynchronizationContext.SetSynchronizationContext(uiContext)
 
             ' The work processing will happen in the callback function.
             Threading.ThreadPool.RegisterWaitForSingleObject(reqResult.AsyncWaitHandle,

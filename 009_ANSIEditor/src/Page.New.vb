@@ -19,9 +19,10 @@ Partial Public Class Page
     ''' </summary>
     Public Sub New(w As Integer, h As Integer)
         _PageSize = New MySize(w, h)
-        _FontSize = New MySize(Fonts.FntMgr.CurrFont.Width, Fonts.FntMgr.CurrFont.Height)
+        FontSize = New MySize(Fonts.FntMgr.CurrFont.Width, Fonts.FntMgr.CurrFont.Height)
         _MinCanvasSize = New MySize(1, 1)
         BlinkTimer = New Timer
+        Size = New Size(w * _FontSize.Width, h * _FontSize.Height)
         NewPage()
         Init()
     End Sub
@@ -31,6 +32,7 @@ Partial Public Class Page
     ''' </summary>
     Private Sub Scr_PageSizeChanged(sender As Object, e As EventArgs) Handles _SCR.PageSizeChanged
         _PageSize = New MySize(_SCR.Size.Width, _SCR.Size.Height)
+        mLineRec = New Rectangle(0, 0, _PageSize.Width * _FontSize.Width, _FontSize.Height)
         RaiseEvent AnsiResolutionChanged(Me, EventArgs.Empty)
     End Sub
 

@@ -305,6 +305,8 @@ Partial Public Class Page
         End Get
         Set(value As IMySize)
             _FontSize = value
+            mCharRec = New Rectangle(0, 0, value.Width, value.Height)
+            mLineRec = New Rectangle(0, 0, _PageSize.Width * value.Width, value.Height)
         End Set
     End Property
 
@@ -3135,8 +3137,8 @@ Partial Public Class Page
 
         End If
 
-        ' only change the size when it has done ..
-        If Width <> w Or Height <> h Then
+        ' only change the size when it has done .. A docked page keeps the size its dock gives it.
+        If (Width <> w Or Height <> h) AndAlso Dock = DockStyle.None Then
 
             ' Setting Size raises OnSizeChanged again. The second pass finds the size already
             ' snapped and reaches the base handler.

@@ -432,9 +432,9 @@ Imports System.Runtime.Serialization
             End If
         End If
 
-        ' Chr maps bytes 128 to 255 through the system ANSI code page. The text of high characters
-        ' therefore depends on the machine.
-        colorstr += Chr(DosChar)
+        ' The character is the code page 437 text of the byte, which the savers turn back into the
+        ' same byte.
+        colorstr += System.Text.Encoding.GetEncoding(437).GetString({DosChar})
         Return colorstr
     End Function
 

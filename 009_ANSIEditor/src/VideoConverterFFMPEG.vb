@@ -48,8 +48,11 @@ Public Class VideoConverterFFMPEG
 
     Public Sub Convert()
         Dim exe As String = If(IO.File.Exists(FFMPEGPath), FFMPEGPath, "ffmpeg")
-        Dim args As String = String.Format(Globalization.CultureInfo.InvariantCulture, "-y -loglevel error -framerate {0} -i ""{1}""{2} -s {3}x{4} -f {5} ""{6}""",
-                                           FPS, Imagelist, If(VCodec <> "", " -c:v " & VCodec, ""), VideoWidth, VideoHeight, aFormats(OutFormat), Output)
+        ' The frames are read as a numbered image sequence; ffmpeg does not tell the decoder of
+        ' upper-case .GIF names by itself.
+        Dim args As String = String.Format(Globalization.CultureInfo.InvariantCulture, "-y -loglevel error -framerate {0} -f image2{1} -i ""{2}""{3} -s {4}x{5} -f {6} ""{7}""",
+                                           FPS, If(IO.Path.GetExtension(Imagelist).ToUpper = ".GIF", " -c:v gif", ""), Imagelist,
+                                           If(VCodec <> "", " -c:v " & VCodec, ""), VideoWidth, VideoHeight, aFormats(OutFormat), Output)
         Try
             oProc = New Process
             oProc.StartInfo = New ProcessStartInfo(exe, args) With {.UseShellExecute = False, .CreateNoWindow = True}

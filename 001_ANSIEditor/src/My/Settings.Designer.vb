@@ -18,7 +18,7 @@ Namespace My
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),
-         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=|DataDirectory|\CodePageFontsIndex.sdf")>
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=|DataDirectory|\CodePageFonts\CodePageFontsIndex.sdf")>
         Public ReadOnly Property ATE_CodePageFontsIndexConnectionString() As String
             Get
                 Return CType(Me("ATE_CodePageFontsIndexConnectionString"), String)

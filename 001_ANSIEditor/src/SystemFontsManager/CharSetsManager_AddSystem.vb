@@ -57,6 +57,15 @@ Public Class CharSetsManager_AddSystem
         Me.Text = lblHeader.Text
     End Sub
 
+    ''' <summary>
+    ''' A system always leaves with an icon (the manager lists systems by it): without a chosen
+    ''' one it gets the icon the manager shows for systems that have none.
+    ''' </summary>
+    Public Overrides Sub btnOkay_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If iconImage.Visible AndAlso iconImage.Image Is Nothing Then iconImage.Image = My.Resources.icoNewFile
+        MyBase.btnOkay_Click(sender, e)
+    End Sub
+
     Private Sub iconImage_Click(sender As Object, e As EventArgs) Handles iconImage.Click
         Using ofd As New OpenFileDialog
             ofd.Filter = "Images (*.png;*.bmp;*.gif;*.ico)|*.png;*.bmp;*.gif;*.ico|All Files (*.*)|*.*"

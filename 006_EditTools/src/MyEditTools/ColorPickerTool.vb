@@ -102,7 +102,7 @@ Public Class ColorPickerTool
                 lColorPickerBC.Text = "R:" & cpBack.BackColor.R & ", G:" & cpBack.BackColor.G & ", B:" & cpBack.BackColor.B & " (" & bc & ")"
             End If
             ' DosChar must fit 0 to 255 or the Byte conversion overflows.
-            Dim TheChar As Bitmap = FntMgr.CharToImage(CType(ch, Byte), -1S, 7S, 3, Can.CustomFont)
+            Dim TheChar As Bitmap = FntMgr.CharToImage(CType(ch, Byte), 0S, 7S, 3, Can.CustomFont)
             GlobalSupport_Media.ChangeImageColor(TheChar, FntMgr.aColors(7), Color.Transparent)
             cpChar.Image = TheChar
             lChar.Text = ch.ToString

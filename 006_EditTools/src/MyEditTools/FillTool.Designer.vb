@@ -48,6 +48,7 @@ Partial Class FillTool
         '
         'chkSpaceBoundary
         '
+        Me.chkSpaceBoundary.Checked = True
         Me.chkSpaceBoundary.Cursor = System.Windows.Forms.Cursors.Hand
         Me.chkSpaceBoundary.Font = New System.Drawing.Font("Segoe UI", 14.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Pixel)
         Me.chkSpaceBoundary.Location = New System.Drawing.Point(3, 20)

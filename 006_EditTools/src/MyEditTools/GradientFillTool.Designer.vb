@@ -122,6 +122,7 @@ Partial Class GradientFillTool
         ' 
         'chkSpaceBoundary
         ' 
+        Me.chkSpaceBoundary.Checked = True
         Me.chkSpaceBoundary.Cursor = System.Windows.Forms.Cursors.Hand
         Me.chkSpaceBoundary.Font = New System.Drawing.Font("Segoe UI",14!,System.Drawing.FontStyle.Bold,System.Drawing.GraphicsUnit.Pixel)
         Me.chkSpaceBoundary.Location = New System.Drawing.Point(10, 138)

@@ -131,9 +131,9 @@ Public Class PaintTool
         If Not trackedvalues Is Nothing Then
             ' A tracked value is used only when it differs from the current character. In every
             ' other case, 219 is selected.
-            If trackedvalues.ContainsKey("PaintCharacter") AndAlso CByte(trackedvalues("PaintCharacter")) <> PaintCharacter Then
+            If trackedvalues.ContainsKey("PaintCharacter") AndAlso CInt(trackedvalues("PaintCharacter")) <> PaintCharacter Then
                 'apply the new paintcharacter
-                newChar = CByte(trackedvalues("PaintCharacter"))
+                newChar = CInt(trackedvalues("PaintCharacter"))
             End If
         End If
 

@@ -114,8 +114,8 @@ Namespace Fonts
         _ChunkData = New ANSIFONT_CHUNK
       End If
       _ChunkData.AFNT.MAIN.ID = obin.ReadFixLenString(32)
-      _ChunkData.AFNT.MAIN.NAME = obin.ReadFixLenString(25)
-      _ChunkData.AFNT.MAIN.CREATEDBY = obin.ReadFixLenString(35)
+      _ChunkData.AFNT.MAIN.NAME = obin.ReadFixLenString(25).TrimEnd(ChrW(0))
+      _ChunkData.AFNT.MAIN.CREATEDBY = obin.ReadFixLenString(35).TrimEnd(ChrW(0))
       _ChunkData.AFNT.MAIN.DATECREATED = obin.ReadFixLenString(15)
       _ChunkData.AFNT.MAIN.LASTCHANGED = obin.ReadFixLenString(15)
       _ChunkData.AFNT.MAIN.FONTTYPE = obin.ReadByte

@@ -206,6 +206,7 @@ Public Class TDFFontFile
                         If Not m Then
                             Me.sImportRenamed &= " - " & afnt.Name & " -> " & sAdd & vbNewLine
                             afnt.Name = sAdd
+                            fonts.Add(afnt)
                             numrenamed += 1
                         Else
                             sImportSkipped &= " - " & afnt.Name & vbNewLine

@@ -1548,7 +1548,7 @@ Public Class FntMgr
                 pall = BuildCustomAnsiColorsPalette(custpal)
                 palb = BuildCustomAnsiColorsPalette(custpal)
                 palb.Entries(0) = Color.FromArgb(255, custpal(0))
-                palb.Entries(7) = Color.FromArgb(0, custpal(7))
+                palb.Entries(7) = Color.FromArgb(0, palb.Entries(7))
             End If
 
             Dim fcol As Byte = 7
@@ -1639,11 +1639,25 @@ Public Class FntMgr
 
                 Marshal.Copy(ss, 0, MyScan0, Stride)
                 myBmp.UnlockBits(bmpdata)
+
+                ' The strip is kept as a 32-bit copy of the indexed one, so the transparent palette
+                ' entry stays transparent when drawn (GDI+ under Mono draws indexed bitmaps opaque).
+                Dim ents As Color() = myBmp.Palette.Entries
+                Dim argb(myBmp.Width * myBmp.Height - 1) As Integer
+                For y = 0 To myBmp.Height - 1
+                    For x As Integer = 0 To myBmp.Width - 1
+                        Dim bIdx As Byte = ss(y * bmpdata.Stride + If(bit = 8, x, x \ 2))
+                        argb(y * myBmp.Width + x) = ents(If(bit = 8, bIdx, If(x Mod 2 = 0, bIdx >> 4, bIdx And 15))).ToArgb
+                    Next
+                Next
+                Dim strip As New Bitmap(myBmp.Width, myBmp.Height, PixelFormat.Format32bppArgb)
+                Dim stripdata As BitmapData = strip.LockBits(New Rectangle(0, 0, strip.Width, strip.Height), ImageLockMode.WriteOnly, PixelFormat.Format32bppArgb)
+                Marshal.Copy(argb, 0, stripdata.Scan0, argb.Length)
+                strip.UnlockBits(stripdata)
                 bmpdata = Nothing
                 ss = Nothing
 
-                ' The clone is taken after UnlockBits, so the original can be disposed.
-                lstBmp.Add(DirectCast(myBmp.Clone, Bitmap))
+                lstBmp.Add(strip)
                 myBmp.Dispose()
                 myBmp = Nothing
 

@@ -16,7 +16,8 @@ Partial Public Module GlobalSupport_Media
         ' CURSORDIR and its one entry
         bw.Write(CUShort(0)) : bw.Write(CUShort(2)) : bw.Write(CUShort(1))
         bw.Write(CByte(w And 255)) : bw.Write(CByte(h And 255)) : bw.Write(CByte(0)) : bw.Write(CByte(0))
-        bw.Write(CUShort(xHotSpot)) : bw.Write(CUShort(yHotSpot))
+        ' X11 takes only a hot spot inside the image.
+        bw.Write(CUShort(Math.Min(xHotSpot, w - 1))) : bw.Write(CUShort(Math.Min(yHotSpot, h - 1)))
         bw.Write(40 + (w * 4 + maskStride) * h) : bw.Write(22)
         ' BITMAPINFOHEADER: the height counts the colour rows and the mask rows
         bw.Write(40) : bw.Write(w) : bw.Write(h * 2) : bw.Write(CUShort(1)) : bw.Write(CUShort(32))

@@ -344,7 +344,7 @@ Public Class SelectTool
                 End If
             Case MouseAction.Move
                 If button = MouseButtons.Left And isSelecting Then
-                    _SelectedArea.Update(selectionStart.X, selectionStart.Y, cell.X, cell.Y)
+                    Me._SelectedArea = New Area(Math.Min(selectionStart.X, cell.X), Math.Min(selectionStart.Y, cell.Y), Math.Max(selectionStart.X, cell.X), Math.Max(selectionStart.Y, cell.Y))
                     p.Invalidate()
                 End If
         End Select
