@@ -66,6 +66,9 @@ Partial Public Class AnsiEditor
     ' DoEvents runs only when mouse or keyboard input is queued, so the wait cursor can show
     ' without pumping messages on every call.
     If Win32Imports.GetInputState() <> 0 Then Application.DoEvents()
+    ' Cells painted during DoEvents were cached at the pages' old cell size: start the shared
+    ' cache afresh before the pages take the new font.
+    Fonts.FntMgr.InitFontCharBuffer()
     Dim oItem As Object
     For Each oItem In TPS.TabStrip.Items
       If TypeOf (oItem) Is Tab Then

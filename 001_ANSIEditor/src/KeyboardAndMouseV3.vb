@@ -382,9 +382,15 @@ Public Class KeyboardAndMouseV3
         AddHandler _rawinput.KeyPressed, AddressOf OnKeyPressed
     End Sub
 
+    ''' <summary>
+    ''' Pauses the key notifications, for instance while a modal dialog is open.
+    ''' </summary>
     Public Sub StopKeyInput()
+        RemoveHandler _rawinput.KeyPressed, AddressOf OnKeyPressed
     End Sub
     Public Sub ResumeKeyInput()
+        RemoveHandler _rawinput.KeyPressed, AddressOf OnKeyPressed
+        AddHandler _rawinput.KeyPressed, AddressOf OnKeyPressed
     End Sub
     ''' <summary>
     ''' Each activation reinstalls the message filter, reattaches OnKeyPressed once and resyncs the

@@ -51,6 +51,11 @@ Public Class CustomBufferedList
     Private myformat As StringFormat
     Private mycolor As Brush
 
+    Public Sub New()
+        ' OnPaint draws into a buffer from the application's buffered-graphics context.
+        bufferContext = BufferedGraphicsManager.Current
+    End Sub
+
 #Region "Routines: Public"
     'Description: Convenience routine to select an item in the list.  It was implemented this way to also handle scrolling of the item to view, and reselection on redraws of the list.
     Public Sub SelectIndex(newidx As Integer)

@@ -29,17 +29,23 @@ Public Module MainModule
     Public Function StartEditor() As AnsiEditor
         oSettings = New Settings
         oSettings.Load()
-        ' The code-page fonts ship in the program's CodePageFonts folder. The fonts collection
-        ' keeps its own index (ATE-FontIndex.sdf); where none exists yet, the collection is the
+        ' The code-page fonts and their index ship in the program's CodePageFonts folder, used
+        ' unless the setting names another folder that holds an index. The fonts collection keeps
+        ' its own index (ATE-FontIndex.sdf); where none exists yet, the collection is the
         ' program's folder with the empty index shipped there.
-        If oSettings.CodePageFontsLocation = "" Then oSettings.CodePageFontsLocation = IO.Path.Combine(AppFolder, "CodePageFonts")
+        If Not IO.File.Exists(IO.Path.Combine(oSettings.CodePageFontsLocation, "CodePageFontsIndex.sdf")) Then oSettings.CodePageFontsLocation = IO.Path.Combine(AppFolder, "CodePageFonts")
         If Not IO.File.Exists(IO.Path.Combine(oSettings.FontsCollectionPath, "ATE-FontIndex.sdf")) Then oSettings.FontsCollectionPath = AppFolder
+        My.MySettings.Default("ATE_CodePageFontsIndexConnectionString") = "Data Source=" & IO.Path.Combine(oSettings.CodePageFontsLocation, "CodePageFontsIndex.sdf")
         My.MySettings.Default("ATE_FontIndexConnectionString") = "Data Source=" & IO.Path.Combine(oSettings.FontsCollectionPath, "ATE-FontIndex.sdf")
         oPaintSettings = New PaintSettings
         oPaintSettings.UpdatePaintSettingsFromProgramSettings(oSettings)
         oMain = New AnsiEditor
-        ' The window opens with a blank document.
-        AddHandler oMain.Load, Sub(sender, e) oMain.AddNewAnsiFile()
+        ' The window opens with a blank document, its recent lists shown when they hold entries.
+        AddHandler oMain.Load, Sub(sender, e)
+                                   oMain.AddNewAnsiFile()
+                                   checkMRUItems()
+                                   checkFntMRUItems()
+                               End Sub
         Return oMain
     End Function
 

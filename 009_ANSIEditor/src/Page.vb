@@ -1120,7 +1120,9 @@ Partial Public Class Page
         ' Graphics buffer device context
         GraphicManager = New BufferedGraphicsContext()
 
-        Using MyGraphic As Graphics = CreateGraphics()
+        ' The buffer is made without the window handle (OnPaint renders it to the screen): Mono
+        ' never shows a page whose handle was made before it had a parent, once it was hidden.
+        Using bmpTarget As New Bitmap(1, 1), MyGraphic As Graphics = Graphics.FromImage(bmpTarget)
 
             ' The back buffer is sized to the current control size. OnSizeChanged allocates a
             ' new one whenever the size changes.
@@ -3158,7 +3160,7 @@ Partial Public Class Page
         ' always matches Size.
         GraphicManager = New BufferedGraphicsContext()
 
-        Using MyGraphic As Graphics = CreateGraphics()
+        Using bmpTarget As New Bitmap(1, 1), MyGraphic As Graphics = Graphics.FromImage(bmpTarget)
 
             ManagedBackBuffer = GraphicManager.Allocate(MyGraphic, New Rectangle(New Point(0, 0), Size))
 

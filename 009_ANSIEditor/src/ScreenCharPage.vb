@@ -831,7 +831,7 @@ Public Class ScreenCharPage
         If (xpos > 0) Then
             cnt = xpos * -1
         End If
-        If Me.trapUndo Then Me._UndoStack.Add(New UndoObject(cnt, Nothing))
+        If Me.trapUndo Then Me._UndoStack.Add(New UndoObject(cnt, cl))
         For y As Integer = 0 To Me.Height - 1
             Dim sc As New ScreenChar(Me.DefaultChar, Me.DefaultForeColor, Me.DefaultBackColor, False, False)
             ' Runs right to left, so each cell is copied before it is overwritten.

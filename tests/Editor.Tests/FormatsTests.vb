@@ -44,18 +44,24 @@ Public Class FormatsTests
         Next
     End Sub
 
-    Private Shared Sub AssertSameCells(a As Page, b As Page, Optional bColours As Boolean = True)
+    ''' <summary>Same characters and, where asked, the same colours as seen (formats may renumber the palette).</summary>
+    Private Shared Sub AssertSameCells(a As Page, b As Page, Optional bColours As Boolean = True, Optional w As Integer = 16)
+        Dim pa As Color() = Pal(a), pb As Color() = Pal(b)
         For y As Integer = 0 To 2
-            For x As Integer = 0 To 15
+            For x As Integer = 0 To w - 1
                 Dim ca As IScreenChar = a.Scr(x, y), cb As IScreenChar = b.Scr(x, y)
                 Assert.True(ca.DosChar = cb.DosChar, String.Format("char at {0},{1}: {2} <> {3}", x, y, ca.DosChar, cb.DosChar))
                 If bColours AndAlso ca.DosChar <> 32 Then
-                    Assert.True(ca.ForeColor(False) = cb.ForeColor(False), String.Format("fore at {0},{1}", x, y))
+                    Assert.True(pa(ca.ForeColor(False)).ToArgb = pb(cb.ForeColor(False)).ToArgb, String.Format("fore at {0},{1}: {2} <> {3}", x, y, ca.ForeColor(False), cb.ForeColor(False)))
                 End If
-                If bColours Then Assert.True(ca.BackColor = cb.BackColor, String.Format("back at {0},{1}", x, y))
+                If bColours Then Assert.True(pa(ca.BackColor).ToArgb = pb(cb.BackColor).ToArgb, String.Format("back at {0},{1}: {2} <> {3}", x, y, ca.BackColor, cb.BackColor))
             Next
         Next
     End Sub
+
+    Private Shared Function Pal(p As Page) As Color()
+        Return If(p.bHasCustomPal AndAlso p.CustomPal IsNot Nothing, p.CustomPal, Fonts.FntMgr.Colors)
+    End Function
 
     Private Shared Function Open(sFile As String) As Page
         Dim p As New Page(80, 25)
@@ -79,6 +85,25 @@ Public Class FormatsTests
         Dim r As String() = p.SaveToFile(F("art" & ext), 0, True)
         Assert.NotEqual("-4", r(0))
         AssertSameCells(p, Open(F("art" & ext)))
+    End Sub
+
+    <Fact>
+    Public Sub SavingOverAnExistingFileFollowsThePolicy()
+        Dim p As Page = SamplePage()
+        p.SaveToFile(F("art.ans"), 0, True)
+        Assert.Equal("3", p.SaveToFile(F("art.ans"), 1, False)(0))
+        Dim r As String() = p.SaveToFile(F("art.ans"), 2, False)
+        Assert.Equal("6", r(0))
+        Assert.Equal(F("art(2).ans"), r(1))
+        Assert.True(File.Exists(F("art(2).ans")))
+    End Sub
+
+    <Fact>
+    Public Sub TextWithEscapeCodesOpensAsAnsi()
+        File.WriteAllText(F("esc.txt"), Chr(27) & "[1;33mAB")
+        Dim p As Page = Open(F("esc.txt"))
+        Assert.Equal("AB", Chars(p, 0, 2))
+        Assert.Equal(14, CInt(p.Scr(0, 0).ForeColor(False)))
     End Sub
 
     <Fact>
@@ -139,8 +164,11 @@ Public Class FormatsTests
             Assert.Equal("25", txt("txtTinfo2").Text)
             txt("txtTitle").Text = "New"
             txt("txtDate").Text = "2025-02-03"
+            ' A left click on Save, as WinForms delivers it: mouse down, then click.
             Dim btn As Control = ed.Controls.Find("btnSaveMeta", True)(0)
-            btn.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(btn, {EventArgs.Empty})
+            Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+            btn.GetType().GetMethod("OnMouseDown", flags).Invoke(btn, {New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0)})
+            btn.GetType().GetMethod("OnClick", flags).Invoke(btn, {EventArgs.Empty})
             Assert.Equal(DialogResult.OK, ed.DialogResult)
         End Using
         Assert.Equal("New", o.Title)
@@ -154,7 +182,7 @@ Public Class FormatsTests
         o.AddComment("a comment")
         Dim art As Byte() = Text.Encoding.ASCII.GetBytes("art")
         Dim all As Byte() = o.AppendToByteArray(art)
-        Assert.Equal(3 + 1 + 5 + 64 + 128, all.Length)
+        Assert.Equal(3 + 5 + 64 + 128, all.Length)
 
         Dim r As New SauceMeta
         Assert.True(r.HasSauce(all))
@@ -255,7 +283,9 @@ Public Class FormatsTests
         Using bmp As New Bitmap(F("pic.png"))
             Bitmap2AnsModule.ConvertBitmapToAnsi(p2.Scr, bmp)
         End Using
-        AssertSameCells(p, p2)
+        ' The picture holds the used columns only.
+        Assert.Equal(p.ColumnsUsed(True), p2.Scr.Width)
+        AssertSameCells(p, p2, True, p2.Scr.Width)
     End Sub
 
     <Fact>

@@ -28,8 +28,7 @@ Public Class EditToolTests
         Dim p = NewPage()
         SetCells(p, 0, 0, 9, 9, 65, 2, 3)
         ' the brush size comes back from the settings, as at the next start
-        oSettings.SaveVariousSet("{CEA1886E-DB6F-479F-BBDC-5CF7AFCD0A76}_BrushSize", "3")
-        Dim t = Use(Of EraserTool)(p)
+        Dim t = Use(Of EraserTool)(p, "BrushSize", "3", "chkUseMask", "False")
         Assert.Equal(3, t.BrushSize)
         Mouse(p, "OnMouseDown", 5, 5)
         Assert.Equal(32, CInt(Cell(p, 4, 6).DosChar))
@@ -42,7 +41,7 @@ Public Class EditToolTests
         Dim p = NewPage()
         SetCells(p, 0, 0, 79, 24, 219, 2, 0)
         SetCells(p, 10, 0, 10, 24, 219, 5, 4)
-        Use(Of FillTool)(p)
+        Use(Of FillTool)(p, "SpaceIsBoundary", "True", "BlockFill", "False")
         oPaintSettings.ForeColor = 12
         oPaintSettings.BackColor = 3
         Mouse(p, "OnMouseDown", 3, 3)
@@ -75,7 +74,7 @@ Public Class EditToolTests
     Public Sub GradientFillDragFillsTheAreaInBandsFromSourceToFocus()
         Dim p = NewPage()
         SetCells(p, 0, 0, 79, 24, 219, 7, 0)
-        Dim t = Use(Of GradientFillTool)(p)
+        Dim t = Use(Of GradientFillTool)(p, "SpaceIsBoundary", "True")
         t.GradientColors = New List(Of Short) From {1, 9, 11, 15}
         t.GradientType = EditTools.eGradientType.Radial
         Drag(p, 0, 0, 8, 0)
@@ -88,7 +87,7 @@ Public Class EditToolTests
     Public Sub PaintRollerRecoloursTheForeColourOnlyAndKeepsTheCharacters()
         Dim p = NewPage()
         SetCells(p, 0, 0, 9, 0, 65, 2, 3)
-        Use(Of PaintRollerTool)(p)
+        Use(Of PaintRollerTool)(p, "BrushSize", "1", "chkForeMask", "False", "chkBackMask", "False")
         oPaintSettings.ForeColor = 14
         oPaintSettings.BackColor = 1
         Mouse(p, "OnMouseDown", 4, 0)
@@ -100,8 +99,8 @@ Public Class EditToolTests
     Public Sub SelectToolDragsARectangle()
         Dim p = NewPage()
         Dim t = Use(Of ANSI_Editor.MyEditTools.SelectTool)(p)
-        Drag(p, 12, 8, 3, 2)
-        Assert.Equal(New Rectangle(3, 2, 9, 6), CType(t.SelectedArea, Area).toDrawingRectangle)
+        Drag(p, 12, 8, 4, 3)
+        Assert.Equal(New Rectangle(4, 3, 8, 5), CType(t.SelectedArea, Area).toDrawingRectangle)
         Assert.True(t.hasSelection)
     End Sub
 

@@ -2,8 +2,9 @@ Imports System.Reflection
 Imports ANSI_Editor.GlobalSupport.GlobalSupport_Variables
 
 ''' <summary>
-''' Starts the editor's globals as MainModule.Main and the main window do, and drives a page with
-''' the mouse calls WinForms makes, so each tool gets its events from Page as in the editor.
+''' Starts the editor as its Sub Main does and works on the page of its blank document with the
+''' mouse calls WinForms makes, so each tool is selected by the main window and gets its events
+''' from Page as in the running editor.
 ''' </summary>
 Friend Module Editor
 
@@ -12,40 +13,42 @@ Friend Module Editor
     Friend Sub Start()
         If started Then Exit Sub
         started = True
-        oSettings = New Settings
-        oSettings.Load()
-        oPaintSettings = New PaintSettings
-        oPaintSettings.UpdatePaintSettingsFromProgramSettings(oSettings)
-        MainModule.oFntMgr = New Fonts.FntMgr(New ToolStripDropDownButton, oSettings.SelFont)
-        oEditTools = New EditToolCollection
-        oSelectionTools = New SelectionToolCollection
+        MainModule.StartEditor().Show()
+        Application.DoEvents()
     End Sub
 
-    ''' <summary>An 80x25 page on a shown form, every cell a space in 7 on 0.</summary>
+    ''' <summary>The editor's page, every cell reset to a space in 7 on 0.</summary>
     Friend Function NewPage() As Page
         Start()
-        Dim p As New Page(80, 25)
-        Dim f As New Form With {.ShowInTaskbar = False, .Size = New Size(900, 600)}
-        f.Controls.Add(p)
-        p.Location = New Point(0, 0)
-        p.Size = New Size(80 * p.FontSize.Width, 25 * p.FontSize.Height)
-        f.Show()
-        Application.DoEvents()
+        Dim p As Page = CType(MainModule.oMain.ActiveCanvas, Page)
+        For y As Integer = 0 To p.PageSize.Height - 1
+            For x As Integer = 0 To p.PageSize.Width - 1
+                p.Scr.ScreenChar(x, y).Reset()
+            Next
+        Next
         Return p
     End Function
 
-    ''' <summary>Selects the tool as the main window does when its button is clicked.</summary>
-    Friend Function Use(Of T)(p As Page) As T
+    ''' <summary>
+    ''' Selects the tool as its button in the tool panel does (the main window reselects it); settings given as name, value pairs
+    ''' are stored first, so the tool restores them as at a start.
+    ''' </summary>
+    Friend Function Use(Of T)(p As Page, ParamArray settings() As String) As T
         Dim tool As IEditTool = oEditTools.First(Function(x) TypeOf x Is T)
-        oPaintSettings.EditTool = tool.ID
-        tool.ToolSelected(p, oPaintSettings, oEditTools.GetSavedPropertiesForTool(tool))
-        tool.ToolActive = True
+        For i As Integer = 0 To settings.Length - 2 Step 2
+            oSettings.SaveVariousSet(tool.ID & "_" & settings(i), settings(i + 1))
+        Next
+        If oPaintSettings.EditTool = tool.ID Then
+            MainModule.oMain.EditToolRefresh()
+        Else
+            oPaintSettings.EditTool = tool.ID
+        End If
         Return CType(tool, Object)
     End Function
 
     ''' <summary>The pixel in the middle of cell (x, y).</summary>
     Friend Function At(p As Page, x As Integer, y As Integer) As Point
-        Return New Point(x * p.FontSize.Width + p.FontSize.Width \ 2, y * p.FontSize.Height + p.FontSize.Height \ 2)
+        Return New Point(x * p.FontSize.Width + p.FontSize.Width \ 2 + p.AutoScrollPos.X, y * p.FontSize.Height + p.FontSize.Height \ 2 + p.AutoScrollPos.Y)
     End Function
 
     Friend Sub Mouse(p As Page, method As String, x As Integer, y As Integer, Optional btn As MouseButtons = MouseButtons.Left)

@@ -26,6 +26,29 @@ Public Class LoaderTests
     End Sub
 
     <Fact>
+    Public Sub APluginWhoseTypesCannotLoadStopsNoCollection()
+        Editor.Start()
+        ' Broken.dll in Plugins holds a class whose base class lives in Missing.dll, which is nowhere
+        ' to be found, so GetTypes fails on it.
+        Dim tmp As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+        Dim plugins As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins")
+        Dim missing = AppDomain.CurrentDomain.DefineDynamicAssembly(New Reflection.AssemblyName("Missing"), Reflection.Emit.AssemblyBuilderAccess.Save, tmp)
+        Dim baseType As Type = missing.DefineDynamicModule("Missing", "Missing.dll").DefineType("MissingBase", Reflection.TypeAttributes.Public).CreateType()
+        Dim broken = AppDomain.CurrentDomain.DefineDynamicAssembly(New Reflection.AssemblyName("Broken"), Reflection.Emit.AssemblyBuilderAccess.Save, plugins)
+        broken.DefineDynamicModule("Broken", "Broken.dll").DefineType("BrokenTool", Reflection.TypeAttributes.Public, baseType).CreateType()
+        IO.Directory.CreateDirectory(tmp)
+        missing.Save("Missing.dll")
+        broken.Save("Broken.dll")
+        Try
+            Assert.Equal(oEditTools.Count, New EditToolCollection().Count)
+            Assert.Equal(oSelectionTools.Count, New SelectionToolCollection().Count)
+        Finally
+            IO.File.Delete(IO.Path.Combine(plugins, "Broken.dll"))
+            IO.Directory.Delete(tmp, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TrackedListsAndEnumsComeBackAsTheyWereSaved()
         Editor.Start()
         Dim g As EditTools.MyEditTools.GradientFillTool = oEditTools.OfType(Of EditTools.MyEditTools.GradientFillTool).First

@@ -13,58 +13,63 @@ Public Class SelectionToolTests
         Return ok
     End Function
 
-    ''' <summary>Row 0: A B C D in colours 1..4 on 0.</summary>
-    Private Function PageWithRow() As Page
+    ''' <summary>Rows 0 and 1: A B C D in colours 1..4 on 0.</summary>
+    Private Function PageWithRows() As Page
         Dim p = NewPage()
-        For x As Integer = 0 To 3
-            p.Scr.ScreenChar(x, 0).Update(CByte(65 + x), x + 1, 0)
+        For y As Integer = 0 To 1
+            For x As Integer = 0 To 3
+                p.Scr.ScreenChar(x, y).Update(CByte(65 + x), x + 1, 0)
+            Next
         Next
         Return p
     End Function
 
     <Fact>
     Public Sub FillPaintsTheAreaInForeAndBackAndKeepsTheCharacters()
-        Dim p = PageWithRow()
+        Dim p = PageWithRows()
         oPaintSettings.ForeColor = 14
         oPaintSettings.BackColor = 4
         Assert.True(Run(Of FillArea)(p, 1, 0, 2, 1))
         Assert.Equal({66, 14, 4}, {CInt(Cell(p, 1, 0).DosChar), Cell(p, 1, 0).ForeColor(False), Cell(p, 1, 0).BackColor})
         Assert.Equal(14, Cell(p, 2, 1).ForeColor(False))
-        Assert.Equal(4, Cell(p, 3, 0).ForeColor(False))
+        Assert.Equal(1, Cell(p, 0, 0).ForeColor(False))
+        Assert.Equal(4, Cell(p, 3, 1).ForeColor(False))
     End Sub
 
     <Fact>
     Public Sub CopyPutsTheAreaOnTheEditorsClipboard()
-        Dim p = PageWithRow()
-        Assert.True(Run(Of CopyArea)(p, 1, 0, 2, 0))
+        Dim p = PageWithRows()
+        Assert.True(Run(Of CopyArea)(p, 1, 0, 2, 1))
         Assert.Equal(66, CInt(ClipBoardDataObject.ScreenChar(0, 0).DosChar))
-        Assert.Equal(67, CInt(ClipBoardDataObject.ScreenChar(1, 0).DosChar))
+        Assert.Equal(67, CInt(ClipBoardDataObject.ScreenChar(1, 1).DosChar))
         Assert.Equal(66, CInt(Cell(p, 1, 0).DosChar))
     End Sub
 
     <Fact>
     Public Sub ClearResetsTheArea()
-        Dim p = PageWithRow()
-        Assert.True(Run(Of ClearArea)(p, 0, 0, 1, 0))
-        Assert.Equal({32, 7}, {CInt(Cell(p, 1, 0).DosChar), Cell(p, 1, 0).ForeColor(False)})
+        Dim p = PageWithRows()
+        Assert.True(Run(Of ClearArea)(p, 0, 0, 1, 1))
+        Assert.Equal({32, 7}, {CInt(Cell(p, 1, 1).DosChar), Cell(p, 1, 1).ForeColor(False)})
         Assert.Equal(67, CInt(Cell(p, 2, 0).DosChar))
     End Sub
 
     <Fact>
-    Public Sub CutTakesTheAreaAndPullsTheRestOfTheLineLeft()
-        Dim p = PageWithRow()
-        Assert.True(Run(Of CutArea)(p, 1, 0, 1, 0))
-        Assert.Equal(66, CInt(ClipBoardDataObject.ScreenChar(0, 0).DosChar))
-        Assert.Equal({65, 67, 68, 32}, {0, 1, 2, 3}.Select(Function(x) CInt(Cell(p, x, 0).DosChar)))
+    Public Sub CutTakesTheAreaAndPullsTheRestOfTheLinesLeft()
+        Dim p = PageWithRows()
+        Assert.True(Run(Of CutArea)(p, 1, 0, 2, 1))
+        Assert.Equal(67, CInt(ClipBoardDataObject.ScreenChar(1, 1).DosChar))
+        Assert.Equal({65, 68, 32, 32}, {0, 1, 2, 3}.Select(Function(x) CInt(Cell(p, x, 1).DosChar)))
+        Assert.Equal(4, Cell(p, 1, 0).ForeColor(False))
     End Sub
 
     <Fact>
     Public Sub FlipHorizontalMirrorsTheColumnsAndTheGlyphs()
-        Dim p = PageWithRow()
+        Dim p = PageWithRows()
         p.Scr.ScreenChar(4, 0).Update(CByte(221), 7, 0) ' left half block
-        Assert.True(Run(Of FlipHArea)(p, 0, 0, 4, 0))
+        Assert.True(Run(Of FlipHArea)(p, 0, 0, 4, 1))
         Assert.Equal({222, 68, 67, 66, 65}, {0, 1, 2, 3, 4}.Select(Function(x) CInt(Cell(p, x, 0).DosChar)))
         Assert.Equal(4, Cell(p, 1, 0).ForeColor(False))
+        Assert.Equal(32, CInt(Cell(p, 0, 1).DosChar))
     End Sub
 
     <Fact>
@@ -72,7 +77,7 @@ Public Class SelectionToolTests
         Dim p = NewPage()
         p.Scr.ScreenChar(0, 0).Update(CByte(220), 3, 0) ' lower half block
         p.Scr.ScreenChar(0, 1).Update(CByte(65), 5, 0)
-        Assert.True(Run(Of FlipVArea)(p, 0, 0, 0, 2))
+        Assert.True(Run(Of FlipVArea)(p, 0, 0, 1, 2))
         Assert.Equal({32, 65, 223}, {0, 1, 2}.Select(Function(y) CInt(Cell(p, 0, y).DosChar)))
         Assert.Equal(3, Cell(p, 0, 2).ForeColor(False))
     End Sub

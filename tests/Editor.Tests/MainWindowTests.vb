@@ -1,0 +1,286 @@
+Imports System.IO
+Imports ANSI_Editor
+Imports ANSI_Editor.GlobalSupport.GlobalSupport_Variables
+
+''' <summary>
+''' The main window's own jobs, as the program starts and joins them: the blank document, keys
+''' through the window's keyboard layer into KeyProcessing, undo, tabs, saving and reopening.
+''' </summary>
+Public Class MainWindowTests
+
+    Private Shared ReadOnly Property Win As AnsiEditor
+        Get
+            Return EditorHome.Window
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' A key as the window system delivers it: down and up through the application's message
+    ''' filters, as the keyboard layer receives them.
+    ''' </summary>
+    Private Shared Sub Key(k As Keys, Optional modifier As Keys = Keys.None)
+        If modifier <> Keys.None Then Send(MsgKbdMouseConstStructW32.WM_KEYDOWN, modifier)
+        Send(MsgKbdMouseConstStructW32.WM_KEYDOWN, k)
+        Send(MsgKbdMouseConstStructW32.WM_KEYUP, k)
+        If modifier <> Keys.None Then Send(MsgKbdMouseConstStructW32.WM_KEYUP, modifier)
+    End Sub
+
+    Private Shared Sub Send(msg As Integer, k As Keys)
+        Dim m As Message = Message.Create(Win.Handle, msg, New IntPtr(CInt(k)), IntPtr.Zero)
+        Application.FilterMessage(m)
+    End Sub
+
+    Private Shared Sub Type(s As String)
+        For Each c As Char In s.ToUpper
+            Key(CType(AscW(c), Keys))
+        Next
+    End Sub
+
+    Private Shared Function TS() As TabStrip
+        Return CType(Win.Controls.Find("TS", True)(0), TabStrip)
+    End Function
+
+    Private Shared Function MenuItem(name As String) As ToolStripDropDownItem
+        Dim strip As ToolStrip = CType(Win.Controls.Find("toolmnuMain", True)(0), ToolStrip)
+        Return Find(strip.Items, name)
+    End Function
+
+    Private Shared Function Find(items As ToolStripItemCollection, name As String) As ToolStripDropDownItem
+        For Each it As ToolStripItem In items
+            If it.Name = name Then Return CType(it, ToolStripDropDownItem)
+            If TypeOf it Is ToolStripDropDownItem Then
+                Dim found As ToolStripDropDownItem = Find(CType(it, ToolStripDropDownItem).DropDownItems, name)
+                If found IsNot Nothing Then Return found
+            End If
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function Row(y As Integer, Optional n As Integer = 10) As String
+        Dim s As String = ""
+        For x As Integer = 0 To n - 1
+            s &= Chr(Win.ActiveCanvas.Scr(x, y).DosChar)
+        Next
+        Return s.TrimEnd
+    End Function
+
+    <Fact>
+    Public Sub Start_OpensTheWindowWithOneBlankNewDocument()
+        EditorHome.NewWindow()
+        Assert.Equal(1, TS().Items.Count)
+        Assert.Equal("New", Win.ActiveTab.Text)
+        Assert.Equal(80, Win.ActiveCanvas.AnsiWidth)
+        Assert.Equal("", Row(0, 80))
+        Assert.False(Win.ActiveCanvas.UnsavedChanges)
+    End Sub
+
+    <Fact>
+    Public Sub Typing_InsertsAndOverwritesAtTheCursor()
+        EditorHome.NewWindow()
+        Type("AB")
+        Assert.Equal("ab", Row(0))
+        Assert.Equal(New Point(2, 0), Win.ActiveCanvas.CursorLocation)
+        Key(Keys.Home)
+        Type("C")
+        Assert.Equal(oPaintSettings.InsertModeOn, Row(0) = "cab")
+        Key(Keys.Insert)
+        Key(Keys.Home)
+        Type("D")
+        Assert.Equal(If(oPaintSettings.InsertModeOn, "dcab", "dab"), Row(0))
+        Assert.True(Win.ActiveCanvas.UnsavedChanges)
+    End Sub
+
+    <Fact>
+    Public Sub EditingKeys_MoveTheCursorDeleteAndStartANewLine()
+        EditorHome.NewWindow()
+        If Not oPaintSettings.InsertModeOn Then Key(Keys.Insert)
+        Type("ABCD")
+        Key(Keys.Left)
+        Key(Keys.Back)
+        Assert.Equal("abd", Row(0))
+        Key(Keys.Home)
+        Key(Keys.Delete)
+        Assert.Equal("bd", Row(0))
+        Key(Keys.End, Keys.ControlKey)
+        Key(Keys.Home, Keys.ControlKey)
+        Assert.Equal(New Point(0, 0), Win.ActiveCanvas.CursorLocation)
+        Key(Keys.Down)
+        Key(Keys.Right)
+        Assert.Equal(New Point(1, 1), Win.ActiveCanvas.CursorLocation)
+        Key(Keys.Home)
+        Key(Keys.Up)
+        Key(Keys.Right)
+        Key(Keys.Enter)
+        Assert.Equal(New Point(0, 1), Win.ActiveCanvas.CursorLocation)
+        Assert.Equal("bd", Row(0))
+    End Sub
+
+    <Fact>
+    Public Sub CtrlKeys_InsertAndDeleteLinesAndColumns()
+        EditorHome.NewWindow()
+        Type("AB")
+        Key(Keys.Home)
+        Key(Keys.Right, Keys.ControlKey)
+        Assert.Equal(" ab", Row(0))
+        Key(Keys.Left, Keys.ControlKey)
+        Assert.Equal("ab", Row(0))
+        Key(Keys.I, Keys.ControlKey)
+        Assert.Equal("", Row(0))
+        Assert.Equal("ab", Row(1))
+        Key(Keys.Y, Keys.ControlKey)
+        Assert.Equal("ab", Row(0))
+    End Sub
+
+    <Fact>
+    Public Sub Paste_InsertsTheClipboardText()
+        EditorHome.NewWindow()
+        Clipboard.SetText("pasted")
+        Key(Keys.V, Keys.ControlKey)
+        Assert.Equal("pasted", Row(0))
+    End Sub
+
+    <Fact>
+    Public Sub FunctionKeys_PlaceTheCharactersOfTheChosenSet()
+        EditorHome.NewWindow()
+        Key(Keys.F2, Keys.ControlKey)
+        Assert.Equal(CByte(1), oPaintSettings.CharSet)
+        Key(Keys.F1)
+        Key(Keys.F12)
+        Assert.Equal(aCharSets(1)(0), Win.ActiveCanvas.Scr(0, 0).DosChar)
+        Assert.Equal(aCharSets(1)(11), Win.ActiveCanvas.Scr(1, 0).DosChar)
+    End Sub
+
+    <Fact>
+    Public Sub NumPad_ChoosesTheForegroundAndWithCtrlTheBackground()
+        EditorHome.NewWindow()
+        Key(Keys.NumPad4)
+        Key(Keys.NumPad1, Keys.ControlKey)
+        Type("X")
+        Assert.Equal(4, Win.ActiveCanvas.Scr(0, 0).ForeColor(False))
+        Assert.Equal(1, Win.ActiveCanvas.Scr(0, 0).BackColor)
+        Assert.Equal(CShort(4), oPaintSettings.ForeColor)
+    End Sub
+
+    <Fact>
+    Public Sub Undo_TakesBackTypingLinesAndColumnsAndRedoRepeatsIt()
+        EditorHome.NewWindow()
+        Type("AB")
+        Key(Keys.Z, Keys.ControlKey)
+        Assert.Equal("a", Row(0))
+        Key(Keys.Z, Keys.ControlKey)
+        Assert.Equal("", Row(0))
+        Win.toolmnuRedo_Click(Nothing, EventArgs.Empty)
+        Assert.Equal("a", Row(0))
+        Win.ActiveCanvas.InsertLine()
+        Assert.Equal("", Row(0))
+        Win.toolmnuUndo_Click(Nothing, EventArgs.Empty)
+        Assert.Equal("a", Row(0))
+        Key(Keys.Home)
+        Key(Keys.Right, Keys.ControlKey)
+        Assert.Equal(" a", Row(0))
+        Key(Keys.Z, Keys.ControlKey)
+        Assert.Equal("a", Row(0))
+        Key(Keys.Left, Keys.ControlKey)
+        Assert.Equal("", Row(0))
+        Key(Keys.Z, Keys.ControlKey)
+        Assert.Equal("a", Row(0))
+    End Sub
+
+    <Fact>
+    Public Sub Tabs_NewSwitchAndCloseKeepADocumentOpen()
+        EditorHome.NewWindow()
+        Dim first As ICanvas = Win.ActiveCanvas
+        Win.mnuNew_Click(Nothing, EventArgs.Empty)
+        Assert.Equal(2, TS().Items.Count)
+        Assert.NotSame(first, Win.ActiveCanvas)
+        ' the Window menu holds one item per tab; its click switches back
+        Dim items = MenuItem("toolmnu_h_Window").DropDownItems.OfType(Of ToolStripMenuItem).Where(Function(i) i.Tag IsNot Nothing).ToList
+        Assert.Equal(2, items.Count)
+        items(0).PerformClick()
+        Assert.Same(first, Win.ActiveCanvas)
+        Win.CloseFile(Win.ActiveTab)
+        Assert.NotNull(Win.ActiveTab)
+        Win.CloseFile(Win.ActiveTab)
+        Assert.Equal(1, TS().Items.Count)
+        Assert.NotNull(Win.ActiveTab)
+        Assert.Equal("New", Win.ActiveTab.Text)
+        Assert.NotSame(first, Win.ActiveCanvas)
+    End Sub
+
+    <Fact>
+    Public Sub SaveAndOpen_GiveBackTheTextAndARecentFilesEntry()
+        EditorHome.NewWindow()
+        Type("SAVED")
+        Dim f As String = Path.Combine(Path.GetTempPath, "editor_" & Guid.NewGuid.ToString("N") & ".ANS")
+        Try
+            Win.ActiveCanvas.SaveToFile(f, 0, True)
+            Assert.False(Win.ActiveCanvas.UnsavedChanges)
+            Win.OpenFile(f)
+            Assert.Equal(2, TS().Items.Count)
+            Assert.Equal("saved", Row(0))
+            Assert.True(MenuItem("toolmnuRecent").Available)
+            Assert.Contains(MenuItem("toolmnuRecent").DropDownItems.Cast(Of ToolStripItem), Function(i) i.Text.Contains(Path.GetFileName(f)))
+        Finally
+            File.Delete(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Settings_AreSavedAndReadBack()
+        EditorHome.NewWindow()
+        Dim old As Integer = oSettings.MruSize
+        Try
+            oSettings.MruSize = old + 3
+            oSettings.Save()
+            Dim s As New Settings
+            s.Load()
+            Assert.Equal(old + 3, s.MruSize)
+        Finally
+            oSettings.MruSize = old
+            oSettings.Save()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DroppedFiles_OpenInNaturalOrder()
+        Dim files As String() = {"art10.ans", "Art2.ans", "art1.ans"}
+        Array.Sort(files, New AlphanumComparator.AlphanumComparator())
+        Assert.Equal({"art1.ans", "Art2.ans", "art10.ans"}, files)
+    End Sub
+
+    <Fact>
+    Public Sub StatusMessages_FadeOneAfterTheOtherInTheirColour()
+        Dim p As New TorvoNor.FadingLabelPanel With {.TimeWait = 0, .AutoFade = True}
+        p.EnqueMessage("first", False)
+        p.EnqueMessage("second", True)
+        Assert.Equal("first", p.Label)
+        Assert.Equal(p.NormalMessageForeColor, p.ForeColor)
+        For i As Integer = 1 To 100
+            If p.Label = "second" Then Exit For
+            p.Fade()
+        Next
+        Assert.Equal("second", p.Label)
+        Assert.Equal(p.ErrorMessageForeColor, p.ForeColor)
+        p.Abort()
+        Assert.Equal(TorvoNor.FadingLabelPanel.FadeFlag.IDLE, p.Status)
+    End Sub
+
+End Class
+
+''' <summary>
+''' The editor as MainModule starts it, with its window shown (without the splash).
+''' </summary>
+Friend Module EditorHome
+    Friend Window As AnsiEditor
+
+    Friend Sub NewWindow()
+        If Window IsNot Nothing Then Window.Dispose()
+        Window = MainModule.StartEditor()
+        oSettings.ShowSplash = False
+        oSettings.DefaultEditorScreen = -1
+        Window.Show()
+        Application.DoEvents()
+        Window.ActiveCanvas.Focus()
+        Application.DoEvents()
+    End Sub
+End Module
