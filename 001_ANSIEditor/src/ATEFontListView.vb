@@ -11,6 +11,8 @@ Imports System.Windows.Forms.Design
 Imports System.Security.Permissions
 Imports System.Runtime.InteropServices.Marshal
 Imports System.Runtime.InteropServices
+Imports ANSI_Editor.Fonts
+Imports ANSI_Editor.GlobalSupport
 
 <Serializable()> _
 Public Class ATEFontListView : Inherits ListView
@@ -526,7 +528,7 @@ Public Class ATEFontListView : Inherits ListView
         For c As Integer = 0 To fnt.ChunkData.CHAR_CHUNKS.Length - 1
             For ch As Integer = 0 To fnt.ChunkData.CHAR_CHUNKS(c).CHARBLOCK.Length - 1
                 For m As Integer = 0 To map.Count - 1
-                    If map(m).ColorType = MainModule.eColorType.ForeColor Then
+                    If map(m).ColorType = eColorType.ForeColor Then
                         If fnt.ChunkData.CHAR_CHUNKS(c).CHARBLOCK(ch).FORECOLOR = map(m).FromColor Then
                             fnt.ChunkData.CHAR_CHUNKS(c).CHARBLOCK(ch).FORECOLOR = map(m).ToColor
                         End If

@@ -11,6 +11,9 @@ Partial Public Class AnsiEditor
     'Wordt door de Windows Form Designer vereist
     Private components As System.ComponentModel.IContainer
 
+    ' Handled by ATEFontListView while it sits on this window.
+    Public Event MousePositionChanged(ByVal sender As Object, ByVal oldp As Point, ByVal p As Point)
+
     Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator

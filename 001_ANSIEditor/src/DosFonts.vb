@@ -235,7 +235,7 @@ Public Class DosFont
   ''' Renders the used area of a canvas into an 8-bit indexed bitmap whose pixel bytes are text-mode
   ''' colour numbers. With nocolors set, glyphs are drawn in colour 7 on colour 0.
   ''' </summary>
-  Function AnsiCanvasToBitmap(scr As AnsiCanvas, Optional nocolors As Boolean = False) As Bitmap
+  Function AnsiCanvasToBitmap(scr As Page, Optional nocolors As Boolean = False) As Bitmap
     Dim cols As Long = scr.ColumnsUsed(True)
     Dim rows As Long = scr.LinesUsed(False)
     Dim x As Integer
@@ -248,8 +248,8 @@ Public Class DosFont
     Dim x2, y1 As Integer
     Dim CrntByte, c2 As Byte
 
-    ImageWidth = CInt(cols * scr.CharW)
-    ImageHeight = CInt(rows * scr.CharH)
+    ImageWidth = CInt(cols * scr.FontSize.Width)
+    ImageHeight = CInt(rows * scr.FontSize.Height)
     ' Indexed8 uses one byte per pixel, so the stride equals the width in pixels.
     CrntPixelFormat = System.Windows.Media.PixelFormats.Indexed8
     NewImageSize = ImageWidth
@@ -265,20 +265,20 @@ Public Class DosFont
     ' Loop order matches raster order: each character row, then each pixel row within it, then
     ' across all columns. This lets CrntImgPosition advance by exactly one per pixel.
     For y2 = 0 To rows - 1
-      For y1 = 0 To (scr.CharH - 1)
+      For y1 = 0 To (scr.FontSize.Height - 1)
         For x2 = 0 To cols - 1
 
           ' Pixel row y1 of a glyph is hex characters y1*2+1 and y1*2+2 of its FntBits string; for
           ' example, row 3 reads characters 7-8.
-          rc = scr.oScreen(y2)(x2).DosChar
+          rc = scr.Scr(x2, y2).DosChar
 
           'Get the byte that represents the character and line
-          CrntByte = BinFunctions.ConvertHexToDec(Mid(FntBits(scr.FontType, rc), (y1 * 2) + 1, 2))
-          cc = scr.oScreen(y2)(x2).ForeColor
-          bg = scr.oScreen(y2)(x2).BackColor
-          ' Each glyph row supplies only the eight bits BuildFntBits packed, so CharW is expected
+          CrntByte = BinFunctions.ConvertHexToDec(Mid(FntBits(If(scr.FontSize.Height = 8, eDosFont.DOS80x50, eDosFont.DOS80x25), rc), (y1 * 2) + 1, 2))
+          cc = scr.Scr(x2, y2).ForeColor
+          bg = scr.Scr(x2, y2).BackColor
+          ' Each glyph row supplies only the eight bits BuildFntBits packed, so FontSize.Width is expected
           ' to be 8.
-          For x = 0 To (scr.CharW - 1)
+          For x = 0 To (scr.FontSize.Width - 1)
             If BinFunctions.ExamineBit(CrntByte, x + 1) Then
               If nocolors Then
                 c2 = 7

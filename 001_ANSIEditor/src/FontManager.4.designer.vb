@@ -106,10 +106,10 @@ Partial Class FontManager
     Friend WithEvents mnuImportTDF As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuSaveFont As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuDeleteFont As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents btnEdit As ANSI_Editor.SpecialButton
+    Friend WithEvents btnEdit As TorvoNor.SpecialButton
     Friend WithEvents mnuNewFont As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuClose As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents btnCancelEdit As ANSI_Editor.SpecialButton
+    Friend WithEvents btnCancelEdit As TorvoNor.SpecialButton
     Friend WithEvents mnuEditFont As System.Windows.Forms.ToolStripDropDownButton
     Friend WithEvents mnuCopyChar As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuDeleteChar As System.Windows.Forms.ToolStripMenuItem

@@ -1,3 +1,6 @@
+Imports ANSI_Editor.Fonts
+Imports ANSI_Editor.GlobalSupport
+Imports TorvoNor
 Partial Public Class FontManager
     Inherits System.Windows.Forms.Form
 

@@ -1,6 +1,9 @@
 #Region "Imports"
 
 Imports System
+Imports ANSI_Editor.Fonts
+Imports ANSI_Editor.GlobalSupport
+Imports TorvoNor
 Imports System.IO
 Imports System.Xml.XPath
 Imports System.Drawing

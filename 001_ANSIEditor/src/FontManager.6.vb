@@ -1,3 +1,5 @@
+Imports ANSI_Editor.Fonts
+Imports TorvoNor
 Imports System.IO
 Imports System.Drawing.Imaging
 

@@ -1,3 +1,4 @@
+Imports TorvoNor
 Partial Class FontManager
     Inherits System.Windows.Forms.Form
 

@@ -1,3 +1,4 @@
+Imports ANSI_Editor.Fonts
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class FontManager
     Inherits System.Windows.Forms.Form
@@ -66,37 +67,37 @@ Partial Public Class FontManager
     ''' The sixteen buttons rFC0 to rFC15 are declared here and the eight buttons rBC0 to rBC7 under
     ''' pBC. Any code that picks one of them by number must keep each group in its own range.
     ''' </summary>
-    Friend WithEvents rFC15 As ANSI_Editor.SpecialButton
-    Friend WithEvents rFC14 As ANSI_Editor.SpecialButton
-    Friend WithEvents rFC13 As ANSI_Editor.SpecialButton
-    Friend WithEvents rFC12 As ANSI_Editor.SpecialButton
-    Friend WithEvents rFC11 As ANSI_Editor.SpecialButton
-    Friend WithEvents rFC10 As ANSI_Editor.SpecialButton
-    Friend WithEvents rFC9 As ANSI_Editor.SpecialButton
-    Friend WithEvents rFC8 As ANSI_Editor.SpecialButton
-    Friend WithEvents rFC7 As ANSI_Editor.SpecialButton
-    Friend WithEvents rFC6 As ANSI_Editor.SpecialButton
-    Friend WithEvents rFC5 As ANSI_Editor.SpecialButton
-    Friend WithEvents rFC4 As ANSI_Editor.SpecialButton
-    Friend WithEvents rFC3 As ANSI_Editor.SpecialButton
-    Friend WithEvents rFC2 As ANSI_Editor.SpecialButton
-    Friend WithEvents rFC1 As ANSI_Editor.SpecialButton
-    Friend WithEvents rFC0 As ANSI_Editor.SpecialButton
+    Friend WithEvents rFC15 As TorvoNor.SpecialButton
+    Friend WithEvents rFC14 As TorvoNor.SpecialButton
+    Friend WithEvents rFC13 As TorvoNor.SpecialButton
+    Friend WithEvents rFC12 As TorvoNor.SpecialButton
+    Friend WithEvents rFC11 As TorvoNor.SpecialButton
+    Friend WithEvents rFC10 As TorvoNor.SpecialButton
+    Friend WithEvents rFC9 As TorvoNor.SpecialButton
+    Friend WithEvents rFC8 As TorvoNor.SpecialButton
+    Friend WithEvents rFC7 As TorvoNor.SpecialButton
+    Friend WithEvents rFC6 As TorvoNor.SpecialButton
+    Friend WithEvents rFC5 As TorvoNor.SpecialButton
+    Friend WithEvents rFC4 As TorvoNor.SpecialButton
+    Friend WithEvents rFC3 As TorvoNor.SpecialButton
+    Friend WithEvents rFC2 As TorvoNor.SpecialButton
+    Friend WithEvents rFC1 As TorvoNor.SpecialButton
+    Friend WithEvents rFC0 As TorvoNor.SpecialButton
     Friend WithEvents pBC As System.Windows.Forms.Panel
-    Friend WithEvents rBC7 As ANSI_Editor.SpecialButton
-    Friend WithEvents rBC6 As ANSI_Editor.SpecialButton
-    Friend WithEvents rBC5 As ANSI_Editor.SpecialButton
-    Friend WithEvents rBC4 As ANSI_Editor.SpecialButton
-    Friend WithEvents rBC3 As ANSI_Editor.SpecialButton
-    Friend WithEvents rBC2 As ANSI_Editor.SpecialButton
-    Friend WithEvents rBC1 As ANSI_Editor.SpecialButton
-    Friend WithEvents rBC0 As ANSI_Editor.SpecialButton
+    Friend WithEvents rBC7 As TorvoNor.SpecialButton
+    Friend WithEvents rBC6 As TorvoNor.SpecialButton
+    Friend WithEvents rBC5 As TorvoNor.SpecialButton
+    Friend WithEvents rBC4 As TorvoNor.SpecialButton
+    Friend WithEvents rBC3 As TorvoNor.SpecialButton
+    Friend WithEvents rBC2 As TorvoNor.SpecialButton
+    Friend WithEvents rBC1 As TorvoNor.SpecialButton
+    Friend WithEvents rBC0 As TorvoNor.SpecialButton
     Friend WithEvents lblEditChar As System.Windows.Forms.Label
     Friend WithEvents btnAddRow As System.Windows.Forms.Button
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents btnAddColumn As System.Windows.Forms.Button
-    Friend WithEvents btnCopyCharacter As ANSI_Editor.SpecialButton
-    Friend WithEvents btnDeleteCharacter As ANSI_Editor.SpecialButton
+    Friend WithEvents btnCopyCharacter As TorvoNor.SpecialButton
+    Friend WithEvents btnDeleteCharacter As TorvoNor.SpecialButton
     ''' <summary>
     ''' Each dialog instance keeps its own FileName and Filter between uses. Because there are
     ''' separate Open and Save dialogs, each one remembers its own last settings independently.
@@ -105,7 +106,7 @@ Partial Public Class FontManager
     Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
     Friend WithEvents pPreview As System.Windows.Forms.Panel
     Friend WithEvents preview As System.Windows.Forms.PictureBox
-    Friend WithEvents btnSaveCharacter As ANSI_Editor.SpecialButton
+    Friend WithEvents btnSaveCharacter As TorvoNor.SpecialButton
     Friend WithEvents mnuSaveChar As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents OpenFileDialog2 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents lblFClbl As System.Windows.Forms.ToolStripStatusLabel
@@ -118,10 +119,10 @@ Partial Public Class FontManager
     ''' FadingLabelPanelItem and FadingLabelPanel are both types in the ANSI_Editor namespace, as
     ''' are SpecialButton and AnsiCanvas.
     ''' </summary>
-    Friend WithEvents oFade As ANSI_Editor.FadingLabelPanelItem
+    Friend WithEvents oFade As TorvoNor.FadingLabelPanelItem
     Friend WithEvents btnRemoveRow As System.Windows.Forms.Button
     Friend WithEvents btnRemoveColumn As System.Windows.Forms.Button
-    Friend WithEvents btnDebugResaveFont As ANSI_Editor.SpecialButton
+    Friend WithEvents btnDebugResaveFont As TorvoNor.SpecialButton
     Friend WithEvents lblCanvasWidth As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents lblCanvasHeight As System.Windows.Forms.ToolStripStatusLabel
     ''' <summary>
@@ -139,7 +140,7 @@ Partial Public Class FontManager
     Friend WithEvents lblSHSPC2 As System.Windows.Forms.Label
     Friend WithEvents lblSHSPC1 As System.Windows.Forms.Label
     Friend WithEvents chkShowHardSpaces As System.Windows.Forms.CheckBox
-    Friend WithEvents fadeLbl As ANSI_Editor.FadingLabelPanel
+    Friend WithEvents fadeLbl As TorvoNor.FadingLabelPanel
     Friend WithEvents cms_font_savepreview As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents cms_font_exporttdf As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuExportTDF As System.Windows.Forms.ToolStripMenuItem
@@ -165,7 +166,7 @@ Partial Public Class FontManager
     ''' field. Assigning a new AnsiCanvas detaches those handlers from the old canvas and attaches
     ''' them to the new one. Setting it to Nothing leaves the handlers attached to no canvas at all.
     ''' </summary>
-    Private WithEvents charImage As AnsiCanvas
+    Private WithEvents charImage As Page
     ''' <summary>
     ''' Starts as Nothing until a font is assigned. Members must not be read through it before then.
     ''' </summary>

@@ -3160,11 +3160,15 @@ Partial Public Class Page
         ' always matches Size.
         GraphicManager = New BufferedGraphicsContext()
 
-        Using bmpTarget As New Bitmap(1, 1), MyGraphic As Graphics = Graphics.FromImage(bmpTarget)
+        ' A page laid out to no size yet (a hidden or tiny docked page) gets its buffer once it
+        ' has one: Mono's GDI+ makes no 0-pixel bitmap.
+        If Width > 0 AndAlso Height > 0 Then
+            Using bmpTarget As New Bitmap(1, 1), MyGraphic As Graphics = Graphics.FromImage(bmpTarget)
 
-            ManagedBackBuffer = GraphicManager.Allocate(MyGraphic, New Rectangle(New Point(0, 0), Size))
+                ManagedBackBuffer = GraphicManager.Allocate(MyGraphic, New Rectangle(New Point(0, 0), Size))
 
-        End Using
+            End Using
+        End If
 
 
     End Sub

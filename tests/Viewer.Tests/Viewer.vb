@@ -11,25 +11,48 @@ Public Class ViewerFixture
     Implements IDisposable
 
     Public ReadOnly Art As String = Path.Combine(Path.GetTempPath(), "ViewerTests_" & Guid.NewGuid().ToString("N"))
-    Public ReadOnly Form As ANSIViewer
+    Public Form As ANSIViewer
+    Private ReadOnly uiThread As Threading.Thread
 
+    ''' <summary>
+    ''' The window lives on its own thread with its own message loop, as under Sub Main: the
+    ''' tests run on other threads and hand their steps to it through Ui.
+    ''' </summary>
     Public Sub New()
         Directory.CreateDirectory(Art)
         Files.Write(Art)
-        MainModule.oSettings = New Settings
-        MainModule.oSettings.Load()
-        MainModule.oSettings.CodePageFontsLocation = Path.Combine(MainModule.App_Path(), "CodePageFonts")
-        MainModule.oSettings.DefaultAnimMode = False
-        MainModule.oSettings.DefaultviewerViewMode = eViewMode.Details
-        MainModule.sInitialFolder = Art
-        CShItem.FileObjectCreator = Function(f As String) New FTDetector(f)
-        Form = New ANSIViewer
-        Form.Show()
-        Viewer.Pump(500)
+        Dim ready As New Threading.ManualResetEvent(False)
+        uiThread = New Threading.Thread(
+            Sub()
+                MainModule.oSettings = New Settings
+                MainModule.oSettings.Load()
+                MainModule.oSettings.CodePageFontsLocation = Path.Combine(MainModule.App_Path(), "CodePageFonts")
+                MainModule.oSettings.DefaultAnimMode = False
+                MainModule.oSettings.DefaultviewerViewMode = eViewMode.Details
+                MainModule.sInitialFolder = Art
+                CShItem.FileObjectCreator = Function(file As String) New FTDetector(file)
+                Form = New ANSIViewer
+                AddHandler Form.Shown, Sub() ready.Set()
+                Application.Run(Form)
+            End Sub)
+        uiThread.SetApartmentState(Threading.ApartmentState.STA)
+        uiThread.IsBackground = True
+        uiThread.Start()
+        ready.WaitOne(30000)
+        Ui(Sub() Viewer.Pump(500))
     End Sub
 
+    ''' <summary>Runs a step of a test on the window's thread.</summary>
+    Public Sub Ui(action As Action)
+        Form.Invoke(action)
+    End Sub
+
+    Public Function Ui(Of T)(fn As Func(Of T)) As T
+        Return CType(Form.Invoke(fn), T)
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
-        Form.Dispose()
+        Ui(Sub() Form.Dispose())
         Try
             Directory.Delete(Art, True)
         Catch ex As IOException
@@ -96,7 +119,7 @@ Public Module Files
         b.Add(fileType)
         b.AddRange(BitConverter.GetBytes(w))
         b.AddRange(BitConverter.GetBytes(h))
-        b.AddRange(New Byte(25) {})
+        b.AddRange(New Byte(27) {})
         Return b.ToArray()
     End Function
 

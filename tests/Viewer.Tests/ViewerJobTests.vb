@@ -21,146 +21,185 @@ Public Class ViewerJobTests
 
     <Fact>
     Public Sub StartFolder_IsListedWithTypeAndSauceColumns()
-        Dim li As ListViewItem = Row("hello.ans")
-        Assert.Equal("Text / ANSI", li.SubItems(3).Text)
-        Assert.Equal({"Hello Title", "Tester", "TestGroup", "ANSi", "Character", "80", "2"},
-                     Enumerable.Range(5, 7).Select(Function(i) li.SubItems(i).Text).ToArray())
-        ' A file without SAUCE keeps the seven columns blank.
-        Assert.Equal("", Row("plain.asc").SubItems(5).Text)
-        Assert.Equal(12, Row("plain.asc").SubItems.Count)
+        f.Ui(
+            Sub()
+                Dim li As ListViewItem = Row("hello.ans")
+                Assert.Equal("Text / ANSI", li.SubItems(3).Text)
+                Assert.Equal({"Hello Title", "Tester", "TestGroup", "ANSi", "Character", "80", "2"},
+                             Enumerable.Range(5, 7).Select(Function(i) li.SubItems(i).Text).ToArray())
+                ' A file without SAUCE keeps the seven columns blank.
+                Assert.Equal("", Row("plain.asc").SubItems(5).Text)
+                Assert.Equal(12, Row("plain.asc").SubItems.Count)
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub ColumnClick_SortsByThatColumn_AndAgainTurnsTheOrderRound()
-        Dim sizes = Function() lv1.Items.Cast(Of ListViewItem)().Select(Function(li) CType(li.Tag, CShItem).Length).ToList()
-        Ui.Raise(lv1, "OnColumnClick", New ColumnClickEventArgs(1))
-        Dim asc As List(Of Long) = sizes()
-        Assert.Equal(asc.OrderBy(Function(x) x).ToList(), asc)
-        Ui.Raise(lv1, "OnColumnClick", New ColumnClickEventArgs(1))
-        Dim desc As List(Of Long) = sizes()
-        Assert.Equal(desc.OrderByDescending(Function(x) x).ToList(), desc)
-        Ui.Raise(lv1, "OnColumnClick", New ColumnClickEventArgs(0))
-        Assert.Equal("board.pcb", lv1.Items(0).Text)
+        f.Ui(
+            Sub()
+                Dim sizes = Function() lv1.Items.Cast(Of ListViewItem)().Select(Function(li) CType(li.Tag, CShItem).Length).ToList()
+                Ui.Raise(lv1, "OnColumnClick", New ColumnClickEventArgs(1))
+                Dim asc As List(Of Long) = sizes()
+                Assert.Equal(asc.OrderBy(Function(x) x).ToList(), asc)
+                Ui.Raise(lv1, "OnColumnClick", New ColumnClickEventArgs(1))
+                Dim desc As List(Of Long) = sizes()
+                Assert.Equal(desc.OrderByDescending(Function(x) x).ToList(), desc)
+                Ui.Raise(lv1, "OnColumnClick", New ColumnClickEventArgs(0))
+                Assert.Equal("board.pcb", lv1.Items(0).Text)
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub AnsiFile_IsShownInItsColours()
-        Dim img As Bitmap = CType(View(f, "hello.ans"), Bitmap)
-        Assert.Equal(80 * 8, img.Width)
-        ' "Hello " is bright yellow on blue: the first cell's top row is background.
-        Assert.Equal(Fonts.FntMgr.aDefaultColors(1).ToArgb(), img.GetPixel(0, 0).ToArgb())
-        ' "ANSI" is green: some pixel of the cell of "A" (column 6) is green.
-        Dim green As Integer = Fonts.FntMgr.aDefaultColors(2).ToArgb()
-        Assert.Contains(green, From y In Enumerable.Range(0, 16) From x In Enumerable.Range(48, 8) Select img.GetPixel(x, y).ToArgb())
+        f.Ui(
+            Sub()
+                Dim img As Bitmap = CType(View(f, "hello.ans"), Bitmap)
+                Assert.Equal(80 * 8, img.Width)
+                ' "Hello " is bright yellow on blue: the first cell's top row is background.
+                Assert.Equal(Fonts.FntMgr.aDefaultColors(1).ToArgb(), img.GetPixel(0, 0).ToArgb())
+                ' "ANSI" is green: some pixel of the cell of "A" (column 6) is green.
+                Dim green As Integer = Fonts.FntMgr.aDefaultColors(2).ToArgb()
+                Assert.Contains(green, From y In Enumerable.Range(0, 16) From x In Enumerable.Range(48, 8) Select img.GetPixel(x, y).ToArgb())
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub AnimationMode_PlaysTheFileFrameByFrame()
-        Dim chk As ToolStripMenuItem = Field(Of ToolStripMenuItem)(f.Form, "chkAnimationMode")
-        Dim pic As PictureBox = Field(Of PictureBox)(f.Form, "picView")
-        Field(Of ToolStripMenuItem)(f.Form, "toolmnuSpeed2").PerformClick()
-        Assert.Equal("Animation Speed (2,400 BPS)", Field(Of ToolStripMenuItem)(f.Form, "toolmnuAnimSpeed").Text)
-        chk.PerformClick()
-        Try
-            Assert.True(chk.Checked)
-            Dim frames As New HashSet(Of Image)
-            f.Form.SelectionChange(New CShItem(Path.Combine(f.Art, "hello.ans")))
-            Dim t As Date = Now.AddSeconds(4)
-            Do While Now < t
-                If pic.Image IsNot Nothing Then frames.Add(pic.Image)
-                Application.DoEvents()
-                Threading.Thread.Sleep(5)
-            Loop
-            Assert.True(frames.Count > 2, "frames: " & frames.Count)
-        Finally
-            chk.PerformClick()
-            f.Form.ResetCanvas()
-        End Try
+        f.Ui(
+            Sub()
+                Dim chk As ToolStripMenuItem = Field(Of ToolStripMenuItem)(f.Form, "chkAnimationMode")
+                Dim pic As PictureBox = Field(Of PictureBox)(f.Form, "picView")
+                Field(Of ToolStripMenuItem)(f.Form, "toolmnuSpeed2").PerformClick()
+                Assert.Equal("Animation Speed (2,400 BPS)", Field(Of ToolStripMenuItem)(f.Form, "toolmnuAnimSpeed").Text)
+                chk.PerformClick()
+                Try
+                    Assert.True(chk.Checked)
+                    Dim frames As New HashSet(Of Image)
+                    f.Form.SelectionChange(New CShItem(Path.Combine(f.Art, "hello.ans")))
+                    Dim t As Date = Now.AddSeconds(4)
+                    Do While Now < t
+                        If pic.Image IsNot Nothing Then frames.Add(pic.Image)
+                        Application.DoEvents()
+                        Threading.Thread.Sleep(5)
+                    Loop
+                    Assert.True(frames.Count > 2, "frames: " & frames.Count)
+                Finally
+                    chk.PerformClick()
+                    f.Form.ResetCanvas()
+                End Try
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub PcbFile_IsDrawnWithItsColourCodes()
-        Dim img As Bitmap = CType(View(f, "board.pcb"), Bitmap)
-        Assert.Equal(Fonts.FntMgr.aDefaultColors(1).ToArgb(), img.GetPixel(0, 0).ToArgb())
+        f.Ui(
+            Sub()
+                Dim img As Bitmap = CType(View(f, "board.pcb"), Bitmap)
+                Assert.Equal(Fonts.FntMgr.aDefaultColors(1).ToArgb(), img.GetPixel(0, 0).ToArgb())
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub Utf8Text_IsDrawnThroughCodePage437()
-        Dim img As Bitmap = CType(View(f, "utf8.txt"), Bitmap)
-        Assert.True(img.Width > 8 * 5)
-        ' Some pixel of the text is drawn in a colour other than the black background.
-        Assert.Contains(True, From y In Enumerable.Range(0, 16) From x In Enumerable.Range(0, 40) Select img.GetPixel(x, y).ToArgb() <> Color.Black.ToArgb())
+        f.Ui(
+            Sub()
+                Dim img As Bitmap = CType(View(f, "utf8.txt"), Bitmap)
+                Assert.True(img.Width > 8 * 5)
+                ' Some pixel of the text is drawn in a colour other than the black background.
+                Assert.Contains(True, From y In Enumerable.Range(0, 16) From x In Enumerable.Range(0, 40) Select img.GetPixel(x, y).ToArgb() <> Color.Black.ToArgb())
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub PcxPicture_IsReadThroughFreeImage()
-        Dim img As Bitmap = CType(View(f, "pic.pcx"), Bitmap)
-        Assert.Equal(New Size(4, 2), img.Size)
-        Assert.Equal(Color.Red.ToArgb(), img.GetPixel(0, 0).ToArgb())
-        Assert.Equal(Color.Blue.ToArgb(), img.GetPixel(3, 1).ToArgb())
+        f.Ui(
+            Sub()
+                Dim img As Bitmap = CType(View(f, "pic.pcx"), Bitmap)
+                Assert.Equal(New Size(4, 2), img.Size)
+                Assert.Equal(Color.Red.ToArgb(), img.GetPixel(0, 0).ToArgb())
+                Assert.Equal(Color.Blue.ToArgb(), img.GetPixel(3, 1).ToArgb())
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub TrackerMusic_PlaysAndOffersMute()
-        View(f, "song.mod")
-        Assert.True(Field(Of ToolStripMenuItem)(f.Form, "chkAudioOn").Visible)
-        f.Form.ResetCanvas()
-        Assert.False(Field(Of ToolStripMenuItem)(f.Form, "chkAudioOn").Visible)
+        f.Ui(
+            Sub()
+                View(f, "song.mod")
+                Assert.True(Field(Of ToolStripMenuItem)(f.Form, "chkAudioOn").Visible)
+                f.Form.ResetCanvas()
+                Assert.False(Field(Of ToolStripMenuItem)(f.Form, "chkAudioOn").Visible)
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub TheDrawFontFile_ListsItsFonts()
-        Dim panel As Control = Field(Of SplitContainer)(f.Form, "SplitContainer1").Panel2
-        f.Form.SelectionChange(New CShItem(Path.Combine(f.Art, "font.tdf")))
-        Assert.True(WaitFor(Function() panel.Controls.OfType(Of TDFList)().Any()))
-        f.Form.ResetCanvas()
+        f.Ui(
+            Sub()
+                Dim panel As Control = Field(Of SplitContainer)(f.Form, "SplitContainer1").Panel2
+                f.Form.SelectionChange(New CShItem(Path.Combine(f.Art, "font.tdf")))
+                Assert.True(WaitFor(Function() panel.Controls.OfType(Of TDFList)().Any()))
+                f.Form.ResetCanvas()
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub Export_WritesTheTextAsUnicodeAndAsHtml()
-        Dim sFile As String = Path.Combine(f.Art, "hello.ans")
-        Dim txt As Byte() = f.Form.ExportText(sFile, sExportType.Unicode)
-        Assert.Equal({&HFF, &HFE}, txt.Take(2).Select(Function(b) CInt(b)).ToArray())
-        Assert.Equal("Hello ANSI world" & vbCrLf & "Blink" & vbCrLf, Encoding.Unicode.GetString(txt, 2, txt.Length - 2))
-        Dim html As String = Encoding.UTF8.GetString(f.Form.ExportText(sFile, sExportType.HTML))
-        Assert.Contains("<span style=""color:#FFFF55;background-color:#0000AA"">Hello </span>", html)
-        ' A picture has no text to export.
-        Assert.Null(f.Form.ExportText(Path.Combine(f.Art, "pic.pcx"), sExportType.Unicode))
+        f.Ui(
+            Sub()
+                Dim sFile As String = Path.Combine(f.Art, "hello.ans")
+                Dim txt As Byte() = f.Form.ExportText(sFile, sExportType.Unicode)
+                Assert.Equal({&HFF, &HFE}, txt.Take(2).Select(Function(b) CInt(b)).ToArray())
+                Assert.Equal("Hello ANSI world" & vbCrLf & "Blink" & vbCrLf, Encoding.Unicode.GetString(txt, 2, txt.Length - 2))
+                Dim html As String = Encoding.UTF8.GetString(f.Form.ExportText(sFile, sExportType.HTML))
+                Assert.Contains("<span style=""color:#FFFF55;background-color:#0000AA"">Hello </span>", html)
+                ' A picture has no text to export.
+                Assert.Null(f.Form.ExportText(Path.Combine(f.Art, "pic.pcx"), sExportType.Unicode))
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub ViewMode_IsKeptForTheNextRun()
-        Field(Of ToolStripMenuItem)(f.Form, "mnuViewList").PerformClick()
-        Try
-            Assert.Equal(System.Windows.Forms.View.List, lv1.View)
-            Dim s As New Settings
-            s.Load()
-            Assert.Equal(eViewMode.List, s.DefaultviewerViewMode)
-        Finally
-            Field(Of ToolStripMenuItem)(f.Form, "mnuViewDetails").PerformClick()
-        End Try
+        f.Ui(
+            Sub()
+                Field(Of ToolStripMenuItem)(f.Form, "mnuViewList").PerformClick()
+                Try
+                    Assert.Equal(System.Windows.Forms.View.List, lv1.View)
+                    Dim s As New Settings
+                    s.Load()
+                    Assert.Equal(eViewMode.List, s.DefaultviewerViewMode)
+                Finally
+                    Field(Of ToolStripMenuItem)(f.Form, "mnuViewDetails").PerformClick()
+                End Try
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub TreeSetRoot_MakesTheChosenFolderTheTop_AndSetToDesktopGoesBack()
-        Dim tree As ExpTree = Field(Of ExpTree)(f.Form, "ExpTree1")
-        Assert.Equal(f.Art, tree.SelectedItem.Path)
-        Field(Of ToolStripMenuItem)(f.Form, "mnuChangeRoot").PerformClick()
-        Assert.Equal(f.Art, tree.RootItem.Path)
-        Field(Of ToolStripMenuItem)(f.Form, "mnuSetToDesktop").PerformClick()
-        Assert.Equal("Desktop", tree.RootItem.DisplayName)
-        tree.ExpandANode(New CShItem(f.Art))
-        Pump(200)
+        f.Ui(
+            Sub()
+                Dim tree As ExpTree = Field(Of ExpTree)(f.Form, "ExpTree1")
+                Assert.Equal(f.Art, tree.SelectedItem.Path)
+                Field(Of ToolStripMenuItem)(f.Form, "mnuChangeRoot").PerformClick()
+                Assert.Equal(f.Art, tree.RootItem.Path)
+                Field(Of ToolStripMenuItem)(f.Form, "mnuSetToDesktop").PerformClick()
+                Assert.Equal("Desktop", tree.RootItem.DisplayName)
+                tree.ExpandANode(New CShItem(f.Art))
+                Pump(200)
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub RegisterExtensions_PointsTheExtensionAtTheViewer()
-        Using dlg As New RegisterExtensions
-            dlg.RegisterATEViewer()
-            dlg.RegisterExtension(".ans", FileTyp.AnsiAscii)
-        End Using
-        Dim sType As String = CStr(Registry.CurrentUser.OpenSubKey("Software\Classes\.ans").GetValue(Nothing))
-        Dim sCommand As String = CStr(Registry.CurrentUser.OpenSubKey("Software\Classes\" & sType & "\shell\open\command").GetValue(Nothing))
-        Assert.EndsWith("ANSI-Viewer.exe"" ""%1""", sCommand)
+        f.Ui(
+            Sub()
+                Using dlg As New RegisterExtensions
+                    dlg.RegisterATEViewer()
+                    dlg.RegisterExtension(".ans", FileTyp.AnsiAscii)
+                End Using
+                Dim sType As String = CStr(Registry.CurrentUser.OpenSubKey("Software\Classes\.ans").GetValue(Nothing))
+                Dim sCommand As String = CStr(Registry.CurrentUser.OpenSubKey("Software\Classes\" & sType & "\shell\open\command").GetValue(Nothing))
+                Assert.EndsWith("ANSI-Viewer.exe"" ""%1""", sCommand)
+            End Sub)
     End Sub
 End Class
