@@ -41,10 +41,10 @@ Partial Public Class FontManager
     Dim UnsavedFontChanges As Boolean = False
 
     Private Sub FontManager_Load(sender As Object, e As System.EventArgs) Handles Me.Load
-        oMain.sp.PauseActiveChild()
+        oPaintSettings.PauseTimer = True
         'turn off updating the cursor for the main window 
-        GlobalCursorBackup = oMain.GlobalCursor
-        oMain.GlobalCursor = Nothing
+        GlobalCursorBackup = oPaintSettings.GlobalCursor
+        oPaintSettings.GlobalCursor = Nothing
         Me.Cursor = Cursors.Default
         pPreview.Top = topMenu.Height + pLetters.Height
         pPreview.Left = 0
@@ -66,19 +66,14 @@ Partial Public Class FontManager
 
         pcs.PanelType = MyColorPanel.ePanelType.CharSelectPanel
         pcl.PanelType = MyColorPanel.ePanelType.ColorSelectPanel
-        charImage = New AnsiCanvas(New Point(25, 15), New Point(5, 10), New Point(40, 20), New Point(25, 15))
+        charImage = New Page(25, 15)
+        charImage.MinCanvasSize = New MySize(5, 10)
         charImage.Name = "charImage"
         pEdit.Controls.Add(charImage)
         charImage.Location = New Point(135, 75)
-        ' These values are copied onto the canvas before its Sel...Changed events are hooked up,
-        ' so none of the Sel...Changed handlers run for the initial settings.
-        charImage.SelBackColor = SelBackColor
-        charImage.SelCharSet = SelCharSet
-        charImage.SelForeColor = SelForeColor
-        charImage.SelShowGrid = SelShowGrid
-        charImage.FontType = SelCharSize
-        charImage.DrawHardSpaces = True
-        charImage.StopKeyInput()
+        charImage.ShowGrid = oPaintSettings.ShowGrid
+        charImage.ShowHardSpaces = True
+        oMain.StopKeyInput()
         Me.fadeLbl.Top = Me.lblEditChar.Height + 10
         Me.oFade.TextAlign = ContentAlignment.MiddleCenter
 
@@ -120,7 +115,7 @@ Partial Public Class FontManager
         ' Every control in pCharsets must be a RadioButton with a non-empty Tag. The first Tag
         ' equal to the canvas character set wins.
         For Each r As RadioButton In pCharsets.Controls
-            If r.Tag.ToString = charImage.SelCharSet.ToString Then
+            If r.Tag.ToString = oPaintSettings.CharSet.ToString Then
                 ' Checking a radio button here does not call ChrSetSelected because those handlers
                 ' are attached only further down; the same order holds for the fore and back color
                 ' buttons below.
@@ -156,18 +151,18 @@ Partial Public Class FontManager
 
         ' The selected colors are used as indexes into aColors, so they must lie within that
         ' array.
-        lblForeColor.BackColor = oDosFont.aColors(CInt(charImage.SelForeColor))
-        lblBackColor.BackColor = oDosFont.aColors(CInt(charImage.SelBackColor))
+        lblForeColor.BackColor = FntMgr.aColors(CInt(oPaintSettings.ForeColor))
+        lblBackColor.BackColor = FntMgr.aColors(CInt(oPaintSettings.BackColor))
 
         For Each r As SpecialButton In pFC.Controls
-            If r.Tag.ToString = charImage.SelForeColor.ToString Then
+            If r.Tag.ToString = oPaintSettings.ForeColor.ToString Then
                 r.Checked = True
                 Exit For
             End If
         Next
 
         For Each r As SpecialButton In pBC.Controls
-            If r.Tag.ToString = charImage.SelBackColor.ToString Then
+            If r.Tag.ToString = oPaintSettings.BackColor.ToString Then
                 r.Checked = True
                 Exit For
             End If
@@ -205,7 +200,6 @@ Partial Public Class FontManager
         AddHandler charImage.UnsavedChangesChanged, AddressOf char_changes
         preview.BackgroundImageLayout = ImageLayout.None
         AddHandler preview.BackgroundImageChanged, AddressOf previewimagechanged
-        charImage.FontEditMode = True
         
         If System.IO.File.Exists(FontsCollectionIndex) Then
             ' Binding stays suspended while every font is added and is resumed after the last one.
@@ -221,6 +215,10 @@ Partial Public Class FontManager
             Next
             AnsiFontBindingSource.ResumeBinding()
             fnts.Update()
+        ElseIf Fonts Is Nothing Then
+            ' No index yet: an empty collection, which keeps its fonts and index there.
+            Fonts = New AnsiFonts
+            Fonts.LoadListFromIndex(FontsCollectionIndex)
         End If
         ' With no fonts, only New Font stays enabled, and -1 is passed to SelectFont for no
         ' selection.
@@ -299,12 +297,9 @@ Partial Public Class FontManager
         AddHandler mnuSaveChar.Click, AddressOf btnSaveCharacter_Click
         AddHandler mnuCopyChar.Click, AddressOf btnCopyCharacter_Click
         AddHandler mnuDeleteChar.Click, AddressOf btnDeleteCharacter_Click
-        AddHandler charImage.SelBackColorChanged, AddressOf SelBackColorChanged
-        AddHandler charImage.SelCharSetChanged, AddressOf SelCharSetChanged
-        AddHandler charImage.SelForeColorChanged, AddressOf SelForeColorChanged
-        AddHandler charImage.SelFontTypeChanged, AddressOf SelFontTypeChanged
-        AddHandler charImage.SelShowGridChanged, AddressOf SelShowGridChanged
-        AddHandler charImage.SelInsertModeChanged, AddressOf SelInsertModeChanged
+        AddHandler oPaintSettings.BackColorChanged, AddressOf SelBackColorChanged
+        AddHandler oPaintSettings.CharSetChanged, AddressOf SelCharSetChanged
+        AddHandler oPaintSettings.ForeColorChanged, AddressOf SelForeColorChanged
 
         AddHandler btnCopyCharacter.GotFocus, AddressOf FocusHandler
         AddHandler btnDeleteCharacter.GotFocus, AddressOf FocusHandler
@@ -401,9 +396,7 @@ Partial Public Class FontManager
         lblCanvasWidth.Text = CStr(charImage.AnsiWidth)
         lblCanvasHeight.Text = CStr(charImage.AnsiHeight)
         AddHandler chkShowHardSpaces.CheckedChanged, AddressOf chkShowHardSpaces_CheckedChanged
-        AddHandler charImage.CanvasScaleLimitReached, AddressOf canvas_CanvasScaleLimitReached
-        AddHandler charImage.CanvasFullScalable, AddressOf canvas_CanvasFullScalable
-        AddHandler charImage.CanvasSizeChanged, AddressOf canvas_CanvasSizeChanged
+        AddHandler charImage.AnsiResolutionChanged, AddressOf canvas_CanvasSizeChanged
         AddHandler fnts.DoubleClick, AddressOf fnts_doubleclick
         AddHandler cms_fnts.Closed, AddressOf SelectionMenu_closed
         AddHandler cms_fnts.Opening, AddressOf SelectionMenu_Opening
@@ -431,17 +424,173 @@ Partial Public Class FontManager
         
     End Sub
     ''' <summary>
-    ''' The labels always show the new size; the old size is not used.
+    ''' The labels always show the canvas' new size.
     ''' </summary>
-    Private Sub canvas_CanvasSizeChanged(sender As Object, oldsz As System.Drawing.Size, newsz As System.Drawing.Size)
-        lblCanvasWidth.Text = CStr(newsz.Width)
-        lblCanvasHeight.Text = CStr(newsz.Height)
+    Private Sub canvas_CanvasSizeChanged(sender As Object, e As System.EventArgs)
+        lblCanvasWidth.Text = CStr(charImage.AnsiWidth)
+        lblCanvasHeight.Text = CStr(charImage.AnsiHeight)
     End Sub
 
     Private Sub SelectionMenu_closed(sender As Object, e As System.Windows.Forms.ToolStripDropDownClosedEventArgs)
         If e.CloseReason <> ToolStripDropDownCloseReason.ItemClicked Then
 
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Makes the font at list index idx the current font, shows its preview and checks the letters
+    ''' it defines. -1 selects no font.
+    ''' </summary>
+    Private Sub SelectFont(ByVal idx As Integer, ByVal bForceUpdate As Boolean)
+        If idx = -1 Then
+            CurrFont = Nothing
+            CurrFontIdx = -1
+            preview.BackgroundImage = Nothing
+            Exit Sub
+        End If
+        CurrFont = fnts.Items(idx)
+        CurrFontIdx = Fonts.FindIndex(Function(oT As AnsiFont) oT.ID = CurrFont.ID)
+        RefreshPreview(CurrFontIdx, bForceUpdate)
+        For i As Integer = 33 To 126
+            CType(ControlByName("c" & i, pLetters, 3), CheckBox).Checked = CurrFont.Characters(i - 33).Defined
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Shows the preview of Fonts(idx), drawing it anew when forced or when the font has changed.
+    ''' </summary>
+    Private Sub RefreshPreview(ByVal idx As Integer, ByVal bForceUpdate As Boolean)
+        If bForceUpdate OrElse Fonts(idx).PreviewInvalid OrElse Fonts(idx).PreviewImage Is Nothing Then
+            Fonts(idx).PreviewImage = New ATEFont(Fonts(idx)).CreatePreviewImage("", 7, 0)
+            Fonts(idx).PreviewInvalid = False
+        End If
+        preview.BackgroundImage = Fonts(idx).PreviewImage
+    End Sub
+
+    ''' <summary>
+    ''' "Edit" starts editing the current font on a backup of its characters; "Save" saves the
+    ''' edited font and ends edit mode.
+    ''' </summary>
+    Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If CurrFont Is Nothing Then Exit Sub
+        If Not bEditMode Then
+            BackupCurrentFont(CurrFont.Clone)
+            bEditMode = True
+            EnableEditModeControls()
+        Else
+            If charImage.UnsavedChanges Then btnSaveCharacter_Click(btnSaveCharacter, EventArgs.Empty)
+            Fonts.SaveSingleItem(CurrFont.ID)
+            UnsavedFontChanges = False
+            bEditMode = False
+            DisableEditModeControls()
+            RefreshPreview(CurrFontIdx, False)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Ends edit mode and gives the font back the characters it had when editing began.
+    ''' </summary>
+    Private Sub btnCancelEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If bCopyCharMode Then EndCopyCharacterMode()
+        CurrFont.Characters = FontBackup.Characters
+        charImage.UnsavedChanges = False
+        UnsavedFontChanges = False
+        bEditMode = False
+        DisableEditModeControls()
+        SelectFont(fnts.SelectedIndex, False)
+    End Sub
+
+    Private Sub mnuNewFont_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim [oF] As New AnsiFont("")
+        If Not EditFontProperties([oF]) Then Exit Sub
+        Fonts.Add([oF])
+        Fonts.SaveSingleItem([oF].ID)
+        AnsiFontBindingSource.Add([oF])
+        lblChars.Text = Fonts.Count.ToString & " Fonts"
+        EnableFileMenuItems()
+        fnts.SelectedIndex = fnts.Items.Count - 1
+    End Sub
+
+    Private Sub mnuFontProperties_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If CurrFont Is Nothing OrElse Not EditFontProperties(CurrFont) Then Exit Sub
+        Fonts.SaveSingleItem(CurrFont.ID)
+        RefreshPreview(CurrFontIdx, False)
+        fnts.Refresh()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the properties of f in the FontProperties dialog and, on OK, writes them to f.
+    ''' </summary>
+    Private Function EditFontProperties(ByVal f As AnsiFont) As Boolean
+        Dim frm As New FontProperties
+        frm.txtFontName.Text = f.Name
+        frm.txtCreatedBy.Text = f.CreatedBy
+        frm.rASCII.Checked = (f.FontType = eAnsiFontTypes.AsciiFont)
+        frm.txtLetterSpacing.Value = f.LetterSpacing
+        frm.txtSpaceWidth.Value = f.SpaceWidth
+        frm.txtEmptyLineHeight.Value = f.EmptyLineHeight
+        frm.txtBaseLineHeight.Value = f.BaseLineHeight
+        frm.txtLineSpacing.Value = f.LineSpacing
+        frm.txtAllowOverLap.Checked = f.AllowOverLap
+        frm.chkUpperEqLower.Checked = f.UpperEqLower
+        frm.rLower.Checked = (f.AllCase = eLetterCase.LowerCase)
+        frm.txtDateCreated.Text = f.DateCreated
+        frm.txtLastChanged.Text = f.LastChanged
+        frm.lblFontID.Text = f.ID
+        If frm.ShowDialog <> Windows.Forms.DialogResult.OK Then Return False
+        f.Name = frm.txtFontName.Text
+        f.CreatedBy = frm.txtCreatedBy.Text
+        f.FontType = If(frm.rASCII.Checked, eAnsiFontTypes.AsciiFont, eAnsiFontTypes.AnsiFont)
+        f.LetterSpacing = CInt(frm.txtLetterSpacing.Value)
+        f.SpaceWidth = CInt(frm.txtSpaceWidth.Value)
+        f.EmptyLineHeight = CInt(frm.txtEmptyLineHeight.Value)
+        f.BaseLineHeight = CInt(frm.txtBaseLineHeight.Value)
+        f.LineSpacing = CInt(frm.txtLineSpacing.Value)
+        f.AllowOverLap = frm.txtAllowOverLap.Checked
+        f.UpperEqLower = frm.chkUpperEqLower.Checked
+        f.AllCase = If(frm.rLower.Checked, eLetterCase.LowerCase, eLetterCase.UpperCase)
+        f.PreviewInvalid = True
+        Return True
+    End Function
+
+    Private Sub fnts_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        SelectFont(fnts.SelectedIndex, False)
+    End Sub
+
+    Private Sub fnts_click(ByVal sender As Object, ByVal e As System.EventArgs)
+        pPreview.AutoScrollPosition = New Point(0, 0)
+    End Sub
+
+    Private Sub fnts_doubleclick(ByVal sender As Object, ByVal e As System.EventArgs)
+        If fnts.SelectedIndex <> -1 AndAlso Not bEditMode Then btnEdit_Click(btnEdit, EventArgs.Empty)
+    End Sub
+
+    Private Sub preview_click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Not pPreview.Focused Then pPreview.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' The checked button's Tag is the character set, fore colour or back colour it stands for.
+    ''' Changes that come from the paint settings (bUpdFromCanvas) are not written back to them.
+    ''' </summary>
+    Private Sub ChrSetSelected(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Not sender.Checked Then Exit Sub
+        pcs.SelCharSet = CByte(sender.Tag)
+        If Not bUpdFromCanvas Then oPaintSettings.CharSet = pcs.SelCharSet
+    End Sub
+
+    Private Sub FCColorChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Not sender.Checked Then Exit Sub
+        pcl.SelForeColor = CByte(sender.Tag)
+        lblForeColor.BackColor = FntMgr.aColors(pcl.SelForeColor)
+        If Not bUpdFromCanvas Then oPaintSettings.ForeColor = pcl.SelForeColor
+    End Sub
+
+    Private Sub BCColorChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Not sender.Checked Then Exit Sub
+        pcl.SelBackColor = CByte(sender.Tag)
+        lblBackColor.BackColor = FntMgr.aColors(pcl.SelBackColor)
+        If Not bUpdFromCanvas Then oPaintSettings.BackColor = pcl.SelBackColor
     End Sub
 
 End Class

@@ -185,7 +185,7 @@ Partial Public Class FontManager
                         CurrFont.ColorReMap(rcm.ColorMapps)
                         CurrFont.PreviewInvalid = True
                         CurrFontIdx = Fonts.FindIndex(Function(oT As AnsiFont) oT.ID = CurrFont.ID)
-                        RefreshPreview(CurrCharIdx, False)
+                        RefreshPreview(CurrFontIdx, False)
                         Fonts.SaveSingleItem(CurrFont.ID)
                         Dim i As Integer
                         Dim idx As Integer = -1
@@ -244,17 +244,17 @@ Partial Public Class FontManager
         ' Only an active editor resumes its timer and key input. Deactivation always pauses
         ' them, visible or not.
         If charImage.Visible Then
-            charImage.AppHasFocus = True
+            oMain.AppHasFocus = True
             charImage.PauseTimer = False
-            charImage.ResumeKeyInput()
+            oMain.ResumeKeyInput()
             If Not charImage.Focused Then charImage.Focus()
         End If
     End Sub
 
     Private Sub me_deactivate(ByVal sender As Object, ByVal e As System.EventArgs)
-        charImage.AppHasFocus = False
+        oMain.AppHasFocus = False
         charImage.PauseTimer = True
-        charImage.StopKeyInput()
+        oMain.StopKeyInput()
     End Sub
 
     Private Sub me_Mousemove(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -408,7 +408,7 @@ Partial Public Class FontManager
                             ' Each cell gets its own new ScreenChar, filled through Clone from
                             ' the editor cell, instead of holding the editor's object.
                             Fonts(CurrFontIdx).Characters(idx).CharData(i)(j) = New ScreenChar
-                            Fonts(CurrFontIdx).Characters(idx).CharData(i)(j).Clone(charImage.oScreen(i)(j))
+                            Fonts(CurrFontIdx).Characters(idx).CharData(i)(j).Clone(charImage.Scr(j, i))
                         Next j
                     Next i
                     Fonts(CurrFontIdx).PreviewInvalid = True
@@ -481,7 +481,7 @@ Partial Public Class FontManager
             btnSaveCharacter.Visible = False
 
             If Fonts(CurrFontIdx).Characters(CurrCharIdx).Defined Then
-                charImage.Reset(Fonts(CurrFontIdx).Characters(CurrCharIdx).CharData, False, False)
+                charImage.Reset(New ScreenCharPage(Fonts(CurrFontIdx).Characters(CurrCharIdx).CharData))
                 ' BaseLineHeight is tested as a Boolean, so a height of zero hides the
                 ' baseline.
                 If Fonts(CurrFontIdx).BaseLineHeight Then
@@ -496,7 +496,7 @@ Partial Public Class FontManager
             Else
                 ' An undefined character opens on a blank screen from CreateNewScreen(25, 15),
                 ' and copy and delete stay hidden.
-                charImage.Reset(AnsiCanvas.CreateNewScreen(25, 15), False, False)
+                charImage.Reset(New ScreenCharPage(Page.CreateNewScreen(25, 15)))
                 charImage.Invalidate()
                 btnCopyCharacter.Visible = False
                 btnDeleteCharacter.Visible = False
@@ -599,9 +599,9 @@ Partial Public Class FontManager
         ' being disabled above.
         btnEdit.Enabled = True
 
-        charImage.AppHasFocus = False
+        oMain.AppHasFocus = False
         charImage.PauseTimer = True
-        charImage.StopKeyInput()
+        oMain.StopKeyInput()
 
 
         Application.DoEvents()
@@ -655,9 +655,9 @@ Partial Public Class FontManager
         mnuFiles.Enabled = True
         fnts.Enabled = False
 
-        charImage.AppHasFocus = True
+        oMain.AppHasFocus = True
         charImage.PauseTimer = False
-        charImage.ResumeKeyInput()
+        oMain.ResumeKeyInput()
         Application.DoEvents()
         Application.UseWaitCursor = False
     End Sub

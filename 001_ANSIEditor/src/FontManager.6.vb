@@ -1,5 +1,6 @@
 Imports ANSI_Editor.Fonts
 Imports TorvoNor
+Imports ANSI_Editor.GlobalSupport
 Imports System.IO
 Imports System.Drawing.Imaging
 
@@ -94,7 +95,7 @@ Partial Public Class FontManager
                 ' Canvas key input and its timer stay off for the whole copy mode.
                 ' EndCopyCharacterMode turns both back on.
                 charImage.PauseTimer = True
-                charImage.StopKeyInput()
+                oMain.StopKeyInput()
                 BeginCopyCharacterMode()
                 If Not charImage.Focused Then charImage.Focus()
                 If oFade.Status <> FadingLabelPanel.FadeFlag.IDLE Then
@@ -114,9 +115,9 @@ Partial Public Class FontManager
             RemoveHandler Me.KeyDown, AddressOf me_keydown
             RemoveHandler charImage.KeyDown, AddressOf me_keydown
             FinalizeCopyCharacterMode()
-            charImage.StopKeyInput()
+            oMain.StopKeyInput()
             charImage.PauseTimer = False
-            charImage.ResumeKeyInput()
+            oMain.ResumeKeyInput()
             If Not charImage.Focused Then charImage.Focus()
             Application.DoEvents()
         Catch ex As Exception
@@ -133,9 +134,8 @@ Partial Public Class FontManager
         If bDel Then
             Fonts(CurrFontIdx).Characters(CurrCharIdx).DeleteChar()
             UnsavedFontChanges = True
-            ' The cleared canvas gets a new 25 x 15 screen and a display limit of 40 x 20.
-            charImage.Reset(AnsiCanvas.CreateNewScreen(25, 15), False, False)
-            charImage.MaxDisplaySize = New Point(40, 20)
+            ' The cleared canvas gets a new 25 x 15 screen.
+            charImage.Reset(New ScreenCharPage(Page.CreateNewScreen(25, 15)))
             ' The checkbox name is built from the character code. For example, "A" gives "c65".
             CType(InterfaceRoutines.ControlByName("c" & Asc(CurrChar), pLetters, 3), CheckBox).Checked = False
             btnSaveCharacter.Visible = False
@@ -257,9 +257,9 @@ Partial Public Class FontManager
                 ' the last row's cells.
                 ReDim line(W - 1)
                 For x = 0 To W - 1
-                    FC = charImage.oScreen(y)(x).ForeColor
-                    BC = charImage.oScreen(y)(x).BackColor
-                    DC = charImage.oScreen(y)(x).DosChar
+                    FC = charImage.Scr(x, y).ForeColor
+                    BC = charImage.Scr(x, y).BackColor
+                    DC = charImage.Scr(x, y).DosChar
                     ' A blank cell (DosChar 32 or 255) on background 0 is always stored with
                     ' foreground 7, whatever was drawn. For example, 32/FC 4/BC 0 is saved as
                     ' 32/7/0, since the foreground of a blank cell is not visible.
@@ -279,7 +279,7 @@ Partial Public Class FontManager
         Application.DoEvents()
     End Sub
 
-    Private Sub SelForeColorChanged(ByVal sender As Object, ByVal SelFC As Byte)
+    Private Sub SelForeColorChanged(ByVal oldFC As Short, ByVal SelFC As Short)
         ' bUpdFromCanvas is raised only around the Checked assignment, so handlers fired by that
         ' change see the update as coming from the canvas. The direct call afterwards runs with
         ' the flag cleared.
@@ -290,7 +290,7 @@ Partial Public Class FontManager
         FCColorChanged(CType(InterfaceRoutines.ControlByName("rFC" & SelFC, pcl, 3), SpecialButton), System.EventArgs.Empty)
     End Sub
 
-    Private Sub SelBackColorChanged(ByVal sender As Object, ByVal SelBC As Byte)
+    Private Sub SelBackColorChanged(ByVal oldBC As Short, ByVal SelBC As Short)
         bUpdFromCanvas = True
         ' Background buttons are looked up in pcl as well, named "rBC" plus the colour number.
         CType(InterfaceRoutines.ControlByName("rBC" & SelBC, pcl, 3), SpecialButton).Checked = True
@@ -298,7 +298,7 @@ Partial Public Class FontManager
         BCColorChanged(CType(InterfaceRoutines.ControlByName("rBC" & SelBC, pcl, 3), SpecialButton), System.EventArgs.Empty)
     End Sub
 
-    Private Sub SelCharSetChanged(ByVal sender As Object, ByVal SelCS As Byte)
+    Private Sub SelCharSetChanged(ByVal oldCS As Byte, ByVal SelCS As Byte)
         bUpdFromCanvas = True
         ' Character set radio buttons live in pcs, named "rCS" plus the set number.
         CType(InterfaceRoutines.ControlByName("rCS" & SelCS, pcs, 3), RadioButton).Checked = True
@@ -312,19 +312,11 @@ Partial Public Class FontManager
         oMain.mnuGrid_Click(oMain.toolmnuGrid, System.EventArgs.Empty)
     End Sub
 
-    Private Sub SelFontTypeChanged(ByVal sender As Object, ByVal fntt As eDosFont)
-        If fntt = eDosFont.DOS80x25 Then
-            oMain.mnu80x25_Click(oMain.toolmnu80x25Mode, System.EventArgs.Empty)
-        ElseIf fntt = eDosFont.DOS80x50 Then
-            oMain.mnu80x50_Click(oMain.toolmnu80x50Mode, System.EventArgs.Empty)
-        End If
-    End Sub
-
     Private Sub SelInsertModeChanged(ByVal sender As Object, ByVal insmode As Boolean)
         oMain.mnuInsert_Click(oMain.toolmnuInsert, System.EventArgs.Empty)
         ' The label is read after the main form's handler runs, so it shows the mode after the
         ' change.
-        If charImage.SelInsertMode Then
+        If oPaintSettings.InsertModeOn Then
             lblIns.Text = "INS"
         Else
             lblIns.Text = "OVR"

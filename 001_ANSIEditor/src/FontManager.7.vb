@@ -1,3 +1,4 @@
+Imports ANSI_Editor.GlobalSupport
 Imports System.Windows.Threading
 Imports System.Drawing.Imaging
 
@@ -229,7 +230,7 @@ Partial Public Class FontManager
             Else
                 If Fonts(Me.CurrFontIdx).Characters(i).Defined Then
                     'copy to canvas
-                    Me.charImage.Reset(Fonts(Me.CurrFontIdx).Characters(i).CharData, False, False)
+                    Me.charImage.Reset(New ScreenCharPage(Fonts(Me.CurrFontIdx).Characters(i).CharData))
                     ' Baseline settings are copied from the font onto the canvas before it is
                     ' measured.
                     If Fonts(Me.CurrFontIdx).BaseLineHeight Then
@@ -260,7 +261,7 @@ Partial Public Class FontManager
                                 ' Each cell gets its own new ScreenChar filled by Clone, not the
                                 ' canvas's object.
                                 Fonts(Me.CurrFontIdx).Characters(i).CharData(y)(x) = New ScreenChar
-                                CType(Fonts(Me.CurrFontIdx).Characters(i).CharData(y)(x), ScreenChar).Clone(CType(Me.charImage.oScreen(y)(x), ScreenChar))
+                                CType(Fonts(Me.CurrFontIdx).Characters(i).CharData(y)(x), ScreenChar).Clone(CType(Me.charImage.Scr(x, y), ScreenChar))
                             Next x
                         Next y
                         ' Called after CharData is rebuilt, so it works on the trimmed data.
@@ -271,7 +272,7 @@ Partial Public Class FontManager
         Next i
         ' The loop leaves the last processed character on the canvas, so the selected one is
         ' loaded back.
-        Me.charImage.Reset(Fonts(Me.CurrFontIdx).Characters(Me.CurrCharIdx).CharData, False, False)
+        Me.charImage.Reset(New ScreenCharPage(Fonts(Me.CurrFontIdx).Characters(Me.CurrCharIdx).CharData))
         ' Marked as unsaved, since every character may now differ from the stored font.
         Me.UnsavedFontChanges = True
         Application.UseWaitCursor = False
@@ -312,9 +313,12 @@ Partial Public Class FontManager
     End Sub
 
     Private Sub FormIsClosing(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.FormClosed
-        ' On close the active child is resumed and the global cursor set back from the backup.
-        oMain.sp.ResumeActiveChild()
-        oMain.GlobalCursor = Me.GlobalCursorBackup
+        ' On close the timers are resumed and the global cursor set back from the backup.
+        oPaintSettings.PauseTimer = False
+        oPaintSettings.GlobalCursor = Me.GlobalCursorBackup
+        RemoveHandler oPaintSettings.BackColorChanged, AddressOf SelBackColorChanged
+        RemoveHandler oPaintSettings.CharSetChanged, AddressOf SelCharSetChanged
+        RemoveHandler oPaintSettings.ForeColorChanged, AddressOf SelForeColorChanged
     End Sub
 
 End Class

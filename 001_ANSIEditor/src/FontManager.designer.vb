@@ -54,7 +54,7 @@ Partial Class FontManager
         Me.rFC10.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(86, Byte), Integer), CType(CType(254, Byte), Integer), CType(CType(86, Byte), Integer))
         Me.rFC10.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(86, Byte), Integer), CType(CType(254, Byte), Integer), CType(CType(86, Byte), Integer))
         Me.rFC10.RadioButtonGroup = Me.pFC
-        Me.rFC10.Radius = 0
+        Me.rFC10.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rFC10.Size = New System.Drawing.Size(20, 20)
         Me.rFC10.TabIndex = 2
         Me.rFC10.TabStop = False
@@ -100,7 +100,7 @@ Partial Class FontManager
         Me.rFC9.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(86, Byte), Integer), CType(CType(86, Byte), Integer), CType(CType(254, Byte), Integer))
         Me.rFC9.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(86, Byte), Integer), CType(CType(86, Byte), Integer), CType(CType(254, Byte), Integer))
         Me.rFC9.RadioButtonGroup = Me.pFC
-        Me.rFC9.Radius = 0
+        Me.rFC9.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rFC9.Size = New System.Drawing.Size(20, 20)
         Me.rFC9.TabIndex = 2
         Me.rFC9.TabStop = False
@@ -146,7 +146,7 @@ Partial Class FontManager
         Me.rFC8.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(86, Byte), Integer), CType(CType(86, Byte), Integer), CType(CType(86, Byte), Integer))
         Me.rFC8.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(86, Byte), Integer), CType(CType(86, Byte), Integer), CType(CType(86, Byte), Integer))
         Me.rFC8.RadioButtonGroup = Me.pFC
-        Me.rFC8.Radius = 0
+        Me.rFC8.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rFC8.Size = New System.Drawing.Size(20, 20)
         Me.rFC8.TabIndex = 2
         Me.rFC8.TabStop = False
@@ -193,7 +193,7 @@ Partial Class FontManager
         Me.rFC7.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer))
         Me.rFC7.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer))
         Me.rFC7.RadioButtonGroup = Me.pFC
-        Me.rFC7.Radius = 0
+        Me.rFC7.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rFC7.Size = New System.Drawing.Size(20, 20)
         Me.rFC7.TabIndex = 2
         Me.rFC7.TabStop = False
@@ -239,7 +239,7 @@ Partial Class FontManager
         Me.rFC6.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rFC6.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rFC6.RadioButtonGroup = Me.pFC
-        Me.rFC6.Radius = 0
+        Me.rFC6.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rFC6.Size = New System.Drawing.Size(20, 20)
         Me.rFC6.TabIndex = 2
         Me.rFC6.TabStop = False
@@ -285,7 +285,7 @@ Partial Class FontManager
         Me.rFC5.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(170, Byte), Integer))
         Me.rFC5.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(170, Byte), Integer))
         Me.rFC5.RadioButtonGroup = Me.pFC
-        Me.rFC5.Radius = 0
+        Me.rFC5.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rFC5.Size = New System.Drawing.Size(20, 20)
         Me.rFC5.TabIndex = 2
         Me.rFC5.TabStop = False
@@ -331,7 +331,7 @@ Partial Class FontManager
         Me.rFC4.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rFC4.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rFC4.RadioButtonGroup = Me.pFC
-        Me.rFC4.Radius = 0
+        Me.rFC4.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rFC4.Size = New System.Drawing.Size(20, 20)
         Me.rFC4.TabIndex = 2
         Me.rFC4.TabStop = False
@@ -377,7 +377,7 @@ Partial Class FontManager
         Me.rFC3.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer))
         Me.rFC3.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer))
         Me.rFC3.RadioButtonGroup = Me.pFC
-        Me.rFC3.Radius = 0
+        Me.rFC3.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rFC3.Size = New System.Drawing.Size(20, 20)
         Me.rFC3.TabIndex = 2
         Me.rFC3.TabStop = False
@@ -423,7 +423,7 @@ Partial Class FontManager
         Me.rFC2.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rFC2.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rFC2.RadioButtonGroup = Me.pFC
-        Me.rFC2.Radius = 0
+        Me.rFC2.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rFC2.Size = New System.Drawing.Size(20, 20)
         Me.rFC2.TabIndex = 2
         Me.rFC2.TabStop = False
@@ -469,7 +469,7 @@ Partial Class FontManager
         Me.rFC1.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(170, Byte), Integer))
         Me.rFC1.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(170, Byte), Integer))
         Me.rFC1.RadioButtonGroup = Me.pFC
-        Me.rFC1.Radius = 0
+        Me.rFC1.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rFC1.Size = New System.Drawing.Size(20, 20)
         Me.rFC1.TabIndex = 2
         Me.rFC1.TabStop = False
@@ -515,7 +515,7 @@ Partial Class FontManager
         Me.rFC0.NormalColorA = System.Drawing.Color.Black
         Me.rFC0.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(10, Byte), Integer), CType(CType(10, Byte), Integer), CType(CType(10, Byte), Integer))
         Me.rFC0.RadioButtonGroup = Me.pFC
-        Me.rFC0.Radius = 0
+        Me.rFC0.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rFC0.Size = New System.Drawing.Size(20, 20)
         Me.rFC0.TabIndex = 2
         Me.rFC0.TabStop = False
@@ -577,7 +577,7 @@ Partial Class FontManager
         Me.rBC7.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer))
         Me.rBC7.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer))
         Me.rBC7.RadioButtonGroup = Me.pBC
-        Me.rBC7.Radius = 0
+        Me.rBC7.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rBC7.Size = New System.Drawing.Size(20, 20)
         Me.rBC7.TabIndex = 2
         Me.rBC7.TabStop = False
@@ -623,7 +623,7 @@ Partial Class FontManager
         Me.rBC6.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rBC6.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rBC6.RadioButtonGroup = Me.pBC
-        Me.rBC6.Radius = 0
+        Me.rBC6.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rBC6.Size = New System.Drawing.Size(20, 20)
         Me.rBC6.TabIndex = 2
         Me.rBC6.TabStop = False
@@ -669,7 +669,7 @@ Partial Class FontManager
         Me.rBC5.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(170, Byte), Integer))
         Me.rBC5.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(170, Byte), Integer))
         Me.rBC5.RadioButtonGroup = Me.pBC
-        Me.rBC5.Radius = 0
+        Me.rBC5.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rBC5.Size = New System.Drawing.Size(20, 20)
         Me.rBC5.TabIndex = 2
         Me.rBC5.TabStop = False
@@ -715,7 +715,7 @@ Partial Class FontManager
         Me.rBC4.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rBC4.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rBC4.RadioButtonGroup = Me.pBC
-        Me.rBC4.Radius = 0
+        Me.rBC4.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rBC4.Size = New System.Drawing.Size(20, 20)
         Me.rBC4.TabIndex = 2
         Me.rBC4.TabStop = False
@@ -761,7 +761,7 @@ Partial Class FontManager
         Me.rBC3.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer))
         Me.rBC3.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer))
         Me.rBC3.RadioButtonGroup = Me.pBC
-        Me.rBC3.Radius = 0
+        Me.rBC3.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rBC3.Size = New System.Drawing.Size(20, 20)
         Me.rBC3.TabIndex = 2
         Me.rBC3.TabStop = False
@@ -807,7 +807,7 @@ Partial Class FontManager
         Me.rBC2.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rBC2.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rBC2.RadioButtonGroup = Me.pBC
-        Me.rBC2.Radius = 0
+        Me.rBC2.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rBC2.Size = New System.Drawing.Size(20, 20)
         Me.rBC2.TabIndex = 2
         Me.rBC2.TabStop = False
@@ -853,7 +853,7 @@ Partial Class FontManager
         Me.rBC1.NormalColorA = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(170, Byte), Integer))
         Me.rBC1.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(170, Byte), Integer))
         Me.rBC1.RadioButtonGroup = Me.pBC
-        Me.rBC1.Radius = 0
+        Me.rBC1.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rBC1.Size = New System.Drawing.Size(20, 20)
         Me.rBC1.TabIndex = 2
         Me.rBC1.TabStop = False
@@ -900,7 +900,7 @@ Partial Class FontManager
         Me.rBC0.NormalColorA = System.Drawing.Color.Black
         Me.rBC0.NormalColorB = System.Drawing.Color.FromArgb(CType(CType(10, Byte), Integer), CType(CType(10, Byte), Integer), CType(CType(10, Byte), Integer))
         Me.rBC0.RadioButtonGroup = Me.pBC
-        Me.rBC0.Radius = 0
+        Me.rBC0.BorderRadius = New RentaZa.Math.Radius(0)
         Me.rBC0.Size = New System.Drawing.Size(20, 20)
         Me.rBC0.TabIndex = 2
         Me.rBC0.TabStop = False

@@ -32,9 +32,9 @@ Public Module MainModule
         ' The code-page fonts and their index ship in the program's CodePageFonts folder, used
         ' unless the setting names another folder that holds an index. The fonts collection keeps
         ' its own index (ATE-FontIndex.sdf); where none exists yet, the collection is the
-        ' program's folder with the empty index shipped there.
+        ' program's ANSIFonts folder with the empty index shipped there.
         If Not IO.File.Exists(IO.Path.Combine(oSettings.CodePageFontsLocation, "CodePageFontsIndex.sdf")) Then oSettings.CodePageFontsLocation = IO.Path.Combine(AppFolder, "CodePageFonts")
-        If Not IO.File.Exists(IO.Path.Combine(oSettings.FontsCollectionPath, "ATE-FontIndex.sdf")) Then oSettings.FontsCollectionPath = AppFolder
+        If Not IO.File.Exists(IO.Path.Combine(oSettings.FontsCollectionPath, "ATE-FontIndex.sdf")) Then oSettings.FontsCollectionPath = IO.Path.Combine(AppFolder, "ANSIFonts")
         My.MySettings.Default("ATE_CodePageFontsIndexConnectionString") = "Data Source=" & IO.Path.Combine(oSettings.CodePageFontsLocation, "CodePageFontsIndex.sdf")
         My.MySettings.Default("ATE_FontIndexConnectionString") = "Data Source=" & IO.Path.Combine(oSettings.FontsCollectionPath, "ATE-FontIndex.sdf")
         oPaintSettings = New PaintSettings

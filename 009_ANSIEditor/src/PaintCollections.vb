@@ -3,24 +3,25 @@
 ''' </summary>
 Public Class UndoCollection
     Inherits ObjectModel.Collection(Of UndoObject)
+    Implements IUndoCollection
     ''' <summary>
     ''' Cap on stored undo steps. There is no setter, so it stays at 500.
     ''' </summary>
     Private MaxCount As Integer = 500
 
     ' event
-    Public Event CountChanged(sender As Object, e As EventArgs)
+    Public Event CountChanged(sender As Object, e As EventArgs) Implements IUndoCollection.CountChanged
 
     ''' <summary>
     ''' Skips the event when already empty, so clearing an empty history raises nothing.
     ''' </summary>
-    Protected Overrides Sub ClearItems()
+    Protected Overrides Sub ClearItems() Implements IUndoCollection.ClearItems
         If Count > 0 Then
             MyBase.ClearItems()
             RaiseEvent CountChanged(Me, EventArgs.Empty)
         End If
     End Sub
-    Protected Overrides Sub RemoveItem(index As Integer)
+    Protected Overrides Sub RemoveItem(index As Integer) Implements IUndoCollection.RemoveItem
         Try
             MyBase.RemoveItem(index)
             RaiseEvent CountChanged(Me, EventArgs.Empty)
@@ -41,6 +42,9 @@ Public Class UndoCollection
         Catch ex As Exception
             Throw
         End Try
+    End Sub
+    Private Sub InsertUndoItem(index As Integer, item As IUndoObject) Implements IUndoCollection.InsertItem
+        InsertItem(index, CType(item, UndoObject))
     End Sub
 End Class
 

@@ -17,7 +17,7 @@ Public Class FontsTests
         Directory.CreateDirectory(sDir)
         FormatsHome.Init()
         ' The fonts collection starts as the empty index that ships beside the program.
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ATE-FontIndex.sdf"), Path.Combine(sDir, "ATE-FontIndex.sdf"))
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ANSIFonts", "ATE-FontIndex.sdf"), Path.Combine(sDir, "ATE-FontIndex.sdf"))
         oSettings.FontsCollectionPath = sDir
     End Sub
 

@@ -32,7 +32,7 @@ Namespace My
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),
-         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=|DataDirectory|\ATE-FontIndex.sdf")>
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=|DataDirectory|\ANSIFonts\ATE-FontIndex.sdf")>
         Public ReadOnly Property ATE_FontIndexConnectionString() As String
             Get
                 Return CType(Me("ATE_FontIndexConnectionString"), String)
