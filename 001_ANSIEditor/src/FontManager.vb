@@ -560,8 +560,8 @@ Partial Public Class FontManager
     Friend WithEvents lblMouseY As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents lblIns As System.Windows.Forms.ToolStripStatusLabel
     ''' <summary>
-    ''' FadingLabelPanelItem and FadingLabelPanel are both types in the ANSI_Editor namespace, as
-    ''' are SpecialButton and AnsiCanvas.
+    ''' FadingLabelPanelItem and FadingLabelPanel are both types in the TorvoNor namespace, as is
+    ''' SpecialButton.
     ''' </summary>
     Friend WithEvents oFade As TorvoNor.FadingLabelPanelItem
     Friend WithEvents btnRemoveRow As System.Windows.Forms.Button
@@ -607,7 +607,7 @@ Partial Public Class FontManager
 
     ''' <summary>
     ''' Because this field is declared WithEvents, any Handles clause on charImage follows the
-    ''' field. Assigning a new AnsiCanvas detaches those handlers from the old canvas and attaches
+    ''' field. Assigning a new Page detaches those handlers from the old canvas and attaches
     ''' them to the new one. Setting it to Nothing leaves the handlers attached to no canvas at all.
     ''' </summary>
     Private WithEvents charImage As Page
