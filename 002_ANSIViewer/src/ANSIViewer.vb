@@ -1170,6 +1170,8 @@ Public Class ANSIViewer
                     Try
                         oXBin = New FileTypeXBIN
                         oXBin.Load(sFile)
+                    Catch ex As Threading.ThreadAbortException
+                        ' UpdatePicView ends this thread once the picture has arrived: not a loading error.
                     Catch ex As Exception
                         Me.FireAsync(update, My.Resources.ErrorLoadingFile, False)
                         Exit Sub
@@ -1185,6 +1187,8 @@ Public Class ANSIViewer
                                 ioXbin = Nothing
                             End If
                             oXBin = Nothing
+                        Catch ex As Threading.ThreadAbortException
+                            ' UpdatePicView ends this thread once the picture has arrived: not a loading error.
                         Catch ex As Exception
                             Me.FireAsync(update, My.Resources.ErrorLoadingFile, False)
                             Exit Sub
@@ -1195,6 +1199,8 @@ Public Class ANSIViewer
                     Dim bAnim As Boolean = False
                     Try
                         abyFile = File.ReadAllBytes(sFile)
+                    Catch ex As Threading.ThreadAbortException
+                        ' UpdatePicView ends this thread once the picture has arrived: not a loading error.
                     Catch ex As Exception
                         Me.FireAsync(update, My.Resources.ErrorLoadingFile, False)
                         Exit Sub
@@ -1353,6 +1359,8 @@ Public Class ANSIViewer
 
                         End If
 
+                    Catch ex As Threading.ThreadAbortException
+                        ' UpdatePicView ends this thread once the picture has arrived: not a loading error.
                     Catch ex As Exception
                         CurrentFrame = Nothing
                         Me.FireAsync(update, My.Resources.ErrorLoadingFile, False)
@@ -1362,6 +1370,8 @@ Public Class ANSIViewer
                         Dim abyFile() As Byte = Nothing
                         Try
                             abyFile = File.ReadAllBytes(sFile)
+                        Catch ex As Threading.ThreadAbortException
+                            ' UpdatePicView ends this thread once the picture has arrived: not a loading error.
                         Catch ex As Exception
                             CurrentFrame = Nothing
                             Me.FireAsync(update, My.Resources.ErrorLoadingFile, False)
@@ -1397,6 +1407,8 @@ Public Class ANSIViewer
                             oBass.FadeInMusic(100)
                         End If
 
+                    Catch ex As Threading.ThreadAbortException
+                        ' UpdatePicView ends this thread once the picture has arrived: not a loading error.
                     Catch ex As Exception
                         CurrentFrame = Nothing
                         Me.FireAsync(update, My.Resources.ErrorLoadingFile, False)
@@ -1408,6 +1420,8 @@ Public Class ANSIViewer
                         Me.FireAsync(update, CurrBMP.Clone, False)
                         CurrBMP.Dispose()
                         CurrBMP = Nothing
+                    Catch ex As Threading.ThreadAbortException
+                        ' UpdatePicView ends this thread once the picture has arrived: not a loading error.
                     Catch ex As Exception
                         CurrentFrame = Nothing
                         Me.FireAsync(update, My.Resources.ErrorLoadingFile, False)
@@ -1438,6 +1452,8 @@ Public Class ANSIViewer
                             oStream.Close()
                             oStream.Dispose()
                         End If
+                    Catch ex As Threading.ThreadAbortException
+                        ' UpdatePicView ends this thread once the picture has arrived: not a loading error.
                     Catch ex As Exception
                         Me.FireAsync(update, My.Resources.ErrorLoadingFile, False)
                     End Try
@@ -1463,6 +1479,8 @@ Public Class ANSIViewer
                             Me.FireAsync(update, My.Resources.ErrorLoadingFile, False)
                         End If
                         RemoveHandler oTDFLIstFile.ReadError, AddressOf TDFReadError
+                    Catch ex As Threading.ThreadAbortException
+                        ' UpdatePicView ends this thread once the picture has arrived: not a loading error.
                     Catch ex As Exception
                         Me.FireAsync(update, My.Resources.ErrorLoadingFile, False)
                     End Try
@@ -1480,6 +1498,8 @@ Public Class ANSIViewer
                             img.Dispose()
                             img = Nothing
                         End If
+                    Catch ex As Threading.ThreadAbortException
+                        ' UpdatePicView ends this thread once the picture has arrived: not a loading error.
                     Catch ex As Exception
                         Me.FireAsync(update, My.Resources.ErrorLoadingFile, False)
                     End Try

@@ -503,14 +503,14 @@ Public Class FileTypeAVT
             If sChar = "-1" Or sChar = "-2" Or sChar = "-3" Then
                 Select Case sChar
                     Case "-1"
-                        Screen.Item(Ypos).Item(XPos) = New ScreenChar(32, CByte(ForeColor + Bold), BackColor, Blink, Reversed)
+                        Screen.Item(Ypos)(XPos) = New ScreenChar(32, CByte(ForeColor + Bold), BackColor, Blink, Reversed)
                     Case "-2"
                     Case "-3"
                         bGoRight = False
                 End Select
             Else
                 If sChar.Length = 1 Then
-                    Screen.Item(Ypos).Item(XPos) = New ScreenChar(Asc(sChar), ForeColor + Bold, BackColor, Blink, Reversed)
+                    Screen.Item(Ypos)(XPos) = New ScreenChar(Asc(sChar), ForeColor + Bold, BackColor, Blink, Reversed)
                 End If
             End If
         End If

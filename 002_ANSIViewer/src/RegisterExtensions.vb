@@ -48,9 +48,10 @@ Public Class RegisterExtensions
         oRegKey = GetRegistryKey(sSubKey)
         If oRegKey IsNot Nothing Then
             oRegKey.Close()
-            ' Registry.SetValue takes the full key name including its root. An empty REG_NONE
-            ' value named after the ProgID is how OpenWithProgids lists a handler.
-            Registry.SetValue(("HKEY_CURRENT_USER\\" & sSubKey).Replace("\\", "\"), sTypeName, New Byte() {}, RegistryValueKind.None)
+            ' Registry.SetValue takes the full key name including its root. An empty value named
+            ' after the ProgID is how OpenWithProgids lists a handler; it is written as binary,
+            ' the kind Mono's registry can hold (it has no REG_NONE).
+            Registry.SetValue(("HKEY_CURRENT_USER\\" & sSubKey).Replace("\\", "\"), sTypeName, New Byte() {}, RegistryValueKind.Binary)
         End If
 
         'Delete UserChoice so that control Panel defaults is not over-riding the app registration

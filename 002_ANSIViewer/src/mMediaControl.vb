@@ -20,21 +20,8 @@ Public Module mMediaControl 'Encapsulated Media Control Library
 #Region "Windows API declarations"
     Declare Function ShowCursor Lib "user32" (ByVal bShow As Long) As Long
 
-    Declare Function GetShortPathName Lib "kernel32.dll" Alias "GetShortPathNameA" ( _
-       ByVal lpszLongPath As String, _
-       ByVal lpszShortPath As String, _
-       ByVal cchBuffer As Integer) As Integer
-
-    Declare Function mciSendString Lib "winmm.dll" Alias "mciSendStringA" ( _
-        ByVal lpstrCommand As String, _
-        ByVal lpstrReturnString As String, _
-        ByVal uReturnLength As Integer, _
-        ByVal hwndCallback As Integer) As Integer
-
-    Declare Function mciGetErrorString Lib "winmm.dll" Alias "mciGetErrorStringA" ( _
-        ByVal dwError As Integer, _
-        ByVal lpstrBuffer As String, _
-        ByVal uLength As Integer) As Integer
+    ' mciSendString, mciGetErrorString and GetShortPathName come from the winmm stand-in
+    ' (stubs/Winmm): the Windows multimedia DLL is not to be had here.
 
 #End Region
 

@@ -141,6 +141,7 @@ Public Module Files
         pal(0) = 12 : pal(4) = 255 : pal(9) = 255
         File.WriteAllBytes(Path.Combine(dir, "pic.pcx"), pcx.Concat(New Byte() {&HC4, 1, &HC4, 2}).Concat(pal).ToArray())
         File.WriteAllBytes(Path.Combine(dir, "song.mod"), New Byte(1083) {})
+        File.WriteAllBytes(Path.Combine(dir, "sound.wav"), Encoding.ASCII.GetBytes("RIFF" & ChrW(36) & ChrW(0) & ChrW(0) & ChrW(0) & "WAVEfmt "))
         File.WriteAllBytes(Path.Combine(dir, "font.tdf"), TheDrawFont())
     End Sub
 

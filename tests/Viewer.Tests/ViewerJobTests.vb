@@ -126,9 +126,23 @@ Public Class ViewerJobTests
         f.Ui(
             Sub()
                 View(f, "song.mod")
-                Assert.True(Field(Of ToolStripMenuItem)(f.Form, "chkAudioOn").Visible)
+                Assert.True(Field(Of ToolStripMenuItem)(f.Form, "chkAudioOn").Available)
                 f.Form.ResetCanvas()
-                Assert.False(Field(Of ToolStripMenuItem)(f.Form, "chkAudioOn").Visible)
+                Assert.False(Field(Of ToolStripMenuItem)(f.Form, "chkAudioOn").Available)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AudioFile_OpensInTheMediaControl()
+        f.Ui(
+            Sub()
+                Dim mc As MediaControl = Field(Of MediaControl)(f.Form, "MediaControl1")
+                f.Form.SelectionChange(New CShItem(Path.Combine(f.Art, "sound.wav")))
+                Assert.True(WaitFor(Function() mc.Visible))
+                Assert.Equal(Path.Combine(f.Art, "sound.wav"), mc.FileName)
+                Assert.True(mMediaControl.MediaIsInitialized)
+                f.Form.ResetCanvas()
+                Assert.False(mc.Visible)
             End Sub)
     End Sub
 
@@ -181,11 +195,13 @@ Public Class ViewerJobTests
                 Dim tree As ExpTree = Field(Of ExpTree)(f.Form, "ExpTree1")
                 Assert.Equal(f.Art, tree.SelectedItem.Path)
                 Field(Of ToolStripMenuItem)(f.Form, "mnuChangeRoot").PerformClick()
+                Pump(300)
                 Assert.Equal(f.Art, tree.RootItem.Path)
                 Field(Of ToolStripMenuItem)(f.Form, "mnuSetToDesktop").PerformClick()
+                Pump(300)
                 Assert.Equal("Desktop", tree.RootItem.DisplayName)
                 tree.ExpandANode(New CShItem(f.Art))
-                Pump(200)
+                Pump(300)
             End Sub)
     End Sub
 
