@@ -10,7 +10,7 @@ Partial Public Class AnsiEditor
     Private oCharSetViewer As SystemFontsManager.CharSelector
     Private bCharSetChanged As Boolean = False
     ''' <summary>Set when the user cancels closing a file with unsaved changes.</summary>
-    Private bAbortClosing As Boolean = False
+    Friend bAbortClosing As Boolean = False
     ''' <summary>Guards the Ctrl shortcuts of KeyProcessing against running twice at once.</summary>
     Private isExecuting As Boolean = False
     Private FontsIndexDBLocation As String = ""

@@ -119,7 +119,7 @@ Partial Public Class AnsiEditor
         Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.chkEraserMaskColor = New System.Windows.Forms.CheckBox()
-        Me.sp = New System.Windows.Forms.SplitContainer()
+        Me.sp = New mySplitPanel()
         Me.pToolSelection = New ANSI_Editor.ToolSelection()
         Me.pToolPanel = New System.Windows.Forms.Panel()
         Me.CharSetSelection1 = New ANSI_Editor.CharSetSelection()

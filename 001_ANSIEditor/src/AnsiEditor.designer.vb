@@ -53,7 +53,7 @@ Partial Class AnsiEditor
     Friend WithEvents lblINS As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
     Public WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents sp As System.Windows.Forms.SplitContainer
+    Friend WithEvents sp As mySplitPanel
     Friend WithEvents pTextInfo As System.Windows.Forms.Panel
     Friend WithEvents toolmnuClearScr As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents chkEraserMaskColor As System.Windows.Forms.CheckBox

@@ -5,9 +5,10 @@ Imports System.ComponentModel
 Imports System.Drawing
 Imports Microsoft.VisualBasic
 Imports Microsoft.DirectX.DirectInput
+Imports ANSI_Editor.GlobalSupport
 
 ''' <summary>
-''' Document window for one drawing. It hosts an AnsiCanvas and mirrors the canvas's selections into
+''' Document window for one drawing. It hosts a Page and mirrors the paint settings into
 ''' the main window's palette, menus and status labels.
 ''' </summary>
 Public Class AnsiFile
@@ -17,7 +18,7 @@ Public Class AnsiFile
     Public Event PositionChanged(ByVal sender As Object, ByVal NewPos As Drawing.Point)
     Public WithEvents activhook As UserActivityHook
 
-    Public WithEvents Canvas As AnsiCanvas
+    Public WithEvents Canvas As Page
 
 
     ''' <summary>
@@ -41,7 +42,8 @@ Public Class AnsiFile
         _id = Guid.NewGuid.ToString("N")
 
 
-        Canvas = New AnsiCanvas(New Drawing.Point(80, 30), New Drawing.Point(80, 30), New Drawing.Point(80, 30), New Drawing.Point(80, 30))
+        Canvas = New Page(80, 30)
+        Canvas.MinCanvasSize = New MySize(80, 30)
 
 
 
@@ -51,27 +53,20 @@ Public Class AnsiFile
             .Location = New Point(0, 0)
 
 
-            ' Starts the canvas with the editor's current selections, so a new document matches
-            ' the palette already chosen.
-            .SelBackColor = SelBackColor
-            .SelCharSet = SelCharSet
-            .SelForeColor = SelForeColor
-            .SelShowGrid = SelShowGrid
-            .FontType = SelCharSize
-            If oMain.GlobalCursor IsNot Nothing Then
-                .Cursor = oMain.GlobalCursor
+            ' Starts the canvas with the editor's grid setting; colours and character set are
+            ' read from the paint settings.
+            .ShowGrid = oPaintSettings.ShowGrid
+            If oPaintSettings.GlobalCursor IsNot Nothing Then
+                .Cursor = oPaintSettings.GlobalCursor
             Else
                 .Cursor = Cursors.IBeam
             End If
             AddHandler .CursorUpdated, AddressOf Canvas_cursorupd
             AddHandler .Resize, AddressOf Canvas_resize
 
-            AddHandler .SelBackColorChanged, AddressOf Canvas_SelBackColorChanged
-            AddHandler .SelCharSetChanged, AddressOf Canvas_SelCharsetChanged
-            AddHandler .SelForeColorChanged, AddressOf Canvas_SelForeColorChanged
-            AddHandler .SelFontTypeChanged, AddressOf Canvas_SelFontTypeChanged
-            AddHandler .SelShowGridChanged, AddressOf Canvas_SelShowGridChanged
-            AddHandler .SelInsertModeChanged, AddressOf Canvas_SelInsertModeChanged
+            AddHandler oPaintSettings.BackColorChanged, AddressOf Canvas_SelBackColorChanged
+            AddHandler oPaintSettings.CharSetChanged, AddressOf Canvas_SelCharsetChanged
+            AddHandler oPaintSettings.ForeColorChanged, AddressOf Canvas_SelForeColorChanged
             ' Undo and redo share one handler because it re-evaluates both menu items.
             AddHandler .UndoStack.CountChanged, AddressOf Canvas_UndoStackChanged
             AddHandler .RedoStack.CountChanged, AddressOf Canvas_UndoStackChanged
@@ -80,7 +75,6 @@ Public Class AnsiFile
             AddHandler .MousePositionChanged, AddressOf canvas_mousepositionchanged
             AddHandler PreviewKeyDown, AddressOf me_keypreview
             AddHandler KeyDown, AddressOf me_keydown
-            AddHandler .DXKeyDown, AddressOf Canvas_DXKeyDown
             AddHandler FormClosing, AddressOf me_Closing
             AddHandler LocationChanged, AddressOf me_movefinished
             AddHandler ResizeBegin, AddressOf me_ResizeBegin
@@ -98,13 +92,13 @@ Public Class AnsiFile
             mHt = mHt - SystemInformation.VerticalResizeBorderThickness
             mWd = mWd - SystemInformation.HorizontalResizeBorderThickness
             mHt = mHt - SystemInformation.MenuButtonSize.Height
-            ' Caps the window at the drawing's pixel size. For example, 80 columns at CharW 8
+            ' Caps the window at the drawing's pixel size. For example, 80 columns of 8 px
             ' limit the width to 640.
-            If mHt > (.AnsiHeight * .CharH) Then
-                mHt = (.AnsiHeight * .CharH)
+            If mHt > (.AnsiHeight * .FontSize.Height) Then
+                mHt = (.AnsiHeight * .FontSize.Height)
             End If
-            If mWd > (.AnsiWidth * .CharW) Then
-                mWd = (.AnsiWidth * .CharW)
+            If mWd > (.AnsiWidth * .FontSize.Width) Then
+                mWd = (.AnsiWidth * .FontSize.Width)
             End If
             Me.Size = oMain.sp.Panel2.ClientSize
             .Dock = DockStyle.Fill
@@ -112,7 +106,7 @@ Public Class AnsiFile
             Me.ClientSize = New Point(mWd, mHt)
             ' Keeps the document from growing past the panel that hosts it.
             MyBase.MaximumSize = oMain.sp.Panel2.ClientSize
-            .DetermineControlSize()
+            .ResizePage()
         End With
     End Sub
     ''' <summary>
@@ -135,12 +129,11 @@ Public Class AnsiFile
 
     End Sub
     ''' <summary>
-    ''' The display limit becomes the whole drawing. The window may grow one extra cell plus 25 px
-    ''' per axis, so 80 columns at CharW 8 allow 640 + 8 + 25 = 673.
+    ''' The window may grow to the whole drawing, one extra cell plus 25 px per axis, so 80
+    ''' columns of 8 px allow 640 + 8 + 25 = 673.
     ''' </summary>
     Private Sub AnsiResolutionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Canvas.MaxDisplaySize = New Point(Canvas.AnsiWidth, Canvas.AnsiHeight)
-        MyBase.MaximumSize = New Point((Canvas.AnsiWidth * Canvas.CharW) + Canvas.CharW + 25, (Canvas.AnsiHeight * Canvas.CharH) + Canvas.CharH + 25)
+        MyBase.MaximumSize = New Point((Canvas.AnsiWidth * Canvas.FontSize.Width) + Canvas.FontSize.Width + 25, (Canvas.AnsiHeight * Canvas.FontSize.Height) + Canvas.FontSize.Height + 25)
 
     End Sub
     ''' <summary>
@@ -153,19 +146,19 @@ Public Class AnsiFile
         scrbest = False
         scrnot = False
         Dim x, vwd, vht, vspc, hspc As Integer
-        ' Columns hidden by a vertical scrollbar. For example, 17 px over CharW 8 gives 2, and the
+        ' Columns hidden by a vertical scrollbar. For example, 17 px over 8 px cells gives 2, and the
         ' remainder raises it to 3.
-        hspc = CInt(SystemInformation.VerticalScrollBarWidth / Canvas.CharW)
-        If (SystemInformation.VerticalScrollBarWidth Mod Canvas.CharW) <> 0 Then
+        hspc = CInt(SystemInformation.VerticalScrollBarWidth / Canvas.FontSize.Width)
+        If (SystemInformation.VerticalScrollBarWidth Mod Canvas.FontSize.Width) <> 0 Then
             hspc = hspc + 1
         End If
-        vspc = CInt(SystemInformation.HorizontalScrollBarHeight / Canvas.CharH)
-        If (SystemInformation.HorizontalScrollBarHeight Mod Canvas.CharH) <> 0 Then
+        vspc = CInt(SystemInformation.HorizontalScrollBarHeight / Canvas.FontSize.Height)
+        If (SystemInformation.HorizontalScrollBarHeight Mod Canvas.FontSize.Height) <> 0 Then
             vspc = vspc + 1
         End If
-        ' Only whole cells count. A 650 px client at CharW 8 holds 81 columns.
-        vwd = CInt(Math.Floor(Me.ClientSize.Width / Canvas.CharW))
-        vht = CInt(Math.Floor(Me.ClientSize.Height / Canvas.CharH))
+        ' Only whole cells count. A 650 px client with 8 px cells holds 81 columns.
+        vwd = CInt(Math.Floor(Me.ClientSize.Width / Canvas.FontSize.Width))
+        vht = CInt(Math.Floor(Me.ClientSize.Height / Canvas.FontSize.Height))
         ' A drawing wider than the view brings a horizontal scrollbar, which costs rows. The
         ' second check then sees the reduced row count, so that scrollbar can also force a
         ' vertical one.
@@ -176,16 +169,8 @@ Public Class AnsiFile
             vwd = vwd - hspc
         End If
         With Canvas
-            .DefaultDisplaySize = New Point(vwd, vht)
-            ' With bEnforceMaxSize the canvas shows no more than fits on screen. Otherwise it may
-            ' show the whole drawing.
-            If Canvas.bEnforceMaxSize Then
-                .MaxDisplaySize = Canvas.DefaultDisplaySize
-            Else
-                .MaxDisplaySize = New Point(Canvas.AnsiWidth, Canvas.AnsiHeight)
-            End If
             .RedrawImage()
-            .DetermineControlSize()
+            .ResizePage()
 
             Me.WindowState = FormWindowState.Maximized
         End With
@@ -224,7 +209,7 @@ Public Class AnsiFile
     ''' size.
     ''' </summary>
     Private Sub Canvas_resize(ByVal sender As Object, ByVal e As System.EventArgs)
-        MyBase.MaximumSize = New Point((Canvas.AnsiWidth * Canvas.CharW) + 50, (Canvas.AnsiHeight * Canvas.CharH) + 50)
+        MyBase.MaximumSize = New Point((Canvas.AnsiWidth * Canvas.FontSize.Width) + 50, (Canvas.AnsiHeight * Canvas.FontSize.Height) + 50)
         If Me.WindowState = FormWindowState.Normal Then
             MyBase.Size = New Point(Canvas.Size.Width + 50, Canvas.Size.Height + 50)
         End If
@@ -265,24 +250,24 @@ Public Class AnsiFile
         End If
     End Sub
 
-    Private Sub Canvas_SelForeColorChanged(ByVal sender As Object, ByVal SelFC As Byte)
+    Private Sub Canvas_SelForeColorChanged(ByVal oldFC As Short, ByVal SelFC As Short)
         ' A button named "rFC" plus the colour index, such as rFC12, must exist under pFC.
         ' Otherwise rb is Nothing and setting Checked throws.
-        Dim rb As SpecialButton = ControlByName("rFC" & SelFC, oMain.pFC, 3)
+        Dim rb As TorvoNor.SpecialButton = ControlByName("rFC" & SelFC, oMain.ColorSelection1.pFC, 3)
         rb.Checked = True
-        SelColorChanged(SelFC, False)
+        oPaintSettings.ForeColor = SelFC
     End Sub
 
-    Private Sub Canvas_SelBackColorChanged(ByVal sender As Object, ByVal SelBC As Byte)
-        Dim rb As SpecialButton = ControlByName("rBC" & SelBC, oMain.pBC, 3)
+    Private Sub Canvas_SelBackColorChanged(ByVal oldBC As Short, ByVal SelBC As Short)
+        Dim rb As TorvoNor.SpecialButton = ControlByName("rBC" & SelBC, oMain.ColorSelection1.pBC, 3)
         rb.Checked = True
-        SelColorChanged(SelBC, True)
+        oPaintSettings.BackColor = SelBC
     End Sub
 
-    Private Sub Canvas_SelCharsetChanged(ByVal sender As Object, ByVal SelCS As Byte)
-        Dim rb As RadioButton = ControlByName("rCS" & SelCS, oMain.pCharsets, 3)
+    Private Sub Canvas_SelCharsetChanged(ByVal oldCS As Byte, ByVal SelCS As Byte)
+        Dim rb As RadioButton = ControlByName("rCS" & SelCS, oMain.CharSetSelection1.pCharsets, 3)
         rb.Checked = True
-        SelCharsetChanged(SelCS)
+        oPaintSettings.CharSet = SelCS
     End Sub
 
     Private Sub Canvas_SelShowGridChanged(ByVal sender As Object, ByVal showG As Boolean)
@@ -291,22 +276,10 @@ Public Class AnsiFile
     End Sub
 
 
-    ''' <summary>
-    ''' Only the two DOS modes are mirrored. Other font types leave the menu as it is.
-    ''' </summary>
-    Private Sub Canvas_SelFontTypeChanged(ByVal sender As Object, ByVal fntt As eDosFont)
-        If fntt = eDosFont.DOS80x25 Then
-            oMain.mnu80x25_Click(oMain.toolmnu80x25Mode, System.EventArgs.Empty)
-        ElseIf fntt = eDosFont.DOS80x50 Then
-            oMain.mnu80x50_Click(oMain.toolmnu80x50Mode, System.EventArgs.Empty)
-        End If
-    End Sub
-
-
     Private Sub Canvas_SelInsertModeChanged(ByVal sender As Object, ByVal insmode As Boolean)
         oMain.mnuInsert_Click(oMain.toolmnuInsert, System.EventArgs.Empty)
-        ' The label is read from the canvas after the menu handler has run.
-        If Canvas.SelInsertMode Then
+        ' The label is read from the paint settings after the menu handler has run.
+        If oPaintSettings.InsertModeOn Then
             oMain.lblINS.Text = "INS"
         Else
             oMain.lblINS.Text = "OVR"
@@ -366,7 +339,7 @@ Public Class AnsiFile
                         e.Cancel = True
                     Catch ex As Exception
                     End Try
-                    bAbortClosing = True
+                    oMain.bAbortClosing = True
                     Exit Sub
             End Select
 
@@ -390,7 +363,6 @@ Public Class AnsiFile
                 oMain.sp.ActiveChild = Nothing
             End SyncLock
         End If
-        oMain.ActivateNextChild()
     End Sub
     Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
         MyBase.OnFormClosing(e)

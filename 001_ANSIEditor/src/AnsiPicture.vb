@@ -1,6 +1,6 @@
 Imports System.Drawing.Drawing2D
 ''' <summary>
-''' Transparent picture layered on an AnsiCanvas. Its Parent must be that canvas: otherwise the cast
+''' Transparent picture layered on a Page. Its Parent must be that canvas: otherwise the cast
 ''' fails and the mouse event is silently dropped.
 ''' </summary>
 Public Class AnsiPicture
@@ -51,26 +51,26 @@ Public Class AnsiPicture
 
     Private Sub me_click(ByVal sender As Object, ByVal e As MouseEventArgs)
         Try
-            CType(Me.Parent, AnsiCanvas).canvas_Click(sender, e)
+            CType(Me.Parent, Page).canvas_Click(sender, e)
         Catch ex As Exception
         End Try
     End Sub
     Private Sub me_mousedown(ByVal sender As Object, ByVal e As MouseEventArgs)
         Try
-            CType(Me.Parent, AnsiCanvas).canvas_mousedown(sender, e)
+            CType(Me.Parent, Page).canvas_mousedown(sender, e)
         Catch ex As Exception
         End Try
     End Sub
     Private Sub me_Mouseup(ByVal sender As Object, ByVal e As MouseEventArgs)
         Try
-            CType(Me.Parent, AnsiCanvas).canvas_Mouseup(sender, e)
+            CType(Me.Parent, Page).canvas_Mouseup(sender, e)
         Catch ex As Exception
         End Try
     End Sub
     Private Sub me_Mousemove(ByVal sender As Object, ByVal e As MouseEventArgs)
         Try
 
-            CType(Me.Parent, AnsiCanvas).canvas_Mousemove(sender, e)
+            CType(Me.Parent, Page).canvas_Mousemove(sender, e)
         Catch ex As Exception
         End Try
     End Sub

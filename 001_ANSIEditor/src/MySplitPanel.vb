@@ -55,17 +55,17 @@ Partial Public Class mySplitPanel
     ''' </summary>
     Public Sub PauseActiveChild()
         If Me._ActiveChild IsNot Nothing Then
-            Me._ActiveChild.Canvas.AppHasFocus = False
+            oMain.AppHasFocus = False
             Me._ActiveChild.Canvas.PauseTimer = True
-            Me._ActiveChild.Canvas.StopKeyInput()
+            oMain.StopKeyInput()
         End If
 
     End Sub
     Public Sub ResumeActiveChild()
         If Me._ActiveChild IsNot Nothing Then
-            Me._ActiveChild.Canvas.AppHasFocus = True
+            oMain.AppHasFocus = True
             Me._ActiveChild.Canvas.PauseTimer = False
-            Me._ActiveChild.Canvas.ResumeKeyInput()
+            oMain.ResumeKeyInput()
             Me._ActiveChild.BringToFront()
             Me._ActiveChild.Canvas.Focus()
 
@@ -125,17 +125,13 @@ Partial Public Class mySplitPanel
                 ChangeActiveChild(CType(Sender.Parent, AnsiFile))
             Else
                 _ActiveChild.Canvas.Focus()
-                If Not _ActiveChild.Canvas.AppHasFocus Then
+                If Not oMain.AppHasFocus Then
                     ' Input is stopped before it is resumed, the same order ChangeActiveChild uses
                     ' when activating.
-                    _ActiveChild.Canvas.StopKeyInput()
-                    _ActiveChild.Canvas.AppHasFocus = True
+                    oMain.StopKeyInput()
+                    oMain.AppHasFocus = True
                     _ActiveChild.Canvas.PauseTimer = False
-                    _ActiveChild.Canvas.ResumeKeyInput()
-                ElseIf _ActiveChild.Canvas.m_keyboard Is Nothing Then
-                    _ActiveChild.Canvas.AppHasFocus = True
-                    _ActiveChild.Canvas.PauseTimer = False
-                    _ActiveChild.Canvas.ResumeKeyInput()
+                    oMain.ResumeKeyInput()
                 End If
 
             End If
@@ -149,9 +145,9 @@ Partial Public Class mySplitPanel
     ''' </summary>
     Private Sub ChangeActiveChild(newActiveChild As AnsiFile)
         If _ActiveChild IsNot Nothing Then
-            _ActiveChild.Canvas.AppHasFocus = False
+            oMain.AppHasFocus = False
             _ActiveChild.Canvas.PauseTimer = True
-            _ActiveChild.Canvas.StopKeyInput()
+            oMain.StopKeyInput()
             Dim menuitemid As Integer = oMain.FindWindowMenuItemID(_ActiveChild.ID)
             ' A result of -1 means there is no Window menu item to uncheck.
             If menuitemid <> -1 Then _
@@ -159,23 +155,13 @@ Partial Public Class mySplitPanel
         End If
 
         If newActiveChild IsNot Nothing Then
-            If Not newActiveChild.Canvas.AppHasFocus Then
-                newActiveChild.Canvas.StopKeyInput()
-                newActiveChild.Canvas.AppHasFocus = True
+            If Not oMain.AppHasFocus Then
+                oMain.StopKeyInput()
+                oMain.AppHasFocus = True
                 newActiveChild.Canvas.PauseTimer = False
-                newActiveChild.Canvas.ResumeKeyInput()
+                oMain.ResumeKeyInput()
             End If
 
-            ' Both cases call the same handler. The sender menu item selects the mode.
-            If newActiveChild.Canvas.FontType <> SelCharSize Then
-                Select Case newActiveChild.Canvas.FontType
-                    Case eDosFont.DOS80x25
-                        oMain.mnu80x50_Click(oMain.toolmnu80x25Mode, EventArgs.Empty)
-                    Case eDosFont.DOS80x50
-                        oMain.mnu80x50_Click(oMain.toolmnu80x50Mode, EventArgs.Empty)
-                End Select
-
-            End If
             Dim menuitemid As Integer = oMain.FindWindowMenuItemID(newActiveChild.ID)
             If menuitemid <> -1 Then CType(oMain.toolmnu_h_Window.DropDownItems(menuitemid), ToolStripMenuItem).Checked = True
             oMain.toolmnuSaveAs.Enabled = True

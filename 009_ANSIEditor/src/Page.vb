@@ -3676,6 +3676,25 @@ Partial Public Class Page
 
     End Sub
 
+    ''' <summary>
+    ''' Mouse input of a picture laid on the page (AnsiPicture), handled as the page's own.
+    ''' </summary>
+    Friend Sub canvas_Click(ByVal sender As Object, ByVal e As MouseEventArgs)
+        OnMouseClick(e)
+    End Sub
+
+    Friend Sub canvas_mousedown(ByVal sender As Object, ByVal e As MouseEventArgs)
+        OnMouseDown(e)
+    End Sub
+
+    Friend Sub canvas_Mouseup(ByVal sender As Object, ByVal e As MouseEventArgs)
+        OnMouseUp(e)
+    End Sub
+
+    Friend Sub canvas_Mousemove(ByVal sender As Object, ByVal e As MouseEventArgs)
+        OnMouseMove(e)
+    End Sub
+
 #End Region
 
 
