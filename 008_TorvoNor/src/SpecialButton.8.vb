@@ -3,10 +3,8 @@ Imports System.ComponentModel
 Imports System.Runtime.CompilerServices
 Imports System.Drawing.Design
 Imports System.Windows.Forms.Design
-Imports System.Drawing
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Printing
-Imports System.Windows.Forms
 
 
 Partial Public Class SpecialButton

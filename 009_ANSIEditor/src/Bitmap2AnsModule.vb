@@ -1,4 +1,3 @@
-Imports System.Drawing
 Imports System.Drawing.Imaging
 Imports ANSI_Editor.Fonts
 
