@@ -583,6 +583,8 @@ Partial Public Class AnsiEditor
         StopKeyInput()
 
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
+            ' Keys come back before the file loads, so Esc reaches a running animation.
+            ResumeKeyInput()
             OpenFile(OpenFileDialog1.FileName)
         End If
 

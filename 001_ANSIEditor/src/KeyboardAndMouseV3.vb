@@ -1295,6 +1295,7 @@ Public Class KeyboardAndMouseV3
                 Return
             End If
             Application.RemoveMessageFilter(_filter)
+            _filter = Nothing
         End Sub
 
         ''' <summary>
@@ -1365,12 +1366,16 @@ Public Class KeyboardAndMouseV3
             Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
                 Const WM_INPUT As Integer = &HFF
                 ' Without raw input the keys come as the window system's key messages; they go on
-                ' to the window as well.
+                ' to the window as well, except a menu shortcut on a character key of the custom
+                ' keyboard's form: KeyProcessing has just acted on it, and the menu would act again
+                ' (Mono's containers run menu shortcuts before the form's ProcessCmdKey is reached).
                 Select Case m.Msg
                     Case MsgKbdMouseConstStructW32.WM_KEYDOWN, MsgKbdMouseConstStructW32.WM_KEYUP,
                          MsgKbdMouseConstStructW32.WM_SYSKEYDOWN, MsgKbdMouseConstStructW32.WM_SYSKEYUP
                         _keyboardDriver.ProcessKeyMessage(m)
-                        Return False
+                        Dim keyData As Keys = CType(m.WParam.ToInt32, Keys) Or Control.ModifierKeys
+                        Dim frm As KeyboardAndMouseV3 = TryCast(Control.FromChildHandle(m.HWnd)?.FindForm, KeyboardAndMouseV3)
+                        Return frm IsNot Nothing AndAlso frm.CustomKeybEnabled AndAlso ToolStripManager.IsShortcutDefined(keyData) AndAlso frm.toLowChar(keyData And Keys.KeyCode) <> ""
                 End Select
                 If m.Msg <> WM_INPUT Then
                     Return False

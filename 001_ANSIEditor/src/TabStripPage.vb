@@ -746,6 +746,7 @@ Imports System.Threading
     End Sub
     Public Sub RefreshPreview(Optional idx As Integer = -1, Optional bForceUpdate As Boolean = False)
         If idx = -1 Then idx = FontList.SelectedFontIdx
+        If idx = -1 Then Exit Sub ' no font selected (empty collection): nothing to preview
         Dim fontId As String = FontList.items.Items(idx).sID
 
         If UseICanvas4FntPreview Then

@@ -1,0 +1,44 @@
+Imports ANSI_Editor
+
+''' <summary>
+''' Keys as the message loop hands them on: the application's message filters first (the
+''' keyboard layer into KeyProcessing), then, unless a filter took the message, the focused
+''' control's command keys (the menu shortcuts). The modifier rides in the key as in keyData.
+''' </summary>
+Public Class KeyboardTests
+
+    Private Shared Sub Send(msg As Integer, k As Keys)
+        Dim target As Control = CType(EditorHome.Window.ActiveCanvas, Control)
+        Dim m As Message = Message.Create(target.Handle, msg, New IntPtr(CInt(k)), IntPtr.Zero)
+        If Not Application.FilterMessage(m) Then target.PreProcessControlMessage(m)
+    End Sub
+
+    Private Shared Sub Key(k As Keys)
+        Send(MsgKbdMouseConstStructW32.WM_KEYDOWN, k)
+        Send(MsgKbdMouseConstStructW32.WM_KEYUP, k And Keys.KeyCode)
+    End Sub
+
+    <Fact>
+    Public Sub MenuShortcut_ActsOnceThoughTheKeyboardAndTheMenuBothHoldIt()
+        EditorHome.NewWindow()
+        Key(Keys.A)
+        Key(Keys.B)
+        Send(MsgKbdMouseConstStructW32.WM_KEYDOWN, Keys.ControlKey)
+        Key(Keys.Z Or Keys.Control)
+        Send(MsgKbdMouseConstStructW32.WM_KEYUP, Keys.ControlKey)
+        Assert.Equal(CByte(AscW("a"c)), EditorHome.Window.ActiveCanvas.Scr(0, 0).DosChar)
+        Assert.Equal(CByte(AscW(" "c)), EditorHome.Window.ActiveCanvas.Scr(1, 0).DosChar)
+    End Sub
+
+    <Fact>
+    Public Sub Typing_WorksAgainOnceTheWindowIsLeftAndActivatedAgain()
+        EditorHome.NewWindow()
+        ' As the window system does when the user switches to another window and back.
+        For Each sEvent As String In {"OnDeactivate", "OnActivated"}
+            GetType(Form).GetMethod(sEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(EditorHome.Window, {EventArgs.Empty})
+        Next
+        Key(Keys.A)
+        Assert.Equal(CByte(AscW("a"c)), EditorHome.Window.ActiveCanvas.Scr(0, 0).DosChar)
+    End Sub
+
+End Class
