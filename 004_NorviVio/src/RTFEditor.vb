@@ -16,10 +16,10 @@ Public Class RTFEditor
     End Sub
 
     Private Sub ResizeRichText()
-        ' Sizes from the outer form size, so the box runs from its own top down to the form's
+        ' Sizes from the client area, so the box runs from below the menu down to the form's
         ' bottom edge.
         rt.Width = Me.Width
-        rt.Height = Me.Height - rt.Location.Y
+        rt.Height = Me.ClientSize.Height - MenuStrip1.Bottom
     End Sub
 
     Private Sub SaveToolStripButton_Click(sender As Object, e As EventArgs) Handles SaveToolStripMenuItem.Click

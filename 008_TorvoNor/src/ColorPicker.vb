@@ -125,8 +125,9 @@ Public Class ColorPicker
     Private LightPos As Integer = 128
     Private Sub HueSatSel_Action(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles HueSatSel.MouseClick, HueSatSel.MouseMove
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            Dim x As Integer = e.X
-            Dim y As Integer = e.Y
+            ' The 256 by 256 image is drawn centred in the field, so the point is taken relative to it.
+            Dim x As Integer = e.X - (HueSatSel.ClientSize.Width - HueSatSel.BackgroundImage.Width) \ 2
+            Dim y As Integer = e.Y - (HueSatSel.ClientSize.Height - HueSatSel.BackgroundImage.Height) \ 2
             ' While the button is held, the control keeps the mouse, so MouseMove can report
             ' points outside the 256 by 256 field; clamping keeps the position in range.
             If x > 255 Then
@@ -298,7 +299,10 @@ Public Class ColorPicker
         Set(value As Color)
             ' Shows the colour in the boxes and the swatch, as a pick in the field does.
             _Color = value
-            _HSL.Color = value
+            _HSL = New HSL(value)
+            HSL_HValue.Text = CByte(_HSL.Hue * 255 / 360)
+            HSL_SValue.Text = CByte(_HSL.Saturation * 255)
+            HSL_LValue.Text = CByte(_HSL.Lightness * 255)
             RValue.Text = value.R
             GValue.Text = value.G
             BValue.Text = value.B

@@ -3,8 +3,8 @@ Imports NorviVio
 
 ''' <summary>
 ''' TorvoNor and NorviVio controls that no program of the suite places: LabeledButtonTextBox,
-''' LabeledText, OutputFile, InputOutputDirectory, EnumDropDownBox, XPTabPage and NorviVio's
-''' RTFEditor (the editor has its own). They are put on a form and used as code would.
+''' LabeledText, OutputFile, InputOutputDirectory, EnumDropDownBox, XPTabPage, ColorPicker and
+''' NorviVio's RTFEditor (the editor has its own). They are put on a form and used as code would.
 ''' </summary>
 Module ControlsExample
     Sub Run()
@@ -15,10 +15,11 @@ Module ControlsExample
         Dim styles As New EnumDropDownBox With {.Left = 10, .Top = 160, .EnumType = "ButtonStyles"}
         Dim tabs As New TabControl With {.Left = 300, .Top = 10, .Size = New Size(150, 100)}
         tabs.TabPages.Add(New XPTabPage With {.Text = "XP page"})
+        Dim picker As New ColorPicker With {.Top = 200}
         AddHandler lbt.LabeledButtonClick, Sub() Console.WriteLine("LabeledButtonTextBox: button clicked")
 
-        Using f As New Form With {.Size = New Size(500, 250)}
-            f.Controls.AddRange(New Control() {lbt, lt, outFile, dir, styles, tabs})
+        Using f As New Form With {.Size = New Size(700, 560)}
+            f.Controls.AddRange(New Control() {lbt, lt, outFile, dir, styles, tabs, picker})
             f.Show()
             f.Controls.OfType(Of Button)().First(Function(b) b.Text = "...").PerformClick()
             Console.WriteLine("LabeledText: ""{0}"" labelled ""{1}""", lt.Text, lt.LabelText)
@@ -30,6 +31,8 @@ Module ControlsExample
                 tabs.DrawToBitmap(bmp, New Rectangle(Point.Empty, tabs.Size))
                 Console.WriteLine("XPTabPage painted: {0}", bmp.Size)
             End Using
+            picker.Color = Color.FromArgb(20, 40, 100)
+            Console.WriteLine("ColorPicker: {0} shows H/S/L {1:0}/{2:0.00}/{3:0.00}", picker.Color, picker.Hue, picker.Saturation, picker.Lightness)
         End Using
 
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "LibsExample.rtf")

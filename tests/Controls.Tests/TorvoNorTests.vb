@@ -297,4 +297,24 @@ Public Class PickerTests
             Paint(cp).Dispose()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ColorPickerShowsTheHSLOfAColorSetInCode()
+        Dim cp As New ColorPicker
+        Using Host(cp)
+            cp.Color = Color.FromArgb(20, 40, 100)
+            Assert.Equal({"159", "170", "60"}, {"HSL_HValue", "HSL_SValue", "HSL_LValue"}.Select(Function(n) Find(Of TextBox)(cp, n).Text).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ColorPickerPicksTheColorUnderThePointer()
+        Dim cp As New ColorPicker
+        Using Host(cp)
+            ' The field image is drawn centred, so the field's centre shows the image's centre pixel.
+            Dim field = Find(Of PictureBox)(cp, "HueSatSel")
+            Click(field, field.ClientSize.Width \ 2, field.ClientSize.Height \ 2)
+            Assert.Equal(CType(field.BackgroundImage, Bitmap).GetPixel(128, 128).ToArgb(), cp.Color.ToArgb())
+        End Using
+    End Sub
 End Class
