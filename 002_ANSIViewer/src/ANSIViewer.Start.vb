@@ -21,6 +21,8 @@ Partial Public Class ANSIViewer
         oExclExt = New ExclExt
         FramesQueue = New Concurrent.ConcurrentQueue(Of Bitmap)
         FPS = 25
+        ' The speed of the item the designer checks, 14.4K BPS; ANSIViewer_Load sets any other.
+        iAnimSpeed = 14400
         iAnsiFramesBufferSize = 25
         BlinkTimerCallBack = New Threading.TimerCallback(AddressOf BlinkTimer_Tick)
         newTimerCallBack = New Threading.TimerCallback(AddressOf newTimer_Tick)

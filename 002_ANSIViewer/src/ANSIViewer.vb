@@ -1265,8 +1265,9 @@ Public Class ANSIViewer
                                     sUtf = utf16.GetString(x)
                                     abImage = enc.GetBytes(sUtf)
                                 End If
-                                s = Bin.BinFunctions.ByteArrayToString(abImage)
-                                Dim bmp As Bitmap = oFntMgr.StringToImage(s, TextHeader.eFillMethod.FillASCII, 0, TextHeader.eFonts.DOS_Default)
+                                ' Chr gives each byte the character that Asc in StringToImage turns back into it.
+                                s = String.Concat(abImage.Select(Function(by) Chr(by)))
+                                Dim bmp As Bitmap = oFntMgr.StringToImage(s, 7, 0, TextHeader.eFonts.DOS_Default)
                                 CurrentFrame = Nothing
                                 Me.FireAsync(update, bmp.Clone, False)
                                 bmp.Dispose()

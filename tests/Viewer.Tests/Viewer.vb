@@ -28,6 +28,7 @@ Public Class ViewerFixture
                 MainModule.oSettings.Load()
                 MainModule.oSettings.CodePageFontsLocation = Path.Combine(MainModule.App_Path(), "CodePageFonts")
                 MainModule.oSettings.DefaultAnimMode = False
+                MainModule.oSettings.DefaultAnimSpeed = eAnimSpeeds.s14___4K_BPS
                 MainModule.oSettings.DefaultviewerViewMode = eViewMode.Details
                 MainModule.sInitialFolder = Art
                 CShItem.FileObjectCreator = Function(file As String) New FTDetector(file)
@@ -132,7 +133,7 @@ Public Module Files
         File.WriteAllBytes(Path.Combine(dir, "hello.ans"), ans.Concat(Sauce("Hello Title", "Tester", "TestGroup", 1, 1, 80, 2)).ToArray())
         File.WriteAllBytes(Path.Combine(dir, "plain.asc"), Cp437("Plain text" & vbCrLf))
         File.WriteAllBytes(Path.Combine(dir, "board.pcb"), Cp437("@X1EPCB@X07 text" & vbCrLf))
-        File.WriteAllBytes(Path.Combine(dir, "utf8.txt"), New Byte() {&HEF, &HBB, &HBF}.Concat(Encoding.UTF8.GetBytes("Text " & ChrW(&H2591) & vbCrLf)).ToArray())
+        File.WriteAllBytes(Path.Combine(dir, "utf8.txt"), New Byte() {&HEF, &HBB, &HBF}.Concat(Encoding.UTF8.GetBytes(ChrW(&HE9) & ChrW(&H2588) & vbCrLf)).ToArray())
         ' PCX, 8 bits, 4 x 2: a row of colour 1 (red) and a row of colour 2 (blue), run-length coded.
         Dim pcx(127) As Byte
         pcx(0) = 10 : pcx(1) = 5 : pcx(2) = 1 : pcx(3) = 8

@@ -69,11 +69,16 @@ Public Class ViewerJobTests
             Sub()
                 Dim chk As ToolStripMenuItem = Field(Of ToolStripMenuItem)(f.Form, "chkAnimationMode")
                 Dim pic As PictureBox = Field(Of PictureBox)(f.Form, "picView")
-                Field(Of ToolStripMenuItem)(f.Form, "toolmnuSpeed2").PerformClick()
-                Assert.Equal("Animation Speed (2,400 BPS)", Field(Of ToolStripMenuItem)(f.Form, "toolmnuAnimSpeed").Text)
                 chk.PerformClick()
                 Try
                     Assert.True(chk.Checked)
+                    ' At the speed checked from the start, 14.4K BPS at 25 FPS, a frame takes 144 bytes.
+                    f.Form.SelectionChange(New CShItem(Path.Combine(f.Art, "hello.ans")))
+                    Dim bpf = Function() If(TypeOf Field(Of Object)(f.Form, "oAns") Is FileTypeANS, Field(Of FileTypeANS)(f.Form, "oAns").BPF, 0)
+                    WaitFor(Function() bpf() > 0)
+                    Assert.Equal(144, bpf())
+                    Field(Of ToolStripMenuItem)(f.Form, "toolmnuSpeed2").PerformClick()
+                    Assert.Equal("Animation Speed (2,400 BPS)", Field(Of ToolStripMenuItem)(f.Form, "toolmnuAnimSpeed").Text)
                     Dim frames As New HashSet(Of Image)
                     f.Form.SelectionChange(New CShItem(Path.Combine(f.Art, "hello.ans")))
                     Dim t As Date = Now.AddSeconds(4)
@@ -104,9 +109,14 @@ Public Class ViewerJobTests
         f.Ui(
             Sub()
                 Dim img As Bitmap = CType(View(f, "utf8.txt"), Bitmap)
-                Assert.True(img.Width > 8 * 5)
-                ' Some pixel of the text is drawn in a colour other than the black background.
-                Assert.Contains(True, From y In Enumerable.Range(0, 16) From x In Enumerable.Range(0, 40) Select img.GetPixel(x, y).ToArgb() <> Color.Black.ToArgb())
+                ' "é█" is drawn as code page 437 characters 130 and 219, light grey (colour 7) on black.
+                Dim chars As Byte() = {130, 219}
+                For i As Integer = 0 To 1
+                    Dim glyph As Bitmap = oFntMgr.CharToImage(chars(i), 7, 0, 0)
+                    Dim cell As Integer = i * 8
+                    Assert.Equal((From y In Enumerable.Range(0, 16) From x In Enumerable.Range(0, 8) Select glyph.GetPixel(x, y).ToArgb()).ToArray(),
+                                 (From y In Enumerable.Range(0, 16) From x In Enumerable.Range(0, 8) Select img.GetPixel(cell + x, y).ToArgb()).ToArray())
+                Next
             End Sub)
     End Sub
 
