@@ -18,7 +18,7 @@ Partial Public Class AnsiEditor
     ''' <summary>
     ''' The help file beside the program.
     ''' </summary>
-    Private ReadOnly HelpFile As String = IO.Path.Combine(GlobalSupport.GlobalSupport_General.App_Path, "ANSI-Editor.chm")
+    Private ReadOnly HelpFile As String = IO.Path.Combine(GlobalSupport.GlobalSupport_General.App_Path, "AnsiTextEditor.chm")
 
     ''' <summary>
     ''' Columns the Tab key moves the cursor.

@@ -235,11 +235,9 @@ Partial Public Class AnsiEditor : Inherits KeyboardAndMouseV3
 
         FntMgr.selmnuAltCol.Checked = newVal
 
-        ' The current font is rebuilt with the new alternate-colour flag. The character buffer is
-        ' then reinitialised from it before any redraw.
+        ' The current font is rebuilt with the new alternate-colour flag.
         Dim currSet As FntMgr_FontCharSet = FntMgr.CurrFont.Font
         FntMgr.CurrFont = New FntMgr.SystemFont(currSet, newVal, Nothing)
-        FntMgr.InitFontCharBuffer()
         ActiveCanvas.Invalidate()
         ColorSelection1.UpdateActiveCanvas(ActiveCanvas)
         Me.Invalidate()
@@ -257,6 +255,9 @@ Partial Public Class AnsiEditor : Inherits KeyboardAndMouseV3
 
 
 
+        ' Cells painted during DoEvents were cached in the pages' old colours: start the shared
+        ' cache afresh before the pages take the new font.
+        FntMgr.InitFontCharBuffer()
         RefreshCanvases(True)
         EditToolRefresh()
 

@@ -1690,7 +1690,7 @@ Partial Class ColorSelection
         Me.chkBlink.HoverColorB = System.Drawing.Color.FromArgb(CType(CType(96, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.chkBlink.HoverForeColor = System.Drawing.Color.Yellow
         Me.chkBlink.Image = Nothing
-        Me.chkBlink.Location = New System.Drawing.Point(104, 47)
+        Me.chkBlink.Location = New System.Drawing.Point(6, 47)
         Me.chkBlink.Margin = New System.Windows.Forms.Padding(0)
         Me.chkBlink.Name = "chkBlink"
         Me.chkBlink.NormalColorA = System.Drawing.Color.Gray
@@ -1707,7 +1707,7 @@ Partial Class ColorSelection
         'ColorSelection
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.AutoSize = True
         Me.BackColor = System.Drawing.Color.Transparent
         Me.Controls.Add(Me.chkBlink)

@@ -114,6 +114,29 @@ Public Class FontsTests
     End Sub
 
     <Fact>
+    Public Sub SystemFontManager_TheExportedGlyphPictureHoldsTheGlyph()
+        ' Edit Glyphs loads the shipped 8x16 font, and a click on 'A' opens it in the glyph editor.
+        Dim cse As New CharSetEditor
+        cse.LoadFont(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CodePageFonts", "PC437_8x16.FNT"))
+        SystemFontsManager.SystemFontsMgr.EditFontChar = 65
+        Using ec As New SystemFontsManager.EditChar
+            ec.Show()
+            Dim ed As SystemFontsManager.FntCharEditor = CType(ec.Controls.Find("FntCharEditor1", True)(0), SystemFontsManager.FntCharEditor)
+            Dim glyph As Byte() = ed.CharacterData
+            Assert.Contains(CByte(1), glyph)
+            ' The picture the export button saves.
+            Using bmp As New Bitmap(ed.Bounds.Width, ed.Bounds.Height)
+                ed.DrawToBitmap(bmp, ed.Bounds)
+                ' Each glyph pixel is a cell in the picture, as in the editor: the middle of cell i.
+                For i As Integer = 0 To glyph.Length - 1
+                    Dim p As New Point(ed.Bounds.X + 1 + (i Mod ed.CharacterWidth) * (ed.PixelWidth + 1) + 20, ed.Bounds.Y + 1 + (i \ ed.CharacterWidth) * (ed.PixelHeight + 1) + 20)
+                    Assert.Equal(If(glyph(i) = 1, ed.ColorOn, ed.ColorOff).ToArgb, bmp.GetPixel(p.X, p.Y).ToArgb)
+                Next
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheDraw_ReadsEveryFontOfAFileAndRenamesADuplicate()
         Dim tdf As TDFFontFile = ImportTdf(TdfFile("two.tdf", TdfFont("BLOCKY", Glyphs), TdfFont("BLOCKY", Glyphs)))
         Assert.Equal(2, tdf.AFNTList.Count)

@@ -187,6 +187,24 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub UseAlternateColors_RecoloursTheOpenPageBothWays()
+        EditorHome.NewWindow()
+        Key(Keys.NumPad4, Keys.ControlKey)
+        Type(" ")
+        Dim page As Control = CType(Win.ActiveCanvas, Control)
+        Dim was As Boolean = Fonts.FntMgr.UseAltColors
+        For Each alt As Boolean In {Not was, was}
+            ' View > Use Alternate Colors
+            Fonts.FntMgr.selmnuAltCol.PerformClick()
+            Assert.Equal(alt, Fonts.FntMgr.UseAltColors)
+            Using bmp As New Bitmap(page.Width, page.Height)
+                page.DrawToBitmap(bmp, New Rectangle(0, 0, page.Width, page.Height))
+                Assert.Equal(Fonts.FntMgr.Colors(4).ToArgb, bmp.GetPixel(3, 8).ToArgb)
+            End Using
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Tabs_NewSwitchAndCloseKeepADocumentOpen()
         EditorHome.NewWindow()
         Dim first As ICanvas = Win.ActiveCanvas

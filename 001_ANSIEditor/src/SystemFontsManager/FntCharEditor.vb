@@ -703,6 +703,21 @@ Public Class FntCharEditor
 
     End Sub
     ''' <summary>
+    ''' Mono's DrawToBitmap paints no child controls, and the glyph's pixels are child panels, so
+    ''' each pixel is drawn here from _CharacterData at its cell, inside the one-pixel border.
+    ''' </summary>
+    Public Shadows Sub DrawToBitmap(ByVal bitmap As Bitmap, ByVal targetBounds As Rectangle)
+        MyBase.DrawToBitmap(bitmap, targetBounds)
+        Using g As Graphics = Graphics.FromImage(bitmap)
+            For i As Integer = 0 To _CharacterData.Length - 1
+                Using b As New SolidBrush(If(_CharacterData(i) = 1, _ColorOn, _ColorOff))
+                    g.FillRectangle(b, targetBounds.X + 1 + fp.Left + (i Mod _CharacterWidth) * (_PixelWidth + 1), _
+                                    targetBounds.Y + 1 + fp.Top + (i \ _CharacterWidth) * (_PixelHeight + 1), _PixelWidth, _PixelHeight)
+                End Using
+            Next
+        End Using
+    End Sub
+    ''' <summary>
     ''' Row r of the result is row Height-1-r of the source. With width 8 and 128 bytes, the first
     ''' pass copies bytes 120..127 to 0..7.
     ''' </summary>
