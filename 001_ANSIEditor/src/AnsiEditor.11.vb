@@ -444,7 +444,7 @@ Partial Public Class AnsiEditor
                     If e.KeyPressEvent.KeyPressState = "BREAK" Then
                         eKeyboardAction = KeyboardAction.KeyUp
                     End If
-                    bOverWriteMode = oTool.KeyboardEventHandler(ActiveCanvas, eKeyboardAction, e, CType(ActiveCanvas, IScreenCharPage), oPaintSettings)
+                    bOverWriteMode = oTool.KeyboardEventHandler(ActiveCanvas, eKeyboardAction, e, ActiveCanvas.Scr, oPaintSettings)
                     ' A tool that returns False consumes the key, and KeyProcessing is skipped.
                     bProceedEvent = bOverWriteMode
                 End If

@@ -21,11 +21,11 @@ Partial Public Class AnsiEditor
     Private ReadOnly HelpFile As String = IO.Path.Combine(GlobalSupport.GlobalSupport_General.App_Path, "ANSI-Editor.chm")
 
     ''' <summary>
-    ''' Columns the Tab key moves the cursor.
+    ''' Columns the Tab key moves the cursor: the tab stop of the page.
     ''' </summary>
     Private ReadOnly Property SelTabStop As Integer
         Get
-            Return oPaintSettings.TabStopSize
+            Return CType(ActiveCanvas, Page).SelTabStop
         End Get
     End Property
 

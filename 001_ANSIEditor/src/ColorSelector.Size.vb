@@ -1,13 +1,14 @@
 Partial Class ColorSelector
 
     ''' <summary>
-    ''' The panel size that holds the visible colour buttons, eight to a row, above the label.
+    ''' The panel size that holds the colour buttons ColorType shows (all for the foreground, the
+    ''' first eight for the background), eight to a row, above the label.
     ''' </summary>
     Private Sub DetermineReqSize()
         Dim visible As Integer = 0
         Dim btnSize As Size = Size.Empty
         For Each b As Button In ColLbls
-            If b.Visible Then visible += 1
+            If _ColorType = eColorType.Foreground Or CByte(b.Tag) < 8 Then visible += 1
             btnSize = b.Size + New Size(b.Margin.Horizontal, b.Margin.Vertical)
         Next
         Dim rows As Integer = CInt(System.Math.Ceiling(visible / 8))

@@ -120,9 +120,9 @@ Partial Public Class Area
     <Browsable(False)>
     <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
-    Public ReadOnly Property FillSize As Integer Implements IArea.FillSize 'width * Height
+    Public ReadOnly Property FillSize As Integer Implements IArea.FillSize 'cells from corner to corner, both included
         Get
-            Return Height * Width
+            Return (Height + 1) * (Width + 1)
         End Get
     End Property
 
@@ -160,8 +160,8 @@ Partial Public Class Area
         Set(value As Integer)
             If Not value.Equals(_X1) Then
                 _X1 = value
-                ' This runs even between BeginInit and EndInit. When the area becomes zero and the
-                ' flag turns on here, all four coordinates are reset to 0.
+                ' This runs even between BeginInit and EndInit. Corners always cover at least one
+                ' cell, so it only ever clears the flag.
                 isEmpty = FillSize = 0
                 If Not _isInit Then
                     Dim r As Boolean = CheckRectangleOrientation(_X1, _Y1, _X2, _Y2)
@@ -424,8 +424,7 @@ Partial Public Class Area
     End Function
 
     Public Overrides Function ToString() As String Implements IArea.ToString
-        ' The format matches what New(String) parses. An empty area gives "0,0;0,0", which parses
-        ' back to an empty area.
+        ' The format matches what New(String) parses. An empty area gives "0,0;0,0".
         If isEmpty Then Return "0,0;0,0"
         Return String.Format("{0},{1};{2},{3}", _X1, _Y1, _X2, _Y2)
     End Function
@@ -466,7 +465,7 @@ Partial Public Class Area
     ''' An area at 0,0/0,0; the other constructors start here.
     ''' </summary>
     Public Sub New()
-        ' All corners at 0: no cell is covered, so the area starts empty.
+        ' No corner is set yet, so the area starts empty.
         _isEmpty = True
     End Sub
     ''' <summary>
@@ -603,6 +602,8 @@ Partial Public Class Area
         Y2 = ypos2
         EndInit(False)
         CheckRectangleOrientation(_X1, _Y1, _X2, _Y2)
+        ' Corners on one cell cover that cell, at 0,0 as well.
+        isEmpty = FillSize = 0
     End Sub
     Public Sub New(r As Rectangle)
         MyClass.New()

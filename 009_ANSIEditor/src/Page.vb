@@ -86,7 +86,7 @@ Partial Public Class Page
     Private bMouseAction As Boolean
     Private _OldMousePosition As Point
     Private _isAnimation As Boolean
-    Public SelTabStop As Integer
+    Public SelTabStop As Integer = 5
     Private bBeepOff As Boolean
     Private maxrowheight As Integer
     Private _BlinkCount As Integer
@@ -3556,7 +3556,7 @@ Partial Public Class Page
             Dim Tool As IEditTool = GlobalSupport.GlobalSupport_Variables.oEditTools.ToolByID(
                 GlobalSupport.GlobalSupport_Variables.oPaintSettings.EditTool)
 
-            If Tool IsNot Nothing Then
+            If Tool IsNot Nothing AndAlso isOnCells(e.Location) Then
 
                 Tool.MouseEventHandler(Me, 2, e.Location, e.Button, _SCR,
                                        GlobalSupport.GlobalSupport_Variables.oPaintSettings)
@@ -3600,7 +3600,7 @@ Partial Public Class Page
                 Dim Tool As IEditTool = GlobalSupport.GlobalSupport_Variables.oEditTools.ToolByID(
                     GlobalSupport.GlobalSupport_Variables.oPaintSettings.EditTool)
 
-                If Tool IsNot Nothing Then
+                If Tool IsNot Nothing AndAlso isOnCells(e.Location) Then
 
                     Tool.MouseEventHandler(Me, 4, e.Location, e.Button, _SCR,
                                            GlobalSupport.GlobalSupport_Variables.oPaintSettings)
@@ -3635,7 +3635,7 @@ Partial Public Class Page
         Dim Tool As IEditTool = GlobalSupport.GlobalSupport_Variables.oEditTools.ToolByID(
             GlobalSupport.GlobalSupport_Variables.oPaintSettings.EditTool)
 
-        If Tool IsNot Nothing Then
+        If Tool IsNot Nothing AndAlso isOnCells(e.Location) Then
 
             Tool.MouseEventHandler(Me, 1, e.Location, e.Button, _SCR,
                                    GlobalSupport.GlobalSupport_Variables.oPaintSettings)
@@ -3665,7 +3665,7 @@ Partial Public Class Page
             Dim Tool As IEditTool = GlobalSupport.GlobalSupport_Variables.oEditTools.ToolByID(
                 GlobalSupport.GlobalSupport_Variables.oPaintSettings.EditTool)
 
-            If Tool IsNot Nothing Then
+            If Tool IsNot Nothing AndAlso isOnCells(e.Location) Then
 
                 Tool.MouseEventHandler(Me, 3, e.Location, e.Button, _SCR,
                                        GlobalSupport.GlobalSupport_Variables.oPaintSettings)
@@ -3675,6 +3675,13 @@ Partial Public Class Page
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' True where the point lies on the page's cells: a tool gets no cell outside the page.
+    ''' </summary>
+    Private Function isOnCells(pt As Point) As Boolean
+        Return New Rectangle(AutoScrollPosition, CType(CType(CType(PageSizeAbs, MySize), Point), Size)).Contains(pt)
+    End Function
 
     ''' <summary>
     ''' Mouse input of a picture laid on the page (AnsiPicture), handled as the page's own.

@@ -370,8 +370,11 @@ Imports System.Runtime.Serialization
                         If Not bl = cPreBL And Blk = cPrevBlk Then
                             '               // changed bl but not bg (can optimise by removing leading zero)
                             If bl = 0 Then
-                                colorstr += String.Format("{0}{1};0", divider, Blk)
+                                ' The reset comes first, so that it does not cancel the bold after
+                                ' it; the colours are sent again after it.
+                                colorstr += String.Format("{0}0;{1}", divider, Blk)
                                 divider = ";"
+                                bAdd = True
                             Else
                                 colorstr += divider
                                 colorstr += bl.ToString()

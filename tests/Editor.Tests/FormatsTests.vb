@@ -107,6 +107,16 @@ Public Class FormatsTests
     End Sub
 
     <Fact>
+    Public Sub AnsiKeepsABrightColourAfterABlinkingCell()
+        Dim p As New Page(80, 25)
+        p.Scr(0, 0).Update(65, 15, 1, True)
+        p.Scr(1, 0).Update(66, 15, 1, False)
+        p.SaveToFile(F("blink.ans"), 0, True)
+        Dim p2 As Page = Open(F("blink.ans"))
+        Assert.Equal({15, 1}, {CInt(p2.Scr(1, 0).ForeColor(False)), CInt(p2.Scr(1, 0).BackColor)})
+    End Sub
+
+    <Fact>
     Public Sub TextSaveKeepsTheCharacters()
         Dim p As Page = SamplePage()
         p.SaveToFile(F("art.ASC"), 0, True)

@@ -31,6 +31,16 @@ Public Class KeyboardTests
     End Sub
 
     <Fact>
+    Public Sub ShiftArrows_SelectWithTheSelectTool()
+        EditorHome.NewWindow()
+        Dim t = CType(GlobalSupport.GlobalSupport_Variables.oEditTools.ToolByID(GlobalSupport.GlobalSupport_Variables.oPaintSettings.EditTool), MyEditTools.SelectTool)
+        Send(MsgKbdMouseConstStructW32.WM_KEYDOWN, Keys.ShiftKey)
+        Key(Keys.Right Or Keys.Shift)
+        Key(Keys.Down Or Keys.Shift)
+        Assert.Equal(New Rectangle(0, 0, 1, 1), CType(t.SelectedArea, Area).toDrawingRectangle)
+    End Sub
+
+    <Fact>
     Public Sub Typing_WorksAgainOnceTheWindowIsLeftAndActivatedAgain()
         EditorHome.NewWindow()
         ' As the window system does when the user switches to another window and back.

@@ -113,6 +113,9 @@ Public Class MainWindowTests
         Key(Keys.Enter)
         Assert.Equal(New Point(0, 1), Win.ActiveCanvas.CursorLocation)
         Assert.Equal("bd", Row(0))
+        ' Tab moves to the next tab stop, five columns on
+        Key(Keys.Tab)
+        Assert.Equal(New Point(5, 1), Win.ActiveCanvas.CursorLocation)
     End Sub
 
     <Fact>
@@ -134,9 +137,9 @@ Public Class MainWindowTests
     <Fact>
     Public Sub Paste_InsertsTheClipboardText()
         EditorHome.NewWindow()
-        Clipboard.SetText("pasted")
+        Clipboard.SetText("pa" & vbTab & "sted")
         Key(Keys.V, Keys.ControlKey)
-        Assert.Equal("pasted", Row(0))
+        Assert.Equal("pa     sted", Row(0, 20))
     End Sub
 
     <Fact>

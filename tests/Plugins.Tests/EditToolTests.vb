@@ -96,12 +96,28 @@ Public Class EditToolTests
     End Sub
 
     <Fact>
+    Public Sub AClickRightOfThePageReachesNoTool()
+        Dim p = NewPage()
+        Use(Of ANSI_Editor.MyEditTools.SelectTool)(p)
+        p.CursorLocation = New Point(3, 3)
+        Mouse(p, "OnMouseDown", p.PageSize.Width + 4, 2)
+        Assert.Equal(New Point(3, 3), p.CursorLocation)
+        Use(Of FillTool)(p)
+        oPaintSettings.ForeColor = 12
+        Mouse(p, "OnMouseDown", p.PageSize.Width + 4, 3)
+        Assert.Equal(7, Cell(p, p.PageSize.Width - 1, 3).ForeColor(False))
+    End Sub
+
+    <Fact>
     Public Sub SelectToolDragsARectangle()
         Dim p = NewPage()
         Dim t = Use(Of ANSI_Editor.MyEditTools.SelectTool)(p)
         Drag(p, 12, 8, 4, 3)
         Assert.Equal(New Rectangle(4, 3, 8, 5), CType(t.SelectedArea, Area).toDrawingRectangle)
         Assert.True(t.hasSelection)
+        ' a click selects its one cell, the first cell of the page too
+        Mouse(p, "OnMouseDown", 0, 0)
+        Assert.False(t.SelectedArea.isEmpty)
     End Sub
 
 End Class

@@ -13,6 +13,19 @@ Public Class SelectionToolTests
         Return ok
     End Function
 
+    ''' <summary>
+    ''' As a user picks the tool: the Select tool's menu, opened with the right button at (x, y),
+    ''' and the tool's item in it.
+    ''' </summary>
+    Private Sub FromMenu(Of T)(p As Page, x As Integer, y As Integer)
+        Dim sel = oEditTools.OfType(Of ANSI_Editor.MyEditTools.SelectTool).First
+        Mouse(p, "OnMouseDown", x, y, MouseButtons.Right)
+        Dim menu = CType(GetType(ANSI_Editor.MyEditTools.SelectTool).GetField("_SelectionMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(sel), ContextMenuStrip)
+        Dim item As ToolStripItem = menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Tag.ToString = oSelectionTools.First(Function(s) TypeOf s Is T).ID)
+        If item.Enabled Then item.PerformClick()
+        menu.Close()
+    End Sub
+
     ''' <summary>Rows 0 and 1: A B C D in colours 1..4 on 0.</summary>
     Private Function PageWithRows() As Page
         Dim p = NewPage()
@@ -34,6 +47,30 @@ Public Class SelectionToolTests
         Assert.Equal(14, Cell(p, 2, 1).ForeColor(False))
         Assert.Equal(1, Cell(p, 0, 0).ForeColor(False))
         Assert.Equal(4, Cell(p, 3, 1).ForeColor(False))
+    End Sub
+
+    <Fact>
+    Public Sub MenuActsOnADraggedRowAndOnAClickedCellOnly()
+        Dim p = PageWithRows()
+        Use(Of ANSI_Editor.MyEditTools.SelectTool)(p)
+        oPaintSettings.ForeColor = 14
+        oPaintSettings.BackColor = 4
+        Drag(p, 1, 1, 2, 1)
+        FromMenu(Of FillArea)(p, 2, 1)
+        Assert.Equal({1, 14, 14, 4}, {0, 1, 2, 3}.Select(Function(x) Cell(p, x, 1).ForeColor(False)))
+        Assert.Equal({1, 2}, {0, 1}.Select(Function(x) Cell(p, x, 0).ForeColor(False)))
+        Drag(p, 0, 0, 3, 0)
+        FromMenu(Of FlipHArea)(p, 3, 0)
+        Assert.Equal({68, 67, 66, 65}, {0, 1, 2, 3}.Select(Function(x) CInt(Cell(p, x, 0).DosChar)))
+        p.Scr.ScreenChar(5, 3).Update(CByte(220), 3, 0) ' lower half block
+        Mouse(p, "OnMouseDown", 5, 3)
+        FromMenu(Of FlipVArea)(p, 5, 3)
+        Assert.Equal(223, CInt(Cell(p, 5, 3).DosChar))
+        ' a click, then the tool chosen again: nothing is selected and no item acts
+        Mouse(p, "OnMouseDown", 0, 1)
+        Use(Of ANSI_Editor.MyEditTools.SelectTool)(p)
+        FromMenu(Of FillArea)(p, 0, 1)
+        Assert.Equal({4, 1}, {Cell(p, 0, 0).ForeColor(False), Cell(p, 0, 1).ForeColor(False)})
     End Sub
 
     <Fact>

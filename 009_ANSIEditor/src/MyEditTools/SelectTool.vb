@@ -241,6 +241,9 @@ Public Class SelectTool
 
         'Selection tool:
         _SelectedArea.isEmpty = True
+        ' The selection ends with the tool, so the menu finds nothing selected next time.
+        isSelecting = False
+        hasSelection = False
         Try
             nSelectionBrush.Dispose()
             SelectionPenOn.Dispose()
