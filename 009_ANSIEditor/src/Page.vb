@@ -3558,6 +3558,7 @@ Partial Public Class Page
 
             If Tool IsNot Nothing AndAlso isOnCells(e.Location) Then
 
+                bMouseAction = True
                 Tool.MouseEventHandler(Me, 2, e.Location, e.Button, _SCR,
                                        GlobalSupport.GlobalSupport_Variables.oPaintSettings)
 
@@ -3600,9 +3601,9 @@ Partial Public Class Page
                 Dim Tool As IEditTool = GlobalSupport.GlobalSupport_Variables.oEditTools.ToolByID(
                     GlobalSupport.GlobalSupport_Variables.oPaintSettings.EditTool)
 
-                If Tool IsNot Nothing AndAlso isOnCells(e.Location) Then
+                If Tool IsNot Nothing AndAlso (bMouseAction OrElse isOnCells(e.Location)) Then
 
-                    Tool.MouseEventHandler(Me, 4, e.Location, e.Button, _SCR,
+                    Tool.MouseEventHandler(Me, 4, OnCells(e.Location), e.Button, _SCR,
                                            GlobalSupport.GlobalSupport_Variables.oPaintSettings)
 
                 End If
@@ -3665,22 +3666,31 @@ Partial Public Class Page
             Dim Tool As IEditTool = GlobalSupport.GlobalSupport_Variables.oEditTools.ToolByID(
                 GlobalSupport.GlobalSupport_Variables.oPaintSettings.EditTool)
 
-            If Tool IsNot Nothing AndAlso isOnCells(e.Location) Then
+            If Tool IsNot Nothing AndAlso (bMouseAction OrElse isOnCells(e.Location)) Then
 
-                Tool.MouseEventHandler(Me, 3, e.Location, e.Button, _SCR,
+                Tool.MouseEventHandler(Me, 3, OnCells(e.Location), e.Button, _SCR,
                                        GlobalSupport.GlobalSupport_Variables.oPaintSettings)
 
             End If
+            bMouseAction = False
 
         End If
 
     End Sub
 
     ''' <summary>
-    ''' True where the point lies on the page's cells: a tool gets no cell outside the page.
+    ''' True where the point lies on the page's cells: a press or click outside the page reaches no tool.
     ''' </summary>
     Private Function isOnCells(pt As Point) As Boolean
         Return New Rectangle(AutoScrollPosition, CType(CType(CType(PageSizeAbs, MySize), Point), Size)).Contains(pt)
+    End Function
+
+    ''' <summary>
+    ''' The point on the nearest cell: a drag that leaves the page moves and ends at its edge.
+    ''' </summary>
+    Private Function OnCells(pt As Point) As Point
+        Dim r As New Rectangle(AutoScrollPosition, CType(CType(CType(PageSizeAbs, MySize), Point), Size))
+        Return New Point(Math.Max(r.Left, Math.Min(pt.X, r.Right - 1)), Math.Max(r.Top, Math.Min(pt.Y, r.Bottom - 1)))
     End Function
 
     ''' <summary>
