@@ -353,15 +353,15 @@ Public Class FileTypeADF
 
     Public Function GetBytes(ByVal oScr As IScreenCharPage, ByVal hardspc As Byte, ByVal endchar As Byte, ByVal spcchar As Byte, Optional opt As Object = Nothing) As Byte() Implements IFileFormat.GetBytes
 
-        ' Always 80 columns; columns beyond oScr.Width are padded with spcchar. With no used
-        ' lines, yLen is −1 and no cell bytes are written.
+        ' Always 80 columns; columns beyond oScr.Width are padded with blank cells (spcchar,
+        ' 7 on 0). With no used lines, yLen is −1 and no cell bytes are written.
         Dim bytes As New List(Of Byte)(), xLen As Integer = 80,
             yLen As Integer = oScr.LinesUsed(True) - 1
 
         If xLen >= 0 And yLen >= 0 Then
             For y As Integer = 0 To yLen
                 For x As Integer = 0 To xLen - 1
-                    Dim Charbyte As Byte = spcchar, hx As Byte = 7, bg As Byte = spcchar 'if "hard" space
+                    Dim Charbyte As Byte = spcchar, hx As Byte = 7, bg As Byte = 0 'if "hard" space
                     If x < oScr.Width Then
                         With oScr(x, y)
                             bg = CByte(.BackColor) 'background may extend on the last line to 255

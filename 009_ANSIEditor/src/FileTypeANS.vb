@@ -1565,12 +1565,13 @@ Ende:
                             End If
                         End If
 
-                        ' Before the output reaches column 79 the line is broken. ESC[A and then
-                        ' CR LF return to the start of the same row, and ESC[nC moves back to the
-                        ' current column, so the cells stay on one row while the output line stays
+                        ' Before the output reaches column 79 the line is broken. CR LF and then
+                        ' ESC[A return to the start of the same row (also on row 0, where ESC[A
+                        ' first could not move up), and ESC[nC moves back to the column where this
+                        ' output starts, so the cells stay on one row while the output line stays
                         ' short.
                         If iLineLenCount + iOutCharLen >= maxRow Then
-                            lTArr.AddRange(BinFunctions.StringToByteArray(Chr(27) & "[A" & vbCrLf & Chr(27) & "[" & outCharCount.ToString & "C"))
+                            lTArr.AddRange(BinFunctions.StringToByteArray(vbCrLf & Chr(27) & "[A" & Chr(27) & "[" & (outCharCount - iOutCharLen + 1).ToString & "C"))
                             iLineLenCount = 0
                         End If
 
@@ -1583,9 +1584,9 @@ Ende:
                 End If
                 If opt = eANSIOption.Home And iOzLineNum < 25 Then
                     lTArr.AddRange(BinFunctions.StringToByteArray(Chr(27) & "[" & (iOzLineNum + 1).ToString & ";1H"))
-                Else
+                ElseIf iLposXX <> maxRow Then
                     ' CR LF ends each line, and the loader ignores CR, so it reads as one line
-                    ' break.
+                    ' break. A row ending in column 80 wraps by itself and gets none.
                     lTArr.AddRange({13, 10})
                 End If
             Next

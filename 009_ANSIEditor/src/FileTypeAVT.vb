@@ -513,9 +513,6 @@ Public Class FileTypeAVT
             StartLine = 0
             For i As Integer = 0 To MaxCol - 1
                 Dim Ch As IScreenChar = oScr(i, j)
-                ' StartLine holds the output position of the last character that is not a space,
-                ' end marker or hard space. It is used to trim trailing spaces.
-                If Not Ch.DosChar = 32 And Not Ch.DosChar = endchar And Not Ch.DosChar = hardspc Then StartLine = lctr
                 If i = MaxCol - 1 And Ch.DosChar = spcchar Then
                     ' Last Character on Line. Delete spaces to end of line. Send CR at End
                     ipos = CInt(ipos - (lctr - StartLine))
@@ -542,6 +539,10 @@ Public Class FileTypeAVT
                         lctr += 3 ' 3 Characters added to Array
 
                     End If
+                    ' StartLine holds the output position of the last character that is not a
+                    ' space, end marker or hard space, after its colour code, so trimming the
+                    ' trailing spaces keeps it.
+                    If Not Ch.DosChar = 32 And Not Ch.DosChar = endchar And Not Ch.DosChar = hardspc Then StartLine = lctr
                     aAnsi(CInt(lctr)) = Ch.DosChar
                     lctr += 1 ' Added 1 Character to Array
                     ipos += 1 ' Ch Added to

@@ -429,15 +429,18 @@ Public Class FileTypeIDF
             Dim c As IScreenChar
             For y As Integer = 0 To h
                 For x As Integer = 0 To (maxX - 1)
-                    aTch = spcchar : afTch = 7 : aNbg = spcchar
-                    c = oScr(x, y)
-                    aNbg = CByte(c.BackColor)
-                    afTch = CByte(c.ForeColor)
-                    aTch = CByte(c.DosChar)
-                    If aTch = hardspc Or aTch = endchar Then aTch = spcchar
+                    ' Cells beyond the row are blank cells (spcchar, 7 on 0), written one by one.
+                    aTch = spcchar : afTch = 7 : aNbg = 0 : SeqRepeat = 1
+                    If x < oScr.Width Then
+                        c = oScr(x, y)
+                        aNbg = CByte(c.BackColor)
+                        afTch = CByte(c.ForeColor)
+                        aTch = CByte(c.DosChar)
+                        If aTch = hardspc Or aTch = endchar Then aTch = spcchar
 
-                    ' ADF Compression Checking
-                    SeqRepeat = SeqCount(oScr.Item(y), x, _maxX, hardspc, spcchar)
+                        ' ADF Compression Checking
+                        SeqRepeat = SeqCount(oScr.Item(y), x, Math.Min(_maxX, oScr.Width), hardspc, spcchar)
+                    End If
                     If (SeqRepeat > 3) Then
                         aBytes.AddRange(Bin.ConvertWordToByteLE(&H1))
                         aBytes.AddRange(Bin.ConvertWordToByteLE(CUShort(SeqRepeat)))

@@ -536,7 +536,8 @@ Public Class FileTypePCB
                         bin.Add(objChar.DosChar)
                     Next
                 End If
-                bin.AddRange(New Byte() {&HD, &HA}) ' CR + LF
+                ' A row ending in column 80 wraps by itself and gets no CR LF.
+                If lastZ <> endX Then bin.AddRange(New Byte() {&HD, &HA}) ' CR + LF
             Next
 
             ' Ends by returning to the default colours 07.

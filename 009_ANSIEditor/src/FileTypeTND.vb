@@ -426,9 +426,9 @@ Public Class FileTypeTND
             For i = 0 To endY
 
                 For j = 0 To endX
-                    ch = 0
+                    ch = spcchar
                     fg = 7
-                    bg = spcchar
+                    bg = 0
                     If j < oScr.Width Then
                         Dim s As IScreenChar = oScr(j, i)
                         bg = CByte(s.BackColor)
@@ -460,7 +460,6 @@ Public Class FileTypeTND
                 Next
             Next
         End If
-        arr.Add(26)
 
         Return arr.ToArray
     End Function

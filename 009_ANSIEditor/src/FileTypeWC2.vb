@@ -677,9 +677,12 @@ Partial Public Class FileTypeWC2
 
             Next
 
-            ra(bPos) = 13
-            ra(bPos + 1) = 10
-            bPos += 2
+            ' A row ending in column 80 wraps by itself and gets no CR LF.
+            If c <> maxX Then
+                ra(bPos) = 13
+                ra(bPos + 1) = 10
+                bPos += 2
+            End If
             bPos2 = bPos
 
 

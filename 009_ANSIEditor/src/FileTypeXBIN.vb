@@ -598,7 +598,6 @@ Partial Public Class FileTypeXBIN
                 Next
             Next
         End If
-        br.Add(26)
         Return br.ToArray
     End Function
     Public Function GetBytes(oScr As IScreenCharPage, Optional opt As Object = Nothing) As Byte() Implements IFileFormat.GetBytes

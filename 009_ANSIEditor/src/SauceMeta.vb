@@ -194,11 +194,12 @@ Public Class SauceMeta
 
 #Region "Write"
     ''' <summary>
-    ''' Comment block (when there are comments) and the 128-byte record. The savers that want the
-    ''' EOF mark (26) in front write it themselves.
+    ''' The EOF mark (26), the comment block (when there are comments) and the 128-byte record, as
+    ''' the savers append them to their data.
     ''' </summary>
     Public Function toByteArray() As Byte() Implements ISauceMeta.toByteArray
         Dim l As New List(Of Byte)
+        l.Add(26)
         If Comments > 0 Then
             l.AddRange(StringToBytearray("COMNT"))
             For i As Integer = 0 To Comments - 1

@@ -37,6 +37,18 @@ Public Class FormatsTests
         Return p
     End Function
 
+    ''' <summary>
+    ''' The sample page with full rows: row 0 filled to column 80, row 1 ending in column 80
+    ''' after a run of blanks, and row 2's last character in a new colour.
+    ''' </summary>
+    Private Shared Function FullRowsPage() As Page
+        Dim p As Page = SamplePage()
+        Write(p, 10, 0, New String("="c, 70), 10, 1)
+        Write(p, 79, 1, "X", 13, 0)
+        Write(p, 10, 2, "Y", 15, 4)
+        Return p
+    End Function
+
     Private Shared Sub Write(p As Page, x As Integer, y As Integer, s As String, fc As Byte, bc As Byte)
         Dim b As Byte() = Text.Encoding.GetEncoding(437).GetBytes(s)
         For i As Integer = 0 To b.Length - 1
@@ -44,10 +56,10 @@ Public Class FormatsTests
         Next
     End Sub
 
-    ''' <summary>Same characters and, where asked, the same colours as seen (formats may renumber the palette).</summary>
-    Private Shared Sub AssertSameCells(a As Page, b As Page, Optional bColours As Boolean = True, Optional w As Integer = 16)
+    ''' <summary>Same characters in the first w columns of every used row and, where asked, the same colours as seen (formats may renumber the palette).</summary>
+    Private Shared Sub AssertSameCells(a As Page, b As Page, Optional bColours As Boolean = True, Optional w As Integer = 80)
         Dim pa As Color() = Pal(a), pb As Color() = Pal(b)
-        For y As Integer = 0 To 2
+        For y As Integer = 0 To CInt(a.LinesUsed(True)) - 1
             For x As Integer = 0 To w - 1
                 Dim ca As IScreenChar = a.Scr(x, y), cb As IScreenChar = b.Scr(x, y)
                 Assert.True(ca.DosChar = cb.DosChar, String.Format("char at {0},{1}: {2} <> {3}", x, y, ca.DosChar, cb.DosChar))
@@ -81,10 +93,25 @@ Public Class FormatsTests
     <InlineData(".IDF")>
     <InlineData(".TND")>
     Public Sub SavedFileOpensAgainTheSame(ext As String)
-        Dim p As Page = SamplePage()
+        Dim p As Page = FullRowsPage()
         Dim r As String() = p.SaveToFile(F("art" & ext), 0, True)
         Assert.NotEqual("-4", r(0))
         AssertSameCells(p, Open(F("art" & ext)))
+    End Sub
+
+    <Theory>
+    <InlineData(".ADF")>
+    <InlineData(".IDF")>
+    <InlineData(".TND")>
+    Public Sub NarrowPageSavesAndOpensAgain(ext As String)
+        Dim p As New Page(8, 25)
+        Write(p, 0, 0, "Narrow", 14, 1)
+        Write(p, 2, 2, "page", 12, 0)
+        Assert.NotEqual("-4", p.SaveToFile(F("narrow" & ext), 0, True)(0))
+        Dim p2 As Page = Open(F("narrow" & ext))
+        AssertSameCells(p, p2, True, 8)
+        ' The file pads the row with blank cells.
+        Assert.Equal(32, CInt(p2.Scr(8, 0).DosChar))
     End Sub
 
     <Fact>
@@ -133,6 +160,12 @@ Public Class FormatsTests
     Public Sub SauceIsReadKeptOnSaveAndRemoved()
         Dim p As Page = SamplePage()
         p.oSauce = New SauceMeta With {.Title = "My Title", .Author = "Me", .Group = "Grp"}
+        ' Each saver writes the end-of-file mark once, right before the record.
+        For Each ext As String In {".ans", ".pcb", ".avt", ".adf", ".idf", ".tnd", ".xb"}
+            p.SaveToFile(F("e" & ext), 0, True)
+            Dim b As Byte() = File.ReadAllBytes(F("e" & ext))
+            Assert.True(b(b.Length - 129) = 26 And b(b.Length - 130) <> 26, ext)
+        Next
         p.SaveToFile(F("s.ans"), 0, True)
 
         Dim p2 As Page = Open(F("s.ans"))
@@ -182,7 +215,7 @@ Public Class FormatsTests
         o.AddComment("a comment")
         Dim art As Byte() = Text.Encoding.ASCII.GetBytes("art")
         Dim all As Byte() = o.AppendToByteArray(art)
-        Assert.Equal(3 + 5 + 64 + 128, all.Length)
+        Assert.Equal(3 + 1 + 5 + 64 + 128, all.Length)
 
         Dim r As New SauceMeta
         Assert.True(r.HasSauce(all))
