@@ -510,7 +510,7 @@ Public Class FileTypeAVT
 
             ' Reset Parameters
             Dim ipos As Integer = 0
-            StartLine = 0
+            StartLine = lctr - 1
             For i As Integer = 0 To MaxCol - 1
                 Dim Ch As IScreenChar = oScr(i, j)
                 If i = MaxCol - 1 And Ch.DosChar = spcchar Then

@@ -610,7 +610,7 @@ Partial Public Class FileTypeWC2
         ' is trimmed to the bytes written at the end.
         ReDim ra((sauceX * sauceY * 11 + sauceY * 2 + 4))
         bPos = 0
-        bPos2 = 0
+        bPos2 = -1
 
         ' Indexed by colour 0-7. The pair is copied into b3 at offset 4 for the foreground and
         ' offset 7 for the background.
@@ -683,7 +683,7 @@ Partial Public Class FileTypeWC2
                 ra(bPos + 1) = 10
                 bPos += 2
             End If
-            bPos2 = bPos
+            bPos2 = bPos - 1
 
 
             If Win32Imports.GetInputState() <> 0 Then Application.DoEvents()

@@ -39,13 +39,14 @@ Public Class FormatsTests
 
     ''' <summary>
     ''' The sample page with full rows: row 0 filled to column 80, row 1 ending in column 80
-    ''' after a run of blanks, and row 2's last character in a new colour.
+    ''' after a run of blanks, row 2's last character in a new colour, and row 3 blank.
     ''' </summary>
     Private Shared Function FullRowsPage() As Page
         Dim p As Page = SamplePage()
         Write(p, 10, 0, New String("="c, 70), 10, 1)
         Write(p, 79, 1, "X", 13, 0)
         Write(p, 10, 2, "Y", 15, 4)
+        Write(p, 0, 4, "after a blank row", 7, 0)
         Return p
     End Function
 
