@@ -611,7 +611,7 @@ Partial Class CharSetSelection
         'CharSetSelection
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.AutoSize = True
         Me.BackColor = System.Drawing.SystemColors.Control
         Me.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle

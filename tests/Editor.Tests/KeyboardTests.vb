@@ -41,6 +41,19 @@ Public Class KeyboardTests
     End Sub
 
     <Fact>
+    Public Sub ShiftedLetterAfterAClick_OpensNoSelectionMenu()
+        EditorHome.NewWindow()
+        Dim t = CType(GlobalSupport.GlobalSupport_Variables.oEditTools.ToolByID(GlobalSupport.GlobalSupport_Variables.oPaintSettings.EditTool), MyEditTools.SelectTool)
+        For Each sEvent As String In {"OnMouseDown", "OnMouseUp"}
+            GetType(Page).GetMethod(sEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(EditorHome.Window.ActiveCanvas, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+        Next
+        Send(MsgKbdMouseConstStructW32.WM_KEYDOWN, Keys.ShiftKey)
+        Key(Keys.A Or Keys.Shift)
+        Send(MsgKbdMouseConstStructW32.WM_KEYUP, Keys.ShiftKey)
+        Assert.False(CType(GetType(MyEditTools.SelectTool).GetField("_SelectionMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(t), ContextMenuStrip).Visible)
+    End Sub
+
+    <Fact>
     Public Sub Typing_WorksAgainOnceTheWindowIsLeftAndActivatedAgain()
         EditorHome.NewWindow()
         ' As the window system does when the user switches to another window and back.

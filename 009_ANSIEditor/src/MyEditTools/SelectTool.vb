@@ -343,6 +343,8 @@ Public Class SelectTool
                     p.CursorLocation = cell
                     p.Invalidate()
                 ElseIf button = MouseButtons.Right Then
+                    ' A selection the mouse left opens the whole menu, as a selection made with Shift does.
+                    isSelecting = hasSelection AndAlso Not _SelectedArea.isEmpty
                     ShowSelectionMenuAtCursorPosition()
                 End If
             Case MouseAction.Move
@@ -350,6 +352,9 @@ Public Class SelectTool
                     Me._SelectedArea = New Area(Math.Min(selectionStart.X, cell.X), Math.Min(selectionStart.Y, cell.Y), Math.Max(selectionStart.X, cell.X), Math.Max(selectionStart.Y, cell.Y))
                     p.Invalidate()
                 End If
+            Case MouseAction.Up
+                ' The drag ends with the button, so releasing Shift while typing opens no menu.
+                If button = MouseButtons.Left Then isSelecting = False
         End Select
     End Sub
     ''' <summary>
