@@ -239,7 +239,6 @@ Partial Public Class AnsiEditor : Inherits KeyboardAndMouseV3
         Dim currSet As FntMgr_FontCharSet = FntMgr.CurrFont.Font
         FntMgr.CurrFont = New FntMgr.SystemFont(currSet, newVal, Nothing)
         ActiveCanvas.Invalidate()
-        ColorSelection1.UpdateActiveCanvas(ActiveCanvas)
         Me.Invalidate()
 
         SetFocus()
@@ -259,6 +258,8 @@ Partial Public Class AnsiEditor : Inherits KeyboardAndMouseV3
         ' cache afresh before the pages take the new font.
         FntMgr.InitFontCharBuffer()
         RefreshCanvases(True)
+        ' The colour panel takes the palette the pages have now.
+        ColorSelection1.UpdateActiveCanvas(ActiveCanvas)
         EditToolRefresh()
 
     End Sub
