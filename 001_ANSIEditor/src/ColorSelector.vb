@@ -202,7 +202,7 @@ ComponentModel.Description("Foreground Color Type shows 16 colors, while Backgro
         Return btn
     End Function
 
-    Private Sub Me_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub Me_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize, Me.VisibleChanged
         DetermineReqSize()
         ' Assigning only on a difference ends the loop. Setting Size raises Resize again, and
         ' that call then finds the sizes equal.
