@@ -3682,7 +3682,7 @@ Partial Public Class Page
     ''' True where the point lies on the page's cells: a press or click outside the page reaches no tool.
     ''' </summary>
     Private Function isOnCells(pt As Point) As Boolean
-        Return New Rectangle(AutoScrollPosition, CType(CType(CType(PageSizeAbs, MySize), Point), Size)).Contains(pt)
+        Return OnCells(pt) = pt
     End Function
 
     ''' <summary>
