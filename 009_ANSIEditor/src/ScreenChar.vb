@@ -391,6 +391,7 @@ Imports System.Runtime.Serialization
                                 colorstr += divider
                                 colorstr += bl.ToString()
                                 divider = ";"
+                                bAdd = True
                             ElseIf Blk = 0 AndAlso (Not iTmpFC = 7 Or Not iTmpBC = 0) Then
                                 '                   // reset (sometimes clear bg if bg and bl)
                                 bAdd = True
@@ -407,12 +408,20 @@ Imports System.Runtime.Serialization
                             End If
                         Else
                             '               // changed bg and bl
-                            colorstr += divider
-                            colorstr += Blk.ToString()
-                            divider = ";"
-                            colorstr += divider
-                            colorstr += bl.ToString()
-                            divider = ";"
+                            If Blk = 0 Or bl = 0 Then
+                                ' One of them goes off: the reset comes first, then the one that
+                                ' stays on (Blk + bl, as the other is 0) and the colours.
+                                colorstr += String.Format("{0}0;{1}", divider, Blk + bl)
+                                divider = ";"
+                                bAdd = True
+                            Else
+                                colorstr += divider
+                                colorstr += Blk.ToString()
+                                divider = ";"
+                                colorstr += divider
+                                colorstr += bl.ToString()
+                                divider = ";"
+                            End If
                         End If
                     End If
 

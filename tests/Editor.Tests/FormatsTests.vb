@@ -139,9 +139,22 @@ Public Class FormatsTests
         Dim p As New Page(80, 25)
         p.Scr(0, 0).Update(65, 15, 1, True)
         p.Scr(1, 0).Update(66, 15, 1, False)
+        ' Bold and blink changing together: grey blink then bright white, bright red then red
+        ' blink, bright red blink then red blink.
+        Dim cells As Integer()() = {({7, 1}), ({15, 0}), ({12, 0}), ({4, 1}), ({12, 1}), ({4, 1})}
+        For x As Integer = 0 To cells.Length - 1
+            p.Scr(x, 1).Update(CByte(65 + x), cells(x)(0), 0, cells(x)(1) = 1)
+        Next
         p.SaveToFile(F("blink.ans"), 0, True)
         Dim p2 As Page = Open(F("blink.ans"))
         Assert.Equal({15, 1}, {CInt(p2.Scr(1, 0).ForeColor(False)), CInt(p2.Scr(1, 0).BackColor)})
+        p2.SaveToFile(F("blink2.ans"), 0, True)
+        For Each q As Page In {p2, Open(F("blink2.ans"))}
+            For x As Integer = 0 To cells.Length - 1
+                Dim a As IScreenChar = p.Scr(x, 1), b As IScreenChar = q.Scr(x, 1)
+                Assert.Equal(String.Join(" ", a.DosChar, a.ForeColor(False), a.BackColor, a.Blink), String.Join(" ", b.DosChar, b.ForeColor(False), b.BackColor, b.Blink))
+            Next
+        Next
     End Sub
 
     <Fact>

@@ -34,6 +34,21 @@ Public Class KeyboardTests
     Public Sub ShiftArrows_SelectWithTheSelectTool()
         EditorHome.NewWindow()
         Dim t = CType(GlobalSupport.GlobalSupport_Variables.oEditTools.ToolByID(GlobalSupport.GlobalSupport_Variables.oPaintSettings.EditTool), MyEditTools.SelectTool)
+        ' Leftwards and upwards from (5,3), the cell the selection started on stays in it.
+        For Each k As Keys In {Keys.Right, Keys.Right, Keys.Right, Keys.Right, Keys.Right, Keys.Down, Keys.Down, Keys.Down}
+            Key(k)
+        Next
+        Send(MsgKbdMouseConstStructW32.WM_KEYDOWN, Keys.ShiftKey)
+        For Each k As Keys In {Keys.Left, Keys.Left, Keys.Left}
+            Key(k Or Keys.Shift)
+        Next
+        Assert.Equal(New Rectangle(2, 3, 3, 0), CType(t.SelectedArea, Area).toDrawingRectangle)
+        Key(Keys.Up Or Keys.Shift)
+        Key(Keys.Up Or Keys.Shift)
+        Assert.Equal(New Rectangle(2, 1, 3, 2), CType(t.SelectedArea, Area).toDrawingRectangle)
+
+        EditorHome.NewWindow()
+        t = GlobalSupport.GlobalSupport_Variables.oEditTools.ToolByID(GlobalSupport.GlobalSupport_Variables.oPaintSettings.EditTool)
         Send(MsgKbdMouseConstStructW32.WM_KEYDOWN, Keys.ShiftKey)
         Key(Keys.Right Or Keys.Shift)
         Key(Keys.Down Or Keys.Shift)

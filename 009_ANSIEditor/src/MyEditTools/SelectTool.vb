@@ -27,6 +27,7 @@ Public Class SelectTool
     Private GradientBrush As SolidBrush = Nothing
     Private components As System.ComponentModel.IContainer = Nothing
     Private selectionStart As Point
+    Private keyCursor As Point
     Private oldselectedarea As Area = Nothing
     Private DisplaySelectionRecOn As Boolean = False
     Private WithEvents SelectionMenu As System.Windows.Forms.ContextMenuStrip = Nothing
@@ -562,6 +563,7 @@ Public Class SelectTool
                 If isSelecting = False Then
                     isSelecting = True
                     Me._SelectedArea = New Area(pp.X, pp.Y, pp.X, pp.Y)
+                    keyCursor = pp
                 End If
 
                 hasSelection = True
@@ -572,8 +574,11 @@ Public Class SelectTool
                     ' An edge moves only if the cursor lies outside it on the left; otherwise X2
                     ' follows the cursor. With X1=5 and X2=10, a cursor at 3 sets X1=3, at 7 sets
                     ' X2=7 and at 12 sets X2=12. After X1 has moved left to 3, moving back right
-                    ' to 4 sets X2=4, so the area shrinks from the right.
-                    If p.CursorLocation.X < _SelectedArea.BottomRight.X Then
+                    ' to 4 sets X2=4, so the area shrinks from the right. The tool sees a key both
+                    ' when it goes down, before the cursor moves, and when it comes up: a cursor
+                    ' that has not moved along an axis moves no edge on it.
+                    If p.CursorLocation.X = keyCursor.X Then
+                    ElseIf p.CursorLocation.X < _SelectedArea.BottomRight.X Then
                         If p.CursorLocation.X < _SelectedArea.TopLeft.X Then
                             _SelectedArea.X1 = p.CursorLocation.X
                         Else
@@ -585,7 +590,8 @@ Public Class SelectTool
                     End If
                     ' Rows follow the same rule as columns. A cursor above the top edge moves Y1;
                     ' any other position moves Y2.
-                    If p.CursorLocation.Y < _SelectedArea.BottomRight.Y Then
+                    If p.CursorLocation.Y = keyCursor.Y Then
+                    ElseIf p.CursorLocation.Y < _SelectedArea.BottomRight.Y Then
                         If p.CursorLocation.Y < _SelectedArea.TopLeft.Y Then
                             _SelectedArea.Y1 = p.CursorLocation.Y
                         Else
@@ -595,6 +601,7 @@ Public Class SelectTool
                         'cursor y > bottom corner
                         _SelectedArea.Y2 = p.CursorLocation.Y
                     End If
+                    keyCursor = p.CursorLocation
                     p.Invalidate()
                 End If
 
