@@ -124,13 +124,32 @@ Public Class FontsTests
             Dim ed As SystemFontsManager.FntCharEditor = CType(ec.Controls.Find("FntCharEditor1", True)(0), SystemFontsManager.FntCharEditor)
             Dim glyph As Byte() = ed.CharacterData
             Assert.Contains(CByte(1), glyph)
-            ' The picture the export button saves.
-            Using bmp As New Bitmap(ed.Bounds.Width, ed.Bounds.Height)
-                ed.DrawToBitmap(bmp, ed.Bounds)
-                ' Each glyph pixel is a cell in the picture, as in the editor: the middle of cell i.
+            ' The export button saves the current character: Yes to its question, the file named in
+            ' the Save As dialog, then OK to the message, answered from a timer in the modal loops.
+            Dim sFile As String = Path.Combine(sDir, "A.png")
+            Using t As New Timer With {.Interval = 200}
+                AddHandler t.Tick, Sub()
+                                       For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(o) o IsNot ec).ToArray()
+                                           If f.Text = "Save As" Then
+                                               Dim ctls = f.Controls.Cast(Of Control)
+                                               ctls.OfType(Of ComboBox).First(Function(c) c.Text.EndsWith(".png")).Text = sFile
+                                               ctls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+                                           Else
+                                               f.DialogResult = If(f.Text = "Export Screen Shot", DialogResult.Yes, DialogResult.OK)
+                                           End If
+                                       Next
+                                   End Sub
+                t.Start()
+                CType(ec.Controls.Find("btnExportBmp", True)(0), Button).PerformClick()
+            End Using
+            Using bmp As New Bitmap(sFile)
+                Assert.Equal(ed.Size, bmp.Size)
+                ' Each glyph pixel is a cell in the picture, as in the editor, from the top left: the
+                ' first and the last pixel of cell i, so the last column and row are whole too.
                 For i As Integer = 0 To glyph.Length - 1
-                    Dim p As New Point(ed.Bounds.X + 1 + (i Mod ed.CharacterWidth) * (ed.PixelWidth + 1) + 20, ed.Bounds.Y + 1 + (i \ ed.CharacterWidth) * (ed.PixelHeight + 1) + 20)
+                    Dim p As New Point(1 + (i Mod ed.CharacterWidth) * (ed.PixelWidth + 1), 1 + (i \ ed.CharacterWidth) * (ed.PixelHeight + 1))
                     Assert.Equal(If(glyph(i) = 1, ed.ColorOn, ed.ColorOff).ToArgb, bmp.GetPixel(p.X, p.Y).ToArgb)
+                    Assert.Equal(If(glyph(i) = 1, ed.ColorOn, ed.ColorOff).ToArgb, bmp.GetPixel(p.X + ed.PixelWidth - 1, p.Y + ed.PixelHeight - 1).ToArgb)
                 Next
             End Using
         End Using

@@ -335,7 +335,7 @@ Public Class EditChar
     Dim x As Integer
     If MsgBox("Export current character only?", MsgBoxStyle.YesNo, "Export Screen Shot") = MsgBoxResult.Yes Then
       bmpSnap = New Bitmap(FntCharEditor1.Bounds.Width, FntCharEditor1.Bounds.Height)
-      FntCharEditor1.DrawToBitmap(bmpSnap, FntCharEditor1.Bounds)
+      FntCharEditor1.DrawToBitmap(bmpSnap, New Rectangle(Point.Empty, FntCharEditor1.Size))
       SaveShot = New SaveFileDialog
       SaveShot.Filter = "Image (*.png;*.bmp;*.gif;*.jpg;*.ico;*.tif;*.wmf;*.emf)|*.png;*.bmp;*.gif;*.jpg;*.ico;*.tif;*.wmf;*.emf"
       sFile = ""
@@ -391,7 +391,7 @@ Public Class EditChar
           Me.Invalidate()
           ' DoEvents lets the editor repaint with the new glyph before it is drawn to the bitmap.
           Application.DoEvents()
-          FntCharEditor1.DrawToBitmap(bmpFnt, FntCharEditor1.Bounds)
+          FntCharEditor1.DrawToBitmap(bmpFnt, New Rectangle(Point.Empty, FntCharEditor1.Size))
           ' Files are named by index, for example "Char_65.png", and existing files are
           ' overwritten.
           filename = Path.Combine(loc, "Char_" & x & ".png")
