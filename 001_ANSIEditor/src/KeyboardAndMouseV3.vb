@@ -388,9 +388,19 @@ Public Class KeyboardAndMouseV3
     Public Sub StopKeyInput()
         RemoveHandler _rawinput.KeyPressed, AddressOf OnKeyPressed
     End Sub
+    ''' <summary>
+    ''' The key-ups that went to the dialog are lost, so Shift, Alt and Ctrl start up again, as on
+    ''' activation, which Mono does not raise when a modal dialog closes.
+    ''' </summary>
     Public Sub ResumeKeyInput()
         RemoveHandler _rawinput.KeyPressed, AddressOf OnKeyPressed
         AddHandler _rawinput.KeyPressed, AddressOf OnKeyPressed
+        _LeftShiftDown = False
+        _RightShiftDown = False
+        _LeftAltDown = False
+        _RightAltDown = False
+        _LeftCtrlDown = False
+        _RightCtrlDown = False
     End Sub
     ''' <summary>
     ''' Each activation reinstalls the message filter, reattaches OnKeyPressed once and resyncs the
