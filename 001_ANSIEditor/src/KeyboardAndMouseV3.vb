@@ -344,12 +344,7 @@ Public Class KeyboardAndMouseV3
             _NumLockOn = (Win32Imports.GetKeyState(MsgKbdMouseConstStructW32.VK_NUMLOCK) = 1)
             _InsertOn = (Win32Imports.GetKeyState(MsgKbdMouseConstStructW32.VK_INSERT) = 1)
             _ScrollLockOn = (Win32Imports.GetKeyState(MsgKbdMouseConstStructW32.VK_SCROLL) = 1)
-            _LeftShiftDown = False
-            _RightShiftDown = False
-            _LeftAltDown = False
-            _RightAltDown = False
-            _LeftCtrlDown = False
-            _RightCtrlDown = False
+            ModifierKeysUp()
             ' With NumLock off, an Insert press and release is injected through keybd_event.
             ' _InsertOn was read above, before that injected press.
             If _NumLockOn = False Then
@@ -357,6 +352,14 @@ Public Class KeyboardAndMouseV3
             End If
         Catch ex As Exception
         End Try
+    End Sub
+    Private Sub ModifierKeysUp()
+        _LeftShiftDown = False
+        _RightShiftDown = False
+        _LeftAltDown = False
+        _RightAltDown = False
+        _LeftCtrlDown = False
+        _RightCtrlDown = False
     End Sub
 #End Region
 
@@ -395,12 +398,7 @@ Public Class KeyboardAndMouseV3
     Public Sub ResumeKeyInput()
         RemoveHandler _rawinput.KeyPressed, AddressOf OnKeyPressed
         AddHandler _rawinput.KeyPressed, AddressOf OnKeyPressed
-        _LeftShiftDown = False
-        _RightShiftDown = False
-        _LeftAltDown = False
-        _RightAltDown = False
-        _LeftCtrlDown = False
-        _RightCtrlDown = False
+        ModifierKeysUp()
     End Sub
     ''' <summary>
     ''' Each activation reinstalls the message filter, reattaches OnKeyPressed once and resyncs the
