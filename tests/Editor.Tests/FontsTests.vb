@@ -127,21 +127,16 @@ Public Class FontsTests
             ' The export button saves the current character: Yes to its question, the file named in
             ' the Save As dialog, then OK to the message, answered from a timer in the modal loops.
             Dim sFile As String = Path.Combine(sDir, "A.png")
-            Using t As New Timer With {.Interval = 200}
-                AddHandler t.Tick, Sub()
-                                       For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(o) o IsNot ec).ToArray()
-                                           If f.Text = "Save As" Then
-                                               Dim ctls = f.Controls.Cast(Of Control)
-                                               ctls.OfType(Of ComboBox).First(Function(c) c.Text.EndsWith(".png")).Text = sFile
-                                               ctls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
-                                           Else
-                                               f.DialogResult = If(f.Text = "Export Screen Shot", DialogResult.Yes, DialogResult.OK)
-                                           End If
-                                       Next
-                                   End Sub
-                t.Start()
-                CType(ec.Controls.Find("btnExportBmp", True)(0), Button).PerformClick()
-            End Using
+            EditorHome.AnswerDialogs(Sub(f)
+                                         If f.Text = "Save As" Then
+                                             Dim ctls = f.Controls.Cast(Of Control)
+                                             ctls.OfType(Of ComboBox).First(Function(c) c.Text.EndsWith(".png")).Text = sFile
+                                             ctls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+                                         Else
+                                             f.DialogResult = If(f.Text = "Export Screen Shot", DialogResult.Yes, DialogResult.OK)
+                                         End If
+                                     End Sub,
+                                     Sub() CType(ec.Controls.Find("btnExportBmp", True)(0), Button).PerformClick())
             Using bmp As New Bitmap(sFile)
                 Assert.Equal(ed.Size, bmp.Size)
                 ' Each glyph pixel is a cell in the picture, as in the editor, from the top left: the

@@ -79,16 +79,9 @@ Public Class KeyboardTests
         Assert.Equal(CByte(AscW("a"c)), EditorHome.Window.ActiveCanvas.Scr(0, 0).DosChar)
 
         ' Ctrl+O opens File > Open; the Ctrl key-up goes to the dialog, which is cancelled.
-        Using t As New Timer With {.Interval = 200}
-            AddHandler t.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(o) o.Text = "Open").ToArray()
-                                       f.Controls.OfType(Of Button).First(Function(b) b.Text = "Cancel").PerformClick()
-                                   Next
-                               End Sub
-            t.Start()
-            Send(MsgKbdMouseConstStructW32.WM_KEYDOWN, Keys.ControlKey)
-            Send(MsgKbdMouseConstStructW32.WM_KEYDOWN, Keys.O Or Keys.Control)
-        End Using
+        Send(MsgKbdMouseConstStructW32.WM_KEYDOWN, Keys.ControlKey)
+        EditorHome.AnswerDialogs(Sub(f) If f.Text = "Open" Then f.Controls.OfType(Of Button).First(Function(b) b.Text = "Cancel").PerformClick(),
+                                 Sub() Send(MsgKbdMouseConstStructW32.WM_KEYDOWN, Keys.O Or Keys.Control))
         Key(Keys.B)
         Assert.Equal(CByte(AscW("b"c)), EditorHome.Window.ActiveCanvas.Scr(1, 0).DosChar)
     End Sub

@@ -304,4 +304,21 @@ Friend Module EditorHome
         Window.ActiveCanvas.Focus()
         Application.DoEvents()
     End Sub
+
+    ''' <summary>
+    ''' Runs act and hands each window it opens (a dialog, a message) to answer, from a timer that
+    ''' ticks in the modal loops.
+    ''' </summary>
+    Friend Sub AnswerDialogs(answer As Action(Of Form), act As Action, Optional interval As Integer = 200)
+        Dim before = Application.OpenForms.Cast(Of Form).ToArray()
+        Using t As New Timer With {.Interval = interval}
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).Except(before).ToArray()
+                                       answer(f)
+                                   Next
+                               End Sub
+            t.Start()
+            act()
+        End Using
+    End Sub
 End Module

@@ -115,22 +115,15 @@ Public Class SixteenColorsBrowserTests
     ' Answers the Save As dialog with the given file and the message that follows with OK, while
     ' the menu item runs.
     Private Sub SaveThrough(item As ToolStripItem, target As String)
-        Dim before = Application.OpenForms.Cast(Of Form).ToArray()
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).Except(before).ToArray()
-                                   Dim ctls = All(f).ToArray()
-                                   Dim name = ctls.FirstOrDefault(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.Text.Contains("."))
-                                   Dim button = ctls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text = "OK")
-                                   If button Is Nothing OrElse (f.Text = "Save As" AndAlso name Is Nothing) Then Continue For
-                                   If f.Text = "Save As" Then name.Text = target Else messages.Add(f.Text)
-                                   button.PerformClick()
-                               Next
-                           End Sub
-        t.Start()
-        item.PerformClick()
-        t.Stop()
-        t.Dispose()
+        EditorHome.AnswerDialogs(Sub(f)
+                                     Dim ctls = All(f).ToArray()
+                                     Dim name = ctls.FirstOrDefault(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.Text.Contains("."))
+                                     Dim button = ctls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text = "OK")
+                                     If button Is Nothing OrElse (f.Text = "Save As" AndAlso name Is Nothing) Then Return
+                                     If f.Text = "Save As" Then name.Text = target Else messages.Add(f.Text)
+                                     button.PerformClick()
+                                 End Sub,
+                                 Sub() item.PerformClick())
     End Sub
 
     Private Shared Iterator Function All(c As Control) As IEnumerable(Of Control)
@@ -181,15 +174,7 @@ Public Class XtrasLaunchTests
         For Each pair In {({"LaunchATEViewerToolStripMenuItem", "ANSI-Viewer.exe"}), ({"TDFFontsToolToolStripMenuItem", "TDF-Tool.exe"}), ({"SystemFontsToolToolStripMenuItem", "FontTool.exe"})}
             Dim before = Running(pair(1))
             ' A "not found" message would wait for a click: it is closed, and the check below fails.
-            Using t As New Timer With {.Interval = 500}
-                AddHandler t.Tick, Sub()
-                                       For Each f In Application.OpenForms.Cast(Of Form).Where(Function(o) o IsNot EditorHome.Window).ToArray()
-                                           f.Close()
-                                       Next
-                                   End Sub
-                t.Start()
-                xtras.DropDownItems(pair(0)).PerformClick()
-            End Using
+            EditorHome.AnswerDialogs(Sub(f) f.Close(), Sub() xtras.DropDownItems(pair(0)).PerformClick(), 500)
             Dim started As Integer() = {}
             Dim sw = Stopwatch.StartNew()
             While started.Length = 0 AndAlso sw.ElapsedMilliseconds < 10000
