@@ -181,13 +181,18 @@ Public Class RTFEditorTests
 
     <Fact>
     Public Sub OpensTheFileChosenInTheOpenDialog()
-        Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".rtf")
+        ' The dialog opens in a folder of its own: Mono's opens where it was last, kept in HOME, and
+        ' shows a message box when that folder is gone, or stops for good when Open is pressed while
+        ' it still makes thumbnails of the pictures there.
+        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        Dim file = Path.Combine(folder, "from disk.rtf")
         Dim src As New RichTextBox With {.Text = "from disk"}
         src.SaveFile(file)
         Using ed As New RTFEditor
             ed.Show()
             ' Answers Mono's open dialog the way a user does: type the name, press Open.
             Dim dlg = GetType(RTFEditor).GetProperty("OpenFileDialog1", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ed)
+            CType(dlg, FileDialog).InitialDirectory = folder
             Dim answer As New Timer With {.Interval = 200}
             AddHandler answer.Tick, Sub()
                                         answer.Stop()
@@ -200,7 +205,7 @@ Public Class RTFEditorTests
             Assert.Equal("from disk", Find(Of RichTextBox)(ed, "rt").Text.TrimEnd())
             Assert.Equal(file, ed.Text)
         End Using
-        IO.File.Delete(file)
+        Directory.Delete(folder, True)
     End Sub
 
     <Fact>
