@@ -26,7 +26,7 @@ Public Class ATEFontList
     Private components As System.ComponentModel.IContainer
 
     'This code added by Visual Basic to correctly implement the disposable pattern.
-    Protected Overridable Overloads Sub Dispose(ByVal disposing As Boolean)
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
                 'Dispose managed resources.
@@ -53,7 +53,7 @@ Public Class ATEFontList
 
                 End Try
             End If
-            MyBase.Dispose(True)
+            MyBase.Dispose(disposing)
         End If
         Me.disposedValue = True
     End Sub
@@ -474,10 +474,10 @@ Public Class ATEFontList
                 conn.Dispose()
             End Using
         Catch ex As Exception
-
+            MessageBox.Show("The font list could not be loaded: " & ex.Message)
         Finally
             ' This runs even when the query fails, so the header becomes usable again. The
-            ' error is swallowed, and the list keeps whatever rows were read before it.
+            ' error is shown, and the list keeps whatever rows were read before it.
             header.Updating = False
             Me.Panel2.ResumeLayout(True)
             header.Enabled = True
@@ -553,8 +553,8 @@ Public Class ATEFontList
         Dim Name As String = items.Items(oldIdx).sName
         Try
             ' The order is index row, font file, the two preview images, then the list row. A
-            ' failure stops the remaining steps and is swallowed, and the message below is
-            ' sent either way.
+            ' failure stops the remaining steps and is shown instead of the success
+            ' message.
             FntMgr.RemoveFontIndexDB(sID)
             File.Delete(FileName)
             If File.Exists(GetPreviewImageFileName(sID)) Then File.Delete(GetPreviewImageFileName(sID))
@@ -571,10 +571,10 @@ Public Class ATEFontList
             SelectItem(oldIdx, True)
             RaiseEvent SelectedFontChanged(Me, SelectedFont)
             RaiseEvent FontsCountChanged(Me, items.Count)
+            oMain.SendFadeMessage(Name & " deleted.", False)
         Catch ex As Exception
-
+            MessageBox.Show(Name & " could not be deleted: " & ex.Message)
         End Try
-        oMain.SendFadeMessage(Name & " deleted.", False)
         system.windows.forms.Application.UseWaitCursor = False
     End Sub
 
@@ -601,10 +601,10 @@ Public Class ATEFontList
             SelectItem(oldIdx)
             RaiseEvent SelectedFontChanged(Me, SelectedFont)
             RaiseEvent FontsCountChanged(Me, items.Count)
+            oMain.SendFadeMessage(Name & " deleted.", False)
         Catch ex As Exception
-
+            MessageBox.Show(Name & " could not be deleted: " & ex.Message)
         End Try
-        oMain.SendFadeMessage(Name & " deleted.", False)
         system.windows.forms.Application.UseWaitCursor = False
     End Sub
 
@@ -946,7 +946,9 @@ Partial Public Class ATEFontList
             'Assign the maximum buffer size
             GraphicManager.MaximumBuffer = New Size(Width + 1, Height + 1)
             'Allocate graphics
-            ManagedBackBuffer = GraphicManager.Allocate(CreateGraphics, ClientRectangle)
+            Using targetGraphics As Graphics = CreateGraphics()
+                ManagedBackBuffer = GraphicManager.Allocate(targetGraphics, ClientRectangle)
+            End Using
             'Request redraw
             Invalidate()
         End Sub
