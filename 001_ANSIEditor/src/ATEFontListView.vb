@@ -704,6 +704,7 @@ Public Class ATEFontListView : Inherits ListView
             ' count. With 12 rows the width is 2, giving " 9." and "12." of equal width.
             Me.Items(x).SubItems(0).Text = Me.IdxCnt.ToString.PadLeft(Me.Items.Count.ToString.Length, " "c) & "."
         Next
+        If _SelectedItem IsNot Nothing Then _SelectedIndex = _SelectedItem.Index
 
 #End Region
     End Sub
@@ -931,6 +932,7 @@ Public Class ATEFontListView : Inherits ListView
                     e.Graphics.DrawString(e.SubItem.Text, fnt, Brushes.White, e.Bounds, format)
                 End If
             End If
+            If fnt IsNot Me.Font Then fnt.Dispose()
         Finally
             format.Dispose()
         End Try
