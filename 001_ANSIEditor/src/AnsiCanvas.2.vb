@@ -38,7 +38,7 @@ Partial Public Class AnsiCanvas
         ndx = 0
         Fore = 7
         Back = 0
-        lastChar = 0
+        lastChar = 3
 
         ' Asc keeps only the first character of Hex(), so each colour is written as one digit.
         ' The opening code is "@X07".
@@ -100,7 +100,7 @@ Partial Public Class AnsiCanvas
             bRet(ndx + 3) = Asc(Hex(Fore).ToString.ToUpper)
             ndx += 4
 
-            lastChar = ndx
+            lastChar = ndx - 1
 
             If Win32Imports.GetInputState() Then Application.DoEvents()
 
@@ -129,7 +129,7 @@ Partial Public Class AnsiCanvas
         If oPaintSettings.PauseTimer = False Then oPaintSettings.PauseTimer = True
 
         Dim bRet() As Byte
-        Dim lastchar As Integer = 0
+        Dim lastchar As Integer = -1
         Dim ColsComplete As Long
         Dim LnsComplete As Long
         Dim ndx As Long
@@ -139,7 +139,7 @@ Partial Public Class AnsiCanvas
 
         ColsComplete = ColumnsUsed(True)
         LnsComplete = LinesUsed(False)
-        ndx = 0
+        ndx = -1
         ' Room for every column plus CR LF on each line. For 80x25 the upper bound is 82*25 =
         ' 2050.
         ReDim bRet(((ColsComplete + 2) * LnsComplete))
@@ -159,7 +159,7 @@ Partial Public Class AnsiCanvas
                 End If
                 If Not CBool(oTmpScreen(y)(x).DosChar <> FntMgr.HardSpace And oTmpScreen(y)(x).DosChar <> FntMgr.EndMarker) Then Exit For
 
-                ' Writing starts at index 1, so index 0 keeps its initial 0.
+                ' Writing starts at index 0.
                 lastchar += 1
                 bRet(lastchar) = CByte(oTmpScreen(y)(x).DosChar)
 
@@ -289,7 +289,7 @@ Partial Public Class AnsiCanvas
                 ElseIf ScrnChar.DosChar <= 32 Then
                     Charstr = "&nbsp;"
                 Else
-                    Charstr = Chr(ScrnChar.DosChar)
+                    Charstr = Chr(ScrnChar.DosChar).ToString.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;")
                 End If
 
                 AnsiHTML = AnsiHTML & Charstr
@@ -508,10 +508,10 @@ Partial Public Class AnsiCanvas
                     Next
                 End If
 
-                ' For the Home option, the first 25 rows end with an absolute cursor move
-                ' instead of CR LF.
-                If opt = eANSIOption.Home And RowNdx < 25 Then
-                    bTmp.AddRange(Bin.BinFunctions.StringToByteArray(ESC & "[" & (RowNdx + 1).ToString & ";1H"))
+                ' For the Home option, the first 24 rows end with an absolute cursor move
+                ' to the start of the next row instead of CR LF.
+                If opt = eANSIOption.Home And RowNdx < 24 Then
+                    bTmp.AddRange(Bin.BinFunctions.StringToByteArray(ESC & "[" & (RowNdx + 2).ToString & ";1H"))
                 Else
                     bTmp.AddRange(New Byte() {13, 10})
                 End If
@@ -538,7 +538,7 @@ Partial Public Class AnsiCanvas
 
     ''' <summary>
     ''' Counts blanks from xOffset, which counts as 1, and examines cells xOffset+1 up to
-    ''' ColsUsed-2. A plain space counts on any background, a hard space only on black. With
+    ''' ColsUsed-2. A plain space or a hard space counts only on black. With
     ''' xOffset 10 and ColsUsed 20 the result is at most 9.
     ''' </summary>
     Public Function NumSpaces(ByVal al() As ScreenChar, ByVal xOffset As Integer, ByVal ColsUsed As Integer, ByVal hs As Byte, Optional ByVal spc As Byte = 32) As Integer
@@ -549,7 +549,7 @@ Partial Public Class AnsiCanvas
         While Not (bFoundEOS)
             If ColsUsed - 1 > cp + 1 Then
                 cp += 1
-                If al(cp).DosChar = spc Or (al(cp).DosChar = hs And al(cp).BackColor = 0) Then
+                If (al(cp).DosChar = spc Or al(cp).DosChar = hs) And al(cp).BackColor = 0 Then
                     c += 1
                 Else
                     bFoundEOS = True
