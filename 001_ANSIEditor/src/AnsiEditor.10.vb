@@ -125,7 +125,10 @@ Partial Public Class AnsiEditor
     Else
       ofrm = New ColorsUsed(ActiveCanvas)
     End If
-    If ofrm IsNot Nothing Then ofrm.ShowDialog()
+    If ofrm IsNot Nothing Then
+      ofrm.ShowDialog()
+      ofrm.Dispose()
+    End If
   End Sub
 
   Public Sub mnuGrid_Click(sender As Object, e As EventArgs)
@@ -189,7 +192,7 @@ Partial Public Class AnsiEditor
       oSettings.FontsBackupLocation = ofrm.txtFontsBackupLocation.Text
       Dim sOldFontLoc As String = oSettings.FontsCollectionPath
       Dim sNewFontLoc As String = ofrm.txtFontsCollectionPath.Text
-      ' The new path is saved before the move is tried. Any error in the move is swallowed and the
+      ' The new path is saved before the move is tried. An error in the move is reported and the
       ' setting still holds the new path.
       oSettings.FontsCollectionPath = ofrm.txtFontsCollectionPath.Text
       oSettings.Save()
@@ -229,7 +232,7 @@ Partial Public Class AnsiEditor
 
                 End Try
               Catch ex As Exception
-
+                MsgBox("The fonts could not be fully moved from " & sOldFontLoc & " to " & sNewFontLoc & "." & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "ANSI Fonts Location Move")
               End Try
             End If
             ' The index connection string is repointed whenever the old folder existed, even if
@@ -254,6 +257,8 @@ Partial Public Class AnsiEditor
       End If
       Application.UseWaitCursor = False
     End If
+    ofrm.Dispose()
+    ofrm = Nothing
   End Sub
 
 #Region "Icecolors Be able to display more colors"
