@@ -226,11 +226,11 @@ Partial Public Class AnsiEditor
             bFontIndexDBUpdated = True
         End If
 
-        ' GetKeyState returns a Short. Only bit 15 (&H8000) is tested, and a set bit makes the
-        ' value negative. For example, -32767 (&H8001) widens to an Integer with the same bits,
-        ' and And 32768 gives 32768, so bInsertState is True.
+        ' GetKeyState returns a Short. Only the low bit (&H1), the toggle state, is tested. For
+        ' example, -32767 (&H8001) widens to an Integer with the same bits, and And 1 gives 1,
+        ' so bInsertState is True.
         Dim iInsertState As Short = Win32Imports.GetKeyState(MsgKbdMouseConstStructW32.VK_INSERT)
-        Dim i2 As Integer = &H8000
+        Dim i2 As Integer = &H1
         Dim bInsertState As Boolean = ((iInsertState And i2) <> 0)
 
         If oPaintSettings.InsertModeOn <> bInsertState Then
