@@ -264,6 +264,7 @@ Partial Public Class AnsiEditor
         'stop filedropspamming
         If bDropping = False Then
             bDropping = True
+            Try
 
             strFiles = CType(e.Data.GetData(DataFormats.FileDrop), String())
             If strFiles.Length > 0 Then
@@ -282,7 +283,10 @@ Partial Public Class AnsiEditor
                 Next s
 
             End If
-            bDropping = False
+            Finally
+                bDropping = False
+                Application.UseWaitCursor = False
+            End Try
         Else
             e.Effect = DragDropEffects.None
         End If
