@@ -210,7 +210,7 @@ Partial Public Class AnsiEditor
 
                 SaveFileDialog1.FilterIndex = customFilters(".ANS")
 
-            Case ".ASC", ".NFO", ".DIZ", ".TXT", ".ME"
+            Case ".ASC", ".NFO", ".DIZ", ".ME"
                 SaveFileDialog1.FilterIndex = customFilters(".ASC")
             Case ".PCB" : SaveFileDialog1.FilterIndex = customFilters(".PCB")
             Case ".WC2" : SaveFileDialog1.FilterIndex = customFilters(".WC2")
