@@ -116,6 +116,7 @@ Partial Public Class AnsiEditor
             ' On a load failure the handler is called directly so the progress bar and timer are
             ' stopped and oVideoPage and oAns disposed.
             bVideoProcessingStarted = False
+            EnqueMessage("Video Export failed: " & ex.Message, True)
             VideoPage_LoadFinished(Nothing, EventArgs.Empty)
         End Try
 
@@ -221,6 +222,7 @@ Partial Public Class AnsiEditor
                 Else
                     ConvertBitmapToAnsi(tTab.TabStripPage.Canvas.Scr, tPhoto)
                 End If
+                tPhoto.Dispose()
                 ' Up to 80 columns the name ends in .ANS, wider pages get .BIN; "logo.png"
                 ' converted to 160 columns becomes "logo.BIN". The name carries no folder.
                 tTab.TabStripPage.Canvas.FileName = IO.Path.GetFileNameWithoutExtension(sFile) & If(tTab.TabStripPage.Canvas.Scr.Width <= 80, ".ANS", ".BIN")
@@ -232,7 +234,7 @@ Partial Public Class AnsiEditor
                 If GetInputState() Then
                     Application.DoEvents()
                 End If
-                Application.UseWaitCursor = True
+                Application.UseWaitCursor = False
             Else
                 ActiveCanvas.LoadFromFile(sFile)
             End If
