@@ -87,6 +87,7 @@ Partial Public Class AnsiFontEditPanel
         End Get
         Set(value As ATEFont)
             Dim fName As String
+            Dim bFontChanged As Boolean = Not Object.Equals(_AnsiFont, value)
             ' Selection, history and copy mode are cleared before the new font is stored. Their
             ' side effects then act on the outgoing font, not on a half-loaded one.
             SelectedChar = -1
@@ -99,7 +100,7 @@ Partial Public Class AnsiFontEditPanel
             _AnsiFont = value
             ' The preview page loads only when that option is set and the font file exists on
             ' disk. Otherwise the preview keeps whatever it showed before.
-            If GlobalSupport.GlobalSupport_Variables.UseICanvas4FntPreview Then
+            If GlobalSupport.GlobalSupport_Variables.UseICanvas4FntPreview AndAlso value IsNot Nothing Then
                 fName = ATEFont.GetFontFileName(value.ChunkData.AFNT.MAIN.ID)
                 If IO.File.Exists(fName) Then
                     Call pagePreview.LoadAteFont(fName)
@@ -122,7 +123,7 @@ Partial Public Class AnsiFontEditPanel
             ' label, preview and letter changes are laid out together.
             ResumeLayout(False)
             PerformLayout()
-            If Not Object.Equals(_AnsiFont, value) Then
+            If bFontChanged Then
                 RaiseEvent AnsiFontChanged(Me, EventArgs.Empty)
             End If
         End Set
