@@ -130,8 +130,9 @@ Public Class AnsiPicture
         If _Image IsNot Nothing Then
             e.Graphics.DrawImage(_Image, New Point(0, 0))
         End If
-        Dim b As New LinearGradientBrush(e.ClipRectangle, Color.FromArgb(1, 0, 0, 0), Color.FromArgb(1, 0, 0, 0), 90.0F, False)
-        e.Graphics.FillRectangle(b, e.ClipRectangle)
+        Using b As New LinearGradientBrush(e.ClipRectangle, Color.FromArgb(1, 0, 0, 0), Color.FromArgb(1, 0, 0, 0), 90.0F, False)
+            e.Graphics.FillRectangle(b, e.ClipRectangle)
+        End Using
     End Sub
     Private _Transparent As Boolean
     Public Property Transparent() As Boolean
