@@ -33,7 +33,7 @@ Public Class BufferedATEFLList
             If Not _UseDefaultPreviewText.Equals(value) Then
                 _UseDefaultPreviewText = value
                 ' Cached previews were rendered with the old text, so they are dropped.
-                oPreviews.Clear()
+                ClearPreviews()
                 Invalidate()
             End If
         End Set
@@ -47,7 +47,7 @@ Public Class BufferedATEFLList
                 _CustomPreviewText = value
                 ' An empty custom text switches back to the default preview characters.
                 If _CustomPreviewText = "" And Not _UseDefaultPreviewText Then _UseDefaultPreviewText = True
-                oPreviews.Clear()
+                ClearPreviews()
                 Invalidate()
             End If
         End Set
@@ -108,6 +108,7 @@ Public Class BufferedATEFLList
         Dim sf_flags As StringFormatFlags = StringFormatFlags.NoWrap
         sf_flags = sf_flags Or StringFormatFlags.FitBlackBox 'allow text to stick out!
 
+        If ff IsNot Nothing Then ff.Dispose()
         ff = New StringFormat(StringFormat.GenericTypographic)
         ff.Alignment = StringAlignment.Near
         ff.LineAlignment = StringAlignment.Near
@@ -141,6 +142,7 @@ Public Class BufferedATEFLList
                                                                                   stop1 = False
                                                                               End If
                                                                               If stop1 Then
+                                                                                  Try
                                                                                   ' Each preview reads its font file and renders a
                                                                                   ' screen image. This is the slow part that the task
                                                                                   ' runs off the UI thread.
@@ -157,13 +159,16 @@ Public Class BufferedATEFLList
                                                                                   Dim sc As IScreenCharPage = GlobalSupport.GlobalSupport_Media.ScreenFromFont(oFont, bytes)
                                                                                   img = Fonts.FntMgr.ScreenToImage(sc, 0, -1, False, Nothing, Nothing)
                                                                                   oPreviews.Add(cur, img)
+                                                                                  Catch ex As Exception
+                                                                                      ' A row that cannot be built is skipped and the rest continue.
+                                                                                  End Try
                                                                               End If
                                                                           End While
                                                                       End Sub)
                         Try
                             ' The paint waits here until all visible previews are built. If
-                            ' building one throws, the error is swallowed and the remaining
-                            ' indexes get no preview in this pass.
+                            ' building one throws, that row gets no preview and the remaining
+                            ' indexes are still built.
                             Task.WaitAll(PreviewTask)
                         Catch ex As Exception
 
@@ -211,6 +216,7 @@ Public Class BufferedATEFLList
         ' is replaced with a space.
         PrintCreateDate = fObj.dCreated.ToString("u").Replace("Z", " ")
         PrintUpdateDate = fObj.dUpdated.ToString("u").Replace("Z", " ")
+        If PrintChars IsNot Nothing Then PrintChars.Dispose()
         If bIsSelected Then PrintChars = UsedCharactersImagesSelected(fObj.sChars) Else PrintChars = UsedCharactersImagesNormal(fObj.sChars)
         PreviewImg = Nothing
         If _PreviewMode = True Then
@@ -222,9 +228,13 @@ Public Class BufferedATEFLList
         g.SmoothingMode = Drawing2D.SmoothingMode.None
         g.CompositingMode = Drawing2D.CompositingMode.SourceOver
 
+        If fontreg IsNot Nothing Then fontreg.Dispose()
+        If fontbold IsNot Nothing Then fontbold.Dispose()
         fontreg = New Font("Lucida Console", 11, FontStyle.Regular, GraphicsUnit.Pixel)
         fontbold = New Font("Lucida Console", 11, FontStyle.Bold, GraphicsUnit.Pixel)
 
+        If brush1 IsNot Nothing Then brush1.Dispose()
+        If brush2 IsNot Nothing Then brush2.Dispose()
         If bIsSelected Then
             brush1 = New System.Drawing.SolidBrush(Color.White)
             brush2 = New System.Drawing.SolidBrush(Color.LightBlue)
@@ -267,7 +277,7 @@ Public Class BufferedATEFLList
                 ' The preview is drawn from the row top inside a black box 500x59. The box fits
                 ' the 60 px row minus the 1 px bottom padding.
                 top -= 5
-                g.FillRectangle(New SolidBrush(Color.Black), New Rectangle(left, top, 500, 59))
+                g.FillRectangle(Brushes.Black, New Rectangle(left, top, 500, 59))
                 ' The image is scaled to fit 480x60 and keeps its aspect ratio. For example,
                 ' 960x60 gives wscale 0.5 and hscale 1, so it is drawn at 480x30.
                 Dim wscale As Double = 480 / PreviewImg.Width
@@ -293,7 +303,7 @@ Public Class BufferedATEFLList
     Protected Overrides Sub Dispose(disposing As Boolean)
         MyBase.Dispose(disposing)
         ' The cache is cleared after the base dispose runs.
-        oPreviews.Clear()
+        ClearPreviews()
         oPreviews = Nothing
     End Sub
 
@@ -330,6 +340,7 @@ Public Class BufferedATEFLList
         Dim sortby As ATEFLSorter.eSortBy = [Enum].GetValues(GetType(ATEFLSorter.eSortBy)).Cast(Of ATEFLSorter.eSortBy).ToList.First(Function(e) e.ToString.Equals(Field))
         Dim sortdir As ATEFLSorter.eSortDir = [Enum].GetValues(GetType(ATEFLSorter.eSortDir)).Cast(Of ATEFLSorter.eSortDir).ToList.First(Function(e) e.ToString.Equals(Dir))
         MyBase.Items.Sort(sortby, sortdir)
+        ClearPreviews()
         Me.EndUpdate()
         ' Sorting moves items, so the selection is found again by sID after the sort.
         If Not sel = "" Then
@@ -531,8 +542,13 @@ Public Class BufferedATEFLList
             Dim bmpReadData As BitmapData
             Dim palette As ColorPalette
             Dim f As PixelFormat
-            Dim fontimg As System.Drawing.Bitmap = CType(If(_PreviewMode, My.Resources.minifont3.Clone, My.Resources.minifont.Clone), Bitmap)
-            palette = My.Resources.minifont.Palette
+            Dim fontimg As System.Drawing.Bitmap = Nothing
+            Using resimg As Bitmap = If(_PreviewMode, My.Resources.minifont3, My.Resources.minifont)
+                fontimg = CType(resimg.Clone, Bitmap)
+            End Using
+            Using palimg As Bitmap = My.Resources.minifont
+                palette = palimg.Palette
+            End Using
             Dim bmpTemp As Bitmap = CType(fontimg.Clone(), Bitmap)
             f = bmpTemp.PixelFormat
             img = New Bitmap(bmpTemp.Width, bmpTemp.Height, f)
@@ -566,6 +582,7 @@ Public Class BufferedATEFLList
             bmpTemp.UnlockBits(bmpReadData)
             img.UnlockBits(bmpWriteData)
             bmpTemp.Dispose()
+            fontimg.Dispose()
         Catch ex As Exception
 
         End Try
@@ -576,4 +593,12 @@ Public Class BufferedATEFLList
     ''' Previews are cached by row index, not by font sID.
     ''' </summary>
     Dim oPreviews As New Dictionary(Of Integer, Bitmap)
+
+    Private Sub ClearPreviews()
+        For Each bmp As Bitmap In oPreviews.Values
+            If bmp IsNot Nothing Then bmp.Dispose()
+        Next
+        oPreviews.Clear()
+        lastpos = New Point(-1, -1)
+    End Sub
 End Class
