@@ -259,8 +259,8 @@ Partial Class CharSetEditor
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.Controls.Add(Me.pControls)
         Me.Controls.Add(Me.pPreview)
+        Me.Controls.Add(Me.pControls)
         Me.Name = "CharSetEditor"
         Me.Size = New System.Drawing.Size(938, 411)
         Me.pControls.ResumeLayout(False)
