@@ -61,9 +61,11 @@ Public Class CharSetEditor
                 _ShowEncodingSelection = value
                 If _ShowEncodingSelection Then
                     selEncoding.Visible = True
+                    lblEncoding.Visible = True
                     pControls.Visible = True
                 Else
                     selEncoding.Visible = False
+                    lblEncoding.Visible = False
                     If Not _ShowControlButtons And Not _ShowImportExport Then
                         pControls.Visible = False
                     End If
@@ -316,6 +318,9 @@ Public Class CharSetEditor
     ''' <summary>Clear the font previewer</summary>
     Public Sub Clear()
         ' Only the preview is emptied. SystemFont and FontFileName keep their last values.
+        For i As Integer = pPreview.Controls.Count - 1 To 0 Step -1
+            pPreview.Controls(i).Dispose()
+        Next
         pPreview.Controls.Clear()
         btnSaveFntFile.Enabled = False
     End Sub
@@ -329,8 +334,11 @@ Public Class CharSetEditor
                 SystemFontsManager.SystemFontsMgr.EditEncoding = DirectCast(selEncoding.Items.Item(i), Text.EncodingInfo).GetEncoding
                 ' When the index actually changes, this also runs selEncodingChanged, which sets
                 ' EditEncoding and raises SystemEncodingChanged itself.
-                selEncoding.SelectedIndex = i
-                RaiseEvent SystemEncodingChanged(Me, EventArgs.Empty)
+                If selEncoding.SelectedIndex = i Then
+                    RaiseEvent SystemEncodingChanged(Me, EventArgs.Empty)
+                Else
+                    selEncoding.SelectedIndex = i
+                End If
                 Exit For
             End If
         Next
@@ -415,6 +423,7 @@ Public Class CharSetEditor
 
                     MsgBox("Font Imported from " & OpenFileDialog1.FileName, , "Imported")
                 Catch ex As Exception
+                    Application.UseWaitCursor = False
                     MsgBox("Unable to IMport Custom Font at " & OpenFileDialog1.FileName, , "Error Importing Font")
 
                 End Try
