@@ -125,12 +125,13 @@ Public Class CharSetSelection
         MyBase.OnPaint(e)
 
         Using partbrush As New SolidBrush(Pens.Gray.Color),
-                contrbrush As New SolidBrush(Pens.White.Color)
+                contrbrush As New SolidBrush(Pens.White.Color),
+                titleFont As New System.Drawing.Font("Arial Narrow", 11, FontStyle.Regular, GraphicsUnit.Pixel)
 
             EmbedRec = New Rectangle(5, 0, 245, 15)
             e.Graphics.FillRectangle(partbrush, EmbedRec)
             e.Graphics.DrawString("Character Sets",
-                                  New System.Drawing.Font("Arial Narrow", 11, FontStyle.Regular, GraphicsUnit.Pixel),
+                                  titleFont,
                                   contrbrush, New Point(EmbedRec.Left + 2, EmbedRec.Top))
 
         End Using
@@ -180,7 +181,7 @@ Public Class CharSetSelection
             End If
             FChars(i).BorderStyle = BorderStyle.FixedSingle
             If aCharSets IsNot Nothing Then
-                ToolTip1.SetToolTip(FChars(i), "F" & i & ", Char: " & aCharSets(selSet)(i))
+                ToolTip1.SetToolTip(FChars(i), "F" & (i + 1) & ", Char: " & aCharSets(selSet)(i))
             End If
         Next
 
