@@ -90,7 +90,8 @@ Public Class CharSetsManager
                 While rdr.Read
                     ' A System without a stored icon shows icoNewFile in the list view, while its
                     ' combo item keeps IconImage as Nothing.
-                    IconImage = MediaFiles.ByteArrayToBitmap(CType(rdr.Item("IconImage"), Byte()))
+                    IconImage = Nothing
+                    If Not IsDBNull(rdr.Item("IconImage")) Then IconImage = MediaFiles.ByteArrayToBitmap(CType(rdr.Item("IconImage"), Byte()))
                     If Not IconImage Is Nothing Then
                         systemImageList.Images.Add(rdr.Item("Id").ToString, IconImage)
                     Else
@@ -200,7 +201,8 @@ Public Class CharSetsManager
             Using rdr As SqlServerCe.SqlCeDataReader = oCmd.ExecuteReader()
                 While rdr.Read
                     If firstRow Then
-                        systemIcon = MediaFiles.ByteArrayToBitmap(CType(rdr.Item("IconImage"), Byte()))
+                        systemIcon = Nothing
+                        If Not IsDBNull(rdr.Item("IconImage")) Then systemIcon = MediaFiles.ByteArrayToBitmap(CType(rdr.Item("IconImage"), Byte()))
                         If systemIcon Is Nothing Then
                             systemIcon = My.Resources.icoNewFile
                         End If
@@ -224,7 +226,8 @@ Public Class CharSetsManager
                         lastSubType = CInt(rdr.Item("SubType"))
                         subTypeNode = New TreeNode
                         subTypeNode = workNode.Nodes.Add(CStr("st-" & rdr.Item("SubType") & "|" & rdr.Item("SubTypeName")), CStr(rdr.Item("SubTypeName")), "subt", "subt")
-                        nextSystemIcon = MediaFiles.ByteArrayToBitmap(CType(rdr.Item("IconImage"), Byte()))
+                        nextSystemIcon = Nothing
+                        If Not IsDBNull(rdr.Item("IconImage")) Then nextSystemIcon = MediaFiles.ByteArrayToBitmap(CType(rdr.Item("IconImage"), Byte()))
                         If nextSystemIcon Is Nothing Then
                             nextSystemIcon = My.Resources.icoNewFile
                         End If
@@ -617,13 +620,19 @@ Public Class CharSetsManager
             End Using
 
             ' ### reflect the added System into the list
-            lstCharsetSystem.Items.Add(New Fonts.ComputerSystem(oDlg.txtName.Text, oDlg.iconImage.Image, newId))
-            ' The same Id string keys both the image and the list item, keeping ImageKey usable as
-            ' the ID.
-            systemImageList.Images.Add(newId.ToString, oDlg.iconImage.Image)
+            If newId > 0 Then
+                lstCharsetSystem.Items.Add(New Fonts.ComputerSystem(oDlg.txtName.Text, oDlg.iconImage.Image, newId))
+                ' The same Id string keys both the image and the list item, keeping ImageKey usable as
+                ' the ID.
+                If oDlg.iconImage.Image Is Nothing Then
+                    systemImageList.Images.Add(newId.ToString, My.Resources.icoNewFile)
+                Else
+                    systemImageList.Images.Add(newId.ToString, oDlg.iconImage.Image)
+                End If
 
-            Dim lstvwItem As ListViewItem = New ListViewItem(oDlg.txtName.Text, newId.ToString)
-            lstSystems.Items.Add(lstvwItem)
+                Dim lstvwItem As ListViewItem = New ListViewItem(oDlg.txtName.Text, newId.ToString)
+                lstSystems.Items.Add(lstvwItem)
+            End If
 
         End If
 
@@ -990,12 +999,17 @@ Public Class CharSetsManager
                 ' ### we are adding a new record for a new system font
                 ' ### the Font_FileName has to be physically copied to the DESTINATION LOCATION first
                 Dim wrkFrom As String = Me.txtCharsetFontFile.Text
+                If InStr(wrkFrom, "\") = 0 Then
+                    wrkFrom = IO.Path.Combine(oSettings.CodePageFontsLocation, wrkFrom)
+                End If
                 ' The file is copied into the font folder under its own name, overwriting a file
                 ' of that name. Only the name, not the source path, is stored.
                 Dim wrkTo As String = IO.Path.Combine(oSettings.CodePageFontsLocation, System.IO.Path.GetFileName(Me.txtCharsetFontFile.Text))
 
                 Try
-                    System.IO.File.Copy(wrkFrom, wrkTo, True)
+                    If Not String.Equals(IO.Path.GetFullPath(wrkFrom), IO.Path.GetFullPath(wrkTo), StringComparison.OrdinalIgnoreCase) Then
+                        System.IO.File.Copy(wrkFrom, wrkTo, True)
+                    End If
                 Catch ex As Exception
                     MsgBox("Unable to copy System Font file '" & wrkFrom & "' to Destination at: '" & wrkTo & "'", , "Error")
                     ' Nothing is saved when the copy fails.
