@@ -303,7 +303,7 @@ Public Class ColorSelection
 
     Private Sub onOverFLowPanel_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles OverFlowPanel.MouseMove
         Dim Idx As Integer = PalettePosFromCoord(e.Location)
-        If Idx <> -1 Then
+        If Idx <> -1 AndAlso Idx < oCanvas.CustomPal.Length Then
             ' This needs oCanvas to be set.
             Dim col As Color = oCanvas.CustomPal(Idx)
             Dim sTooltipText As String = Idx & "# r=" & col.R & ", g=" & col.G & ", b=" & col.B
@@ -481,10 +481,10 @@ Public Class ColorSelection
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
         Dim r As Rectangle
-        Using nb As New SolidBrush(Color.FromArgb(255, 84, 84, 84)), whitebr As New SolidBrush(Color.White)
+        Using nb As New SolidBrush(Color.FromArgb(255, 84, 84, 84)), whitebr As New SolidBrush(Color.White), fnt As New Font("Arial Narrow", 11, FontStyle.Regular, GraphicsUnit.Pixel)
             r = New Rectangle(5, 0, 5 + 240, 15)
             e.Graphics.FillRectangle(nb, r)
-            e.Graphics.DrawString("Colors", New Font("Arial Narrow", 11, FontStyle.Regular, GraphicsUnit.Pixel), whitebr, New Point(r.Left + 2, r.Top))
+            e.Graphics.DrawString("Colors", fnt, whitebr, New Point(r.Left + 2, r.Top))
             whitebr.Dispose()
             nb.Dispose()
         End Using
@@ -586,9 +586,9 @@ Public Class ColorSelection
             If _SelectedForeColor < oCanvas.CustomPal.Length Then
                 Dim R As Rectangle
                 Using bColFore As New SolidBrush(oCanvas.CustomPal(_SelectedForeColor))
-                    R = New Rectangle(e.ClipRectangle.Left + 35, e.ClipRectangle.Top + 1, 15, pFC.Height - 5)
+                    R = New Rectangle(35, 1, 15, pFC.Height - 5)
                     e.Graphics.FillRectangle(bColFore, R)
-                    e.Graphics.DrawRectangle(New Pen(New SolidBrush(Color.Black), 1), R)
+                    e.Graphics.DrawRectangle(Pens.Black, R)
                     bColFore.Dispose()
                 End Using
             End If
@@ -600,9 +600,9 @@ Public Class ColorSelection
             If _SelectedBackColor < oCanvas.CustomPal.Length Then
                 Dim R As Rectangle
                 Using bColFore As New SolidBrush(oCanvas.CustomPal(_SelectedBackColor))
-                    R = New Rectangle(e.ClipRectangle.Left + 35, e.ClipRectangle.Top + 1, 15, pBC.Height - 5)
+                    R = New Rectangle(35, 1, 15, pBC.Height - 5)
                     e.Graphics.FillRectangle(bColFore, R)
-                    e.Graphics.DrawRectangle(New Pen(New SolidBrush(Color.Black), 1), R)
+                    e.Graphics.DrawRectangle(Pens.Black, R)
                     bColFore.Dispose()
                 End Using
             End If
@@ -667,9 +667,13 @@ Public Class ColorSelection
         Using g As Graphics = Graphics.FromHdc(dc)
             Dim c As Color = Col
             If filled Then
-                g.FillPolygon(New SolidBrush(c), Arrow)
+                Using br As New SolidBrush(c)
+                    g.FillPolygon(br, Arrow)
+                End Using
             Else
-                g.DrawPolygon(New Pen(New SolidBrush(c), 1S), Arrow)
+                Using p As New Pen(c, 1)
+                    g.DrawPolygon(p, Arrow)
+                End Using
             End If
         End Using
         ReleaseDC(Canvas.Handle, dc)
