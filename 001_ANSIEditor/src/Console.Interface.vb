@@ -33,16 +33,18 @@ Partial Public Class AnsiCanvas
         For y As Integer = 0 To oArrCopy.Count - 1
             ' Each row must be at least AnsiWidth cells long.
             For x As Integer = 0 To AnsiWidth - 1
+                Dim iOrigFore As Byte = CType(oArrCopy(y)(x), ScreenChar).ForeColor
+                Dim iOrigBack As Byte = CType(oArrCopy(y)(x), ScreenChar).BackColor
                 For m As Integer = 0 To map.Count - 1
                     If map(m).ColorType = eColorType.ForeColor Then
-                        If CType(oArrCopy(y)(x), ScreenChar).ForeColor = map(m).FromColor Then
+                        If iOrigFore = map(m).FromColor Then
                             ' Keeps the cell's current back colour, which an earlier mapping may
                             ' already have changed.
                             iChkColor = CType(oArr(y)(x), ScreenChar).BackColor
                             Call CType(oArr(y)(x), ScreenChar).Update(map(m).ToColor, iChkColor)
                         End If
                     Else
-                        If CType(oArrCopy(y)(x), ScreenChar).BackColor = map(m).FromColor Then
+                        If iOrigBack = map(m).FromColor Then
                             iTrgColor = CType(oArr(y)(x), ScreenChar).ForeColor
                             Call CType(oArr(y)(x), ScreenChar).Update(iTrgColor, map(m).ToColor)
                         End If
@@ -143,7 +145,7 @@ Partial Public Class AnsiCanvas
 
             Me.CursorLocation = IIf(.Y - num < 0, New Drawing.Point(.X, 0), New Drawing.Point(.X, .Y - num))
             If CursorInVisibleArea() = False Then
-                UpdateScrollPosition(New Drawing.Point(Me.AutoScrollPosition.X, ((.Y - 1) * FntMgr.CurrFont.Height)))
+                UpdateScrollPosition(New Drawing.Point(Math.Abs(Me.AutoScrollPosition.X), ((.Y - 1) * FntMgr.CurrFont.Height)))
             End If
         End With
     End Sub
@@ -164,7 +166,7 @@ Partial Public Class AnsiCanvas
             End If
 
             If CursorInVisibleArea() = False Then
-                UpdateScrollPosition(New Drawing.Point(Me.AutoScrollPosition.X, ((.Y - 1) * FntMgr.CurrFont.Height)))
+                UpdateScrollPosition(New Drawing.Point(Math.Abs(Me.AutoScrollPosition.X), ((.Y - 1) * FntMgr.CurrFont.Height)))
             End If
         End With
     End Sub
