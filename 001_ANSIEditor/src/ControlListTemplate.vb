@@ -137,7 +137,7 @@ Public Class ControlListTemplate
           ItemControls(_SelectedIndex).isSelected = True
         End If
 
-        CurrentIndex = _SelectedIndex
+        If _SelectedIndex <> -1 Then CurrentIndex = _SelectedIndex
         RaiseEvent ItemSelectionChanged(Me, _SelectedIndex)
       End If
     End Set
@@ -194,12 +194,10 @@ Public Class ControlListTemplate
       ElseIf e.KeyCode = Keys.Space Then
         ProcessKey(eControlKeys.Space)
       ElseIf e.KeyCode = Keys.Up Then
-        ' Here Space is processed before the move, so it acts on the item that was current before
-        ' Up.
+        ProcessKey(eControlKeys.Up)
         If InstantSelect Then
           ProcessKey(eControlKeys.Space)
         End If
-        ProcessKey(eControlKeys.Up)
       ElseIf e.KeyCode = Keys.Down Then
         ProcessKey(eControlKeys.Down)
         If InstantSelect Then
@@ -253,7 +251,7 @@ Public Class ControlListTemplate
 
     ' Switching to Keyboard stops OnMouseEnter in the items from moving the current index until
     ' the mouse moves again, so a pointer resting over the list cannot undo keyboard navigation.
-    If nIndex <> CurrentIndex Then
+    If nIndex <> CurrentIndex AndAlso Count > 0 Then
       CtrlType = eControlType.Keyboard
       'return the current item to the normal state
       If CurrentIndex <> -1 Then ItemControls(CurrentIndex).Mode = eItemMode.Normal
@@ -445,7 +443,7 @@ Public MustInherit Class ControlItemTemplate
   End Sub
   'Select this item when the mouse is clicked over it
   Protected Overrides Sub OnMouseClick(ByVal e As MouseEventArgs)
-    MyBase.OnClick(e)
+    MyBase.OnMouseClick(e)
 
     If Not (Me.Parent Is Nothing) Then
       'set the container's CtrlType to mouse
@@ -509,15 +507,15 @@ Public MustInherit Class ControlItemTemplate
 #End Region
 
   ''' <summary>
-  ''' Any parent that does not implement IContainerControl throws, including no parent at all, since
-  ''' TypeOf Nothing is False. Removing an item from its container therefore throws.
+  ''' Any parent that does not implement IContainerControl throws. Having no parent at all is
+  ''' allowed, so an item can be removed from its container.
   ''' </summary>
   Protected Overrides Sub OnParentChanged(ByVal e As System.EventArgs)
 
     MyBase.OnParentChanged(e)
 
     'Make sure the parent implements IContainerControl.
-    If Not TypeOf (Me.Parent) Is IContainerControl Then Throw New System.InvalidCastException("Parent Control Must Implement IContainerControl")
+    If Me.Parent IsNot Nothing AndAlso Not TypeOf (Me.Parent) Is IContainerControl Then Throw New System.InvalidCastException("Parent Control Must Implement IContainerControl")
 
   End Sub
   ''' <summary>
@@ -546,7 +544,9 @@ Public MustInherit Class ControlItemTemplate
     'Building a separate managed back buffer on resize operations
     Me.GraphicManager = System.Drawing.BufferedGraphicsManager.Current
     Me.GraphicManager.MaximumBuffer = New System.Drawing.Size(Me.Width + 1, Me.Height + 1)
-    Me.ManagedBackBuffer = Me.GraphicManager.Allocate(Me.CreateGraphics, Me.ClientRectangle)
+    Using g As Graphics = Me.CreateGraphics
+      Me.ManagedBackBuffer = Me.GraphicManager.Allocate(g, Me.ClientRectangle)
+    End Using
 
     ' Refresh repaints at once, so the new buffer is filled and shown.
     Me.Refresh()
