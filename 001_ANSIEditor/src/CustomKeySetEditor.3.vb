@@ -66,7 +66,7 @@ Partial Public Class CustomKeySetEditor
                         End If
                         DirectCast(oImg, PictureBox).Tag = _CurrentKeysSet.Sets(t)(c)
                         DirectCast(oImg, PictureBox).BorderStyle = BorderStyle.FixedSingle
-                        ToolTip1.SetToolTip(DirectCast(oImg, PictureBox), "F" & c.ToString & ", Char: " & _CurrentKeysSet.Sets(t)(c).ToString)
+                        ToolTip1.SetToolTip(DirectCast(oImg, PictureBox), "F" & (c + 1).ToString & ", Char: " & _CurrentKeysSet.Sets(t)(c).ToString)
                     Next
                 Next
             Catch ex As Exception
