@@ -457,8 +457,8 @@ Partial Public Class CustomPaletteEditor
         Me.rBC6.ButtonStyle = TorvoNor.SpecialButton.ButtonStyles.badgeButton
         Me.rBC6.CheckedBorder3D = True
         Me.rBC6.CheckedBorderColor = System.Drawing.Color.Yellow
-        Me.rBC6.CheckedColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.rBC6.CheckedColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rBC6.CheckedColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rBC6.CheckedColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rBC6.CheckedForeColor = System.Drawing.Color.Yellow
         Me.rBC6.CheckedImage = Nothing
         Me.rBC6.ClickedBorderColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(0, Byte), Integer))
@@ -475,8 +475,8 @@ Partial Public Class CustomPaletteEditor
         Me.rBC6.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.rBC6.ForeColor = System.Drawing.Color.White
         Me.rBC6.HoverBorderColor = System.Drawing.Color.White
-        Me.rBC6.HoverColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.rBC6.HoverColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rBC6.HoverColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rBC6.HoverColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rBC6.HoverForeColor = System.Drawing.Color.Yellow
         Me.rBC6.Image = Nothing
         Me.rBC6.Location = New System.Drawing.Point(140, 0)
