@@ -162,7 +162,11 @@ Partial Public Class CustomPaletteEditor
         MyBase.OnPaint(e)
         ' Outlines the area of the hidden extra-colour panel so the empty space still reads as a
         ' region.
-        If Not Me.pAddColors.Visible Then e.Graphics.DrawRectangle(New Pen(New SolidBrush(Color.FromArgb(96, 96, 96)), 1), Me.pAddColors.Bounds)
+        If Not Me.pAddColors.Visible Then
+            Using br As New SolidBrush(Color.FromArgb(96, 96, 96)), pn As New Pen(br, 1)
+                e.Graphics.DrawRectangle(pn, Me.pAddColors.Bounds)
+            End Using
+        End If
     End Sub
     Private Sub btnOkay_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOkay.Click
         If Me.r256Colors.Checked Then
