@@ -66,14 +66,14 @@ Public Class DialogFormTemplate
         ' Only direct child controls are covered, not nested ones.
         AddHandler Me.MouseDown, AddressOf Me_MouseDown
         AddHandler Me.MouseMove, AddressOf Me_MouseMove
-        AddHandler Me.MouseUp, AddressOf Me_MouseUp
+        AddHandler Me.MouseUp, AddressOf Me_MouseUpButton
         ' Leaving the form or a control ends a drag in the same way as releasing the button.
         AddHandler Me.MouseLeave, AddressOf Me_MouseUp
         If Me.Controls.Count > 0 Then
             For nI As Integer = 0 To Me.Controls.Count - 1
                 AddHandler Me.Controls(nI).MouseDown, AddressOf Me_MouseDown
                 AddHandler Me.Controls(nI).MouseMove, AddressOf Me_MouseMove
-                AddHandler Me.Controls(nI).MouseUp, AddressOf Me_MouseUp
+                AddHandler Me.Controls(nI).MouseUp, AddressOf Me_MouseUpButton
                 AddHandler Me.Controls(nI).MouseLeave, AddressOf Me_MouseUp
             Next
         End If
@@ -83,13 +83,13 @@ Public Class DialogFormTemplate
         MyBase.OnDeactivate(e)
         RemoveHandler Me.MouseDown, AddressOf Me_MouseDown
         RemoveHandler Me.MouseMove, AddressOf Me_MouseMove
-        RemoveHandler Me.MouseUp, AddressOf Me_MouseUp
+        RemoveHandler Me.MouseUp, AddressOf Me_MouseUpButton
         RemoveHandler Me.MouseLeave, AddressOf Me_MouseUp
         If Me.Controls.Count > 0 Then
             For nI As Integer = 0 To Me.Controls.Count - 1
                 RemoveHandler Me.Controls(nI).MouseDown, AddressOf Me_MouseDown
                 RemoveHandler Me.Controls(nI).MouseMove, AddressOf Me_MouseMove
-                RemoveHandler Me.Controls(nI).MouseUp, AddressOf Me_MouseUp
+                RemoveHandler Me.Controls(nI).MouseUp, AddressOf Me_MouseUpButton
                 RemoveHandler Me.Controls(nI).MouseLeave, AddressOf Me_MouseUp
             Next
         End If
@@ -182,7 +182,12 @@ Public Class DialogFormTemplate
             myPath = PathPointsStringToGraphicsPath(PathPoints)
         End If
         ' Set form's region to myPath.
-        If Not myPath Is Nothing Then Me.Region = New Region(myPath)
+        If Not myPath Is Nothing Then
+            Dim oldRegion As Region = Me.Region
+            Me.Region = New Region(myPath)
+            If Not oldRegion Is Nothing Then oldRegion.Dispose()
+            myPath.Dispose()
+        End If
     End Sub
 
     Public Sub DrawFormBorder(ByVal e As PaintEventArgs, Optional PathPoints As String = "")
@@ -197,7 +202,7 @@ Public Class DialogFormTemplate
         If Not myPath Is Nothing Then
             ' The alpha follows the form's opacity: 0.98 times 255 is 249.9, which rounds to 250.
             ' The gradient runs from the top-left to the bottom-right corner.
-            Using p = New Pen(New Drawing2D.LinearGradientBrush(New Point(0, 0), New Point(Me.ClientRectangle.Width, Me.ClientRectangle.Height), Color.FromArgb(Opacity * 255, 200, 0, 0), Color.FromArgb(Opacity * 255, 28, 0, 0)), 4)
+            Using br = New Drawing2D.LinearGradientBrush(New Point(0, 0), New Point(Me.ClientRectangle.Width, Me.ClientRectangle.Height), Color.FromArgb(Opacity * 255, 200, 0, 0), Color.FromArgb(Opacity * 255, 28, 0, 0)), p = New Pen(br, 4)
                 e.Graphics.SmoothingMode = Drawing.Drawing2D.SmoothingMode.AntiAlias
                 p.Alignment = Drawing.Drawing2D.PenAlignment.Outset
                 e.Graphics.DrawPath(p, myPath)
@@ -220,6 +225,10 @@ Public Class DialogFormTemplate
             bMoving = False
             Me.Cursor = Windows.Forms.Cursors.Default
         End If
+    End Sub
+
+    Private Sub Me_MouseUpButton(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        Me_MouseUp(sender, e)
     End Sub
 
     Private Sub meKeydown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
