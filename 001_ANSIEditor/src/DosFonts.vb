@@ -135,15 +135,20 @@ Public Class DosFont
     If cr = 0 And DrawHardSpaces Then
       hb = New Drawing2D.HatchBrush(Drawing2D.HatchStyle.Wave, Color.FromArgb(192, 128, 128, 128), Color.Transparent)
       g.FillRectangle(hb, New RectangleF(x, y, Fonts(f).Bounds(cr).Width, Fonts(f).Bounds(cr).Height))
+      hb.Dispose()
     Else
       ' Background codes: 0-7 are solid colours, 255 is translucent white and 250 is translucent
       ' black. Any other value leaves the cell background untouched.
       If bc < 8 Then
         g.FillRectangle(aPens(bc), New RectangleF(x, y, Fonts(f).Bounds(cr).Width, Fonts(f).Bounds(cr).Height))
       ElseIf bc = 255 Then
-        g.FillRectangle(New SolidBrush(Color.FromArgb(192, 255, 255, 255)), New RectangleF(x, y, Fonts(f).Bounds(cr).Width, Fonts(f).Bounds(cr).Height))
+        Using sb As New SolidBrush(Color.FromArgb(192, 255, 255, 255))
+          g.FillRectangle(sb, New RectangleF(x, y, Fonts(f).Bounds(cr).Width, Fonts(f).Bounds(cr).Height))
+        End Using
       ElseIf bc = 250 Then
-        g.FillRectangle(New SolidBrush(Color.FromArgb(192, 0, 0, 0)), New RectangleF(x, y, Fonts(f).Bounds(cr).Width, Fonts(f).Bounds(cr).Height))
+        Using sb As New SolidBrush(Color.FromArgb(192, 0, 0, 0))
+          g.FillRectangle(sb, New RectangleF(x, y, Fonts(f).Bounds(cr).Width, Fonts(f).Bounds(cr).Height))
+        End Using
       End If
       ' Sets(fc) is the glyph strip already drawn in colour fc, so the foreground comes from
       ' choosing the image. fc must be 0-15.
@@ -214,6 +219,7 @@ Public Class DosFont
     img = New Bitmap(mx * F2.Width, l * F2.Height)
     g = Graphics.FromImage(img)
     b = New Drawing2D.HatchBrush(Drawing2D.HatchStyle.Wave, Color.FromArgb(192, 128, 128, 128), Color.Transparent)
+    Try
     For y = yoff To numlines - 1
       For x = 0 To UBound(scr(y), 1)
         ' Hard spaces get a black fill under the hatch, so the hatch's transparent gaps show
@@ -228,7 +234,10 @@ Public Class DosFont
       Next
     Next
 
-    g.Dispose()
+    Finally
+      b.Dispose()
+      g.Dispose()
+    End Try
     Return img
   End Function
   ''' <summary>
