@@ -48,7 +48,7 @@ Public Structure FIBITMAP
 
   Public Function CompareTo(ByVal obj As Object) As Integer Implements IComparable.CompareTo
     ' A Nothing argument ranks below any value.
-    If obj = Nothing Then Return 1
+    If obj Is Nothing Then Return 1
 
     If Not (TypeOf obj Is FIBITMAP) Then
       Throw New ArgumentException("obj")
