@@ -149,7 +149,7 @@ Public Class FadingLabel
             Dim eventhandler As FaderStart
             ' Handlers run in the order they were added. The sender passed is always this control,
             ' whatever myself holds.
-            For Each eventhandler In Me.FaderStarteventshandlers
+            For Each eventhandler In Me.FaderStarteventshandlers.ToArray()
                 eventhandler.Invoke(Me, CrossFade)
             Next
         End RaiseEvent
@@ -170,7 +170,7 @@ Public Class FadingLabel
 
         RaiseEvent(ByVal myself As Object, ByVal CrossFade As Boolean)
             Dim eventhandler As FaderFinish
-            For Each eventhandler In Me.FaderFinisheventshandlers
+            For Each eventhandler In Me.FaderFinisheventshandlers.ToArray()
                 eventhandler.Invoke(Me, CrossFade)
             Next
         End RaiseEvent
@@ -193,7 +193,7 @@ Public Class FadingLabel
 
         RaiseEvent(ByVal myself As Object, ByVal CrossFade As Boolean)
             Dim eventhandler As FaderPause
-            For Each eventhandler In Me.FaderPauseeventshandlers
+            For Each eventhandler In Me.FaderPauseeventshandlers.ToArray()
 
                 eventhandler.Invoke(Me, CrossFade)
 
@@ -218,7 +218,7 @@ Public Class FadingLabel
 
         RaiseEvent(ByVal myself As Object, ByVal CrossFade As Boolean)
             Dim eventhandler As FaderContinue
-            For Each eventhandler In Me.FaderContinueeventshandlers
+            For Each eventhandler In Me.FaderContinueeventshandlers.ToArray()
 
                 eventhandler.Invoke(Me, CrossFade)
 
@@ -326,9 +326,12 @@ Public Class FadingLabel
             p = Me.Parent.PointToScreen(Me.Location)
         End With
         Dim sf As New StringFormat
+        Dim br As New SolidBrush(Me.ForeColor)
         sf.Trimming = StringTrimming.EllipsisPath
 
-        e.Graphics.DrawString(Me.RenderText, cFont, New SolidBrush(Me.ForeColor), r, sf)
+        e.Graphics.DrawString(Me.RenderText, cFont, br, r, sf)
+        br.Dispose()
+        sf.Dispose()
 
     End Sub
 
@@ -445,7 +448,9 @@ Public Class FadingLabel
 
     Private Sub InitCrossForm()
         If m_CrossForm IsNot Nothing Then
+            Dim oldImage As Image = m_CrossForm.BackgroundImage
             m_CrossForm.Dispose()
+            If oldImage IsNot Nothing Then oldImage.Dispose()
             m_CrossForm = Nothing
         End If
         m_CrossForm = New myForm()
@@ -484,7 +489,9 @@ Public Class FadingLabel
 
         If m_Form IsNot Nothing Then
             RemoveHandler m_Form.Load, AddressOf FormLoading
+            Dim oldImage As Image = m_Form.BackgroundImage
             m_Form.Dispose()
+            If oldImage IsNot Nothing Then oldImage.Dispose()
             m_Form = Nothing
         End If
         m_Form = New myForm()
@@ -540,7 +547,7 @@ Public Class FadingLabel
     End Sub
 
     Sub FadeOut()
-        If m_Form Is Nothing Or m_Timer Is Nothing Then Exit Sub
+        If m_Form Is Nothing OrElse m_Form.IsDisposed OrElse m_Timer Is Nothing Then Exit Sub
 
         Me.Status = FadeFlag.FADEOUT
         m_Timer.Enabled = True
@@ -548,7 +555,7 @@ Public Class FadingLabel
     End Sub
 
     Sub FadeIn()
-        If m_Form Is Nothing Or m_Timer Is Nothing Then Exit Sub
+        If m_Form Is Nothing OrElse m_Form.IsDisposed OrElse m_Timer Is Nothing Then Exit Sub
         Me.Status = FadeFlag.FADEIN
 
         m_Timer.Enabled = True
@@ -614,6 +621,7 @@ Public Class FadingLabel
             path.AddLine(radius, Me.Height - radius, radius, radius)
             path.CloseFigure()
             Me.Region = New Region(path)
+            path.Dispose()
         End Sub
 
         Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
