@@ -182,7 +182,7 @@ Public Module FileProcessing
                         sFileName = System.IO.Path.GetFileNameWithoutExtension(OutFileName) & System.IO.Path.GetExtension(OutFileName)
                         ' Cuts the file name and its separator off the end, leaving the folder
                         ' part.
-                        sPrepend = Left(OutFileName, Len(OutFileName) - Len(sFileName) - 1)
+                        sPrepend = Left(OutFileName, Math.Max(0, Len(OutFileName) - Len(sFileName) - 1))
                         sExt = System.IO.Path.GetExtension(OutFileName)
                         sTmp = Left(sFileName, Len(sFileName) - Len(sExt))
                         cnt = 1
@@ -263,6 +263,7 @@ Public Module FileProcessing
                             End Select
                             p_b = p_b.GetThumbnailImage(iX, iY, Nothing, Nothing)
                         End If
+                        Try
                         ' The format comes from the output extension. Unlisted spellings such as
                         ' ".jpeg" or ".tiff" throw and are returned as code -4.
                         Select Case LCase(System.IO.Path.GetExtension(OutFileName))
@@ -286,13 +287,18 @@ Public Module FileProcessing
                                 Throw New Exception()
                         End Select
                         p_b.Save(OutFileName, fmt)
+                        Finally
+                            If bCreateThumbs Then p_b.Dispose()
+                        End Try
                     ElseIf TypeOf sStr Is Byte() Then
                         Dim iLen As Long = sStr.Length
                         ' CreateNew fails if the file exists, so the branches above must already
                         ' have deleted or moved any existing file.
                         bFs = New System.IO.FileStream(OutFileName, System.IO.FileMode.CreateNew, System.IO.FileAccess.Write)
-                        bFs.Write(sStr, 0, iLen)
-                        bFs.Close()
+                        Using (bFs)
+                            bFs.Write(sStr, 0, iLen)
+                            bFs.Close()
+                        End Using
                     Else
                         Throw New Exception()
                     End If
