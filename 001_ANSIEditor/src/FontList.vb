@@ -174,7 +174,9 @@ Public Class FontItem
         End Using
 
         gph.Dispose()
+        Dim oldBmp As Bitmap = TryCast(Me.Value, Bitmap)
         Me.Value = tmpBMP
+        If oldBmp IsNot Nothing AndAlso oldBmp IsNot tmpBMP Then oldBmp.Dispose()
 
         Return tmpBMP
     End Function
@@ -183,8 +185,8 @@ Public Class FontItem
 
         ' The bitmap is rebuilt on every paint, so hover, selection and stripe colors follow the
         ' form's current SelectedIndex.
-        ContentToImage()
-        MyBase.Paint(graphics, clipBounds, cellBounds, rowIndex, elementState, value, formattedValue, errorText, cellStyle, advancedBorderStyle, paintParts)
+        Dim img As Bitmap = ContentToImage()
+        MyBase.Paint(graphics, clipBounds, cellBounds, rowIndex, elementState, img, img, errorText, cellStyle, advancedBorderStyle, paintParts)
 
     End Sub
 
