@@ -429,6 +429,7 @@ Partial Public Class FontManager
                 oFade.AutoFade = True
                 oFade.Fade()
             Catch ex As Exception
+                AnsiFontBindingSource.ResumeBinding()
                 Application.UseWaitCursor = False
                 MsgBox("Unable to Load File " & FileName, MsgBoxStyle.OkOnly, "Error")
             End Try
