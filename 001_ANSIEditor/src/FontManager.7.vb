@@ -71,6 +71,7 @@ Partial Public Class FontManager
                                                                     New Rectangle(55, yFore, 5, 22), New Rectangle(30, yFore + 20, 30, 3)})
                 e.Graphics.FillRectangles(oBrushX, New Rectangle() {New Rectangle(0, yBack, 30, 3), New Rectangle(0, yBack, 5, 22), _
                                                                     New Rectangle(25, yBack, 5, 22), New Rectangle(0, yBack + 20, 30, 3)})
+                oBrushX.Dispose()
             End If
         End Sub
 
@@ -108,7 +109,7 @@ Partial Public Class FontManager
             Dim iKey As Byte = 0
             ' Letters stay upper case only with Shift alone; any other case is lowered, so 'A'
             ' with no Shift gives 97.
-            If (e.KeyValue >= 65 And e.KeyValue <= 90) Or (e.KeyValue >= 97 And e.KeyValue <= 122) Then      'A-Z
+            If (e.KeyValue >= 65 And e.KeyValue <= 90) Then      'A-Z
                 iKey = e.KeyValue
                 If Not (e.Modifiers = Keys.Shift Or e.Modifiers = Keys.ShiftKey) Then iKey = Asc(CStr(Chr(e.KeyValue)).ToLower)      'Second line needed for runtime option: option Compare Text
             Else
