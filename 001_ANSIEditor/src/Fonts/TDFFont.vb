@@ -253,7 +253,7 @@ Public Class chardef
                 For y = 0 To Me.m_ActualHeight
                     For x = 0 To Me.m_MaxWidth
                         Try
-                            If UBound(Me.m_CharData, 1) < x And UBound(Me.m_CharData, 2) < y Then
+                            If UBound(Me.m_CharData, 1) >= x And UBound(Me.m_CharData, 2) >= y Then
                                 newChars(x, y) = Me.m_CharData(x, y)
                             Else
                                 newChars(x, y) = New CharDataChar
@@ -793,9 +793,9 @@ Public Class chardef
 
 
         'Title and "transparent" character 
-        p(4) = tdf.Title.Length
+        p(4) = Left$(tdf.Title, 16).Length
         ' Title bytes start at byte 5, and the type byte sits at byte 21.
-        BinFunctions.UpdateByteArray(p, BinFunctions.ConvertStringToByteArray(tdf.Title, "ascii"), 5)
+        BinFunctions.UpdateByteArray(p, BinFunctions.ConvertStringToByteArray(Left$(tdf.Title, 16), "ascii"), 5)
 
 
         'Font Type and LSPACE
