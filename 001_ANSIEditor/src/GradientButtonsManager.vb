@@ -48,7 +48,8 @@ Public Class GradientButtonsManager
             End If
             ' Every handler casts Tag to BtnImgs, so Tag must not be replaced afterwards. The
             ' caller's value is kept in OrgTag.
-            mybtnimgs.OrgTag = Btn.Tag
+            Dim oldimgs As BtnImgs = TryCast(Btn.Tag, BtnImgs)
+            If oldimgs IsNot Nothing Then mybtnimgs.OrgTag = oldimgs.OrgTag Else mybtnimgs.OrgTag = Btn.Tag
             Btn.Tag = mybtnimgs
             If Btn.Enabled Then
                 If TypeOf Btn Is Button Then
@@ -66,7 +67,14 @@ Public Class GradientButtonsManager
                 Btn.BackgroundImage = mybtnimgs.DisabledImage
             End If
             Btn.BackgroundImageLayout = ImageLayout.Stretch
+            If oldimgs IsNot Nothing Then DisposeImgs(oldimgs)
         End If
+    End Sub
+    Private Shared Sub DisposeImgs(ByVal imgs As BtnImgs)
+        If imgs.DefaultImage IsNot Nothing Then imgs.DefaultImage.Dispose()
+        If imgs.DisabledImage IsNot Nothing Then imgs.DisabledImage.Dispose()
+        If imgs.ActiveImage IsNot Nothing Then imgs.ActiveImage.Dispose()
+        If imgs.CheckedImage IsNot Nothing Then imgs.CheckedImage.Dispose()
     End Sub
     ''' <summary>
     ''' A checked radio button shows the checked image whether or not it is enabled. Otherwise it
@@ -107,7 +115,8 @@ Public Class GradientButtonsManager
         End If
     End Sub
     ''' <summary>
-    ''' On enabling, the resting image is chosen, or the hover image for ImageAboveText.
+    ''' On enabling, a checked radio button gets the checked image; otherwise the resting image is
+    ''' chosen, or the hover image for ImageAboveText.
     ''' </summary>
     Public Shared Sub BtnMouseEnabledUpd(ByVal sender As Object, ByVal e As EventArgs)
         If TypeOf sender Is Button Then
@@ -118,7 +127,11 @@ Public Class GradientButtonsManager
             End If
         ElseIf TypeOf sender Is RadioButton Then
             If CType(sender, RadioButton).Enabled Then
-                If CType(sender, RadioButton).TextImageRelation = TextImageRelation.ImageAboveText Then CType(sender, RadioButton).BackgroundImage = CType(CType(sender, RadioButton).Tag, BtnImgs).ActiveImage Else CType(sender, RadioButton).BackgroundImage = CType(CType(sender, RadioButton).Tag, BtnImgs).DefaultImage
+                If CType(sender, RadioButton).Checked Then
+                    CType(sender, RadioButton).BackgroundImage = CType(CType(sender, RadioButton).Tag, BtnImgs).CheckedImage
+                Else
+                    If CType(sender, RadioButton).TextImageRelation = TextImageRelation.ImageAboveText Then CType(sender, RadioButton).BackgroundImage = CType(CType(sender, RadioButton).Tag, BtnImgs).ActiveImage Else CType(sender, RadioButton).BackgroundImage = CType(CType(sender, RadioButton).Tag, BtnImgs).DefaultImage
+                End If
             Else
                 CType(sender, RadioButton).BackgroundImage = CType(CType(sender, RadioButton).Tag, BtnImgs).DisabledImage
             End If
