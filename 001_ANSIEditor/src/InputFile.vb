@@ -126,7 +126,7 @@ Public Partial Class InputFile
         End Set
     End Property
     <System.ComponentModel.Category("File Dialog")> _
-    <System.ComponentModel.DefaultValue("All Files (*.*)|*.*")> _
+    <System.ComponentModel.DefaultValue("Text Files (*.TXT;*.NFO;*.ME)|*.TXT;*.NFO;*.ME|All Files (*.*)|*.*")> _
     Public Property Filter() As String
         Get
             Return _OpenFileDialog.Filter
@@ -311,6 +311,7 @@ Public Partial Class InputFile
             ' Added to the parent's collection rather than this control's, so the button can lie
             ' beyond this control's bounds.
             Parent.Controls.Add(_button)
+            RemoveHandler _button.Click, AddressOf OnButtonClick
             AddHandler _button.Click, AddressOf OnButtonClick
             ' Positioned at once so the button does not sit at its default location until the next
             ' move or resize.
@@ -368,7 +369,7 @@ Public Partial Class InputFile
         ' AndAlso stops GetDirectoryName from being called on empty text. For a bare name such as
         ' "a.txt", or for a root path, no existing folder is found, so the dialog keeps its
         ' previous folder and file name.
-        If (Text <> "" AndAlso System.IO.Directory.Exists(Path.GetDirectoryName(Text))) Then
+        If (Text <> "" AndAlso Text.IndexOfAny(Path.GetInvalidPathChars()) < 0 AndAlso System.IO.Directory.Exists(Path.GetDirectoryName(Text))) Then
             _OpenFileDialog.InitialDirectory = Path.GetDirectoryName(Text)
             _OpenFileDialog.FileName = Path.GetFileName(Text)
         End If
