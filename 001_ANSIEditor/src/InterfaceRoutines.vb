@@ -27,10 +27,15 @@ Public Module InterfaceRoutines
         ' A control with zero width or height makes the Bitmap constructor throw.
         Dim retBmp As New Bitmap(cntrl.Width, cntrl.Height)
         Dim Grfx As Graphics = Graphics.FromImage(retBmp)
-        Grfx.FillRectangle(New Drawing2D.LinearGradientBrush(New Rectangle(0, 0, cntrl.Width, cntrl.Height), fromcolor, tocolor, mode), New Rectangle(0, 0, cntrl.Width, cntrl.Height))
+        Using gb As New Drawing2D.LinearGradientBrush(New Rectangle(0, 0, cntrl.Width, cntrl.Height), fromcolor, tocolor, mode)
+            Grfx.FillRectangle(gb, New Rectangle(0, 0, cntrl.Width, cntrl.Height))
+        End Using
         ' The rectangle is shrunk by BorderWidth so the right and bottom edges stay inside the
         ' bitmap. BorderColor is an OLE color value.
-        Grfx.DrawRectangle(New Pen(ColorTranslator.FromOle(BorderColor), BorderWidth), New Rectangle(0, 0, cntrl.Width - BorderWidth, cntrl.Height - BorderWidth))
+        Using bp As New Pen(ColorTranslator.FromOle(BorderColor), BorderWidth)
+            Grfx.DrawRectangle(bp, New Rectangle(0, 0, cntrl.Width - BorderWidth, cntrl.Height - BorderWidth))
+        End Using
+        Grfx.Dispose()
 
         Return retBmp
     End Function
@@ -64,12 +69,17 @@ Public Module InterfaceRoutines
             BtnImgs.ActiveImage = CreateBGImageForControl(Btn, fromCol, toCol, LinearGradientMode.Vertical, Nothing, 1)
             BtnImgs.DisabledImage = CreateBGImageForControl(Btn, Color.FromArgb(255, 64, 64, 64), Color.FromArgb(255, 128, 128, 128), LinearGradientMode.Vertical, Nothing, 1)
             If TypeOf (Btn) Is RadioButton Then
-                BtnImgs.CheckedImage = CreateBGImageForControl(Btn, fromCol, toCol, LinearGradientMode.Vertical, Color.Yellow.ToArgb, DirectCast(Btn, RadioButton).FlatAppearance.BorderSize)
+                BtnImgs.CheckedImage = CreateBGImageForControl(Btn, fromCol, toCol, LinearGradientMode.Vertical, ColorTranslator.ToOle(Color.Yellow), DirectCast(Btn, RadioButton).FlatAppearance.BorderSize)
             End If
-            BtnImgs.OrgTag = Btn.Tag
+            Dim OldImgs As BtnImgs = TryCast(Btn.Tag, BtnImgs)
+            If OldImgs IsNot Nothing Then
+                BtnImgs.OrgTag = OldImgs.OrgTag
+            Else
+                BtnImgs.OrgTag = Btn.Tag
+            End If
             ' From here on Tag holds the BtnImgs that every handler casts back, so Tag must not be
-            ' overwritten while the handlers are attached. A second call stores the previous
-            ' BtnImgs as OrgTag.
+            ' overwritten while the handlers are attached. A second call keeps the original Tag as
+            ' OrgTag and releases the previous BtnImgs images.
             Btn.Tag = BtnImgs
 
             If Btn.Enabled Then
@@ -96,7 +106,15 @@ Public Module InterfaceRoutines
                 Btn.BackgroundImage = BtnImgs.DisabledImage
             End If
             Btn.BackgroundImageLayout = ImageLayout.Stretch
+            If OldImgs IsNot Nothing Then DisposeBtnImgs(OldImgs)
         End If
+    End Sub
+
+    Private Sub DisposeBtnImgs(ByVal Imgs As BtnImgs)
+        If Imgs.DefaultImage IsNot Nothing Then Imgs.DefaultImage.Dispose()
+        If Imgs.DisabledImage IsNot Nothing Then Imgs.DisabledImage.Dispose()
+        If Imgs.ActiveImage IsNot Nothing Then Imgs.ActiveImage.Dispose()
+        If Imgs.CheckedImage IsNot Nothing Then Imgs.CheckedImage.Dispose()
     End Sub
 
     ' ============================================================================================================
@@ -376,6 +394,7 @@ Public Module InterfaceRoutines
 
         End If
         ' Tag is replaced by a copy of the outline, which drops anything stored there before.
+        If TypeOf oForm.Tag Is GraphicsPath Then DirectCast(oForm.Tag, GraphicsPath).Dispose()
         oForm.Tag = GrPath.Clone
 
 
@@ -389,6 +408,7 @@ Public Module InterfaceRoutines
 
 
         oForm.Region = New Region(GrPath)
+        GrPath.Dispose()
 
         Return retstr
     End Function
@@ -481,6 +501,7 @@ Public Module InterfaceRoutines
         Dim gp As GraphicsPath = PathPointsStringToGraphicsPath(PathPoints)
         If Not gp Is Nothing Then
             oForm.Region = New Region(gp)
+            gp.Dispose()
         End If
 
 
@@ -497,7 +518,7 @@ Public Module InterfaceRoutines
         If Not gp Is Nothing Then
             ' Alpha follows the form's opacity: Opacity 0.5 gives CInt(127.5), which is 128 under
             ' banker's rounding.
-            Using myPen As Pen = New Pen(New LinearGradientBrush(New Point(0, 0), New Point(oForm.ClientRectangle.Width, oForm.ClientRectangle.Height), Color.FromArgb(CInt(oForm.Opacity * 255), 200, 0, 0), Color.FromArgb(CInt(oForm.Opacity * 255), 28, 0, 0)), 4)
+            Using myBrush As LinearGradientBrush = New LinearGradientBrush(New Point(0, 0), New Point(oForm.ClientRectangle.Width, oForm.ClientRectangle.Height), Color.FromArgb(CInt(oForm.Opacity * 255), 200, 0, 0), Color.FromArgb(CInt(oForm.Opacity * 255), 28, 0, 0)), myPen As Pen = New Pen(myBrush, 4)
 
                 e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
                 myPen.Alignment = PenAlignment.Outset
