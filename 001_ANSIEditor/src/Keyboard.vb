@@ -61,6 +61,7 @@ Friend Class Keyboard
         If Not _disposed Then
             If disposing AndAlso _device IsNot Nothing Then
                 _device.Unacquire()
+                _device.Dispose()
             End If
         End If
 
