@@ -401,14 +401,16 @@ Public Class KeyboardAndMouseV3
         ModifierKeysUp()
     End Sub
     ''' <summary>
-    ''' Each activation reinstalls the message filter, reattaches OnKeyPressed once and resyncs the
-    ''' modifier and lock states.
+    ''' While the custom keyboard is enabled, each activation reinstalls the message filter and
+    ''' reattaches OnKeyPressed once; every activation resyncs the modifier and lock states.
     ''' </summary>
     Protected Overrides Sub OnActivated(ByVal e As EventArgs)
         MyBase.OnActivated(e)
-        _rawinput.AddMessageFilter()
-        RemoveHandler _rawinput.KeyPressed, AddressOf OnKeyPressed
-        AddHandler _rawinput.KeyPressed, AddressOf OnKeyPressed
+        If Me.CustomKeybEnabled Then
+            _rawinput.AddMessageFilter()
+            RemoveHandler _rawinput.KeyPressed, AddressOf OnKeyPressed
+            AddHandler _rawinput.KeyPressed, AddressOf OnKeyPressed
+        End If
         CtrlKeysStateInit()
     End Sub
 
@@ -539,11 +541,11 @@ Public Class KeyboardAndMouseV3
             ' These strings must match the "MAKE" and "BREAK" values set in
             ' RawKeybd.ProcessRawInput.
             If e.KeyPressEvent.KeyPressState = "MAKE" Then
-                ' The wait is computed from TimeIndex before it is reset to 0 on the next line;
-                ' moving the reset above this line would make the first wait always 400 ms.
+                ' TimeIndex is reset to 0 before the wait is computed, so the first wait of a
+                ' new key is always the full RepeatTimerIntervall.
+                TimeIndex = 0
                 RepeatTimer = Environment.TickCount + (RepeatTimerIntervall - TimeIndex)
                 _repeatcount = 0
-                TimeIndex = 0
             End If
         ElseIf OldState = "MAKE" AndAlso OldKey = e.KeyPressEvent.VKey AndAlso Not ignorelist Then
             'repeat Entry Filter Here, Ignore Repeats for Navigation, Just Process Char Input
@@ -572,9 +574,10 @@ Public Class KeyboardAndMouseV3
                     keyboardstate.EventStep = eControlStep.Down
             End Select
             keyboardstate.VKey = e.KeyPressEvent.VKey
-            ' Digits and punctuation follow the same rule, so with CapsLock on and no Shift,
-            ' toHighChar supplies the shifted symbols.
-            If Me.isLowerCase Then
+            ' Letters follow isLowerCase; digits and punctuation follow Shift only, so CapsLock
+            ' does not turn them into the shifted symbols.
+            Dim isLetterKey As Boolean = (keyboardstate.VKey >= MsgKbdMouseConstStructW32.VK_KEYA AndAlso keyboardstate.VKey <= MsgKbdMouseConstStructW32.VK_KEYZ)
+            If (isLetterKey AndAlso Me.isLowerCase) OrElse (Not isLetterKey AndAlso Not Me.ShiftDown) Then
                 keyboardstate.KeyChar = toLowChar(keyboardstate.VKey)
             Else
                 keyboardstate.KeyChar = toHighChar(keyboardstate.VKey)
@@ -1105,16 +1108,15 @@ Public Class KeyboardAndMouseV3
             If _deviceList.Count = 0 Then
                 Return False
             End If
-            ' Bail out if not the forground application.
-            If Me.CaptureOnlyIfTopMostWindow AndAlso Not Win32Imports.InputInForeground(_rawBuffer.header.wParam) Then
-                Return False
-            End If
-
             ' First call only fills dwSize; the second call copies into _rawBuffer and must return
             ' that same size, or the event is dropped.
             Dim dwSize As Integer = 0
             Win32Imports.GetRawInputData(hdevice, MsgKbdMouseConstStructW32.DataCommand.RID_INPUT, IntPtr.Zero, dwSize, Marshal.SizeOf(GetType(MsgKbdMouseConstStructW32.Rawinputheader)))
             If dwSize <> Win32Imports.GetRawInputData(hdevice, MsgKbdMouseConstStructW32.DataCommand.RID_INPUT, _rawBuffer, dwSize, Marshal.SizeOf(GetType(MsgKbdMouseConstStructW32.Rawinputheader))) Then
+                Return False
+            End If
+            ' Bail out if not the forground application.
+            If Me.CaptureOnlyIfTopMostWindow AndAlso Not Win32Imports.InputInForeground(_rawBuffer.header.wParam) Then
                 Return False
             End If
 
@@ -1250,7 +1252,7 @@ Public Class KeyboardAndMouseV3
         ''' </summary>
         Private Shared _keyboardDriver As RawKeybd
         Private ReadOnly _devNotifyHandle As IntPtr
-        Private Shared ReadOnly DeviceInterfaceHid As Guid
+        Private Shared ReadOnly DeviceInterfaceHid As New Guid("4D1E55B2-F16F-11CF-88CB-001111000030")
 
         ' Event triggered on keyboard input, forwarded to the keyboard driver.
         Public Custom Event KeyPressed As RawKeybd.DeviceEventHandler
