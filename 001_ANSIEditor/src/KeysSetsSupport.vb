@@ -97,9 +97,10 @@ Public Module KeysSetsSupport
 			End Using
 
 		Catch e As Exception
+			Throw
 		End Try
 
-		' Returns rows affected, or 0 if opening or running the statement throws.
+		' Returns rows affected; an error opening or running the statement is passed to the caller.
 		Return NumRow
 	End Function
 
@@ -128,6 +129,7 @@ Public Module KeysSetsSupport
 
 		Catch ex As Exception
 			Console.WriteLine("Error in KeysSetsCountQuery")
+			Throw
 		End Try
 
 		Return RVal
