@@ -73,7 +73,9 @@ Public Class LightCanvas
             ' this canvas's own buffer only when it has a custom font or palette, and
             ' otherwise to the buffer shared through FntMgr.
             Dim bm As Bitmap = FntChrBuffer.BufferedChar(cid)
+            Dim bNew As Boolean = False
             If bm Is Nothing Then
+                bNew = True
                 Dim gs As Graphics
                 ' A new 32bpp ARGB bitmap starts fully transparent.
                 bm = New Bitmap(rcc.Size.Width, rcc.Size.Height, Drawing.Imaging.PixelFormat.Format32bppArgb)
@@ -94,6 +96,9 @@ Public Class LightCanvas
                 FntChrBuffer.BufferedChar(cid) = CType(bm.Clone, Bitmap)
             End If
             g.DrawImage(bm, rcc, mCharRec, GraphicsUnit.Pixel)
+            If bNew Then
+                bm.Dispose()
+            End If
         End If
     End Sub
     ''' <summary>
@@ -110,7 +115,9 @@ Public Class LightCanvas
         If newsize.Area = 0 Then
             SyncLock Me
                 Dim scr As IScreenCharPage = _SCR
-                _SCR.Dispose()
+                If _SCR IsNot Nothing Then
+                    _SCR.Dispose()
+                End If
                 _SCR = Nothing
             End SyncLock
         Else
