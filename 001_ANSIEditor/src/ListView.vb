@@ -23,7 +23,7 @@ Public Class CustomBufferedList
 
     Public Property ActiveIsSelected As Boolean = False
 
-    Private _itemHeight As Integer
+    Private _itemHeight As Integer = 18
 
     Private _itemPadding As Padding
     'Determines the padding to be applied to each list entry.  Multiple spaces can be set.
@@ -130,13 +130,13 @@ Public Class CustomBufferedList
         Dim mypos = Me.AutoScrollPosition
         Dim myrect As New Rectangle(0, 0 - (Math.Abs(mypos.Y) Mod fullitemheight), Me.Width, fullitemheight)
         Dim idx% = 0
-        Do
+        Do While (0 <= (numcoveredItems + idx) AndAlso (numcoveredItems + idx) < _items.Count AndAlso maxitemcnt > idx)
             If myrect.Contains(mylocation) Then
                 Return numcoveredItems + idx
             End If
             myrect.Y += fullitemheight
             idx += 1
-        Loop While (0 <= (numcoveredItems + idx) AndAlso (numcoveredItems + idx) < _items.Count AndAlso maxitemcnt > idx)
+        Loop
         ' Reached when the point lies below the last visible or last existing row.
         Return -1
     End Function
@@ -159,6 +159,7 @@ Public Class CustomBufferedList
     '    Paint anything that should be beneath the items before any drawing takes place.  Invoked immediately before all items get redrawn.
     Public Overridable Sub BeforeItemsPaint(StartIndex%, NumVisibleItems%, OffsetPos%)
         If NumVisibleItems > 0 Then
+            If myformat IsNot Nothing Then myformat.Dispose()
             myformat = New StringFormat With _
             {
                 .Alignment = StringAlignment.Near,
@@ -262,7 +263,7 @@ Public Class CustomBufferedList
     End Property
 
 
-    Private Sub ItemsCollectionChanged(sender As Object, e As NotifyCollectionChangedEventArgs)
+    Private Sub ItemsCollectionChanged(sender As Object, e As NotifyCollectionChangedEventArgs) Handles _items.CollectionChanged
         OnInvalidateBuffer()
     End Sub
 
