@@ -190,16 +190,28 @@ Public Class MyCursor
     End Sub
 
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Me._flash = False
+        MyBase.Dispose(disposing)
+    End Sub
+
     Private Sub FlashLabel()
         Dim OldColor As Color = Color.Black
 
         Do While Me._flash
             ' ForeColor alternates between black and white every 250 ms. A starting color other
             ' than black goes to black first.
-            If Me.ForeColor.Equals(OldColor) = True Then
-                Me.ForeColor = Color.White
-            Else
-                Me.ForeColor = OldColor
+            If Me.IsHandleCreated Then
+                Try
+                    Me.BeginInvoke(New Action(Sub()
+                                                  If Me.ForeColor.Equals(OldColor) = True Then
+                                                      Me.ForeColor = Color.White
+                                                  Else
+                                                      Me.ForeColor = OldColor
+                                                  End If
+                                              End Sub))
+                Catch ex As InvalidOperationException
+                End Try
             End If
 
             System.Threading.Thread.Sleep(250)
