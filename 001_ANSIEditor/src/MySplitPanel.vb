@@ -120,8 +120,8 @@ Partial Public Class mySplitPanel
     End Sub
     Private Sub CanvasClick(ByVal Sender As Object, ByVal e As EventArgs)
         If Sender.Parent IsNot Nothing Then
-            ' An active child must already exist here, because its ID is read.
-            If Not CType(Sender.Parent, AnsiFile).ID.Equals(_ActiveChild.ID) Then
+            ' With no active child, the clicked document is activated directly.
+            If _ActiveChild Is Nothing OrElse Not CType(Sender.Parent, AnsiFile).ID.Equals(_ActiveChild.ID) Then
                 ChangeActiveChild(CType(Sender.Parent, AnsiFile))
             Else
                 _ActiveChild.Canvas.Focus()
