@@ -292,10 +292,14 @@ Public Partial Class OutputFile
 #End Region
 
     Protected Overrides Sub OnParentChanged(ByVal e As EventArgs)
+        If Not _button Is Nothing AndAlso Not _button.Parent Is Nothing Then
+            _button.Parent.Controls.Remove(_button)
+        End If
         If Not Parent Is Nothing Then
             ' The button goes into the parent's collection so it can sit outside this control's
             ' bounds. It is positioned immediately after.
             Parent.Controls.Add(_button)
+            RemoveHandler _button.Click, AddressOf OnButtonClick
             AddHandler _button.Click, AddressOf OnButtonClick
             setControlsPosition()
         End If
