@@ -751,7 +751,7 @@ Public Class PaintSettings
 
         Set(ByVal value As Cursor)
             ' Only set value/raise event as appropriate
-            If (_SelectedColors.Equals(value) = False) Then
+            If (Object.Equals(_GlobalCursor, value) = False) Then
 
                 ' Save old value for event
                 Dim oldValue As Cursor = _GlobalCursor
@@ -778,7 +778,7 @@ Public Class PaintSettings
 
         Set(ByVal value As List(Of Byte))
             ' Only set value/raise event as appropriate
-            If (Object.Equals(_SelectedColors, value) = False) Then
+            If (Object.Equals(_GradientColors, value) = False) Then
 
                 ' Save old value for event
                 Dim oldValue As List(Of Byte) = _GradientColors
