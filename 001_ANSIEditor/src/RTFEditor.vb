@@ -151,6 +151,7 @@ Partial Public Class RTFEditor
         rt.Dock = DockStyle.None
         ResizeRichText()
         trapUndo = True
+        RichTextBox_Change()
         AddHandler Me.rt.TextChanged, AddressOf RichTextBox_Change
     End Sub
 
@@ -167,8 +168,9 @@ Partial Public Class RTFEditor
     Private Sub SaveToolStripButton_Click(sender As Object, e As EventArgs) Handles SaveToolStripMenuItem.Click
         ' If the dialog is dismissed the name stays empty, and the second check skips the write.
         If CurrentFile = "" Then
-            SaveFileDialog1.ShowDialog()
-            CurrentFile = SaveFileDialog1.FileName
+            If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                CurrentFile = SaveFileDialog1.FileName
+            End If
         End If
 
         If CurrentFile <> "" Then
@@ -179,7 +181,7 @@ Partial Public Class RTFEditor
     End Sub
 
     ''' <summary>
-    ''' Only a Cancel answer in AskToSave stops the close.
+    ''' A Cancel answer in AskToSave, or a Save As left unsaved, stops the close.
     ''' </summary>
     Private Sub Me_Closing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         If Changed Then
@@ -211,9 +213,15 @@ Partial Public Class RTFEditor
             If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
                 CurrentFile = OpenFileDialog1.FileName
                 ' LoadFile raises TextChanged, so Changed must be cleared after it, not before.
-                rt.LoadFile(CurrentFile)
+                If System.IO.Path.GetExtension(CurrentFile).ToLower() = ".txt" Then
+                    rt.LoadFile(CurrentFile, RichTextBoxStreamType.PlainText)
+                Else
+                    rt.LoadFile(CurrentFile)
+                End If
                 Text = CurrentFile
                 Changed = False
+                UndoStack.Clear()
+                RichTextBox_Change()
             End If
         End If
     End Sub
@@ -245,11 +253,14 @@ Partial Public Class RTFEditor
             Me.Text = "Untitled"
             Me.CurrentFile = ""
             Me.Changed = False
+            UndoStack.Clear()
+            RichTextBox_Change()
         End If
     End Sub
     ''' <summary>
-    ''' Yes opens Save As, Cancel sets Canceled so the caller stops, and No clears it. The prompt
-    ''' runs only when Changed is set, so callers clear Canceled themselves otherwise.
+    ''' Yes opens Save As, Cancel (or a Save As left unsaved) sets Canceled so the caller stops, and
+    ''' No clears it. The prompt runs only when Changed is set, so callers clear Canceled themselves
+    ''' otherwise.
     ''' </summary>
     Private Sub AskToSave()
         If Changed Then
@@ -258,7 +269,7 @@ Partial Public Class RTFEditor
             If result = MsgBoxResult.Yes Then
                 saveas()
             End If
-            If result = MsgBoxResult.Cancel Then
+            If result = MsgBoxResult.Cancel Or (result = MsgBoxResult.Yes And Changed) Then
                 Canceled = True
             Else
                 Canceled = False
@@ -652,6 +663,11 @@ Partial Public Class RTFEditor
             e.Graphics.FillRectangle(h2, RB)
             Dim RR As Rectangle = New Rectangle(Me.Width - 3, 0, 3, Me.Height)
             e.Graphics.FillRectangle(h2, RR)
+            ocFore.Dispose()
+            h1.Dispose()
+            h2.Dispose()
+            gradBrush.Dispose()
+            fmt.Dispose()
         End Sub
     End Class
 
