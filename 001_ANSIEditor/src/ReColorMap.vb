@@ -167,6 +167,11 @@ Public Class ReColorMap
 	Private Sub btnClear_Click(sender As Object, e As EventArgs) Handles btnClear.Click
 		' removes all colour mapping options
 		oCMaps.Clear()
+		For i As Integer = pMaps.Controls.Count - 1 To 0 Step -1
+			Dim c As Control = pMaps.Controls(i)
+			If TypeOf c Is ColMapItem Then RemoveHandler CType(c, ColMapItem).RemoveClicked, AddressOf Rem_Click
+			c.Dispose()
+		Next
 		pMaps.Controls.Clear()
 	End Sub
 	Private Sub btnApply_Click(sender As Object, e As EventArgs) Handles btnApply.Click
