@@ -240,7 +240,7 @@ Public Class SauceMetaEditor
             End If
 
         Catch ex As Exception
-            Me.Finalize()
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Error")
         End Try
 
     End Sub
@@ -293,13 +293,13 @@ Public Class SauceMetaEditor
             End If
         End If
         Dim bSizeErrorDisplayed As Boolean = False
-        ' A blank size field becomes 0. A non-numeric hidden field is reset to 0 without an error,
-        ' because Save ignores hidden fields.
+        ' A blank size field becomes 0. A non-numeric or out-of-range hidden field is reset to 0
+        ' without an error, because Save ignores hidden fields.
         If Trim(txtTinfo1.Text) = "" Then
             txtTinfo1.Text = CStr(0)
-        ElseIf Not IsNumeric(txtTinfo1.Text) Then
+        ElseIf Not IsNumeric(txtTinfo1.Text) OrElse Not FitsInShort(txtTinfo1.Text) Then
             If txtTinfo1.Visible = True Then
-                msg += "- Width/Height/Size etc. Information must be numeric" & vbCrLf
+                msg += "- Width/Height/Size etc. Information must be numeric (-32768 to 32767)" & vbCrLf
                 txtTinfo1.BackColor = Color.FromArgb(255, 255, 200, 200)
                 bR = True
                 bSizeErrorDisplayed = True
@@ -309,11 +309,11 @@ Public Class SauceMetaEditor
         End If
         If Trim(txtTinfo2.Text) = "" Then
             txtTinfo2.Text = CStr(0)
-        ElseIf Not IsNumeric(txtTinfo2.Text) Then
+        ElseIf Not IsNumeric(txtTinfo2.Text) OrElse Not FitsInShort(txtTinfo2.Text) Then
             If txtTinfo2.Visible = True Then
                 ' The shared numeric message is added once, however many size fields fail.
                 If bSizeErrorDisplayed = False Then
-                    msg += "- Width/Height/Size etc. Information must be numeric" & vbCrLf
+                    msg += "- Width/Height/Size etc. Information must be numeric (-32768 to 32767)" & vbCrLf
                 End If
                 bSizeErrorDisplayed = True
                 txtTinfo2.BackColor = Color.FromArgb(255, 255, 200, 200)
@@ -324,10 +324,10 @@ Public Class SauceMetaEditor
         End If
         If Trim(txtTinfo3.Text) = "" Then
             txtTinfo3.Text = CStr(0)
-        ElseIf Not IsNumeric(txtTinfo3.Text) Then
+        ElseIf Not IsNumeric(txtTinfo3.Text) OrElse Not FitsInShort(txtTinfo3.Text) Then
             If txtTinfo3.Visible = True Then
                 If bSizeErrorDisplayed = False Then
-                    msg += "- Width/Height/Size etc. Information must be numeric" & vbCrLf
+                    msg += "- Width/Height/Size etc. Information must be numeric (-32768 to 32767)" & vbCrLf
                 End If
                 bSizeErrorDisplayed = True
                 txtTinfo3.BackColor = Color.FromArgb(255, 255, 200, 200)
@@ -343,6 +343,18 @@ Public Class SauceMetaEditor
         ' The result is also kept in m_bError.
         m_bError = bR
         Return bR
+    End Function
+
+    ''' <summary>
+    ''' True when the text converts the same way Save does and fits in a Short.
+    ''' </summary>
+    Private Function FitsInShort(ByVal s As String) As Boolean
+        Try
+            Dim v As Integer = CInt(s)
+            Return v >= Short.MinValue AndAlso v <= Short.MaxValue
+        Catch ex As Exception
+            Return False
+        End Try
     End Function
 
     ''' <summary>
@@ -375,8 +387,8 @@ Public Class SauceMetaEditor
             Else
                 oSauce.FileType = 0
             End If
-            ' IsNumeric accepts decimals, and CInt rounds them, so "12.5" becomes 12. A value
-            ' outside -32768..32767 makes CShort throw OverflowException.
+            ' IsNumeric accepts decimals, and CInt rounds them, so "12.5" becomes 12. InputErrors has
+            ' refused a value outside -32768..32767, which CShort could not hold.
             If txtTinfo1.Visible = True Then oSauce.TInfo1 = CShort(CInt(txtTinfo1.Text))
             If txtTinfo2.Visible = True Then oSauce.TInfo2 = CShort(CInt(txtTinfo2.Text))
             If txtTinfo3.Visible = True Then oSauce.TInfo3 = CShort(CInt(txtTinfo3.Text))
