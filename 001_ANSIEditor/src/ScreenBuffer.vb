@@ -303,7 +303,7 @@ Public Class ScreenChar
             RaiseEvent Changed(Me)
         Else
             ' ScreenChar didn't change. No backup necessary.
-            _hasChanged = True
+            _hasChanged = False
         End If
     End Sub
     ''' <summary>
@@ -386,7 +386,8 @@ Public Class ScreenChar
                     If Not JustColorHasBold = lastJustColorHasBold Or Not BlinkToANSI = lastBTA Then
                         If Not BlinkToANSI = lastBTA And JustColorHasBold = lastJustColorHasBold Then
                             If BlinkToANSI = 0 Then
-                                result = result & sFirstColor & JustColorHasBold.ToString & ";0" : sFirstColor = ";"
+                                result = result & sFirstColor & "0;" & JustColorHasBold.ToString : sFirstColor = ";"
+                                ATypeErrorOccured = True
                             Else
                                 result = result & sFirstColor & BlinkToANSI.ToString : sFirstColor = ";"
                             End If
@@ -396,6 +397,7 @@ Public Class ScreenChar
                             ' again.
                             If JustColorHasBold = 0 And Not BlinkToANSI = 0 Then
                                 result = result & sFirstColor & BlinkToANSI.ToString : sFirstColor = ";"
+                                ATypeErrorOccured = True
                             ElseIf JustColorHasBold = 0 AndAlso (Not justColor = 7 Or Not BGC = 0) Then
                                 ATypeErrorOccured = True
                             End If
@@ -405,9 +407,11 @@ Public Class ScreenChar
                             result = result & sFirstColor & "0" : sFirstColor = ";"
                             If Not justColor = 7 Or Not BGC = 0 Then ATypeErrorOccured = True
                         Else
-                            ' Both flags changed and at least one is on: both digits are written.
-                            result = result & sFirstColor & JustColorHasBold.ToString : sFirstColor = ";"
-                            result = result & sFirstColor & BlinkToANSI.ToString : sFirstColor = ";"
+                            ' Both flags changed and at least one is on: a reset first if a flag goes
+                            ' off, then each flag that is on.
+                            If BlinkToANSI = 0 Or JustColorHasBold = 0 Then result = result & sFirstColor & "0" : sFirstColor = ";" : ATypeErrorOccured = True
+                            If JustColorHasBold = 1 Then result = result & sFirstColor & "1" : sFirstColor = ";"
+                            If Not BlinkToANSI = 0 Then result = result & sFirstColor & BlinkToANSI.ToString : sFirstColor = ";"
                         End If
                     End If
                     If Not justColor = lastFGC Or ATypeErrorOccured Then
