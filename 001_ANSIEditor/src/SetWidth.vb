@@ -24,8 +24,6 @@ Public Class SetWidth
         btnOkay.Text = "&Save"
         btnOkay.Width = 85
         btnCancel.Width = 85
-        btnCancel.Left += 55
-        btnOkay.Left += 110
     End Sub
 
     Private Sub SetWidth_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
