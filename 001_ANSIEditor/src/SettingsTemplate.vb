@@ -193,6 +193,7 @@ Public Class SettingsTemplate
                 oKey = Registry.CurrentUser.OpenSubKey(sKey, True)
                 If oKey Is Nothing Then
                     oKey = Registry.CurrentUser.CreateSubKey(sKey)
+                    If Not oKey Is Nothing Then oKey.Close()
                 Else
                     oKey.Close()
                 End If
@@ -212,8 +213,11 @@ Public Class SettingsTemplate
             Dim rdKey As RegistryKey = GetRegistryKey(sKey)
             If Not rdKey Is Nothing Then
                 ' Every value is stored as a registry string, whatever its original type.
-                rdKey.SetValue(n, CStr(v))
-                rdKey.Close()
+                Try
+                    rdKey.SetValue(n, CStr(v))
+                Finally
+                    rdKey.Close()
+                End Try
             End If
         Catch cEx As Exception
             GlobalSupport.GlobalSupport_General.HandleException(GetCurrentClassAndMethod(cEx.InnerException, Me, System.Reflection.MethodBase.GetCurrentMethod.GetParameters) & _
