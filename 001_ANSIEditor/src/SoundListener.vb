@@ -25,6 +25,7 @@ Friend Class SoundListener
         Dim m As Matrix = Matrix.RotationYawPitchRoll(yaw, pitch, roll)
         m_listenerSettings.OrientFront = Vector3.TransformCoordinate(m_front, m)
         m_listenerSettings.OrientTop = Vector3.TransformCoordinate(m_top, m)
+        m_listener3d.Orientation = New Listener3DOrientation(m_listenerSettings.OrientFront, m_listenerSettings.OrientTop)
         ' Deferred changes take effect together only when committed here.
         m_listener3d.CommitDeferredSettings()
     End Sub

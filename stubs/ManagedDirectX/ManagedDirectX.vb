@@ -115,10 +115,20 @@ Namespace Microsoft.DirectX.DirectSound
         Public OrientTop As Vector3
     End Class
 
+    Public Class Listener3DOrientation
+        Public Front As Vector3
+        Public Top As Vector3
+        Public Sub New(ByVal front As Vector3, ByVal top As Vector3)
+            Me.Front = front
+            Me.Top = top
+        End Sub
+    End Class
+
     Public Class Listener3D
         Implements IDisposable
         Public Position As Vector3
         Public Velocity As Vector3
+        Public Orientation As Listener3DOrientation
         Public Sub CommitDeferredSettings()
         End Sub
         Public Sub Dispose() Implements IDisposable.Dispose
