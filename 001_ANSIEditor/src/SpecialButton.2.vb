@@ -17,11 +17,13 @@ Partial Public Class SpecialButton
         Invalidate()
         ' Invalidate only queues a repaint, so this direct OnPaint draws the new state at once as
         ' well.
-        OnPaint(New PaintEventArgs(Graphics.FromHwnd(Handle), ClientRectangle))
+        Using g As Graphics = Graphics.FromHwnd(Handle)
+            OnPaint(New PaintEventArgs(g, ClientRectangle))
+        End Using
 
     End Sub
 
-    Protected Overloads Sub OnSizeChanged(ByVal e As EventArgs)
+    Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
         MyBase.OnSizeChanged(e)
 
         'This will refresh AutoSize on the child, if needed
@@ -31,7 +33,9 @@ Partial Public Class SpecialButton
         'Redraw the control
         GetPoints()
         Invalidate()
-        OnPaint(New PaintEventArgs(Graphics.FromHwnd(Handle), ClientRectangle))
+        Using g As Graphics = Graphics.FromHwnd(Handle)
+            OnPaint(New PaintEventArgs(g, ClientRectangle))
+        End Using
 
     End Sub
 
@@ -39,7 +43,7 @@ Partial Public Class SpecialButton
 
         ' Floors toward negative infinity, e.g. 2.7 gives 2 and -2.5 gives -3. NaN, infinity or
         ' results outside the Int32 range throw.
-        Return Decimal.ToInt32(Decimal.Floor(Decimal.Parse(value.ToString())))
+        Return Decimal.ToInt32(Decimal.Floor(New Decimal(value)))
 
     End Function
 
@@ -64,7 +68,7 @@ Partial Public Class SpecialButton
             Dim pos As Integer = Text.IndexOf("&")
             If (pos > -1) And (pos < Text.Length) Then
                 ' Only the first '&' in Text is used, and the character right after it is the
-                ' access key; the Catch turns any failure here into an unhandled key.
+                ' access key; the Catch turns a missing character after it into an unhandled key.
                 Dim letter As Char = Text.ToCharArray()(pos + 1)
                 ' Case is ignored, so Alt+S and Alt+s both match "&Save".
                 If Char.ToLower(letter) = Char.ToLower(charCode) Then
@@ -73,7 +77,9 @@ Partial Public Class SpecialButton
                     'Redraw the control
                     GetPoints()
                     Invalidate()
-                    OnPaint(New PaintEventArgs(Graphics.FromHwnd(Handle), ClientRectangle))
+                    Using g As Graphics = Graphics.FromHwnd(Handle)
+                        OnPaint(New PaintEventArgs(g, ClientRectangle))
+                    End Using
 
                     'Raise the click event
                     OnClick(EventArgs.Empty)
@@ -88,7 +94,7 @@ Partial Public Class SpecialButton
                 End If
             End If
 
-        Catch ex As Exception
+        Catch ex As IndexOutOfRangeException
 
         End Try
         Return False
@@ -104,7 +110,9 @@ Partial Public Class SpecialButton
             'Redraw the control
             GetPoints()
             Invalidate()
-            OnPaint(New PaintEventArgs(Graphics.FromHwnd(Handle), ClientRectangle))
+            Using g As Graphics = Graphics.FromHwnd(Handle)
+                OnPaint(New PaintEventArgs(g, ClientRectangle))
+            End Using
 
             'Raise the click event
             OnClick(EventArgs.Empty)
@@ -182,8 +190,9 @@ Partial Public Class SpecialButton
 
         ' A non-transparent colour is painted over whatever the base class drew in the clip area.
         If Not bHasTransparentBackground Then
-            Dim backgroundBrush As New SolidBrush(BackColor)
-            pevent.Graphics.FillRectangle(backgroundBrush, pevent.ClipRectangle)
+            Using backgroundBrush As New SolidBrush(BackColor)
+                pevent.Graphics.FillRectangle(backgroundBrush, pevent.ClipRectangle)
+            End Using
         End If
 
     End Sub
@@ -216,9 +225,9 @@ Partial Public Class SpecialButton
 
     Private Sub CheckedBorder3DPaint(ByRef e As System.Windows.Forms.PaintEventArgs)
         If Checked = True And _CheckedBorder3D = True And Enabled Then
-            Dim MyRectangle As Rectangle = e.ClipRectangle
+            Dim MyRectangle As Rectangle = ClientRectangle
             ' The highlight is a fixed 24x24 square, not the button size. It starts 2 pixels up
-            ' and left of the clip rectangle.
+            ' and left of the control's top-left corner.
             MyRectangle.Size = New Point(24, 24)
             MyRectangle.Location = New Point(MyRectangle.Left - 2, MyRectangle.Top - 2)
 
@@ -263,6 +272,9 @@ Partial Public Class SpecialButton
 
             e.Graphics.FillPath(MyBrush, MyPath)
 
+            MyBrush.Dispose()
+            MyPath.Dispose()
+
         End If
     End Sub
 
@@ -278,7 +290,7 @@ Partial Public Class SpecialButton
             Dim MyPath As GraphicsPath = Nothing
 
             'Get the new path
-            MyPath = GetRoundedRectPath(e.ClipRectangle, 2)
+            MyPath = GetRoundedRectPath(ClientRectangle, 2)
 
             'End the Path
             MyPath.CloseFigure()
@@ -301,7 +313,7 @@ Partial Public Class SpecialButton
             MyBrush.CenterColor = LightBaseColor
 
             'Set the center point of the effect for the upper left
-            MyBrush.CenterPoint = New Point(CInt(e.ClipRectangle.Width / 4 * 3), CInt(e.ClipRectangle.Height / 4 * 3))
+            MyBrush.CenterPoint = New Point(CInt(ClientRectangle.Width / 4 * 3), CInt(ClientRectangle.Height / 4 * 3))
             'Draw the Hilite
             e.Graphics.FillPath(MyBrush, MyPath)
 
@@ -309,9 +321,12 @@ Partial Public Class SpecialButton
             ' blend.
             MyBrush.CenterColor = BlendBrightColor
             'Set the center point of the effect for the lower right
-            MyBrush.CenterPoint = New Point(CInt(e.ClipRectangle.Width / 5 * 4), CInt(e.ClipRectangle.Height / 5 * 3))
+            MyBrush.CenterPoint = New Point(CInt(ClientRectangle.Width / 5 * 4), CInt(ClientRectangle.Height / 5 * 3))
             'Draw the Hilite
             e.Graphics.FillPath(MyBrush, MyPath)
+
+            MyBrush.Dispose()
+            MyPath.Dispose()
 
         End If
     End Sub
