@@ -32,7 +32,7 @@ Partial Public Class SpecialButton
         ' Set TextRenderingHint of Graphic
         e.Graphics.TextRenderingHint = _TextRenderingHint
 
-        Dim B As Brush
+        Dim B As Brush = Nothing
         Dim GradMode As LinearGradientMode
         Dim P As Pen = Nothing
 
@@ -57,10 +57,13 @@ Partial Public Class SpecialButton
         End Select
 
         ' clip drawing to the rounded outline
-        Dim gp As GraphicsPath = Me.GetRoundedRectPath(e.ClipRectangle, 1.0!)
+        Dim gp As GraphicsPath = Me.GetRoundedRectPath(Me.ClientRectangle, 1.0!)
         ' The clip is set after the background, so every later drawing call is limited to this
         ' path.
-        e.Graphics.Clip = New Region(gp)
+        Using rgn As New Region(gp)
+            e.Graphics.Clip = rgn
+        End Using
+        gp.Dispose()
 
         ' gradient type
         Select Case Me._GradientStyle
@@ -78,7 +81,7 @@ Partial Public Class SpecialButton
 
         ' Gradients are drawn inside the drawing-region. As we are decorating the button with a pen, a gap around the edge can be
         ' left to simulate the way that plain windows buttons aling their gradient infill. 
-        Dim rf As RectangleF = Me.AdjustRect(New RectangleF(0, 0, e.ClipRectangle.Width, e.ClipRectangle.Height), Me.Padding)
+        Dim rf As RectangleF = Me.AdjustRect(New RectangleF(0, 0, Me.ClientRectangle.Width, Me.ClientRectangle.Height), Me.Padding)
 
         ' a dramatic pen radius will shrink the drawing area considerably and hence dmage some drawblems with drop
         ' shadows and focus rectangles. Therefore, we define a bTolerance varibale that shrinks the rectangles just enough to keep
@@ -222,13 +225,13 @@ Partial Public Class SpecialButton
                         ' The 3D styles paint only a border with colour A of the current state.
                         ' The brush B and the pen are not used for them.
                         Case ButtonStyles.ThreeLines3D
-                            Me.DrawThreeLines3DBorder(e.Graphics, e.ClipRectangle, Me._NormalColorA, False, Nothing)
+                            Me.DrawThreeLines3DBorder(e.Graphics, Me.ClientRectangle, Me._NormalColorA, False, Nothing)
 
                         Case ButtonStyles.TwoPixelSingle3D
-                            Me.DrawTwoPixelSingle3DBorder(e.Graphics, e.ClipRectangle, Me._NormalColorA, False, Nothing)
+                            Me.DrawTwoPixelSingle3DBorder(e.Graphics, Me.ClientRectangle, Me._NormalColorA, False, Nothing)
 
                         Case ButtonStyles.SimpleGlass
-                            Me.DrawGlassBorder(e.Graphics, e.ClipRectangle, Me._NormalColorA, False)
+                            Me.DrawGlassBorder(e.Graphics, Me.ClientRectangle, Me._NormalColorA, False)
 
                     End Select
 
@@ -313,19 +316,19 @@ Partial Public Class SpecialButton
                             End If
 
                         Case ButtonStyles.ThreeLines3D
-                            Me.DrawThreeLines3DBorder(e.Graphics, e.ClipRectangle, Me._HoverColorA, False, Nothing)
+                            Me.DrawThreeLines3DBorder(e.Graphics, Me.ClientRectangle, Me._HoverColorA, False, Nothing)
 
                         Case ButtonStyles.TwoPixelSingle3D
-                            Me.DrawTwoPixelSingle3DBorder(e.Graphics, e.ClipRectangle, Me._HoverColorA, False, Nothing)
+                            Me.DrawTwoPixelSingle3DBorder(e.Graphics, Me.ClientRectangle, Me._HoverColorA, False, Nothing)
 
                         Case ButtonStyles.SimpleGlass
-                            Me.DrawGlassBorder(e.Graphics, e.ClipRectangle, Me._HoverColorA, False)
+                            Me.DrawGlassBorder(e.Graphics, Me.ClientRectangle, Me._HoverColorA, False)
 
                     End Select
 
                 Case States.Clicked
                     If Me._GradientStyle = GradientStyles.None Then
-                        B = New LinearGradientBrush(rf, Me._HoverColorA, Me._HoverColorA, GradMode)
+                        B = New LinearGradientBrush(rf, Me._ClickedColorA, Me._ClickedColorA, GradMode)
                     Else
                         B = New LinearGradientBrush(rf, Me._ClickedColorA, Me._ClickedColorB, GradMode)
                     End If
@@ -351,7 +354,10 @@ Partial Public Class SpecialButton
                         Case ButtonStyles.Chrome, _
                              ButtonStyles.Glass, _
                              ButtonStyles.RoundedCorners
-                            B = New LinearGradientBrush(rf, Me._ClickedColorA, Me._ClickedColorB, GradMode)
+                            If Me._GradientStyle <> GradientStyles.None Then
+                                B.Dispose()
+                                B = New LinearGradientBrush(rf, Me._ClickedColorA, Me._ClickedColorB, GradMode)
+                            End If
 
                             Me.DrawRoundRect(e, B, P, Me.RectF2Rect(rf), _
                         Me._Radius, False, Me._HoverBorderColor, True)
@@ -367,13 +373,13 @@ Partial Public Class SpecialButton
                             End If
 
                         Case ButtonStyles.ThreeLines3D
-                            Me.DrawThreeLines3DBorder(e.Graphics, e.ClipRectangle, Me._ClickedColorA, False, Nothing)
+                            Me.DrawThreeLines3DBorder(e.Graphics, Me.ClientRectangle, Me._ClickedColorA, False, Nothing)
 
                         Case ButtonStyles.TwoPixelSingle3D
-                            Me.DrawTwoPixelSingle3DBorder(e.Graphics, e.ClipRectangle, Me._ClickedColorA, False, Nothing)
+                            Me.DrawTwoPixelSingle3DBorder(e.Graphics, Me.ClientRectangle, Me._ClickedColorA, False, Nothing)
 
                         Case ButtonStyles.SimpleGlass
-                            Me.DrawGlassBorder(e.Graphics, e.ClipRectangle, Me._ClickedColorA, False)
+                            Me.DrawGlassBorder(e.Graphics, Me.ClientRectangle, Me._ClickedColorA, False)
 
                     End Select
 
@@ -417,9 +423,11 @@ Partial Public Class SpecialButton
                     If Me._TextDropShadow = True Then
                         ' The shadow is drawn before the main text so the text covers it. With a
                         ' shadow size of 2 it sits 2 pixels right and 2 down.
-                        Dim rfSh As RectangleF = e.ClipRectangle
+                        Dim rfSh As RectangleF = Me.ClientRectangle
                         rfSh.Offset(New Drawing.Point(Me._TextDropShadowSize, Me._TextDropShadowSize))
-                        e.Graphics.DrawString(ButtonText, Font, New SolidBrush(Me._TextShadowColor), rfSh, Me.GetStringFormat(Me.TextAlign))
+                        Using shb As New SolidBrush(Me._TextShadowColor)
+                            e.Graphics.DrawString(ButtonText, Font, shb, rfSh, Me.GetStringFormat(Me.TextAlign))
+                        End Using
                         rfSh.Offset(New Drawing.Point(Me._TextDropShadowSize * (-1), Me._TextDropShadowSize * (-1)))
                     End If
 
@@ -427,7 +435,7 @@ Partial Public Class SpecialButton
                         If Me.ShowKeyboardCues Or Me.DesignMode Then
                             Me.HotKeyFmt.HotkeyPrefix = Drawing.Text.HotkeyPrefix.Show
                         Else
-                            Me.HotKeyFmt.HotkeyPrefix = Drawing.Text.HotkeyPrefix.Show
+                            Me.HotKeyFmt.HotkeyPrefix = Drawing.Text.HotkeyPrefix.Hide
                         End If
                     Else
                         Me.HotKeyFmt.HotkeyPrefix = Drawing.Text.HotkeyPrefix.None
@@ -450,7 +458,9 @@ Partial Public Class SpecialButton
                         Case States.MouseOver
                             ForeCol = Me._HoverForeColor
                     End Select
-                    e.Graphics.DrawString(ButtonText, Me.Font, New SolidBrush(ForeCol), e.ClipRectangle, Me.GetStringFormat(Me.TextAlign))
+                    Using fb As New SolidBrush(ForeCol)
+                        e.Graphics.DrawString(ButtonText, Me.Font, fb, Me.ClientRectangle, Me.GetStringFormat(Me.TextAlign))
+                    End Using
 
                 Catch ex As Exception
                 End Try
@@ -501,13 +511,13 @@ Partial Public Class SpecialButton
                     End If
 
                 Case ButtonStyles.ThreeLines3D
-                    Me.DrawThreeLines3DBorder(e.Graphics, e.ClipRectangle, Me._DisabledColorA, False, Nothing)
+                    Me.DrawThreeLines3DBorder(e.Graphics, Me.ClientRectangle, Me._DisabledColorA, False, Nothing)
 
                 Case ButtonStyles.TwoPixelSingle3D
-                    Me.DrawTwoPixelSingle3DBorder(e.Graphics, e.ClipRectangle, Me._DisabledColorA, False, Nothing)
+                    Me.DrawTwoPixelSingle3DBorder(e.Graphics, Me.ClientRectangle, Me._DisabledColorA, False, Nothing)
 
                 Case ButtonStyles.SimpleGlass
-                    Me.DrawGlassBorder(e.Graphics, e.ClipRectangle, Me._DisabledColorA, False)
+                    Me.DrawGlassBorder(e.Graphics, Me.ClientRectangle, Me._DisabledColorA, False)
 
             End Select
 
@@ -552,21 +562,26 @@ Partial Public Class SpecialButton
                     Me.HotKeyFmt.HotkeyPrefix = Drawing.Text.HotkeyPrefix.None
                 End If
 
-                e.Graphics.DrawString(ButtonText, Me.Font, New SolidBrush(Me._DisabledForeColor), e.ClipRectangle, Me.GetStringFormat(Me.TextAlign))
+                Using db As New SolidBrush(Me._DisabledForeColor)
+                    e.Graphics.DrawString(ButtonText, Me.Font, db, Me.ClientRectangle, Me.GetStringFormat(Me.TextAlign))
+                End Using
             End If
 
 
         End If
+        If B IsNot Nothing Then B.Dispose()
+        If P IsNot Nothing Then P.Dispose()
         ' when the radiobutton is checked , a thick Black border is drawn inside the control to give a radiobutton like effect.
         If Me.Checked = True And Me._CheckedBorder3D = True And Me.Enabled = True Then
-            Dim rectf As Rectangle = e.ClipRectangle
+            Dim rectf As Rectangle = Me.ClientRectangle
             ' The 2-pixel pen is centred on the outline, so the rectangle is reduced by one. A 100
-            ' x 30 clip gives a 99 x 29 rectangle.
+            ' x 30 control gives a 99 x 29 rectangle.
             rectf.Width = rectf.Width - 1
             rectf.Height = rectf.Height - 1
-            Dim pn As New Pen(New SolidBrush(Color.Black), 2.0!)
-            pn.Alignment = PenAlignment.Center
-            e.Graphics.DrawRectangle(pn, rectf)
+            Using pn As New Pen(Color.Black, 2.0!)
+                pn.Alignment = PenAlignment.Center
+                e.Graphics.DrawRectangle(pn, rectf)
+            End Using
         End If
 
     End Sub
