@@ -677,7 +677,7 @@ Partial Public Class SpecialButton
                             ContentAlignment.
                                 TopRight
                             tPoint.Y =
-                                tempTop
+                                tempTop - tempRadius
                             tPoint.X =
                                 CInt(tempLeft + (tempWidth - Math.Floor(tempsf.Width - tempsf_mnemonic.Width)))
                         Case Else
