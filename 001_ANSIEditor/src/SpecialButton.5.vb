@@ -76,7 +76,7 @@ Partial Public Class SpecialButton
             pInbetween.Dispose()
         End Using
 
-        gp.Dispose()
+        u.Dispose()
 
         Dim rS As Rectangle = New Rectangle(rI.X + l, rI.Y + t, rI.Width - (l * 2), rI.Height - (t * 2))
 
@@ -166,7 +166,7 @@ Partial Public Class SpecialButton
         ' and 100 gives 3.
         Dim s As Integer = Math.Min(Math.Max(1, Math.Round(Math.Min(r.Width, r.Height) / 20, 0)), 3)
 
-        Using pE As New Pen(New SolidBrush(Color.FromArgb(c.A, Math.Min(254, c.R + rD), Math.Min(254, c.G + gD), Math.Min(254, c.B + bD))), s)
+        Using sbE As New SolidBrush(Color.FromArgb(c.A, Math.Min(254, c.R + rD), Math.Min(254, c.G + gD), Math.Min(254, c.B + bD))), pE As New Pen(sbE, s)
             ' Center alignment puts half of each line outside its path. Outer lines on r's edges
             ' therefore spill past r.
             pE.Alignment = PenAlignment.Center
@@ -199,7 +199,7 @@ Partial Public Class SpecialButton
 
         ' The shadowed sides are drawn after the lit ones, so overlapping corner pixels take the
         ' dark colour. Channels floor at 1.
-        Using pD As New Pen(New SolidBrush(Color.FromArgb(c.A, Math.Max(1, c.R - rL), Math.Max(1, c.G - gL), Math.Max(1, c.B - bL))), s)
+        Using sbD As New SolidBrush(Color.FromArgb(c.A, Math.Max(1, c.R - rL), Math.Max(1, c.G - gL), Math.Max(1, c.B - bL))), pD As New Pen(sbD, s)
             pD.Alignment = PenAlignment.Center
             Select Case lightSource
                 Case eLightSourcePosition.TopLeft
