@@ -91,65 +91,65 @@ Partial Public Class SpecialButton
 
             Case eLightSourcePosition.TopLeft, eLightSourcePosition.TopRight
 
-                Using p1 As Pen = New Pen(New SolidBrush(cHighlight3), PenW)
+                Using p1 As Pen = New Pen(cHighlight3, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X, r.Y), New Point(r.X + r.Width, r.Y))
                     p1.Dispose()
                 End Using
 
-                Using p1 As New Pen((New SolidBrush(cHighlight2)), PenW)
+                Using p1 As New Pen(cHighlight2, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + PenW, r.Y + PenW), New Point(r.X + r.Width - PenW, r.Y + PenW))
                 End Using
 
-                Using p1 As New Pen((New SolidBrush(cHighlight1)), PenW)
+                Using p1 As New Pen(cHighlight1, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + 2 * PenW, r.Y + 2 * PenW), New Point(r.X + r.Width - 2 * PenW, r.Y + 2 * PenW))
                 End Using
 
-                Using p1 As New Pen((New SolidBrush(cShadow3)), PenW)
+                Using p1 As New Pen(cShadow3, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + 2 * PenW, r.Y + r.Height - 2 * PenW), New Point(r.X + r.Width - 2 * PenW, r.Y + r.Height - 2 * PenW))
                 End Using
 
 
-                Using p1 As New Pen(New SolidBrush(cShadow2), PenW)
+                Using p1 As New Pen(cShadow2, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + PenW, r.Y + r.Height - PenW), New Point(r.X + r.Width - PenW, r.Y + r.Height - PenW))
                 End Using
-                Using p1 As New Pen(New SolidBrush(cShadow1), PenW)
+                Using p1 As New Pen(cShadow1, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X, r.Y + r.Height), New Point(r.X + r.Width, r.Y + r.Height))
                 End Using
 
             Case eLightSourcePosition.BottomLeft, eLightSourcePosition.BottomRight
 
-                Using p1 As Pen = New Pen(New SolidBrush(cHighlight3), PenW)
+                Using p1 As Pen = New Pen(cHighlight3, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X, r.Y + r.Height), New Point(r.X + r.Width, r.Y + r.Height))
                     p1.Dispose()
                 End Using
 
-                Using p1 As New Pen((New SolidBrush(cHighlight2)), PenW)
+                Using p1 As New Pen(cHighlight2, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + PenW, r.Y + r.Height - PenW), New Point(r.X + r.Width - PenW, r.Y + r.Height - PenW))
                 End Using
 
-                Using p1 As New Pen((New SolidBrush(cHighlight1)), PenW)
+                Using p1 As New Pen(cHighlight1, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + 2 * PenW, r.Y + r.Height - 2 * PenW), New Point(r.X + r.Width - 2 * PenW, r.Y + r.Height - 2 * PenW))
                 End Using
 
-                Using p1 As New Pen((New SolidBrush(cShadow3)), PenW)
+                Using p1 As New Pen(cShadow3, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + 2 * PenW, r.Y + 2 * PenW), New Point(r.X + r.Width - 2 * PenW, r.Y + 2 * PenW))
                 End Using
 
-                Using p1 As New Pen(New SolidBrush(cShadow2), PenW)
+                Using p1 As New Pen(cShadow2, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + PenW, r.Y + PenW), New Point(r.X + r.Width - PenW, r.Y + PenW))
                 End Using
-                Using p1 As New Pen(New SolidBrush(cShadow1), PenW)
+                Using p1 As New Pen(cShadow1, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X, r.Y), New Point(r.X + r.Width, r.Y))
                 End Using
@@ -162,61 +162,61 @@ Partial Public Class SpecialButton
 
             Case eLightSourcePosition.TopLeft, eLightSourcePosition.BottomLeft
 
-                Using p1 As New Pen(New SolidBrush(cHighlight3), PenW)
+                Using p1 As New Pen(cHighlight3, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X, r.Y), New Point(r.X, r.Y + r.Height))
                 End Using
-                Using p1 As New Pen(New SolidBrush(cHighlight2), PenW)
+                Using p1 As New Pen(cHighlight2, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + PenW, r.Y + PenW), New Point(r.X + PenW, r.Y + r.Height - PenW))
                 End Using
-                Using p1 As New Pen((New SolidBrush(cHighlight1)), PenW)
+                Using p1 As New Pen(cHighlight1, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + 2 * PenW, r.Y + 2 * PenW), New Point(r.X + 2 * PenW, r.Y + r.Height - 2 * PenW))
                 End Using
 
-                Using p1 As New Pen((New SolidBrush(cShadow3)), PenW)
+                Using p1 As New Pen(cShadow3, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + r.Width - 2 * PenW, r.Y + 2 * PenW), New Point(r.X + r.Width - 2 * PenW, r.Y + r.Height - PenW))
                 End Using
-                Using p1 As New Pen((New SolidBrush(cShadow2)), PenW)
+                Using p1 As New Pen(cShadow2, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + r.Width - PenW, r.Y + PenW), New Point(r.X + r.Width - PenW, r.Y + r.Height - PenW))
                 End Using
 
-                Using p1 As New Pen((New SolidBrush(cShadow1)), PenW)
+                Using p1 As New Pen(cShadow1, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + r.Width, r.Y), New Point(r.X + r.Width, r.Y + r.Height))
                 End Using
 
             Case eLightSourcePosition.TopRight, eLightSourcePosition.BottomRight
 
-                Using p1 As Pen = New Pen(New SolidBrush(cHighlight3), PenW)
+                Using p1 As Pen = New Pen(cHighlight3, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + r.Width, r.Y), New Point(r.X + r.Width, r.Y + r.Height))
                     p1.Dispose()
                 End Using
 
-                Using p1 As New Pen((New SolidBrush(cHighlight2)), PenW)
+                Using p1 As New Pen(cHighlight2, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + r.Width - PenW, r.Y + PenW), New Point(r.X + r.Width - PenW, r.Y + r.Height - PenW))
                 End Using
 
-                Using p1 As New Pen((New SolidBrush(cHighlight1)), PenW)
+                Using p1 As New Pen(cHighlight1, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + r.Width - 2 * PenW, r.Y + 2 * PenW), New Point(r.X + r.Width - 2 * PenW, r.Y + r.Height - PenW))
                 End Using
-                Using p1 As New Pen((New SolidBrush(cShadow3)), PenW)
+                Using p1 As New Pen(cShadow3, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + 2 * PenW, r.Y + 2 * PenW), New Point(r.X + 2 * PenW, r.Y + r.Height - 2 * PenW))
                 End Using
 
-                Using p1 As New Pen((New SolidBrush(cShadow2)), PenW)
+                Using p1 As New Pen(cShadow2, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + PenW, r.Y + PenW), New Point(r.X + PenW, r.Y + r.Height - PenW))
                 End Using
 
-                Using p1 As New Pen((New SolidBrush(cShadow1)), PenW)
+                Using p1 As New Pen(cShadow1, PenW)
                     p1.Alignment = Drawing2D.PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X, r.Y), New Point(r.X, r.Y + r.Height))
                 End Using
@@ -242,7 +242,7 @@ Partial Public Class SpecialButton
         ' not passed to the paint caller.
         Try
 
-            Dim path As New GraphicsPath
+            Using path As New GraphicsPath
             Dim diam As Integer = 0
             Dim pt As Point
             Dim arcs As Rectangle
@@ -348,6 +348,7 @@ skip:
                 e.Graphics.DrawPath(p, path)
             End If
 
+            End Using
         Catch ex As Exception
         End Try
 
@@ -362,11 +363,11 @@ skip:
     ''' <param name="bc">Border Color</param>
     Public Sub DrawHoverBorder(ByVal g As Graphics, ByVal r As Rectangle, ByVal radius As Integer, ByVal bc As Color)
 
-        Dim path As New GraphicsPath
+        Using path As New GraphicsPath
         Dim diam As Integer = 0
         ' With a border width of zero or less there is no pen, so the path is built but nothing is
         ' drawn.
-        Dim p As Pen = IIf(_Borderwidth <= 0, Nothing, New Pen(bc, _Borderwidth))
+        Using p As Pen = If(_Borderwidth <= 0, Nothing, New Pen(bc, _Borderwidth))
 
         ' The corner shape follows the same rules as in DrawRoundRect. Keep the two in step so the
         ' hover border lines up with the outline.
@@ -433,6 +434,8 @@ skip:
         If Not p Is Nothing Then
             g.DrawPath(p, path)
         End If
+        End Using
+        End Using
 
     End Sub
 
