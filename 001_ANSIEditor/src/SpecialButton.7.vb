@@ -82,7 +82,8 @@ Partial Public Class SpecialButton
         MyBase.OnKeyDown(kevent)
         If kevent.KeyCode = Keys.Enter Then
 
-            ' OnClick acts only when _State is already Clicked.
+            ' OnClick acts only when _State is Clicked, so it is set first.
+            _State = SpecialButton.States.Clicked
             OnClick(EventArgs.Empty)
             Invalidate()
         ElseIf kevent.KeyCode = Keys.Tab Then
@@ -173,7 +174,9 @@ Partial Public Class SpecialButton
             Invalidate()
             ' Invalidate only queues a repaint, so this paints the pressed look before the
             ' blocking Sleep.
-            OnPaint(New PaintEventArgs(Graphics.FromHwnd(Me.Handle), Me.ClientRectangle))
+            Using g As Graphics = Graphics.FromHwnd(Me.Handle)
+                OnPaint(New PaintEventArgs(g, Me.ClientRectangle))
+            End Using
             OnClick(EventArgs.Empty)
             System.Threading.Thread.Sleep(50)
             OnMouseLeave(EventArgs.Empty)
@@ -280,13 +283,14 @@ Partial Public Class SpecialButton
             ' original value.
             If svc Is Nothing Then Return value
 
-            Dim dlg As New CornerCurveStyleEditorDialog
-            dlg.CornerCurveStyle = o
-            dlg.EditorService = svc
-            svc.ShowDialog(dlg)
-            If dlg.DialogResult = DialogResult.OK Then
-                Return dlg.CornerCurveStyle ' update value
-            End If
+            Using dlg As New CornerCurveStyleEditorDialog
+                dlg.CornerCurveStyle = o
+                dlg.EditorService = svc
+                svc.ShowDialog(dlg)
+                If dlg.DialogResult = DialogResult.OK Then
+                    Return dlg.CornerCurveStyle ' update value
+                End If
+            End Using
             Return o ' return original value
 
         End Function
