@@ -299,11 +299,15 @@ Partial Public Class SpecialButton
                         ' taken as a hot-key prefix.
                         Me.textFormatFlags = Me.textFormatFlags Or _
                            TextFormatFlags.NoPrefix
-                    ElseIf Not Me.ShowKeyboardCues Then
-                        ' Both branches only OR flags in. Neither one clears NoPrefix or
-                        ' HidePrefix.
-                        Me.textFormatFlags = Me.textFormatFlags Or _
-                         TextFormatFlags.HidePrefix
+                    Else
+                        ' With mnemonics on, NoPrefix and HidePrefix are cleared first, and
+                        ' HidePrefix is set again when keyboard cues are hidden.
+                        Me.textFormatFlags = Me.textFormatFlags And Not _
+                         (TextFormatFlags.NoPrefix Or TextFormatFlags.HidePrefix)
+                        If Not Me.ShowKeyboardCues Then
+                            Me.textFormatFlags = Me.textFormatFlags Or _
+                             TextFormatFlags.HidePrefix
+                        End If
                     End If
                 End If
             End If
@@ -864,6 +868,9 @@ Partial Public Class SpecialButton
     Sub ResetNormalNormalColorA()
         Me.NormalColorA = System.Drawing.Color.FromArgb(CType(255, Byte), CType(50, Byte), CType(50, Byte), CType(196, Byte))
     End Sub
+    Private Sub ResetNormalColorA()
+        ResetNormalNormalColorA()
+    End Sub
 
 #Region "NormalColorB Property"
     <Category("Appearance")> _
@@ -884,6 +891,9 @@ Partial Public Class SpecialButton
     End Function
     Sub ResetNormalNormalColorB()
         Me.NormalColorB = System.Drawing.Color.FromArgb(CType(255, Byte), CType(96, Byte), CType(96, Byte), CType(255, Byte))
+    End Sub
+    Private Sub ResetNormalColorB()
+        ResetNormalNormalColorB()
     End Sub
 
 #End Region
@@ -931,6 +941,9 @@ Partial Public Class SpecialButton
     Sub ResetHoverHoverColorA()
         Me.HoverColorA = System.Drawing.Color.FromArgb(CType(255, Byte), CType(96, Byte), CType(96, Byte), CType(255, Byte))
     End Sub
+    Private Sub ResetHoverColorA()
+        ResetHoverHoverColorA()
+    End Sub
 #Region "HoverColorB Property"
 
     <Category("Appearance")> _
@@ -952,6 +965,9 @@ Partial Public Class SpecialButton
     End Function
     Sub ResetHoverHoverColorB()
         Me.HoverColorB = System.Drawing.Color.FromArgb(CType(255, Byte), CType(50, Byte), CType(50, Byte), CType(196, Byte))
+    End Sub
+    Private Sub ResetHoverColorB()
+        ResetHoverHoverColorB()
     End Sub
 #Region "HoverForeColor Property"
 
