@@ -461,6 +461,7 @@ Public Class CharSetsManager
         ' Any selection ends an add-new in progress.
         Mode = eMode.EditCharSet
         btnSaveCharset.Text = "Save"
+        btnDeleteCharset.Text = "Delete"
 
     End Sub
 
@@ -533,6 +534,7 @@ Public Class CharSetsManager
         txtCharSetID.Text = -1
 
         btnSaveCharset.Enabled = True
+        btnEditFntChars.Enabled = False
         btnDeleteCharset.Text = "Cancel"
         btnSaveCharset.Text = "Save New"
 
@@ -614,8 +616,8 @@ Public Class CharSetsManager
 
     ''' <summary>
     ''' Unlike sub types, the new system ID is worked out here as Max(ID) + 1. Example: a Max of 7
-    ''' gives 8. An empty table gives a non-numeric Max and the ID stays -2; a Max of -1 gives 0. In
-    ''' both cases the insert is skipped.
+    ''' gives 8. An empty table gives a non-numeric Max and the ID becomes 0, the same as a Max of
+    ''' -1.
     ''' </summary>
     Private Sub btnAddSystem_Click(sender As Object, e As EventArgs) Handles btnAddSystem.Click
 
@@ -635,9 +637,11 @@ Public Class CharSetsManager
                 oResult = cmd.ExecuteScalar()
                 If IsNumeric(oResult) Then
                     lnSystemId = CInt(oResult) + 1
+                Else
+                    lnSystemId = 0
                 End If
 
-                If lnSystemId > 0 Then
+                If lnSystemId >= 0 Then
                     ' The icon goes into the statement as a hex literal, or Null when there is no
                     ' icon. Only the name is a parameter.
                     qry = "Insert Into [Systems] (ID,Name,IconImage) Values (" & lnSystemId & ",@name, " & If(oFrm.iconImage.Image Is Nothing, "Null", "0x" & Bin.BinFunctions.ConvertByteArrayToHex(Bin.BinFunctions.BitmapToByteArray(oFrm.iconImage.Image), "")) & ");"
@@ -652,7 +656,11 @@ Public Class CharSetsManager
             End Using
             lstCharsetSystem.Items.Add(New ComputerSystem(oFrm.txtName.Text, oFrm.iconImage.Image, lnSystemId))
 
-            systemImageList.Images.Add(lnSystemId.ToString, oFrm.iconImage.Image)
+            If Not oFrm.iconImage.Image Is Nothing Then
+                systemImageList.Images.Add(lnSystemId.ToString, oFrm.iconImage.Image)
+            Else
+                systemImageList.Images.Add(lnSystemId.ToString, My.Resources.icoNewFile)
+            End If
 
             Dim itm As New ListViewItem(oFrm.txtName.Text, lnSystemId.ToString)
             lstSystems.Items.Add(itm)
@@ -1005,7 +1013,9 @@ Public Class CharSetsManager
                 Try
                     ' The overwrite flag replaces a file of the same name already in the fonts
                     ' folder.
-                    File.Copy(fontFileName, fntDestPath, True)
+                    If Not String.Equals(Path.GetFullPath(fontFileName), Path.GetFullPath(fntDestPath), StringComparison.OrdinalIgnoreCase) Then
+                        File.Copy(fontFileName, fntDestPath, True)
+                    End If
                 Catch ex As Exception
                     MsgBox("Unable to copy System Font file '" & fontFileName & "' to Destination at: '" & fntDestPath & "'", vbOKOnly, "Error")
                     Exit Sub
