@@ -35,7 +35,7 @@ Public Class FntCharEditor
     ''' <summary>
     ''' Undo and redo entries come in two shapes, told apart by length. A two-byte entry is {pixel
     ''' index, value to put back} for a single pen pixel. A full copy of _CharacterData is used for
-    ''' whole-glyph operations.
+    ''' whole-glyph operations and for pen pixels whose index does not fit in a byte.
     ''' </summary>
     Private _UndoStack As New Stack(Of Byte())
     Private _ReDoStack As New Stack(Of Byte())
@@ -225,6 +225,7 @@ Public Class FntCharEditor
 
         Else
             'Just resize array and take what we need - start with first scanline.
+            _CharacterData = CharData
             Dim iExtra As Integer = _CharacterData.Length - (_CharacterWidth * _CharacterHeight)
 
             ' ReDim Preserve keeps the leading bytes, which are the top scanlines, and fills any
@@ -250,7 +251,9 @@ Public Class FntCharEditor
         oTimer.Enabled = False
         AddHandler oTimer.Tick, AddressOf oTimer_Tick
 
-        ReDim _CharacterData(_CharacterWidth * _CharacterHeight - 1)
+        If _CharacterData Is Nothing Then
+            ReDim _CharacterData(_CharacterWidth * _CharacterHeight - 1)
+        End If
         Init()
 
     End Sub
@@ -383,6 +386,11 @@ Public Class FntCharEditor
         fp.Margin = New Padding(0)
 
         AdjustPanelSize()
+
+        For Each oldPixel As Panel In _Pixels
+            oldPixel.Dispose()
+        Next
+        _Pixels.Clear()
 
         ' Panel n is created for byte n. AddPixel takes its index from the current panel count, so
         ' the order here fixes the mapping.
@@ -594,8 +602,13 @@ Public Class FntCharEditor
             If _CharacterData(iIndex) = 0 Then
                 DirectCast(Sender, Panel).BackColor = _ColorOn
                 ' The undo entry records the index and the previous value 0, which Undo puts back.
-                Dim itm As Byte() = New Byte() {CByte(iIndex), 0}
-                _UndoStack.Push(itm)
+                If iIndex > Byte.MaxValue Then
+                    BackupFull()
+                Else
+                    Dim itm As Byte() = New Byte() {CByte(iIndex), 0}
+                    _UndoStack.Push(itm)
+                    _ReDoStack.Clear()
+                End If
 
                 _CharacterData(iIndex) = 1
 
@@ -649,11 +662,15 @@ Public Class FntCharEditor
 
         If _CharacterData(iIndex) = 1 Then
             DirectCast(Sender, Panel).BackColor = _ColorOff
-            _CharacterData(iIndex) = 0
-
             ' The undo entry records the index and the value 1 that Undo puts back.
-            Dim itm As Byte() = New Byte() {CByte(iIndex), 1}
-            _UndoStack.Push(itm)
+            If iIndex > Byte.MaxValue Then
+                BackupFull()
+            Else
+                Dim itm As Byte() = New Byte() {CByte(iIndex), 1}
+                _UndoStack.Push(itm)
+                _ReDoStack.Clear()
+            End If
+            _CharacterData(iIndex) = 0
 
             RaiseEvent CharacterChanged(Me, EventArgs.Empty)
             RaiseEvent UndoReDoStacksChanged(Me, EventArgs.Empty)
@@ -735,6 +752,7 @@ Public Class FntCharEditor
         ' before the flip.
         BackupFull()
         Reset(CharacterWidth, CharacterHeight, newData, False)
+        RaiseEvent CharacterChanged(Me, EventArgs.Empty)
     End Sub
     Private Sub BackupFull()
         'Add to undo
@@ -757,10 +775,12 @@ Public Class FntCharEditor
             End If
         End If
 
+        ' A new edit follows every snapshot, so the redo states no longer apply.
+        _ReDoStack.Clear()
         If bAdd Then
             _UndoStack.Push(backedup)
-            RaiseEvent UndoReDoStacksChanged(Me, EventArgs.Empty)
         End If
+        RaiseEvent UndoReDoStacksChanged(Me, EventArgs.Empty)
     End Sub
     Public Sub FlipHorizontal()
         'flip left right
@@ -777,11 +797,13 @@ Public Class FntCharEditor
         BackupFull()
 
         Reset(CharacterWidth, CharacterHeight, newData, False)
+        RaiseEvent CharacterChanged(Me, EventArgs.Empty)
     End Sub
     Public Sub Clear()
         Dim newData As Byte() = New Byte(_CharacterData.Length - 1) {}
         BackupFull()
         Reset(CharacterWidth, CharacterHeight, newData, False)
+        RaiseEvent CharacterChanged(Me, EventArgs.Empty)
     End Sub
     Public Sub InsertColumn()
         Dim newData As Byte() = New Byte(_CharacterData.Length - 1) {}
@@ -798,6 +820,7 @@ Public Class FntCharEditor
 
         BackupFull()
         Reset(CharacterWidth, CharacterHeight, newData, False)
+        RaiseEvent CharacterChanged(Me, EventArgs.Empty)
     End Sub
     Public Sub InsertRow()
         Dim newData As Byte() = New Byte(_CharacterData.Length - 1) {}
@@ -806,6 +829,7 @@ Public Class FntCharEditor
 
         BackupFull()
         Reset(CharacterWidth, CharacterHeight, newData, False)
+        RaiseEvent CharacterChanged(Me, EventArgs.Empty)
     End Sub
     Public Sub DeleteColumn()
         Dim newData As Byte() = New Byte(_CharacterData.Length - 1) {}
@@ -821,6 +845,7 @@ Public Class FntCharEditor
 
         BackupFull()
         Reset(CharacterWidth, CharacterHeight, newData, False)
+        RaiseEvent CharacterChanged(Me, EventArgs.Empty)
     End Sub
     Public Sub DeleteRow()
         Dim newData As Byte() = New Byte(_CharacterData.Length - 1) {}
@@ -829,6 +854,7 @@ Public Class FntCharEditor
 
         BackupFull()
         Reset(CharacterWidth, CharacterHeight, newData, False)
+        RaiseEvent CharacterChanged(Me, EventArgs.Empty)
     End Sub
     Public Sub DrawRectangle(ByVal topleft As Point, ByVal bottomright As Point)
         DrawRectangle(topleft.X, topleft.Y, bottomright.X, bottomright.Y)
@@ -885,6 +911,7 @@ Public Class FntCharEditor
         If _ToolMode = eToolMode.Default Then
             BackupFull()
             Reset(CharacterWidth, CharacterHeight, newData, False)
+            RaiseEvent CharacterChanged(Me, EventArgs.Empty)
         End If
 
     End Sub
@@ -941,6 +968,7 @@ Public Class FntCharEditor
         If _ToolMode = eToolMode.Default Then
             BackupFull()
             Reset(CharacterWidth, CharacterHeight, newData, False)
+            RaiseEvent CharacterChanged(Me, EventArgs.Empty)
         End If
     End Sub
     Public Sub Undo()
