@@ -72,6 +72,20 @@ Public Module SystemFontsMgr
         End If
     End Function
 
+    Private Sub DisposeChildControls(ctl As Control)
+        Do While ctl.Controls.Count > 0
+            Dim c As Control = ctl.Controls(0)
+            DisposeChildControls(c)
+            Dim img As Image = Nothing
+            If TypeOf c Is PictureBox AndAlso c.Name.StartsWith("b_") Then img = DirectCast(c, PictureBox).Image
+            Dim fnt As Font = Nothing
+            If TypeOf c Is Label AndAlso c.Name.StartsWith("l_") Then fnt = c.Font
+            c.Dispose()
+            If img IsNot Nothing Then img.Dispose()
+            If fnt IsNot Nothing Then fnt.Dispose()
+        Loop
+    End Sub
+
     Public Sub ProcessPreview(ByRef pan As Panel, f As String, forec As String, backc As String)
         'Classic BBS Font Characters Viewer 
 
@@ -88,6 +102,7 @@ Public Module SystemFontsMgr
         EditFontHeight = 0
         EditFontWidth = 0
         pan.SuspendLayout()
+        DisposeChildControls(pan)
         pan.Controls.Clear()
 
         If IO.File.Exists(f) Then
@@ -100,6 +115,7 @@ Public Module SystemFontsMgr
 
             Dim bfont As New Bitmap(1, 1, Imaging.PixelFormat.Format4bppIndexed)
             pal = bfont.Palette
+            bfont.Dispose()
             whiteColor = 0
             blackColor = 1
             pal.Entries(whiteColor) = cWhite
@@ -119,22 +135,27 @@ Public Module SystemFontsMgr
                     If fntHeight < 4 Or fntHeight > 64 Then fntHasHeader = True
                     If fntNumChars < 64 Or fntNumChars > 65000 Then fntHasHeader = True
                     If Not fntHasHeader Then
-                        Dim arraySize As Long = ((fntWidth / 8) * fntHeight * fntNumChars) + 6
-                        If arraySize <> sysFont.Length Then
+                        Dim arraySize As Long = (((fntWidth + 7) \ 8) * fntHeight * fntNumChars) + 6
+                        If arraySize > sysFont.Length Then
                             fntHasHeader = True
                         End If
                     End If
                 Catch ex As Exception
                     fntHasHeader = True
                 End Try
+                If fntHasHeader Then
+                    fntWidth = 0
+                    fntHeight = 0
+                    fntNumChars = 0
+                End If
                 EditFontWidth = fntWidth
                 EditFontHeight = fntHeight
                 EditFontNumChars = fntNumChars
                 EditFontHasHeader = Not fntHasHeader
                 For x As Integer = 0 To fntNumChars - 1
-                    Dim arr(fntHeight - 1, (fntWidth / 8) - 1) As Byte
+                    Dim arr(fntHeight - 1, ((fntWidth + 7) \ 8) - 1) As Byte
                     For y As Integer = 0 To fntHeight - 1
-                        For z As Integer = 0 To (fntWidth / 8) - 1
+                        For z As Integer = 0 To ((fntWidth + 7) \ 8) - 1
                             arr(y, z) = sysFont.ReadByte
                         Next
                     Next
@@ -321,7 +342,9 @@ Public Module SystemFontsMgr
         bmap.UnlockBits(bmpdata)
         bmpdata = Nothing
         alignedData = Nothing
+        Dim oldImage As Image = b.Image
         b.Image = bmap
+        If oldImage IsNot Nothing Then oldImage.Dispose()
 
     End Sub
 
