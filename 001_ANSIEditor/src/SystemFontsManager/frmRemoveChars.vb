@@ -24,6 +24,9 @@ Public Class frmRemoveChars
         AddHandler rRange.Click, AddressOf RadioSelected
         AddHandler rStart.Click, AddressOf RadioSelected
         AddHandler rEnd.Click, AddressOf RadioSelected
+        AddHandler rRange.Click, AddressOf ValueChanged
+        AddHandler rStart.Click, AddressOf ValueChanged
+        AddHandler rEnd.Click, AddressOf ValueChanged
         AddHandler txtFirst.GotFocus, AddressOf ValueChanged
         AddHandler txtLast.GotFocus, AddressOf ValueChanged
         AddHandler txtFrom.GotFocus, AddressOf ValueChanged
@@ -34,8 +37,8 @@ Public Class frmRemoveChars
     End Sub
 
     ''' <summary>
-    ''' Continue is not recalculated here. Its state updates when a box's text changes or a box
-    ''' gains focus.
+    ''' Continue is not recalculated here. Its state updates when a box's text changes, a box
+    ''' gains focus, or a mode radio button is clicked.
     ''' </summary>
     Friend Sub RadioSelected(Sender As Object, e As EventArgs)
         Dim object_name As Object = Sender.Name
@@ -140,18 +143,18 @@ Public Class frmRemoveChars
 
 
     Sub ValueChanged(sender As Object, e As EventArgs)
-        ' Empty or non-numeric text in any box is reset to 0. Negative numbers become positive, so
+        ' Empty, non-numeric or out-of-range text in any box is reset to 0. Negative numbers become positive, so
         ' "-5" is read as 5.
-        If (txtTo.Text = "" Or Not IsNumeric(txtTo.Text)) Then
+        If (txtTo.Text = "" Or Not IsNumeric(txtTo.Text) OrElse Math.Abs(CDbl(txtTo.Text)) > Integer.MaxValue) Then
             txtTo.Text = 0
         End If
-        If (txtFrom.Text = "" Or Not IsNumeric(txtFrom.Text)) Then
+        If (txtFrom.Text = "" Or Not IsNumeric(txtFrom.Text) OrElse Math.Abs(CDbl(txtFrom.Text)) > Integer.MaxValue) Then
             txtFrom.Text = 0
         End If
-        If (txtFirst.Text = "" Or Not IsNumeric(txtFirst.Text)) Then
+        If (txtFirst.Text = "" Or Not IsNumeric(txtFirst.Text) OrElse Math.Abs(CDbl(txtFirst.Text)) > Integer.MaxValue) Then
             txtFirst.Text = 0
         End If
-        If (txtLast.Text = "" Or Not IsNumeric(txtLast.Text)) Then
+        If (txtLast.Text = "" Or Not IsNumeric(txtLast.Text) OrElse Math.Abs(CDbl(txtLast.Text)) > Integer.MaxValue) Then
             txtLast.Text = 0
         End If
         txtTo.Text = Math.Abs(CInt(txtTo.Text))
