@@ -499,7 +499,7 @@ Imports System.Threading
                     selFont.CreatedBy = .txtCreatedBy.Text
                     If selFont.FontType <> FontTyp Or
                        selFont.LetterSpacing <> .txtLetterSpacing.Value Or
-                       selFont.AllowOverLap = .txtAllowOverLap.Checked Or
+                       selFont.AllowOverLap <> .txtAllowOverLap.Checked Or
                        selFont.LineSpacing <> .txtLineSpacing.Value Or
                        .chkUpperEqLower.Checked <> selFont.UpperEqLower Or
                        (.chkUpperEqLower.Checked = selFont.UpperEqLower And Lettercase <> selFont.AllCase) Then
@@ -682,6 +682,7 @@ Imports System.Threading
                 Dim res() As String = FileProcessing.WriteFile(sFile, ba, True, 0, False, True, False, 0, 100, 1, 1)
                 If res(0) = "-4" Then
                     MsgBox("Unable to Save Font File " & sFile, MsgBoxStyle.OkOnly, "Error")
+                    Application.UseWaitCursor = False
                     Return
                 Else
                     sFile = res(1)
@@ -1172,7 +1173,8 @@ Imports System.Threading
                 Dim ms As MemoryStream
                 Using filterQueue As New BlockingCollection(Of Byte())
                     Using tskproduce As Task = Task.Factory.StartNew(Sub()
-                                                                         Dim fs As New System.IO.FileStream(sFileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                                                                         Interlocked.Increment(fontIItemProc)
+                                                                         Using fs As New System.IO.FileStream(sFileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                                                                          Do
                                                                              'Filterlength ermitteln
                                                                              fs.Read(lengthBytes, 0, 4)
@@ -1187,6 +1189,7 @@ Imports System.Threading
                                                                          filterQueue.CompleteAdding()
                                                                          fs.Close()
                                                                          fs.Dispose()
+                                                                         End Using
                                                                          bProducing = False
                                                                          Interlocked.Decrement(fontIItemProc)
                                                                      End Sub)
@@ -1227,7 +1230,7 @@ Imports System.Threading
                                                                                             Interlocked.Decrement(fontIItemProc)
                                                                                         End Try
                                                                                     End If
-                                                                                    If bProducing And Not bContinue2 And Not FntImportRes.bImportAbort Then
+                                                                                    If (bProducing Or filterQueue.Count > 0) And Not bContinue2 And Not FntImportRes.bImportAbort Then
                                                                                         bContinue2 = True
 
                                                                                     ElseIf Not bContinue2 Then
@@ -1970,7 +1973,7 @@ Imports System.Threading
                         RemoveHandler pFontEditor.SelectedCharChanged, AddressOf SelectedCharChanged
                         RemoveHandler pFontEditor.AnsiFontChanged, AddressOf AnsiFontChanged
                         RemoveHandler pFontEditor.ActionTriggered, AddressOf ActionTriggered
-                        RemoveHandler _Canvas.UnsavedChangesChanged, AddressOf CharacterChanged
+                        RemoveHandler _Canvas.UnsavedChangesChanged, AddressOf char_changes
 
                         pFontEditor.pCanvas.Controls.Remove(_Canvas)
                         Me.Controls.Add(_Canvas)
