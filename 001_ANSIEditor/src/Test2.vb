@@ -5,12 +5,14 @@ Public Class Test2
 
     Private testVariable as String = "value"
     ''' <summary>
-    ''' Returns the name of the member the lambda body reads. Any other body shape gives Nothing
-    ''' from TryCast, and the Member access then throws.
+    ''' Returns the name of the member the lambda body reads, looking through a conversion around
+    ''' it. Any other body shape gives Nothing from TryCast, and the Member access then throws.
     ''' </summary>
     Public Function ExampleFunction(ByVal f As Expression(Of Func(Of String, String))) As String
-        Console.WriteLine(TryCast(f.Body, MemberExpression).Member.Name)
-        Return TryCast(f.Body, MemberExpression).Member.Name
+        Dim body As Expression = f.Body
+        If body.NodeType = ExpressionType.Convert OrElse body.NodeType = ExpressionType.ConvertChecked Then body = DirectCast(body, UnaryExpression).Operand
+        Console.WriteLine(TryCast(body, MemberExpression).Member.Name)
+        Return TryCast(body, MemberExpression).Member.Name
     End Function
 
     public sub test(param as int32)
@@ -21,7 +23,7 @@ Public Class Test2
 
         ExampleFunction(Function(x) testVariable)
 
-        ' val types don't work, which is the wrong result
+        ' val types arrive wrapped in a conversion
         ExampleFunction(function(x) param)
 
         Console.WriteLine("GetParameterInfo3")
