@@ -37,7 +37,7 @@ Public Class WebRequestState
                 nPosition = Bytes.Length
                 ReDim Preserve Bytes(Math.Max(0, Bytes.Length + nBytesRead - 1))
             Else
-                ReDim Bytes(nBytesRead)
+                ReDim Bytes(nBytesRead - 1)
                 nPosition = 0
             End If
             Array.ConstrainedCopy(BufferRead, 0, Bytes, nPosition, nBytesRead)
