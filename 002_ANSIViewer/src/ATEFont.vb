@@ -418,7 +418,7 @@ Public Class ATEFont
 
             If maxWidth <> 0 And maxHeight <> 0 Then
                 ReDim _CHARBLOCK((CInt(maxHeight) * maxWidth) - 1)
-                ReDim _SMUSHBLOCK(((CInt(maxHeight) + maxWidth) * 8) - 1)
+                ReDim _SMUSHBLOCK((CInt(maxHeight) + maxWidth) - 1)
                 i = 0
                 For y = 0 To maxHeight - 1
                     For x = 0 To maxWidth - 1
@@ -642,7 +642,9 @@ Public Class ATEFont
                 bmpOut = CreatePreviewImage()
             End SyncLock
             If bmpOut IsNot Nothing Then
-                Return DirectCast(bmpOut.Clone, Bitmap)
+                Dim bmpCopy As Bitmap = DirectCast(bmpOut.Clone, Bitmap)
+                bmpOut.Dispose()
+                Return bmpCopy
             Else
                 Return Nothing
             End If
@@ -657,7 +659,9 @@ Public Class ATEFont
             bmpOut = CreateSmallPreviewImage()
 
             If bmpOut IsNot Nothing Then
-                Return DirectCast(bmpOut.Clone, Bitmap)
+                Dim bmpCopy As Bitmap = DirectCast(bmpOut.Clone, Bitmap)
+                bmpOut.Dispose()
+                Return bmpCopy
             Else
                 Return Nothing
             End If
@@ -678,7 +682,9 @@ Public Class ATEFont
         cViewFont.Clear()
         cViewFont = Nothing
         If bmpOut IsNot Nothing Then
-            Return DirectCast(bmpOut.Clone, Bitmap)
+            Dim bmpCopy As Bitmap = DirectCast(bmpOut.Clone, Bitmap)
+            bmpOut.Dispose()
+            Return bmpCopy
         Else
             Return Nothing
         End If
@@ -695,11 +701,13 @@ Public Class ATEFont
         bmpOut = oFntMgr.ScreenToImage(ViewFont, 0, -1, False, False)
 
         Dim bmpSmall As Bitmap = MediaFiles.ResizeImage(bmpOut, New Point(480, 60), True)
+        Dim bmpCopy As Bitmap = Nothing
         If bmpSmall IsNot Nothing Then
-            Return DirectCast(bmpSmall.Clone, Bitmap)
-        Else
-            Return Nothing
+            bmpCopy = DirectCast(bmpSmall.Clone, Bitmap)
+            If bmpSmall IsNot bmpOut Then bmpSmall.Dispose()
         End If
+        If bmpOut IsNot Nothing Then bmpOut.Dispose()
+        Return bmpCopy
 
     End Function
 
@@ -1031,14 +1039,14 @@ Public Class ATEFont
                         z = 0
                         For m = 0 To h - 1
                             _ChunkData.CHAR_CHUNKS(bDosChar - 33).SMUSHBLOCK(z) = New CHAR_SMUSH()
-                            _ChunkData.CHAR_CHUNKS(bDosChar - 33).SMUSHBLOCK(z).FAR = oBin.ReadSignedInt32BE()
                             _ChunkData.CHAR_CHUNKS(bDosChar - 33).SMUSHBLOCK(z).NEAR = oBin.ReadSignedInt32BE()
+                            _ChunkData.CHAR_CHUNKS(bDosChar - 33).SMUSHBLOCK(z).FAR = oBin.ReadSignedInt32BE()
                             z += 1
                         Next m
                         For k = 0 To w - 1
                             _ChunkData.CHAR_CHUNKS(bDosChar - 33).SMUSHBLOCK(z) = New CHAR_SMUSH()
-                            _ChunkData.CHAR_CHUNKS(bDosChar - 33).SMUSHBLOCK(z).FAR = oBin.ReadSignedInt32BE()
                             _ChunkData.CHAR_CHUNKS(bDosChar - 33).SMUSHBLOCK(z).NEAR = oBin.ReadSignedInt32BE()
+                            _ChunkData.CHAR_CHUNKS(bDosChar - 33).SMUSHBLOCK(z).FAR = oBin.ReadSignedInt32BE()
                             z += 1
                         Next k
                     Else 'File is either corrupt or unsupported version
@@ -1255,7 +1263,7 @@ Public Class ATEFont
     End Function
 
     ''' <summary>
-    ''' Reads the extracted file and deletes it afterwards unless it is the source itself. IO and
+    ''' Reads the extracted file and deletes it and its temp folder afterwards unless it is the source itself. IO and
     ''' access-violation errors are swallowed and reported by the single exception below; any other
     ''' error is rethrown.
     ''' </summary>
@@ -1275,6 +1283,10 @@ Public Class ATEFont
             Try
                 File.Delete(sFile)
             Catch ex As AccessViolationException
+            End Try
+            Try
+                Directory.Delete(Path.GetDirectoryName(sFile), True)
+            Catch ex As IOException
             End Try
         End If
         If aReturn Is Nothing Then
