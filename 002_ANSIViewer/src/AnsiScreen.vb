@@ -306,7 +306,7 @@ End Class
             _Reversed = sc.Reversed
             RaiseEvent Changed(Me)
         Else
-            _hasChanged = True
+            _hasChanged = False
         End If
     End Sub
 
