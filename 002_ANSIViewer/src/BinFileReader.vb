@@ -348,10 +348,11 @@ Public Class BinFileReader
             ' contents are replaced.
             File.WriteAllBytes(m_FileName, m_Data)
         Catch IOex As IOException
-            ' Only IOException reaches the caller. Any other exception, including the one raised
-            ' when m_Data is Nothing, is caught below and dropped.
+            ' IOException is rethrown here. Any other exception, including the one raised
+            ' when m_Data is Nothing, is rethrown below.
             Throw IOex
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
@@ -771,9 +772,9 @@ Public Class BinFileReader
 
         'Assuming that bte byte array has been allocated int the appropriate size
         'Read the required amount of data into the starting position specified
-        For i As Long = startpos To startpos + numbytes
-            ' For is inclusive, so numbytes + 1 bytes are written, into bte(startpos) through
-            ' bte(startpos + numbytes). The array must be at least startpos + numbytes + 1 long.
+        For i As Long = startpos To startpos + numbytes - 1
+            ' numbytes bytes are written, into bte(startpos) through
+            ' bte(startpos + numbytes - 1). The array must be at least startpos + numbytes long.
             bte(i) = Me.ReadByte
         Next
 
@@ -794,9 +795,9 @@ Public Class BinFileReader
 
         'Assuming that bte char array has been allocated int the appropriate size
         'Read the required amount of data into the starting position specified
-        For i As Long = startpos To startpos + numbytes
-            ' For is inclusive, so numbytes + 1 characters are written, into bte(startpos) through
-            ' bte(startpos + numbytes). The array must be at least startpos + numbytes + 1 long.
+        For i As Long = startpos To startpos + numbytes - 1
+            ' numbytes characters are written, into bte(startpos) through
+            ' bte(startpos + numbytes - 1). The array must be at least startpos + numbytes long.
             bte(i) = Me.ReadChar()
         Next
 
@@ -818,7 +819,7 @@ Public Class BinFileReader
         Return Me.ReadByte +
                Me.ReadByte * &H100 +
                Me.ReadByte * &H10000 +
-               Me.ReadByte * &H1000000
+               Me.ReadByte * &H1000000L
 
     End Function
 
@@ -848,7 +849,7 @@ Public Class BinFileReader
         Return CULng(Me.ReadByte +
                Me.ReadByte * &H100 +
                Me.ReadByte * &H10000 +
-               Me.ReadByte * &H1000000 +
+               Me.ReadByte * &H1000000L +
                Me.ReadByte * 4294967296.0 +
                Me.ReadByte * 1099511627776.0 +
                Me.ReadByte * 281474976710656.0 +
@@ -868,7 +869,7 @@ Public Class BinFileReader
     Public Function ReadDWordRev() As UInteger
 
         'Return the required value
-        Return Me.ReadByte * &H1000000 +
+        Return Me.ReadByte * &H1000000L +
                Me.ReadByte * &H10000 +
                Me.ReadByte * &H100 +
                Me.ReadByte
@@ -1063,7 +1064,7 @@ Public Class BinFileReader
         If ch4 = -1 Then Return -1
 
         ' Low byte first: &H78, &H56, &H34, &H12 give &H12345678.
-        Return ch1 + (ch2 << 8) + (ch3 << 16) + (ch4 << 24)
+        Return ch1 + (ch2 << 8) + (ch3 << 16) + (CLng(ch4) << 24)
     End Function
 
 #End Region
@@ -1430,7 +1431,7 @@ NoUniCodeString:
             If WithNull = True And HiByte = 0 Then Exit Do
 
             'Otherwise check if we have matched the length parameter value
-            If WithNull = False And I = 0 Then Exit Do
+            If WithNull = False And I <= 0 Then Exit Do
 
         Loop
 
@@ -1451,8 +1452,7 @@ NoUniCodeString:
 
         'Validate the filename and attempt to set m_size
         If m_FileName <> "" Then
-            ' If FileInfo throws, as for an invalid path, the catch leaves m_Size at its previous
-            ' value.
+            ' If FileInfo throws, as for an invalid path, the catch sets m_Size to 0.
             Try
                 'Attempt to set the filelength
                 Dim fi As New FileInfo(m_FileName)
@@ -1464,6 +1464,7 @@ NoUniCodeString:
                 End If
                 fi = Nothing
             Catch ex As Exception
+                m_Size = 0
             End Try
         Else
             m_Size = 0
