@@ -14,7 +14,7 @@ Public Function toBinary(ByVal bte As Byte) As String
             If bte.Length - 1 >= (off + i) Then
                 bte(off + i) = data(i)
             Else
-                off += (i + 1)
+                off += i
                 Exit Sub
             End If
         Next
