@@ -124,7 +124,7 @@ Public Class FigletFont
                     linecount = linecount + 1
                 Next
 
-                For j = 32 To 127
+                For j = 32 To 126
                     ' Space Is Always Empty And Has a Height of Font Height
                     If j = 32 Then
                         linecount = linecount + Height
@@ -230,6 +230,10 @@ Public Class FigletFont
                 retstring = BinFunctions.ByteArrayToString(rawdata)
             End If
         Next
+        Try
+            System.IO.Directory.Delete(tmp, True)
+        Catch ex As Exception
+        End Try
         Return retstring
     End Function
     Public Function ReadTextFile(ByVal f As FileInfo) As Byte()
