@@ -61,7 +61,7 @@ Friend Class FileListItemComparer
                 strgroup = Trim(CType(x, CShItem).FileObject.SauceMetaData.Group)
                 strfiletype = Trim(CType(x, CShItem).FileObject.SauceMetaData.FileTypeName)
                 strdatatype = Trim(CType(x, CShItem).FileObject.SauceMetaData.DataTypeName)
-                ' Width and height are compared as text, so 160 sorts before 80.
+                ' Width and height are kept as text and compared by digit count first, so 80 sorts before 160.
                 strwidth = CType(x, CShItem).FileObject.SauceMetaData.TInfo1.ToString
                 strheight = CType(x, CShItem).FileObject.SauceMetaData.TInfo2.ToString
             End If
@@ -105,9 +105,9 @@ Friend Class FileListItemComparer
             Case LV.eColumns.Title
                 result = String.Compare(strtitle, strtitle2)
             Case LV.eColumns.Width
-                result = String.Compare(strwidth, strwidth2)
+                result = CompareNumericText(strwidth, strwidth2)
             Case LV.eColumns.Height
-                result = String.Compare(strheight, strheight2)
+                result = CompareNumericText(strheight, strheight2)
             Case LV.eColumns.Group
                 result = String.Compare(strgroup, strgroup2)
             Case LV.eColumns.Author
@@ -120,6 +120,11 @@ Friend Class FileListItemComparer
         ' Descending order negates the result after every column has been compared.
         If order = SortOrder.Descending Then result *= -1
         Return result
+    End Function
+
+    Private Shared Function CompareNumericText(ByVal a As String, ByVal b As String) As Integer
+        If a.Length <> b.Length Then Return a.Length.CompareTo(b.Length)
+        Return String.CompareOrdinal(a, b)
     End Function
 
 End Class
