@@ -79,7 +79,7 @@ Public Class FileTypeANS
     Private _BPS As Integer = 14400
     Private _FPS As Single = 25.0F
     Private _CreateFrames As Boolean = False
-    Private Canvas As New Bitmap(640, 20000)
+    Private Canvas As Bitmap = Nothing
 
     Public ReadOnly Property LastFrame As Bitmap
         Get
@@ -174,6 +174,11 @@ Public Class FileTypeANS
 
     Private Function LoadAnsi(aAnsi As Byte()) As SauceMeta
         SetState(eStatus.PrepareImport)
+        If Canvas Is Nothing Then
+            Canvas = New Bitmap(640, 400)
+            DrawingGraphics = Graphics.FromImage(Canvas)
+            DrawingGraphics.Clear(Color.Black)
+        End If
         ' Screen starts with one row and grows only through ChkYPos.
         Dim ickies As Integer = 1
         Screen = New ArrayList(ickies)
@@ -564,7 +569,10 @@ Public Class FileTypeANS
                             DumpFrame()
                             ' Each handler gets a fresh bitmap that this class keeps no reference
                             ' to.
-                            RaiseEvent FrameCreated(Me, CutoffFrame(CType(_LastFrame.Clone, Bitmap), YOffset))
+                            Dim bmClone As Bitmap = CType(_LastFrame.Clone, Bitmap)
+                            Dim bmFrame As Bitmap = CutoffFrame(bmClone, YOffset)
+                            RaiseEvent FrameCreated(Me, bmFrame)
+                            If bmFrame IsNot bmClone Then bmClone.Dispose()
                         End SyncLock
                         SetState(eStatus.ImportFile)
 
@@ -617,17 +625,20 @@ L100:
             iFramesCount = iFramesCount + 1
             SyncLock _LastFrame
                 DumpFrame()
-                RaiseEvent FrameCreated(Me, CutoffFrame(CType(_LastFrame.Clone, Bitmap), YOffset))
+                Dim bmClone As Bitmap = CType(_LastFrame.Clone, Bitmap)
+                Dim bmFrame As Bitmap = CutoffFrame(bmClone, YOffset)
+                RaiseEvent FrameCreated(Me, bmFrame)
+                If bmFrame IsNot bmClone Then bmClone.Dispose()
             End SyncLock
             SetState(eStatus.ImportFile)
 
         End If
 
-        ' ChkYPos keeps Capacity equal to Count. This drops rows below the cursor row and shrinks
+        ' ChkYPos keeps Capacity equal to Count. This drops rows below the last used row and shrinks
         ' the list to match.
-        If Ypos < Me.Screen.Capacity - 1 Then
-            Me.Screen.RemoveRange(Ypos + 1, Me.Screen.Capacity - 1 - Ypos)
-            Me.Screen.Capacity = Ypos + 1
+        If LinesUsed < Me.Screen.Capacity - 1 Then
+            Me.Screen.RemoveRange(LinesUsed + 1, Me.Screen.Capacity - 1 - LinesUsed)
+            Me.Screen.Capacity = LinesUsed + 1
         End If
 
         Try
@@ -666,7 +677,7 @@ L100:
         gOut.DrawImage(bm, destRect, srcRect, GraphicsUnit.Pixel)
         gOut.Dispose()
         gOut = Nothing
-        Return CType(bOut.Clone, Bitmap)
+        Return bOut
     End Function
 
     Public Sub ClearLine(iLine As Integer)
@@ -806,7 +817,7 @@ L100:
 
         Dim iOldX As Integer = XPos
         Dim iOldY As Integer = Ypos
-        Dim bOut As Boolean = True
+        Dim bOut As Boolean = (sChar <> "-3")
         Dim bRet As Boolean = True
         If XPos >= MinX And XPos < maxX Then
             Select Case sChar
@@ -869,9 +880,9 @@ L100:
             Me.Screen.Capacity += N
             For cnt As Integer = 1 To N : Me.Screen.Add(CreateNewLine()) : Next
             LinesUsed = Ypos
+            ' Keeps the last 25 rows in view: Ypos 30 makes Count 31 and YOffset 6.
+            If Ypos > 24 Then YOffset = Me.Screen.Count - 25
             If CreateFrames Then
-                ' Keeps the last 25 rows in view: Ypos 30 makes Count 31 and YOffset 6.
-                If Ypos > 24 Then YOffset = Me.Screen.Count - 25
                 SyncLock _LastFrame
                     SyncLock Canvas
                         If DrawingGraphics IsNot Nothing Then
