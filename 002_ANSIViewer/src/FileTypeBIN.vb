@@ -97,6 +97,9 @@ Public Class FileTypeBIN : Implements IFileFormat
         ChkString = ""
         CharHex = ""
 
+        bHasSauce = False
+        Me.oSauce = New SauceMeta
+
         'Set colors to default
         ForeColor = 7
         BackColor = 0
@@ -157,6 +160,7 @@ Public Class FileTypeBIN : Implements IFileFormat
                             ' iLoop now points at the "S". The parser returns the index to
                             ' continue from, and these bytes are not drawn.
                             iLoop = oSauce.GetFromByteArray(aAnsi, iLoop)
+                            Me.oSauce = oSauce
                             bHasSauce = True
                         End If
                     End If
