@@ -178,9 +178,9 @@ Public Class FileTypeWC2
                                 Dim bpc As Integer = UBound(Params)
 
                                 If Chr(Ch) = "m" And bpc = 3 Then
-                                    Dim iBold As Integer = Params(1)
-                                    Dim iFore As Integer = Params(2)
-                                    Dim iBack As Integer = Params(3)
+                                    Dim iBold As Integer = ChkNum(Params(1))
+                                    Dim iFore As Integer = ChkNum(Params(2))
+                                    Dim iBack As Integer = ChkNum(Params(3))
                                     ' 0;0;40 is taken as a full reset to light grey on black.
                                     If iBold = 0 And iFore = 0 And iBack = 40 Then
                                         ForeColor = 7
