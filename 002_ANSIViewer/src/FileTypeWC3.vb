@@ -64,14 +64,14 @@ Public Class FileTypeWC3
 
     Public Function Load(ByVal sFile As String, Optional ByVal canvas As ICanvas = Nothing) As SauceMeta Implements IFileFormat.Load
         _FileName = sFile
-        oSauce = oPCB.Load(sFile, Nothing)
+        oSauce = oPCB.Load(sFile, canvas)
 
         Return oSauce
     End Function
 
     Public Function Load(ByVal aFile As Byte(), Optional canvas As ICanvas = Nothing) As SauceMeta Implements IFileFormat.Load
         FileName = "New.WC3"
-        oSauce = oPCB.Load(aFile, Nothing)
+        oSauce = oPCB.Load(aFile, canvas)
 
         Return oSauce
     End Function
