@@ -287,7 +287,9 @@ Public Class FntMgr
                 _selFont = value
                 ' Changing the selection rebuilds all 16 sheets for the new font in the current
                 ' palette.
-                FntMgr.CurrFont = New FontImgSet(lstFonts(selFont), _useAltColors)
+                FntMgr.CurrFont = New FontImgSet(lstFonts.ToList.Find(Function(x As FntMgr_FontCharSet) x.FontID = _selFont), _useAltColors)
+                _Hardspace = FntMgr.CurrFont.Font.HardSpace
+                _EndMarker = FntMgr.CurrFont.Font.EndMarker
             End If
         End Set
     End Property
@@ -403,7 +405,7 @@ Public Class FntMgr
             If value.Equals(FntMgr._useAltColors) = False Then
                 FntMgr._useAltColors = value
                 If FntMgr.selmnuAltCol Is Nothing = False Then FntMgr.selmnuAltCol.Checked = value
-                FntMgr.CurrFont = New FontImgSet(lstFonts(selFont), _useAltColors)
+                FntMgr.CurrFont = New FontImgSet(FntMgr.CurrFont.Font, _useAltColors)
             End If
         End Set
     End Property
@@ -653,6 +655,9 @@ Public Class FntMgr
                 ' line += 1 is done in for construct
             Next Rpt
         End Using
+        For Each cachedBmp As Bitmap In charSets
+            If cachedBmp Is Nothing = False Then cachedBmp.Dispose()
+        Next
         charSets = Nothing
         Return board
     End Function
