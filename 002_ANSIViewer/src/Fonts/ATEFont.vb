@@ -299,7 +299,7 @@ Public Class ATEFont
 
             'Clear out all current values
             For i As Integer = 0 To _ChunkData.CHAR_CHUNKS(idx).SMUSHBLOCK.Length - 1
-                _ChunkData.CHAR_CHUNKS(idx).SMUSHBLOCK(i) = New CHAR_SMUSH
+                _ChunkData.CHAR_CHUNKS(idx).SMUSHBLOCK(i) = New CHAR_SMUSH With {.NEAR = -1, .FAR = -1}
             Next
 
             'Nothing todo if Overlap is not allowed all spacing is the max dimensions
@@ -499,7 +499,7 @@ Public Class ATEFont
                 ret = CreatePreviewImage()
             End SyncLock
             If ret IsNot Nothing Then
-                Return DirectCast(ret.Clone(), Bitmap)
+                Return ret
             Else
                 Return Nothing
             End If
@@ -790,7 +790,9 @@ Public Class ATEFont
         scr = Nothing
 
         If ret IsNot Nothing Then
-            Return DirectCast(ret.Clone(), Bitmap)
+            Dim img As Bitmap = DirectCast(ret.Clone(), Bitmap)
+            ret.Dispose()
+            Return img
         Else
             Return Nothing
         End If
@@ -804,8 +806,9 @@ Public Class ATEFont
         Dim scr As ArrayList = MediaFiles.ScreenFromFont(fnt, ImageChars)
         ret = CType(MainModule.oFntMgr.ScreenToImage(scr, 0, -1, False, Nothing, Nothing), Bitmap)
         TempImage = CType(MediaFiles.ResizeImage(ret, CType(New Point(480, 60), Size), True), Bitmap)
+        If ret IsNot Nothing AndAlso ret IsNot TempImage Then ret.Dispose()
         If TempImage IsNot Nothing Then
-            Return DirectCast(TempImage.Clone(), Bitmap)
+            Return TempImage
         Else
             Return Nothing
         End If
@@ -958,7 +961,7 @@ Public Class ATEFont
         Dim tFORMSize As Long = 0
         Dim tANSIFONTSize As Long = 0
         Dim tAFNTSize As Long = 0
-        Dim Success As Boolean = True
+        Dim Success As Boolean = False
         Dim obin As BinFileReader = Nothing
 
         Try
@@ -968,6 +971,8 @@ Public Class ATEFont
                 Return False
             End If
         Catch ex As Exception
+            _Importing = False
+            Return False
         End Try
         Try
             If obin IsNot Nothing Then
@@ -992,9 +997,9 @@ Public Class ATEFont
                                 If obin.ReadFixLenString(sAFNT.Length) = sAFNT Then
                                     tAFNTSize = obin.ReadDWordBE()
                                     If tAFNTSize = ATEFont.AFNTSize Then
-                                        Success = False
                                         _Importing = True
                                         ReadAFNTChunk(obin)
+                                        Success = True
                                     End If
                                 End If
                             End If
@@ -1008,7 +1013,7 @@ Public Class ATEFont
             Return False
         End Try
         _Importing = False
-        Return True
+        Return Success
     End Function
     Private Sub ReadAFNTChunk(ByRef obin As BinFileReader)
         'Fill this with AFNT INFO
@@ -1119,6 +1124,8 @@ Public Class ATEFont
         End Try
         If Not ReadError Then
             RaiseEvent FontDataCreationCompleted(Me, EventArgs.Empty)
+        Else
+            Throw New IO.InvalidDataException("Invalid CHAR chunk data.")
         End If
     End Sub
 
@@ -1171,7 +1178,7 @@ Public Class ATEFont
             Catch ex As IO.IOException
                 Throw ex
             Catch ex As Exception
-
+                Throw
             End Try
         End If
         RaiseEvent FontSaved(Me, EventArgs.Empty)
@@ -1339,6 +1346,7 @@ Public Class ATEFont
             Try
                 'Handle the Return..  We don't want to leave temp files around
                 IO.File.Delete(fn)
+                IO.Directory.Delete(IO.Path.GetDirectoryName(fn), True)
             Catch ex As AccessViolationException
 
             End Try
