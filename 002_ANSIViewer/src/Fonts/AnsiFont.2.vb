@@ -121,7 +121,7 @@ Namespace Fonts
 
                 Dim bDone As Boolean = False
 
-                Dim s As New FileStream(sFileName, FileMode.Open, FileAccess.Read)
+                Using s As New FileStream(sFileName, FileMode.Open, FileAccess.Read)
 
                 Dim sw As New Stopwatch
                 sw.Start()
@@ -138,7 +138,7 @@ Namespace Fonts
 
                 'First, clear the object
                 Me.Clear()
-                While bDone = False
+                While bDone = False AndAlso s.Position + 4 <= s.Length
                     Dim bLen(3) As Byte
                     'Read in the length field
                     s.Read(bLen, 0, 4)
@@ -166,8 +166,9 @@ Namespace Fonts
 
                 s.Close()
                 s.Dispose()
+                End Using
             Catch ex As Exception
-                Dim y = ex
+                Throw
             End Try
         End Sub
 
@@ -215,6 +216,7 @@ Namespace Fonts
             Catch ex As Exception
                 Try : fs.Close() : Catch exc2 As Exception : End Try
                 Try : fs.Dispose() : Catch exc2 As Exception : End Try
+                Throw
             End Try
 
         End Sub
@@ -236,6 +238,8 @@ Namespace Fonts
                     Throw New IOException("Unable to Delete Font from Collection")
                 End Try
 
+            Else
+                Me.RemoveAt(Idx)
             End If
 
         End Sub
@@ -312,7 +316,8 @@ Namespace Fonts
                 fs.Close()
             Catch ex As Exception
                 Try : fs.Close() : Catch exc2 As Exception : End Try
-                fs.Dispose()
+                If fs IsNot Nothing Then fs.Dispose()
+                Throw
             End Try
 
 
@@ -372,7 +377,7 @@ Namespace Fonts
         Public Function LoadSingleItem(sFileName As String) As AnsiFont
 
             Try
-                Dim s As New FileStream(sFileName, FileMode.Open, FileAccess.Read)
+                Using s As New FileStream(sFileName, FileMode.Open, FileAccess.Read)
 
                 Dim sw As New Stopwatch
                 sw.Start()
@@ -409,6 +414,7 @@ Namespace Fonts
                 s.Dispose()
 
                 Return f
+                End Using
 
 
             Catch ex As Exception
