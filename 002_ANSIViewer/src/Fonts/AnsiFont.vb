@@ -65,6 +65,7 @@ Namespace Fonts
                     Next
                 End If
             Next
+            If copy.ListThumbImage IsNot Nothing Then copy.ListThumbImage.Dispose()
             copy = Nothing
         End Sub
         ''' <summary>
