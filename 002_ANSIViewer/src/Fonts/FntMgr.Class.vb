@@ -41,7 +41,7 @@ Namespace Fonts
                 ' raised here.
                 If Not value.Equals(_selFont) Then
                     _selFont = value
-                    CurrFont = New FntMgr.FontImgSet(lstFonts(selFont), _useAltColors)
+                    CurrFont = New FntMgr.FontImgSet(lstFonts.ToList.Find(Function(x) x.FontID = value), _useAltColors)
                 End If
             End Set
         End Property
@@ -110,7 +110,7 @@ Namespace Fonts
                     If Not selmnuAltCol Is Nothing Then
                         selmnuAltCol.Checked = value
                     End If
-                    CurrFont = New FntMgr.FontImgSet(lstFonts(selFont), _useAltColors)
+                    CurrFont = New FntMgr.FontImgSet(CurrFont.Font, _useAltColors)
                 End If
             End Set
         End Property
@@ -243,8 +243,11 @@ ORDER BY SystemName DESC, SubTypeName DESC,
             ' aCharSets receives this instance, so it is built only after lstFonts is filled.
             aCharSets = New CharacterFKeys(Me)
             aCharSets.SetChrs(oSettings.SelFont)
-            ' FindFontCharSet returns Nothing when no loaded font has this ID.
-            CurrFont = New FntMgr.FontImgSet(FindFontCharSet(_selFont), _useAltColors)
+            ' FindFontCharSet returns Nothing when no loaded font has this ID; the first font of
+            ' lstFonts is used then.
+            Dim fntSel As FntMgr_FontCharSet = FindFontCharSet(_selFont)
+            If fntSel Is Nothing Then fntSel = lstFonts.FirstOrDefault()
+            CurrFont = New FntMgr.FontImgSet(fntSel, _useAltColors)
             ' From here on HardSpace and EndMarker follow the current font; before this they are 0
             ' and 255.
             _Hardspace = CurrFont.Font.HardSpace
@@ -503,6 +506,9 @@ ORDER BY SystemName DESC, SubTypeName DESC,
                     Next
                 Next
             End Using
+            For Each cb As Bitmap In carr0
+                If Not cb Is Nothing Then cb.Dispose()
+            Next
             carr0 = Nothing
             Return bm
         End Function
@@ -549,6 +555,9 @@ ORDER BY SystemName DESC, SubTypeName DESC,
                     Next
                 Next
             End Using
+            For Each cb As Bitmap In carr0
+                If Not cb Is Nothing Then cb.Dispose()
+            Next
             carr0 = Nothing
             Return bm
         End Function
@@ -819,7 +828,7 @@ ORDER BY SystemName DESC, SubTypeName DESC,
                 End If
                 ' On the update path, when previews are not refreshed or fail to render, the
                 ' statement without image columns keeps the stored previews.
-                If bProblem Then sSql = sslu
+                If bProblem And eMethod = eDBUpdateMethod.Update Then sSql = sslu
                 Try
                     Using SQLConn As SqlCeConnection = New SqlCeConnection(My.MySettings.Default("ATE_FontIndexConnectionString"))
                         If SQLConn.State = ConnectionState.Closed Then
@@ -834,7 +843,7 @@ ORDER BY SystemName DESC, SubTypeName DESC,
                             ' Stored upper-case because GetATEFontFL compares against "ANSIFONT".
                             cmd.Parameters.Add("@fonttyp", ATE.FontType.ToString.ToUpper)
                             cmd.Parameters.Add("@charlist", ATE.CharList)
-                            If bProblem = False Then
+                            If bProblem = False Or eMethod = eDBUpdateMethod.Insert Then
                                 cmd.Parameters.Add("@smallpreview", bSMPreview)
                                 cmd.Parameters.Add("@previewimage", bPreview)
                             End If
