@@ -198,9 +198,9 @@ Namespace Fonts
             If p1.FontName = p2.FontName AndAlso p1.FontWidth = p2.FontWidth AndAlso p1.FontHeight = p2.FontHeight AndAlso p1.System = p2.System Then
                 Return 0
             ElseIf p1.System <> p2.System Then
-                ' System is compared as text, not as a number, so a System of 10 sorts before 2;
+                ' System is compared as a number, so a System of 2 sorts before 10;
                 ' only then does the name decide.
-                Return p1.System.ToString.CompareTo(p2.System.ToString)
+                Return p1.System.CompareTo(p2.System)
             ElseIf p1.FontName <> p2.FontName Then
                 Return p1.FontName.CompareTo(p2.FontName)
             ElseIf p1.FontWidth <> p2.FontWidth Then
@@ -287,8 +287,8 @@ Namespace Fonts
     Public Class FntMgr_Systems
         Inherits Hashtable
         Public Sub AddItem(ByVal ID As Integer, ByVal Name As String, ByVal Img As Image)
-            ' The stored ComputerSystem always keeps ID -1; the given ID lives only in the key.
-            Dim cs As New ANSI_Viewer.Fonts.ComputerSystem(Name, Img, -1)
+            ' The stored ComputerSystem keeps the given ID, which is also used for the key.
+            Dim cs As New ANSI_Viewer.Fonts.ComputerSystem(Name, Img, ID)
             ' The key is the ID as text, so lookups must pass a String such as "3", not the
             ' Integer 3.
             Add(ID.ToString, cs)
