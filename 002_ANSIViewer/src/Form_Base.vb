@@ -211,12 +211,12 @@ Module StringExtensionsModule
 
         Dim sOpt$ = ""
         fnInstring = 0
-        ' RightToLeft replaces None here, so a regex search for InstrRev still covers iStart to
-        ' the end of the string and returns the last match in that range.
+        ' RightToLeft replaces None here, so a regex search for InstrRev covers the string up to
+        ' iStart and returns the last match in that range.
         If isReverse Then rOptions = RegexOptions.RightToLeft
 
         'chk for regex
-        If Regex.IsMatch(ssearch, "/(.*)/([gmisw]{0,})", RegexOptions.IgnoreCase Or RegexOptions.Singleline) Then
+        If Regex.IsMatch(ssearch, "^/(.*)/([gmisw]{0,})", RegexOptions.IgnoreCase Or RegexOptions.Singleline) Then
             bRegex = True
             ssearch = Right(ssearch, ssearch.Length - 1)
             If Strings.InStrRev(ssearch, "/", -1, CompareMethod.Text) > 1 Then
@@ -256,10 +256,16 @@ Module StringExtensionsModule
             End If
         Else
             regx = New Regex(ssearch, rOptions)
-            ' iStart is 1-based, so the match begins at iStart - 1 and covers the rest of the
-            ' string. m.Index counts from the start of the whole string, so adding 1 gives a
+            ' iStart is 1-based, so for Instr the match begins at iStart - 1 and covers the rest of
+            ' the string; for InstrRev it covers the string up to iStart, or all of it for -1.
+            ' m.Index counts from the start of the whole string, so adding 1 gives a
             ' 1-based position, with 0 for no match as Strings.InStr returns.
-            m = regx.Match(sstr, iStart - 1, sstr.Length - iStart + 1)
+            If isReverse Then
+                If iStart = -1 Then iStart = sstr.Length
+                m = regx.Match(sstr, 0, iStart)
+            Else
+                m = regx.Match(sstr, iStart - 1, sstr.Length - iStart + 1)
+            End If
             If m.Success = True Then Return m.Index + 1
             Return 0
         End If
@@ -275,7 +281,7 @@ Module StringExtensionsModule
 
 
         'chk for regex
-        If Regex.IsMatch(ssearch, "/(.*)/([gmisw]{0,})", RegexOptions.IgnoreCase Or RegexOptions.Singleline) Then
+        If Regex.IsMatch(ssearch, "^/(.*)/([gmisw]{0,})", RegexOptions.IgnoreCase Or RegexOptions.Singleline) Then
             bRegex = True
             ssearch = Right(ssearch, ssearch.Length - 1)
             If Strings.InStrRev(ssearch, "/", -1, CompareMethod.Text) > 1 Then
