@@ -77,6 +77,7 @@ Public Class FileTypeASC
                 intOffset = 3
             ElseIf (aAnsi(1) = &HFE AndAlso aAnsi(2) = &HFF) Then
                 '// UTF-16BE
+                utfEnc = New Text.UnicodeEncoding(True, True)
                 intOffset = 3
             End If
             If utfEnc IsNot Nothing Then
@@ -165,7 +166,7 @@ Public Class FileTypeASC
                             .Ypos += 1
                             .ChkYPos()
                             .XPos = .MinX
-                            If UBound(aAnsi) >= iLoop + 1 AndAlso aAnsi(iLoop + 1) = 10 Then
+                            If c = 13 AndAlso UBound(aAnsi) >= iLoop + 1 AndAlso aAnsi(iLoop + 1) = 10 Then
                                 '// If CrLf, skip LF
                                 iLoop += 1
                             End If
