@@ -145,9 +145,18 @@ Public Class IconFile
         ' get that sweet size
         Dim sz As Int32 = sizelist.Item(i).Width
         ' look for better colour at this size
-        While i < fmtlist.Count - 1 AndAlso pixelformat < fmtlist.Item(i)
-            i += 1
-        End While
+        Dim want As Int32 = System.Drawing.Image.GetPixelFormatSize(pixelformat)
+        Dim best As Int32 = i
+        For j As Int32 = 0 To fmtlist.Count - 1
+            If sizelist.Item(j).Width = sz Then
+                Dim d As Int32 = System.Drawing.Image.GetPixelFormatSize(fmtlist.Item(j))
+                Dim bd As Int32 = System.Drawing.Image.GetPixelFormatSize(fmtlist.Item(best))
+                If (d <= want AndAlso (bd > want OrElse d > bd)) OrElse (d > want AndAlso bd > want AndAlso d < bd) Then
+                    best = j
+                End If
+            End If
+        Next
+        i = best
 
         ' return the image
         Return Me.GetIcon(sizelist.Item(i), fmtlist.Item(i))
