@@ -299,20 +299,22 @@ Public Module InterfaceRoutines
         Dim GraphPath As Drawing2D.GraphicsPath
         GraphPath = PathPointsStringToGraphicsPath(PathPoints)
         If GraphPath IsNot Nothing Then
-            Dim oPen As Pen = New Pen(New Drawing2D.LinearGradientBrush(New Point(0, 0), _
+            Dim oBrush As New Drawing2D.LinearGradientBrush(New Point(0, 0), _
                     New Point(oForm.ClientRectangle.Width, oForm.ClientRectangle.Height), _
                     Color.FromArgb(CInt(oForm.Opacity * 255), 200, 0, 0), _
-                    Color.FromArgb(CInt(oForm.Opacity * 255), 28, 0, 0)), 4)
+                    Color.FromArgb(CInt(oForm.Opacity * 255), 28, 0, 0))
+            Dim oPen As Pen = New Pen(oBrush, 4)
             Try
                 e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
                 oPen.Alignment = Drawing2D.PenAlignment.Outset
                 e.Graphics.DrawPath(oPen, GraphPath)
                 oPen.Dispose()
-                GraphPath.Dispose()
             Finally
                 If oPen IsNot Nothing Then
                     DirectCast(oPen, IDisposable).Dispose()
                 End If
+                oBrush.Dispose()
+                GraphPath.Dispose()
             End Try
         End If
     End Sub
