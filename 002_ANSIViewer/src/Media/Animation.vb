@@ -79,8 +79,9 @@ Public Class Animation
 
         ' A missing file leaves no frames, so Start does nothing.
         If File.Exists(AnimatedGifImagePath) Then
-            Dim AnimatedGif As Image = Image.FromFile(AnimatedGifImagePath)
-            Initalize(AnimatedGif, bAutoStart)
+            Using AnimatedGif As Image = Image.FromFile(AnimatedGifImagePath)
+                Initalize(AnimatedGif, bAutoStart)
+            End Using
         End If
     End Sub
 
@@ -152,6 +153,7 @@ Public Class Animation
                 ' After Pause, the current frame and its old expiry are kept, so playback resumes
                 ' where it stopped.
                 If isPaused = False Then
+                    Me.LoopCount = 0
                     Me._ActiveFrameID = 0
                     Me._ActiveFrame = Me._Frames(Me._ActiveFrameID)
                     FrameExpiration = Environment.TickCount + Me._ActiveFrame.MilliSecondDuration
@@ -198,7 +200,7 @@ Public Class Animation
         Dim numberOfFrames As Integer = 0
         Dim dimension As New FrameDimension(AnimatedGif.FrameDimensionsList(0))
         numberOfFrames = AnimatedGif.GetFrameCount(dimension)
-        ' One slot per frame; the slots are filled only when the image has more than one frame.
+        ' One slot per frame; a single-frame image gets one frame with the default duration.
         ReDim _Frames(numberOfFrames - 1)
 
         Dim frame As Integer
@@ -217,6 +219,8 @@ Public Class Animation
                 ' own picture after the active frame moves on.
                 _Frames(i) = New clsFrame(frame, New Bitmap(AnimatedGif))
             Next
+        ElseIf numberOfFrames = 1 Then
+            _Frames(0) = New clsFrame() With {.Bitmap = New Bitmap(AnimatedGif)}
         End If
 
         Dim mStream As MemoryStream = New MemoryStream()
@@ -319,9 +323,14 @@ Public Class Animation
         Catch ex As Exception
         End Try
 
-        Dim f As Form = DirectCast(sender, Control).FindForm.ActiveMdiChild
+        Dim frm As Form = DirectCast(sender, Control).FindForm
+        If frm Is Nothing Then Exit Sub
+        Dim f As Form = frm.ActiveMdiChild
         If f IsNot Nothing Then
             Try
+                MyTimer.Enabled = False
+                RemoveHandler MyTimer.Tick, AddressOf MyTimerTick
+                MyTimer.Dispose()
                 MyTimer = New Timer()
                 MyTimer.Interval = 10
                 AddHandler MyTimer.Tick, AddressOf MyTimerTick
