@@ -172,7 +172,7 @@ Public Class MediaControl
         Me.MinToolStripMenuItem.Enabled = True
         Me.CustomToolStripMenuItem.Enabled = True
         Me.NormalPlaybackRateToolStripMenuItem.Enabled = True
-        Me.DecreasePlaybackRateToolStripMenuItem.Enabled = False
+        Me.DecreasePlaybackRateToolStripMenuItem.Enabled = True
         Me.IncreasePlaybackRateToolStripMenuItem.Enabled = True
         Me.HalfSpeedToolStripMenuItem.Enabled = True
         Me.DoubleSpeedToolStripMenuItem.Enabled = True
@@ -544,7 +544,6 @@ Public Class MediaControl
             Dim hr As Integer = 0
             SetFormTitle()
             Me.currentState = 0
-            Me.isAudioOnly = True
             Me.isFullScreen = False
 
             Me.MaxToolStripMenuItem.Enabled = False
@@ -565,6 +564,7 @@ Public Class MediaControl
             Else
                 CloseInterfaces()
             End If
+            Me.isAudioOnly = True
 
             Me.currentState = 3
         Catch ex As Exception
@@ -679,6 +679,15 @@ Public Class MediaControl
                 ' Assigning the result to an integer height rounds it. 90 / 2 gives 45.
                 MC.Height = MC.Height / 2
                 CloseFullScreen.Visible = False
+                If m_UseMCI Then
+
+                Else
+                    Dim hr As Integer = 0
+                    hr = videoWindow.put_FullScreenMode(OABool.False)
+                    DsError.ThrowExceptionForHR(hr)
+                    hr = videoWindow.put_MessageDrain(Me.FsDrain)
+                    DsError.ThrowExceptionForHR(hr)
+                End If
                 ' FullScreen Mode Off
                 isFullScreen = False
                 RaiseEvent FullScreenSwitched(isFullScreen)
@@ -864,9 +873,9 @@ Public Class MediaControl
     Private Sub DecreasePlaybackRateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DecreasePlaybackRateToolStripMenuItem.Click
         If m_UseMCI Then
         Else
-            If currentPlaybackRate <= 0 Then Return
+            If Math.Round(currentPlaybackRate - 0.1, 1) <= 0 Then Return
 
-            currentPlaybackRate = currentPlaybackRate - 0.1
+            currentPlaybackRate = Math.Round(currentPlaybackRate - 0.1, 1)
 
             SetPlayRate(currentPlaybackRate)
         End If
@@ -1385,7 +1394,7 @@ Public Class MediaControl
         End Get
         Set(ByVal value As MediaControlBar.MediaControlState)
             If value.Equals(MC.State) Then Return
-            MC_StateChanged(value)
+            MC.State = value
         End Set
     End Property
     Public Property Volume() As Integer
@@ -1394,7 +1403,7 @@ Public Class MediaControl
         End Get
         Set(ByVal value As Integer)
             If value.Equals(MC.Volume) Then Return
-            MC_VolumeChanged(value)
+            MC.Volume = value
         End Set
     End Property
     Public Property isMute() As Boolean
