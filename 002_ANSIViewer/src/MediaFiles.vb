@@ -237,7 +237,7 @@ Module MediaFiles
                 If ich = 0 Then ich = Chr.MaxHeight
 
 
-                If (iCurrX + SelCharWidth + (Chr.MaxWidth * SelCharWidth) + Fnt.LetterSpacing > iw - SelCharWidth) Then
+                If (iCurrX + SelCharWidth + (Chr.MaxWidth * SelCharWidth) + (Fnt.LetterSpacing * SelCharWidth) > iw - SelCharWidth) Then
 
                     ich2 = ich2 + ((ich + 1) * SelCharHeight)
                     icw = icw + (ich + 1)
@@ -245,7 +245,7 @@ Module MediaFiles
                     ich = 0
                 End If
                 If ich < Chr.MaxHeight Then ich = Chr.MaxHeight
-                iCurrX = iCurrX + (SelCharHeight + (Chr.MaxWidth * SelCharWidth) + Fnt.LetterSpacing)
+                iCurrX = iCurrX + (SelCharWidth + (Chr.MaxWidth * SelCharWidth) + (Fnt.LetterSpacing * SelCharWidth))
             End If
         Next
 
@@ -874,6 +874,7 @@ Module MediaFiles
             Next
             Dim x As Integer, y As Integer, px As Point
             Dim index As Integer, i As Integer
+            Dim bpp As Integer = System.Drawing.Image.GetPixelFormatSize(.PixelFormat) \ 8
             Dim dRadiusResult As Double, dBaseRadius As Double
             For x = 0 To .Width - 1
                 For y = 0 To .Height - 1
@@ -905,10 +906,10 @@ Module MediaFiles
                         px.Y < 0 OrElse px.Y >= .Height) Then
 
                     Else
-                        ' Byte offsets assume 3 bytes per pixel, the layout of a 24-bit RGB
-                        ' bitmap.
-                        index = (bmapData.Stride * y) + (x * 3)
-                        i = (px.Y * bmapData.Stride) + (px.X * 3)
+                        ' Byte offsets use the bytes per pixel of the bitmap's format, and the
+                        ' first three bytes of each pixel are moved.
+                        index = (bmapData.Stride * y) + (x * bpp)
+                        i = (px.Y * bmapData.Stride) + (px.X * bpp)
                         ' Reads come from the untouched copy asBytes, so pixels moved earlier in
                         ' the loop never feed later moves.
                         asBytesDest(i) = asBytes(index)
@@ -919,14 +920,14 @@ Module MediaFiles
                 Next
             Next
 
-            ' The upper bound keeps ix + Stride + 3 inside the array: (Length - Stride - 4) +
-            ' Stride + 3 = Length - 1. Starting at 3 keeps ix - 3 at 0 or above. The pass runs in
-            ' place, so the left neighbour has already been smoothed.
-            For ix = 3 To asBytesDest.Length - bmapData.Stride - 4
-                asBytesDest(ix) = BilinearInterpolation(New Integer() {asBytesDest(ix - 3), _
-                                                                        asBytesDest(ix + 3), _
-                                                                        asBytesDest(ix + bmapData.Stride - 3), _
-                                                                        asBytesDest(ix + bmapData.Stride + 3)})
+            ' The upper bound keeps ix + Stride + bpp inside the array: (Length - Stride - bpp -
+            ' 1) + Stride + bpp = Length - 1. Starting at bpp keeps ix - bpp at 0 or above. The
+            ' pass runs in place, so the left neighbour has already been smoothed.
+            For ix = bpp To asBytesDest.Length - bmapData.Stride - bpp - 1
+                asBytesDest(ix) = BilinearInterpolation(New Integer() {asBytesDest(ix - bpp), _
+                                                                        asBytesDest(ix + bpp), _
+                                                                        asBytesDest(ix + bmapData.Stride - bpp), _
+                                                                        asBytesDest(ix + bmapData.Stride + bpp)})
 
             Next
 
@@ -1139,6 +1140,7 @@ Module MediaFiles
         Dim tmp As New Win32Imports.ICONINFO()
 
         Win32Imports.GetIconInfo(hIcon, tmp)
+        DestroyIcon(hIcon)
         ' CUInt throws on a negative value, so both hotspot coordinates must be zero or more.
         tmp.xHotspot = CUInt(xHotSpot)
         tmp.yHotspot = CUInt(yHotSpot)
@@ -1147,8 +1149,16 @@ Module MediaFiles
         tmp.fIcon = False
 
         hIcon = Win32Imports.CreateIconIndirect(tmp)
+        DeleteObject(tmp.hbmMask)
+        DeleteObject(tmp.hbmColor)
 
         Return New Windows.Forms.Cursor(hIcon)
 
+    End Function
+
+    <DllImport("user32.dll")> Private Function DestroyIcon(ByVal handle As IntPtr) As Boolean
+    End Function
+
+    <DllImport("gdi32.dll")> Private Function DeleteObject(ByVal hObject As IntPtr) As Boolean
     End Function
 End Module
