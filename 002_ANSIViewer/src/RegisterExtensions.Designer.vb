@@ -180,7 +180,7 @@ Partial Class RegisterExtensions
         Me.btnSelectAll.ClickedColorA = System.Drawing.Color.Yellow
         Me.btnSelectAll.ClickedColorB = System.Drawing.Color.Gray
         Me.btnSelectAll.ClickedForeColor = System.Drawing.Color.Blue
-        Me.btnSelectAll.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnSelectAll.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnSelectAll.DisabledBorderColor = System.Drawing.Color.Black
         Me.btnSelectAll.DisabledColorA = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
         Me.btnSelectAll.DisabledColorB = System.Drawing.Color.Gray
