@@ -58,6 +58,7 @@ Public Class RegisterExtensions
         oRegKey = GetRegistryKey("Software\\Microsoft\\Windows\\CurrentVersion\\Explorer\\FileExts\\" & sExt)
         If oRegKey IsNot Nothing Then
             oRegKey.DeleteSubKeyTree("UserChoice", False)
+            oRegKey.Close()
         End If
 
         Registry.CurrentUser.DeleteSubKeyTree("Software\\Microsoft\\Windows\\CurrentVersion\\Explorer\\FileExts\\" & sExt & "\\OpenWithList", False)
@@ -115,6 +116,7 @@ Public Class RegisterExtensions
                 oRegKey = Registry.CurrentUser.OpenSubKey(sKey, True)
                 If oRegKey Is Nothing Then
                     oRegKey = Registry.CurrentUser.CreateSubKey(sKey)
+                    If oRegKey IsNot Nothing Then oRegKey.Close()
                 Else
                     oRegKey.Close()
                 End If
@@ -275,6 +277,7 @@ Public Class RegisterExtensions
                 Dim oRegKey As Microsoft.Win32.RegistryKey = GetRegistryKey("Software\\Microsoft\\Windows\\CurrentVersion\\Explorer\\FileExts\\." & Strings.Right(oChk.Name, oChk.Name.Length - 4) & "\\OpenWithProgids")
                 If oRegKey IsNot Nothing Then
                     oRegKey.DeleteValue(sTypeName, False)
+                    oRegKey.Close()
                 End If
             End If
         Next
@@ -366,7 +369,7 @@ Public Class RegisterExtensions
         If gp IsNot Nothing Then
 
             ' Alpha follows Opacity so the border fades with the form.
-            Using p As New Pen(New Drawing2D.LinearGradientBrush(New Point(0, 0), New Point(Me.ClientRectangle.Width, Me.ClientRectangle.Height), Color.FromArgb(CInt(Me.Opacity * 255), 200, 0, 0), Color.FromArgb(CInt(Me.Opacity * 255), 28, 0, 0)), 4)
+            Using br As New Drawing2D.LinearGradientBrush(New Point(0, 0), New Point(Me.ClientRectangle.Width, Me.ClientRectangle.Height), Color.FromArgb(CInt(Me.Opacity * 255), 200, 0, 0), Color.FromArgb(CInt(Me.Opacity * 255), 28, 0, 0)), p As New Pen(br, 4)
                 e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
                 p.Alignment = Drawing2D.PenAlignment.Outset
                 e.Graphics.DrawPath(p, gp)
