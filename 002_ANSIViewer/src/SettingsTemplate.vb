@@ -236,7 +236,8 @@ Public Class SettingsTemplate
                 rk = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sKey, True)
                 If rk Is Nothing Then
                     rk = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sKey)
-                Else
+                End If
+                If rk IsNot Nothing Then
                     rk.Close()
                 End If
             Next
@@ -330,7 +331,7 @@ Public Class SettingsTemplate
 
 
         For Each p As ParameterInfo In methodParams
-            dn.Append("Name: " & p.Name & ", Type: " & p.ParameterType.ToString() & ", Value: " & p.Attributes.ToString & vbCrLf)
+            dn.Append("Name: " & p.Name & ", Type: " & p.ParameterType.ToString() & ", Value: " & If(p.Position < parameterValues.Length, Convert.ToString(parameterValues(p.Position)), "") & vbCrLf)
         Next
         Return dn.ToString
     End Function
