@@ -5,7 +5,7 @@ Namespace Global.Shell32
 ''' <summary>
 ''' Represents a Shell32.Folder
 ''' </summary>
-<ComImport(), Reflection.DefaultMember("Title"), Guid("BBCBDE60-C3FF-11CE-8350-444553540000")>
+<ComImport(), Reflection.DefaultMember("Title"), Guid("BBCBDE60-C3FF-11CE-8350-444553540000"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)>
 Public Interface Folder
     ''' <summary>
     ''' DispId 0 marks the default member, which matches the DefaultMember Title above.
