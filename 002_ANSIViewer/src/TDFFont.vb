@@ -561,9 +561,9 @@ Public Class TDFFont
             fh(2) = 0
             fh(3) = &HFF
             'TitleLen
-            fh(4) = CByte(.Title.Length)
+            fh(4) = CByte(Left(.Title, 12).Length)
             'Title
-            BinFunctions.UpdateByteArray(fh, BinFunctions.ConvertStringToByteArray(.Title, "ascii"), 5)
+            BinFunctions.UpdateByteArray(fh, BinFunctions.ConvertStringToByteArray(Left(.Title, 12), "ascii"), 5)
             'type
             fh(21) = .Type
             'spacing
