@@ -1548,7 +1548,7 @@ Imports System.Threading
             Exit Sub
         End If
         Dim key As Byte = 0
-        If e.KeyValue >= 65 And e.KeyValue <= 90 Or e.KeyValue >= 97 And e.KeyValue <= 122 Then
+        If e.KeyValue >= 65 And e.KeyValue <= 90 Then
             key = CByte(e.KeyValue)
             If e.Modifiers = Keys.Shift Or e.Modifiers = Keys.ShiftKey Then
             Else
