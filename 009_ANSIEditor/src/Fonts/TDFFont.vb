@@ -618,8 +618,8 @@ Namespace Fonts
         hd(1) = &HAA     '(85)
         hd(2) = &H0      'reserved
         hd(3) = &HFF    'reserved
-        hd(4) = CByte(Title.Length)             'name length
-        Bin.BinFunctions.UpdateByteArray(hd, Bin.BinFunctions.ConvertStringToByteArray(Title, "ascii"), 5)             'name
+        hd(4) = CByte(Left(Title, 16).Length)             'name length
+        Bin.BinFunctions.UpdateByteArray(hd, Bin.BinFunctions.ConvertStringToByteArray(Left(Title, 16), "ascii"), 5)             'name
         hd(21) = CType(Type, Byte)             'Type = 0 ->Outline-font, 1 -> Block-font, 2 -> Color-font
         ' The header stores the letter spacing plus one.
         hd(22) = CByte(Tabs + 1)             'TDFFonts IS A HYBRID OF 0 AND 1
