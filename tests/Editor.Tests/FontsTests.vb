@@ -218,6 +218,17 @@ Public Class FontsTests
     End Sub
 
     <Fact>
+    Public Sub TheDraw_ATitleLongerThanTheNameFieldIsCutOnExport()
+        Dim tdf As New TDFFont(ImportTdf(TdfFile("long.tdf", TdfFont("LONG", Glyphs))).AFNTList(0))
+        tdf.Title = "ABCDEFGHIJKLMNOPQRST"
+        Dim sFile As String = Path.Combine(sDir, "longout.tdf")
+        File.WriteAllBytes(sFile, tdf.toByteArray)
+        Dim back As AnsiFont = ImportTdf(sFile).AFNTList(0)
+        Assert.Equal("ABCDEFGHIJKLMNOP", back.Name)
+        Assert.Equal(2, back.Characters(AscW("A"c) - 33).MaxWidth)
+    End Sub
+
+    <Fact>
     Public Sub FontIndex_AFontIsAddedFoundAndDeleted()
         Dim ate As New ATEFont(ImportTdf(TdfFile("idx.tdf", TdfFont("INDEXED", Glyphs))).AFNTList(0))
         Dim id As Integer = FntMgr.UpdateAteFont(ate)
