@@ -1582,8 +1582,8 @@ Ende:
                         oChar.Clone(outChar)
                     Next
                 End If
-                If opt = eANSIOption.Home And iOzLineNum < 25 Then
-                    lTArr.AddRange(BinFunctions.StringToByteArray(Chr(27) & "[" & (iOzLineNum + 1).ToString & ";1H"))
+                If opt = eANSIOption.Home And iOzLineNum < 24 Then
+                    lTArr.AddRange(BinFunctions.StringToByteArray(Chr(27) & "[" & (iOzLineNum + 2).ToString & ";1H"))
                 ElseIf iLposXX <> maxRow Then
                     ' CR LF ends each line, and the loader ignores CR, so it reads as one line
                     ' break. A row ending in column 80 wraps by itself and gets none.
