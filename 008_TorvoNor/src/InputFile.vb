@@ -149,7 +149,7 @@ Public Class InputFile
         End Set
     End Property
 
-    <DefaultValue("All Files (*.*)|*.*")> _
+    <DefaultValue("Text Files (*.TXT;*.NFO;*.ME)|*.TXT;*.NFO;*.ME|All Files (*.*)|*.*")> _
     <Category("File Dialog")> _
     Public Property Filter As String
         Get
@@ -324,8 +324,12 @@ Public Class InputFile
     Protected Overrides Sub OnParentChanged(e As EventArgs)
         ' The button is a sibling in the parent's Controls, so it can only be added once a parent
         ' exists.
+        If Not _button Is Nothing AndAlso Not _button.Parent Is Nothing Then
+            _button.Parent.Controls.Remove(_button)
+        End If
         If Not Parent Is Nothing Then
             Me.Parent.Controls.Add(_button)
+            RemoveHandler _button.Click, AddressOf Me.OnButtonClick
             AddHandler _button.Click, AddressOf Me.OnButtonClick
             setControlsPosition()
         End If
@@ -377,7 +381,7 @@ Public Class InputFile
         If Not Me.Text = "" Then
             ' The dialog is seeded only when the folder in Text exists; otherwise it keeps its
             ' previous folder and file name.
-            If Directory.Exists(Path.GetDirectoryName(Me.Text)) Then
+            If Me.Text.IndexOfAny(Path.GetInvalidPathChars()) < 0 AndAlso Directory.Exists(Path.GetDirectoryName(Me.Text)) Then
                 _OpenFileDialog.InitialDirectory = Path.GetDirectoryName(Me.Text)
                 _OpenFileDialog.FileName = Path.GetFileName(Me.Text)
             End If
