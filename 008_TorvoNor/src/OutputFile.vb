@@ -288,11 +288,15 @@ Public Class OutputFile
 #End Region
 
     Protected Overrides Sub OnParentChanged(ByVal e As System.EventArgs)
+        If _button IsNot Nothing AndAlso _button.Parent IsNot Nothing Then
+            _button.Parent.Controls.Remove(_button)
+        End If
         If Parent IsNot Nothing Then
             ' The button is added to the parent's Controls, not to this control. Its position is
             ' therefore in parent coordinates, and it does not follow this control's visibility on
             ' its own.
             Parent.Controls.Add(_button)
+            RemoveHandler _button.Click, AddressOf OnButtonClick
             AddHandler _button.Click, AddressOf OnButtonClick
             setControlsPosition()
         End If
