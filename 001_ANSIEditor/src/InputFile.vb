@@ -307,6 +307,9 @@ Public Partial Class InputFile
 #End Region
 
     Protected Overrides Sub OnParentChanged(ByVal e As EventArgs)
+        If Not _button Is Nothing AndAlso Not _button.Parent Is Nothing Then
+            _button.Parent.Controls.Remove(_button)
+        End If
         If Not Parent Is Nothing Then
             ' Added to the parent's collection rather than this control's, so the button can lie
             ' beyond this control's bounds.
