@@ -82,7 +82,7 @@ Public Module GlobalSupport_Files
                         ' Splits the path for numbering. For example, "C:\out\pic.png" gives
                         ' sStrNam "C:\out", sStrName "pic" and sStrExt ".png".
                         sStrPat = IO.Path.GetFileNameWithoutExtension(OutFileName) & IO.Path.GetExtension(OutFileName)
-                        sStrNam = Left(OutFileName, Len(OutFileName) - Len(sStrPat) - 1)
+                        sStrNam = Left(OutFileName, Math.Max(0, Len(OutFileName) - Len(sStrPat) - 1))
                         sStrExt = IO.Path.GetExtension(OutFileName)
                         sStrName = Left(sStrPat, Len(sStrPat) - Len(sStrExt))
                         iNameCnt = 1
@@ -186,14 +186,18 @@ Public Module GlobalSupport_Files
                             Case Else
                                 Throw New Exception
                         End Select
-                        img2.Save(OutFileName, fte)
+                        Try
+                            img2.Save(OutFileName, fte)
+                        Finally
+                            If bCreateThumbs Then img2.Dispose()
+                        End Try
                     ElseIf TypeOf (sStr) Is Byte() Then
                         Dim iArrLen As Long = sStr.Length
                         ' CreateNew fails if the file is present, so this relies on the earlier
                         ' branches having deleted, moved or renamed around any existing file.
-                        Dim fsOutStream As New FileStream(OutFileName, FileMode.CreateNew, FileAccess.Write)
-                        fsOutStream.Write(sStr, 0, iArrLen)
-                        fsOutStream.Close()
+                        Using fsOutStream As New FileStream(OutFileName, FileMode.CreateNew, FileAccess.Write)
+                            fsOutStream.Write(sStr, 0, iArrLen)
+                        End Using
                     Else
                         Throw New Exception()
                     End If
