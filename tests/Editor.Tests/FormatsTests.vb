@@ -127,6 +127,27 @@ Public Class FormatsTests
     End Sub
 
     <Fact>
+    Public Sub AutoRenameWorksForABareFileName()
+        Dim sOld As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = sDir
+        Try
+            SamplePage().SaveToFile("bare.ans", 0, True)
+            Dim r As String() = SamplePage().SaveToFile("bare.ans", 2, False)
+            Assert.Equal({"6", "bare(2).ans"}, {r(0), r(1)})
+            Assert.True(File.Exists(F("bare(2).ans")))
+        Finally
+            Environment.CurrentDirectory = sOld
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnsiWithTheHomeOptionOpensAgainTheSame()
+        Dim p As Page = FullRowsPage()
+        File.WriteAllBytes(F("home.ans"), p.Scr.toANS(eANSIOption.Home))
+        AssertSameCells(p, Open(F("home.ans")))
+    End Sub
+
+    <Fact>
     Public Sub TextWithEscapeCodesOpensAsAnsi()
         File.WriteAllText(F("esc.txt"), Chr(27) & "[1;33mAB")
         Dim p As Page = Open(F("esc.txt"))
