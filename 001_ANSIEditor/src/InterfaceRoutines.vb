@@ -174,7 +174,7 @@ Public Module InterfaceRoutines
 
     ''' <summary>
     ''' Re-applies the Default, Active or Disabled image when Enabled changes; a checked radio
-    ''' button shows Default or Active until Checked changes again.
+    ''' button gets its Checked image back when enabled.
     ''' </summary>
     Public Sub BtnMouseEnabledUpd(sender As System.Object, e As System.EventArgs)
         If TypeOf (sender) Is Button Then
@@ -188,7 +188,9 @@ Public Module InterfaceRoutines
                 DirectCast(sender, Button).BackgroundImage = DirectCast(DirectCast(sender, Button).Tag, BtnImgs).DisabledImage
             End If
         ElseIf TypeOf (sender) Is RadioButton Then
-            If DirectCast(sender, RadioButton).Enabled Then
+            If DirectCast(sender, RadioButton).Enabled And DirectCast(sender, RadioButton).Checked Then
+                DirectCast(sender, RadioButton).BackgroundImage = DirectCast(DirectCast(sender, RadioButton).Tag, BtnImgs).CheckedImage
+            ElseIf DirectCast(sender, RadioButton).Enabled Then
                 If DirectCast(sender, RadioButton).TextImageRelation = TextImageRelation.ImageAboveText Then
                     DirectCast(sender, RadioButton).BackgroundImage = DirectCast(DirectCast(sender, RadioButton).Tag, BtnImgs).ActiveImage
                 Else
