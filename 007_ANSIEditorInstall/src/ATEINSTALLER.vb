@@ -498,8 +498,11 @@ Imports IWshRuntimeLibrary
             Dim rk As Microsoft.Win32.RegistryKey
             rk = GetRegistryKey(sSubKey)
             If Not (rk Is Nothing) Then
-                rk.SetValue(n, CStr(v))
-                rk.Close()
+                Try
+                    rk.SetValue(n, CStr(v))
+                Finally
+                    rk.Close()
+                End Try
             End If
 
         Catch ex As Exception
@@ -547,6 +550,7 @@ Imports IWshRuntimeLibrary
                 rk = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sKey, True)
                 If rk Is Nothing Then
                     rk = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sKey)
+                    If Not rk Is Nothing Then rk.Close()
                 Else
                     rk.Close()
                 End If
