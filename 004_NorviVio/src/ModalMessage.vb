@@ -274,7 +274,12 @@ Public Class ModalMessage
         Else
             pth = PathPointsStringToGraphicsPath(PathPoints)
         End If
-        If pth IsNot Nothing Then Me.Region = New Region(pth)
+        If pth IsNot Nothing Then
+            Dim oldRegion As Region = Me.Region
+            Me.Region = New Region(pth)
+            If oldRegion IsNot Nothing Then oldRegion.Dispose()
+            pth.Dispose()
+        End If
     End Sub
 
     Public Sub DrawFormBorder(ByVal e As PaintEventArgs, Optional ByVal PathPoints As String = "")
@@ -287,7 +292,7 @@ Public Class ModalMessage
         If pth IsNot Nothing Then
             ' The border alpha follows Opacity; 0.95 × 255 = 242.25 becomes 242. The 4 px pen is
             ' centred on the path, so half of it falls outside the Region.
-            Using pen As New Pen(New LinearGradientBrush(New Point(2, 2), New Point(Me.ClientRectangle.Width - 4, Me.ClientRectangle.Height - 4), Color.FromArgb(CInt(Me.Opacity * 255), 200, 0, 0), Color.FromArgb(CInt(Me.Opacity * 255), 28, 0, 0)), 4)
+            Using br As New LinearGradientBrush(New Point(2, 2), New Point(Me.ClientRectangle.Width - 4, Me.ClientRectangle.Height - 4), Color.FromArgb(CInt(Me.Opacity * 255), 200, 0, 0), Color.FromArgb(CInt(Me.Opacity * 255), 28, 0, 0)), pen As New Pen(br, 4)
                 e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
                 e.Graphics.DrawPath(pen, pth)
                 pen.Dispose()
