@@ -88,7 +88,7 @@ Partial Public Class SpecialButton
             g.FillRectangle(pgb, rgv)
             pgb.Dispose()
         End Using
-        gp.Dispose()
+        gp2.Dispose()
 
         ' The solid core is inset by a second band, leaving two bands of gradient around it.
         Dim rInner = New Rectangle(rgv.X + iSizeW, rgv.Y + iSizeH, rgv.Width - iSizeW * 2, rgv.Height - iSizeH * 2)
@@ -185,10 +185,10 @@ Partial Public Class SpecialButton
 
         ' iSize is a twentieth of the shorter side, clamped to 1..3. A 100x30 button gives 2. The
         ' light tone is capped at 254.
-        Using lightPen As New Pen(New SolidBrush(Color.FromArgb(c.A,
+        Using lightPen As New Pen(Color.FromArgb(c.A,
                                                            Math.Min(254, c.R + dr),
                                                            Math.Min(254, c.G + dg),
-                                                           Math.Min(254, c.B + db))), iSize)
+                                                           Math.Min(254, c.B + db)), iSize)
             ' With centred pens, lines on r's edges spread iSize/2 past them. Lines at X+Width or
             ' Y+Height fall outside r's last pixel row or column.
             lightPen.Alignment = Drawing2D.PenAlignment.Center
@@ -231,10 +231,10 @@ Partial Public Class SpecialButton
 
         ' The dark tone is drawn after the light one, so it wins wherever the two overlap at
         ' corners. Its floor of 1 keeps every channel above pure black.
-        Using darkPen As New Pen(New SolidBrush(Color.FromArgb(c.A,
+        Using darkPen As New Pen(Color.FromArgb(c.A,
                                                            Math.Max(1, c.R - dba),
                                                            Math.Max(1, c.G - dga),
-                                                           Math.Max(1, c.B - dbb))), iSize)
+                                                           Math.Max(1, c.B - dbb)), iSize)
             darkPen.Alignment = Drawing2D.PenAlignment.Center
             Select Case _lsp
                 Case eLightSourcePosition.TopLeft
