@@ -65,7 +65,7 @@ Partial Public Class SpecialButton
         Select Case myLightSourcePosition
             Case eLightSourcePosition.TopLeft, eLightSourcePosition.TopRight
 
-                Using p4 As New Pen(New SolidBrush(LghtX4), edge)
+                Using p4 As New Pen(LghtX4, edge)
                     'Top
                     p4.Alignment = PenAlignment.Center
                     ' With center alignment, half the pen width falls outside r on this outer
@@ -73,24 +73,24 @@ Partial Public Class SpecialButton
                     g.DrawLine(p4, New Point(r.X, r.Y), New Point(r.X + r.Width, r.Y))
                     p4.Dispose()
                 End Using
-                Using p3 As New Pen(New SolidBrush(LghtX3), edge)
+                Using p3 As New Pen(LghtX3, edge)
                     p3.Alignment = PenAlignment.Center
                     g.DrawLine(p3, New Point(r.X + edge, r.Y + edge), New Point(r.X + r.Width - edge, r.Y + edge))
                 End Using
-                Using p2 As New Pen(New SolidBrush(LghtX2), edge)
+                Using p2 As New Pen(LghtX2, edge)
                     p2.Alignment = PenAlignment.Center
                     g.DrawLine(p2, New Point(r.X + 2 * edge, r.Y + 2 * edge), New Point(r.X + r.Width - 2 * edge, r.Y + 2 * edge))
                 End Using
-                Using p1 As New Pen(New SolidBrush(DkShdw2), edge)
+                Using p1 As New Pen(DkShdw2, edge)
                     'Bottom
                     p1.Alignment = PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + 2 * edge, r.Y + r.Height - 2 * edge), New Point(r.X + r.Width - 2 * edge, r.Y + r.Height - 2 * edge))
                 End Using
-                Using p2 As New Pen(New SolidBrush(DkShdw3), edge)
+                Using p2 As New Pen(DkShdw3, edge)
                     p2.Alignment = PenAlignment.Center
                     g.DrawLine(p2, New Point(r.X + edge, r.Y + r.Height - edge), New Point(r.X + r.Width - edge, r.Y + r.Height - edge))
                 End Using
-                Using p3 As New Pen(New SolidBrush(DkShdw4), edge)
+                Using p3 As New Pen(DkShdw4, edge)
                     p3.Alignment = PenAlignment.Center
                     ' Drawn at r.Y + r.Height, one past the last pixel row of r, so most of this
                     ' line lies below r.
@@ -99,30 +99,30 @@ Partial Public Class SpecialButton
 
             Case eLightSourcePosition.BottomLeft, eLightSourcePosition.BottomRight
                 '2nd type
-                Using p4 As New Pen(New SolidBrush(LghtX4), edge)
+                Using p4 As New Pen(LghtX4, edge)
                     p4.Alignment = PenAlignment.Center
                     ' With the light below, the bright set moves to the bottom and the shadow set
                     ' to the top.
                     g.DrawLine(p4, New Point(r.X, r.Y + r.Height), New Point(r.X + r.Width, r.Y + r.Height))
                     p4.Dispose()
                 End Using
-                Using p3 As New Pen(New SolidBrush(LghtX3), edge)
+                Using p3 As New Pen(LghtX3, edge)
                     p3.Alignment = PenAlignment.Center
                     g.DrawLine(p3, New Point(r.X + edge, r.Y + r.Height - edge), New Point(r.X + r.Width - edge, r.Y + r.Height - edge))
                 End Using
-                Using p2 As New Pen(New SolidBrush(LghtX2), edge)
+                Using p2 As New Pen(LghtX2, edge)
                     p2.Alignment = PenAlignment.Center
                     g.DrawLine(p2, New Point(r.X + 2 * edge, r.Y + r.Height - 2 * edge), New Point(r.X + r.Width - 2 * edge, r.Y + r.Height - 2 * edge))
                 End Using
-                Using p1 As New Pen(New SolidBrush(DkShdw2), edge)
+                Using p1 As New Pen(DkShdw2, edge)
                     p1.Alignment = PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + 2 * edge, r.Y + 2 * edge), New Point(r.X + r.Width - 2 * edge, r.Y + 2 * edge))
                 End Using
-                Using p2 As New Pen(New SolidBrush(DkShdw3), edge)
+                Using p2 As New Pen(DkShdw3, edge)
                     p2.Alignment = PenAlignment.Center
                     g.DrawLine(p2, New Point(r.X + edge, r.Y + edge), New Point(r.X + r.Width - edge, r.Y + edge))
                 End Using
-                Using p3 As New Pen(New SolidBrush(DkShdw4), edge)
+                Using p3 As New Pen(DkShdw4, edge)
                     p3.Alignment = PenAlignment.Center
                     g.DrawLine(p3, New Point(r.X, r.Y), New Point(r.X + r.Width, r.Y))
                 End Using
@@ -132,58 +132,58 @@ Partial Public Class SpecialButton
         ' of the Select above.
         Select Case myLightSourcePosition
             Case eLightSourcePosition.TopLeft, eLightSourcePosition.BottomLeft
-                Using p1 As New Pen(New SolidBrush(LghtX4), edge)
+                Using p1 As New Pen(LghtX4, edge)
                     p1.Alignment = PenAlignment.Center
                     'Left
                     g.DrawLine(p1, New Point(r.X, r.Y), New Point(r.X, r.Y + r.Height))
                 End Using
-                Using p2 As New Pen(New SolidBrush(LghtX3), edge)
+                Using p2 As New Pen(LghtX3, edge)
                     p2.Alignment = PenAlignment.Center
                     g.DrawLine(p2, New Point(r.X + edge, r.Y + edge), New Point(r.X + edge, r.Y + r.Height - edge))
                 End Using
-                Using p3 As New Pen(New SolidBrush(LghtX2), edge)
+                Using p3 As New Pen(LghtX2, edge)
                     p3.Alignment = PenAlignment.Center
                     g.DrawLine(p3, New Point(r.X + 2 * edge, r.Y + 2 * edge), New Point(r.X + 2 * edge, r.Y + r.Height - 2 * edge))
                 End Using
-                Using p1 As New Pen(New SolidBrush(DkShdw2), edge)
+                Using p1 As New Pen(DkShdw2, edge)
                     'RIGHT
                     p1.Alignment = PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + r.Width - 2 * edge, r.Y + 2 * edge), New Point(r.X + r.Width - 2 * edge, r.Y + r.Height - edge))
                 End Using
-                Using p2 As New Pen(New SolidBrush(DkShdw3), edge)
+                Using p2 As New Pen(DkShdw3, edge)
                     p2.Alignment = PenAlignment.Center
                     g.DrawLine(p2, New Point(r.X + r.Width - edge, r.Y + edge), New Point(r.X + r.Width - edge, r.Y + r.Height - edge))
                 End Using
-                Using p3 As New Pen(New SolidBrush(DkShdw4), edge)
+                Using p3 As New Pen(DkShdw4, edge)
                     p3.Alignment = PenAlignment.Center
                     g.DrawLine(p3, New Point(r.X + r.Width, r.Y), New Point(r.X + r.Width, r.Y + r.Height))
                 End Using
 
             Case eLightSourcePosition.TopRight, eLightSourcePosition.BottomRight
 
-                Using p1 As New Pen(New SolidBrush(LghtX4), edge)
+                Using p1 As New Pen(LghtX4, edge)
                     p1.Alignment = PenAlignment.Center
                     'RIGHT
                     g.DrawLine(p1, New Point(r.X + r.Width, r.Y), New Point(r.X + r.Width, r.Y + r.Height))
                 End Using
-                Using p2 As New Pen(New SolidBrush(LghtX3), edge)
+                Using p2 As New Pen(LghtX3, edge)
                     p2.Alignment = PenAlignment.Center
                     g.DrawLine(p2, New Point(r.X + r.Width - edge, r.Y + edge), New Point(r.X + r.Width - edge, r.Y + r.Height - edge))
                 End Using
-                Using p3 As New Pen(New SolidBrush(LghtX2), edge)
+                Using p3 As New Pen(LghtX2, edge)
                     p3.Alignment = PenAlignment.Center
                     g.DrawLine(p3, New Point(r.X + r.Width - 2 * edge, r.Y + 2 * edge), New Point(r.X + r.Width - 2 * edge, r.Y + r.Height - 2 * edge))
                 End Using
-                Using p1 As New Pen(New SolidBrush(DkShdw2), edge)
+                Using p1 As New Pen(DkShdw2, edge)
                     'LEFT
                     p1.Alignment = PenAlignment.Center
                     g.DrawLine(p1, New Point(r.X + 2 * edge, r.Y + 2 * edge), New Point(r.X + 2 * edge, r.Y + r.Height - 2 * edge))
                 End Using
-                Using p2 As New Pen(New SolidBrush(DkShdw3), edge)
+                Using p2 As New Pen(DkShdw3, edge)
                     p2.Alignment = PenAlignment.Center
                     g.DrawLine(p2, New Point(r.X + edge, r.Y + edge), New Point(r.X + edge, r.Y + r.Height - edge))
                 End Using
-                Using p3 As New Pen(New SolidBrush(DkShdw4), edge)
+                Using p3 As New Pen(DkShdw4, edge)
                     p3.Alignment = PenAlignment.Center
                     g.DrawLine(p3, New Point(r.X, r.Y), New Point(r.X, r.Y + r.Height))
                 End Using
@@ -312,6 +312,7 @@ Label1:
                 p.Alignment = Drawing2D.PenAlignment.Inset
                 e.Graphics.DrawPath(p, gp)
             End If
+            gp.Dispose()
 
         Catch ex As Exception
         End Try
@@ -400,7 +401,9 @@ Label1:
 
         If p IsNot Nothing Then
             g.DrawPath(p, GPath)
+            p.Dispose()
         End If
+        GPath.Dispose()
     End Sub
 #End Region
 
