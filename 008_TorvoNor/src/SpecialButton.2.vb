@@ -128,7 +128,9 @@ Partial Public Class SpecialButton
 
         ' Paints at once instead of waiting for the queued Invalidate. This needs the window
         ' handle to exist.
-        OnPaint(New PaintEventArgs(Graphics.FromHwnd(Handle), ClientRectangle))
+        Using g As Graphics = Graphics.FromHwnd(Handle)
+            OnPaint(New PaintEventArgs(g, ClientRectangle))
+        End Using
 
     End Sub
 
@@ -138,7 +140,9 @@ Partial Public Class SpecialButton
         Height = Height
         GetPoints()
         Invalidate()
-        OnPaint(New PaintEventArgs(Graphics.FromHwnd(Handle), ClientRectangle))
+        Using g As Graphics = Graphics.FromHwnd(Handle)
+            OnPaint(New PaintEventArgs(g, ClientRectangle))
+        End Using
 
     End Sub
     Private Function DoubleToInt(value As Double) As Integer
@@ -173,7 +177,9 @@ Partial Public Class SpecialButton
                     _State = States.Clicked
                     GetPoints()
                     Invalidate()
-                    OnPaint(New PaintEventArgs(Graphics.FromHwnd(Handle), ClientRectangle))
+                    Using g As Graphics = Graphics.FromHwnd(Handle)
+                        OnPaint(New PaintEventArgs(g, ClientRectangle))
+                    End Using
                     OnClick(EventArgs.Empty)
                     ' Blocks the UI thread for 50 ms so the clicked look stays on screen before
                     ' OnMouseLeave runs.
@@ -184,7 +190,7 @@ Partial Public Class SpecialButton
                 End If
 
             End If
-        Catch ex As Exception
+        Catch ex As IndexOutOfRangeException
 
         End Try
         Return False
@@ -198,7 +204,9 @@ Partial Public Class SpecialButton
             _State = States.Clicked
             GetPoints()
             Invalidate()
-            OnPaint(New PaintEventArgs(Graphics.FromHwnd(Handle), ClientRectangle))
+            Using g As Graphics = Graphics.FromHwnd(Handle)
+                OnPaint(New PaintEventArgs(g, ClientRectangle))
+            End Using
             OnClick(EventArgs.Empty)
             Threading.Thread.Sleep(25)
             OnMouseLeave(EventArgs.Empty)
@@ -297,8 +305,9 @@ Partial Public Class SpecialButton
 
         ' The BackColor fill is drawn only while the background is not transparent.
         If bHasTransparentBackground = False Then
-            Dim b As New SolidBrush(BackColor)
-            pevent.Graphics.FillRectangle(b, pevent.ClipRectangle)
+            Using b As New SolidBrush(BackColor)
+                pevent.Graphics.FillRectangle(b, pevent.ClipRectangle)
+            End Using
         End If
 
 
@@ -329,8 +338,8 @@ Partial Public Class SpecialButton
     Private Sub CheckedBorder3DPaint(ByRef e As PaintEventArgs)
         ' Drawn only when Checked, _CheckedBorder3D and Enabled are all True.
         If Not (Checked And _CheckedBorder3D And Enabled) Then Exit Sub
-        Dim rect As Rectangle = e.ClipRectangle
-        ' The ring is a fixed 24x24, moved 2 pixels up and left of the clip rectangle. CenterPoint
+        Dim rect As Rectangle = ClientRectangle
+        ' The ring is a fixed 24x24, moved 2 pixels up and left of the control's corner. CenterPoint
         ' (12,12) is absolute, not relative to rect.
         rect.Size = New Point(24, 24)
         rect.Location = New Point(rect.Left - 2, rect.Top - 2)
@@ -357,6 +366,8 @@ Partial Public Class SpecialButton
         pthGrBrush.FocusScales = New PointF(0.5, 0.4)
         pthGrBrush.CenterPoint = New Point(12, 12)
         e.Graphics.FillPath(pthGrBrush, p)
+        pthGrBrush.Dispose()
+        p.Dispose()
 
     End Sub
 
@@ -367,7 +378,7 @@ Partial Public Class SpecialButton
         e.Graphics.CompositingMode = CompositingMode.SourceOver
 
         Dim p As GraphicsPath = Nothing
-        p = GetRoundedRectPath(e.ClipRectangle, 2)
+        p = GetRoundedRectPath(ClientRectangle, 2)
         p.CloseFigure()
         Dim pthGrBrush As New PathGradientBrush(p)
         Dim cG, cL, cD As Color
@@ -381,13 +392,15 @@ Partial Public Class SpecialButton
 
         pthGrBrush.SurroundColors = {cD}
         pthGrBrush.CenterColor = cL
-        pthGrBrush.CenterPoint = New Point(CInt((e.ClipRectangle.Width / 4) * 3), CInt((e.ClipRectangle.Height / 4) * 3))
+        pthGrBrush.CenterPoint = New Point(CInt((ClientRectangle.Width / 4) * 3), CInt((ClientRectangle.Height / 4) * 3))
         ' Two passes with different centres give a highlight at 3/4 width, 3/4 height and a second
         ' one at 4/5 width, 3/5 height.
         e.Graphics.FillPath(pthGrBrush, p)
         pthGrBrush.CenterColor = cG
-        pthGrBrush.CenterPoint = New Point(CInt((e.ClipRectangle.Width / 5) * 4), CInt((e.ClipRectangle.Height / 5) * 3))
+        pthGrBrush.CenterPoint = New Point(CInt((ClientRectangle.Width / 5) * 4), CInt((ClientRectangle.Height / 5) * 3))
         e.Graphics.FillPath(pthGrBrush, p)
+        pthGrBrush.Dispose()
+        p.Dispose()
 
     End Sub
 
