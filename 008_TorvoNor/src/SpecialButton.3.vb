@@ -57,9 +57,12 @@ Partial Public Class SpecialButton
                 e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
         End Select
 
-        Dim gpClip As GraphicsPath = GetRoundedRectPath(e.ClipRectangle, 1)
+        Dim gpClip As GraphicsPath = GetRoundedRectPath(ClientRectangle, 1)
         ' Everything painted after this is limited to this region.
-        e.Graphics.Clip = New Region(gpClip)
+        Using rgn As New Region(gpClip)
+            e.Graphics.Clip = rgn
+        End Using
+        gpClip.Dispose()
 
         Dim lgm As LinearGradientMode
         Select Case _GradientStyle
@@ -78,14 +81,14 @@ Partial Public Class SpecialButton
         End Select
 
         'Rectf
-        Dim lRect As New System.Drawing.RectangleF(0, 0, e.ClipRectangle.Width, e.ClipRectangle.Height)
+        Dim lRect As New System.Drawing.RectangleF(0, 0, ClientRectangle.Width, ClientRectangle.Height)
         Dim rect As RectangleF = AdjustRect(lRect, Me.Padding)
 
         Dim pengap As Integer = 2
         Dim pengap2 As Integer = 3
         Dim pengap3 As Integer = 4
         Dim penalign As System.Drawing.Drawing2D.PenAlignment = System.Drawing.Drawing2D.PenAlignment.Center
-        Dim lgBrush As Drawing2D.LinearGradientBrush
+        Dim lgBrush As Drawing2D.LinearGradientBrush = Nothing
         Dim colClr1, colClr2, colClr3 As Color
 
         ' check border
@@ -171,14 +174,14 @@ Partial Public Class SpecialButton
 
                             End If
                         Case ButtonStyles.ThreeLines3D
-                            ' 3D and simple glass styles use the clip rectangle, not the
+                            ' 3D and simple glass styles use the client rectangle, not the
                             ' padded rect. They take their color from the state's A color and
                             ' get no border pen or focus cue.
-                            DrawThreeLines3DBorder(e.Graphics, e.ClipRectangle, _NormalColorA, False, Nothing)
+                            DrawThreeLines3DBorder(e.Graphics, ClientRectangle, _NormalColorA, False, Nothing)
                         Case ButtonStyles.TwoPixelSingle3D
-                            DrawTwoPixelSingle3DBorder(e.Graphics, e.ClipRectangle, _NormalColorA, False, Nothing)
+                            DrawTwoPixelSingle3DBorder(e.Graphics, ClientRectangle, _NormalColorA, False, Nothing)
                         Case ButtonStyles.SimpleGlass
-                            DrawGlassBorder(e.Graphics, e.ClipRectangle, _NormalColorA, False)
+                            DrawGlassBorder(e.Graphics, ClientRectangle, _NormalColorA, False)
                     End Select
 
                 Case SpecialButton.States.MouseOver
@@ -228,16 +231,16 @@ Partial Public Class SpecialButton
 
                             End If
                         Case ButtonStyles.ThreeLines3D
-                            DrawThreeLines3DBorder(e.Graphics, e.ClipRectangle, _HoverColorA, False, Nothing)
+                            DrawThreeLines3DBorder(e.Graphics, ClientRectangle, _HoverColorA, False, Nothing)
                         Case ButtonStyles.TwoPixelSingle3D
-                            DrawTwoPixelSingle3DBorder(e.Graphics, e.ClipRectangle, _HoverColorA, False, Nothing)
+                            DrawTwoPixelSingle3DBorder(e.Graphics, ClientRectangle, _HoverColorA, False, Nothing)
                         Case ButtonStyles.SimpleGlass
-                            DrawGlassBorder(e.Graphics, e.ClipRectangle, _HoverColorA, False)
+                            DrawGlassBorder(e.Graphics, ClientRectangle, _HoverColorA, False)
                     End Select
 
                 Case SpecialButton.States.Clicked
                     If _GradientStyle = GradientStyles.None Then
-                        lgBrush = New Drawing2D.LinearGradientBrush(rect, _HoverColorA, _HoverColorA, lgm)
+                        lgBrush = New Drawing2D.LinearGradientBrush(rect, _ClickedColorA, _ClickedColorA, lgm)
                     Else
                         lgBrush = New Drawing2D.LinearGradientBrush(rect, _ClickedColorA, _ClickedColorB, lgm)
                     End If
@@ -254,11 +257,7 @@ Partial Public Class SpecialButton
                             ChromeEffectPaint(e)
                             If p2 IsNot Nothing Then e.Graphics.DrawRectangle(p2, RectF2Rect(rect))
                         Case ButtonStyles.Glass, ButtonStyles.Chrome, ButtonStyles.RoundedCorners
-                            ' Rounded styles in the Clicked state always fill from
-                            ' ClickedColorA to ClickedColorB, even when GradientStyle is None;
-                            ' lgBrush from above is not used here.
-                            Dim lb As LinearGradientBrush = New LinearGradientBrush(rect, _ClickedColorA, _ClickedColorB, lgm)
-                            DrawRoundRect(e, lb, p2, RectF2Rect(rect), False, _HoverBorderColor, True)
+                            DrawRoundRect(e, lgBrush, p2, RectF2Rect(rect), False, _HoverBorderColor, True)
                             If Me._ButtonStyle = ButtonStyles.Chrome Then
                                 e.Graphics.DrawImage(CType(resources.GetObject("chrome"), Image), RectF2Rect(rect), RectF2Rect(CType(resources.GetObject("chrome"), Image).GetBounds(GraphicsUnit.Pixel)), GraphicsUnit.Pixel)
                             ElseIf Me._ButtonStyle = ButtonStyles.Glass Then
@@ -268,11 +267,11 @@ Partial Public Class SpecialButton
 
 
                         Case ButtonStyles.ThreeLines3D
-                            DrawThreeLines3DBorder(e.Graphics, e.ClipRectangle, _ClickedColorA, False, Nothing)
+                            DrawThreeLines3DBorder(e.Graphics, ClientRectangle, _ClickedColorA, False, Nothing)
                         Case ButtonStyles.TwoPixelSingle3D
-                            DrawTwoPixelSingle3DBorder(e.Graphics, e.ClipRectangle, _ClickedColorA, False, Nothing)
+                            DrawTwoPixelSingle3DBorder(e.Graphics, ClientRectangle, _ClickedColorA, False, Nothing)
                         Case ButtonStyles.SimpleGlass
-                            DrawGlassBorder(e.Graphics, e.ClipRectangle, _ClickedColorA, False)
+                            DrawGlassBorder(e.Graphics, ClientRectangle, _ClickedColorA, False)
                     End Select
             End Select
 
@@ -317,12 +316,14 @@ Partial Public Class SpecialButton
                 Try
                     ''DROP SHADOW
                     If _TextDropShadow Then
-                        Dim cRect As Rectangle = e.ClipRectangle
-                        ' cRect is a copy of the clip rectangle, so the shadow is offset by
+                        Dim cRect As Rectangle = ClientRectangle
+                        ' cRect is a copy of the client rectangle, so the shadow is offset by
                         ' the size on both axes without moving the main text.
                         cRect.Offset(New Point(_TextDropShadowSize, _TextDropShadowSize))
                         ' The shadow is drawn before the main text so the text covers it.
-                        e.Graphics.DrawString(sText, MyBase.Font, New SolidBrush(_TextShadowColor), cRect, GetStringFormat(TextAlign))
+                        Using shb As New SolidBrush(_TextShadowColor)
+                            e.Graphics.DrawString(sText, MyBase.Font, shb, cRect, GetStringFormat(TextAlign))
+                        End Using
                         cRect.Offset(New Point(_TextDropShadowSize * (-1), _TextDropShadowSize * (-1)))
                     End If
                     ' On the enabled path the prefix underline is shown whether or not
@@ -354,8 +355,10 @@ Partial Public Class SpecialButton
                         Case States.MouseOver, States.Clicked
                             mClr = _HoverForeColor
                     End Select
-                    ' Text is laid out in the whole clip rectangle, not in the padded rect.
-                    e.Graphics.DrawString(sText, MyBase.Font, New SolidBrush(mClr), e.ClipRectangle, GetStringFormat(TextAlign))
+                    ' Text is laid out in the whole client rectangle, not in the padded rect.
+                    Using fb As New SolidBrush(mClr)
+                        e.Graphics.DrawString(sText, MyBase.Font, fb, ClientRectangle, GetStringFormat(TextAlign))
+                    End Using
 
 
                 Catch ex As Exception
@@ -392,11 +395,11 @@ Partial Public Class SpecialButton
                     End If
 
                 Case ButtonStyles.ThreeLines3D
-                    DrawThreeLines3DBorder(e.Graphics, e.ClipRectangle, _DisabledColorA, False, Nothing)
+                    DrawThreeLines3DBorder(e.Graphics, ClientRectangle, _DisabledColorA, False, Nothing)
                 Case ButtonStyles.TwoPixelSingle3D
-                    DrawTwoPixelSingle3DBorder(e.Graphics, e.ClipRectangle, _DisabledColorA, False, Nothing)
+                    DrawTwoPixelSingle3DBorder(e.Graphics, ClientRectangle, _DisabledColorA, False, Nothing)
                 Case ButtonStyles.SimpleGlass
-                    DrawGlassBorder(e.Graphics, e.ClipRectangle, _DisabledColorA, False)
+                    DrawGlassBorder(e.Graphics, ClientRectangle, _DisabledColorA, False)
             End Select
 
             If (sText.Length > 0) Or (Not (Img Is Nothing)) Or (Not (Me.BackImage Is Nothing)) Or ((_ControlStyle = eControlStyle.RadioButton) Or (_ControlStyle = eControlStyle.CheckBox)) And _Checked And Not (Me.CheckedImage Is Nothing) Then
@@ -434,21 +437,26 @@ Partial Public Class SpecialButton
                 Else
                     HotKeyFmt.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.None
                 End If
-                e.Graphics.DrawString(sText, MyBase.Font, New SolidBrush(_DisabledForeColor), e.ClipRectangle, GetStringFormat(TextAlign))
+                Using db As New SolidBrush(_DisabledForeColor)
+                    e.Graphics.DrawString(sText, MyBase.Font, db, ClientRectangle, GetStringFormat(TextAlign))
+                End Using
 
             End If
         End If
+        If lgBrush IsNot Nothing Then lgBrush.Dispose()
+        If p2 IsNot Nothing Then p2.Dispose()
         ' This uses Checked and Enabled, not _Checked and _Active. It is drawn last so it sits
         ' on top of fills, images and text.
         If (Me.Checked) And (_CheckedBorder3D) And (Me.Enabled) Then
-            Dim borderRect As System.Drawing.Rectangle = e.ClipRectangle
+            Dim borderRect As System.Drawing.Rectangle = ClientRectangle
             ' DrawRectangle covers Width + 1 by Height + 1 pixels, so shrinking by one keeps
-            ' the right and bottom edges inside the clip.
+            ' the right and bottom edges inside the control.
             borderRect.Width = borderRect.Width - 1
             borderRect.Height = borderRect.Height - 1
-            Dim lPen As New Pen(New SolidBrush(Color.Black), 2)
-            lPen.Alignment = PenAlignment.Center
-            e.Graphics.DrawRectangle(lPen, borderRect)
+            Using lPen As New Pen(Color.Black, 2)
+                lPen.Alignment = PenAlignment.Center
+                e.Graphics.DrawRectangle(lPen, borderRect)
+            End Using
         End If
     End Sub
 
