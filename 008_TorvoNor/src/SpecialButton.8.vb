@@ -80,7 +80,8 @@ Partial Public Class SpecialButton
         MyBase.OnKeyDown(kevent)
         If kevent.KeyCode = Keys.Enter Then
 
-            ' OnClick acts only when _State is already Clicked.
+            ' OnClick acts only when _State is Clicked, so it is set first.
+            _State = SpecialButton.States.Clicked
             OnClick(EventArgs.Empty)
             Invalidate()
         ElseIf kevent.KeyCode = Keys.Tab Then
