@@ -731,6 +731,9 @@ Partial Public Class SpecialButton
     Public Sub ResetNormalNormalColorA()
         NormalColorA = Color.FromArgb(255, 50, 50, 196)
     End Sub
+    Private Sub ResetNormalColorA()
+        ResetNormalNormalColorA()
+    End Sub
 
     <Category("Appearance")> _
     Public Property NormalColorB() As Color
@@ -749,6 +752,9 @@ Partial Public Class SpecialButton
 
     Public Sub ResetNormalNormalColorB()
         NormalColorB = Color.FromArgb(255, 96, 96, 255)
+    End Sub
+    Private Sub ResetNormalColorB()
+        ResetNormalNormalColorB()
     End Sub
 
     <Category("Appearance")> _
@@ -788,6 +794,9 @@ Partial Public Class SpecialButton
     Public Sub ResetHoverHoverColorA()
         HoverColorA = Color.FromArgb(255, 96, 96, 255)
     End Sub
+    Private Sub ResetHoverColorA()
+        ResetHoverHoverColorA()
+    End Sub
 
     <Category("Appearance")> _
     Public Property HoverColorB() As Color
@@ -806,6 +815,9 @@ Partial Public Class SpecialButton
 
     Public Sub ResetHoverHoverColorB()
         HoverColorB = Color.FromArgb(255, 50, 50, 196)
+    End Sub
+    Private Sub ResetHoverColorB()
+        ResetHoverHoverColorB()
     End Sub
 
     ''' <summary>
