@@ -52,6 +52,16 @@ Public Class SpecialButtonTests
     End Sub
 
     <Fact>
+    Public Sub APartialRepaintFillsTheUncoveredPartLikeTheWhole()
+        Dim b As New SpecialButton With {.Size = New Size(60, 30), .ButtonStyle = SpecialButton.ButtonStyles.Rectangle,
+            .GradientStyle = SpecialButton.GradientStyles.None, .Borderwidth = 0, .Text = "", .NormalColorA = Color.Red}
+        Using bmp As New Bitmap(60, 30), g = Graphics.FromImage(bmp)
+            Raise(b, "OnPaint", New PaintEventArgs(g, New Rectangle(30, 0, 30, 30)))
+            Assert.Equal(Color.Red.ToArgb(), bmp.GetPixel(45, 15).ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ImageListImageIsDrawnWhereImageAlignPutsIt()
         Dim red As New Bitmap(10, 10)
         Using g = Graphics.FromImage(red) : g.Clear(Color.Red) : End Using
@@ -130,6 +140,18 @@ Public Class SpecialButtonTests
         End Using
         b.Text = "Go&"
         Assert.False(CBool(processMnemonic.Invoke(b, New Object() {"g"c})))
+    End Sub
+
+    <Fact>
+    Public Sub EnterOnTheFocusedButtonClicksIt()
+        Dim b As New SpecialButton With {.DialogResult = DialogResult.Yes}
+        Dim clicks As Integer = 0
+        AddHandler b.Click, Sub() clicks += 1
+        Using f = Host(b)
+            Raise(b, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+            Assert.Equal(1, clicks)
+            Assert.Equal(DialogResult.Yes, f.DialogResult)
+        End Using
     End Sub
 
     <Fact>
