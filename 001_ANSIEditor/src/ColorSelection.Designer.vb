@@ -532,8 +532,8 @@ Partial Class ColorSelection
         Me.rFC6.ButtonStyle = TorvoNor.SpecialButton.ButtonStyles.RoundrRect
         Me.rFC6.CheckedBorder3D = True
         Me.rFC6.CheckedBorderColor = System.Drawing.Color.Yellow
-        Me.rFC6.CheckedColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.rFC6.CheckedColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rFC6.CheckedColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rFC6.CheckedColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rFC6.CheckedForeColor = System.Drawing.Color.Yellow
         Me.rFC6.CheckedImage = Nothing
         Me.rFC6.ClickedBorderColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(0, Byte), Integer))
@@ -550,8 +550,8 @@ Partial Class ColorSelection
         Me.rFC6.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.rFC6.ForeColor = System.Drawing.Color.White
         Me.rFC6.HoverBorderColor = System.Drawing.Color.White
-        Me.rFC6.HoverColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.rFC6.HoverColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rFC6.HoverColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rFC6.HoverColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rFC6.HoverForeColor = System.Drawing.Color.Yellow
         Me.rFC6.Image = Nothing
         Me.rFC6.Location = New System.Drawing.Point(192, 3)
@@ -1040,8 +1040,8 @@ Partial Class ColorSelection
         Me.rBC6.ButtonStyle = TorvoNor.SpecialButton.ButtonStyles.RoundrRect
         Me.rBC6.CheckedBorder3D = True
         Me.rBC6.CheckedBorderColor = System.Drawing.Color.Yellow
-        Me.rBC6.CheckedColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.rBC6.CheckedColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rBC6.CheckedColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rBC6.CheckedColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rBC6.CheckedForeColor = System.Drawing.Color.Yellow
         Me.rBC6.CheckedImage = Nothing
         Me.rBC6.ClickedBorderColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(0, Byte), Integer))
@@ -1058,8 +1058,8 @@ Partial Class ColorSelection
         Me.rBC6.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.rBC6.ForeColor = System.Drawing.Color.White
         Me.rBC6.HoverBorderColor = System.Drawing.Color.White
-        Me.rBC6.HoverColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.rBC6.HoverColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rBC6.HoverColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rBC6.HoverColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rBC6.HoverForeColor = System.Drawing.Color.Yellow
         Me.rBC6.Image = Nothing
         Me.rBC6.Location = New System.Drawing.Point(192, 3)
