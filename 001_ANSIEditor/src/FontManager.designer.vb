@@ -211,8 +211,8 @@ Partial Class FontManager
         Me.rFC6.Borderwidth = 4
         Me.rFC6.ButtonStyle = SpecialButton.ButtonStyles.Rectangle
         Me.rFC6.CheckedBorderColor = System.Drawing.Color.Transparent
-        Me.rFC6.CheckedColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.rFC6.CheckedColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rFC6.CheckedColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rFC6.CheckedColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rFC6.CheckedForeColor = System.Drawing.Color.Yellow
         Me.rFC6.CheckedImage = Nothing
         Me.rFC6.ClickedBorderColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(0, Byte), Integer))
@@ -229,8 +229,8 @@ Partial Class FontManager
         Me.rFC6.Font = New System.Drawing.Font("Arial Narrow", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.rFC6.ForeColor = System.Drawing.Color.White
         Me.rFC6.HoverBorderColor = System.Drawing.Color.White
-        Me.rFC6.HoverColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.rFC6.HoverColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rFC6.HoverColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rFC6.HoverColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rFC6.HoverForeColor = System.Drawing.Color.Yellow
         Me.rFC6.Image = Nothing
         Me.rFC6.Location = New System.Drawing.Point(2, 134)
@@ -595,8 +595,8 @@ Partial Class FontManager
         Me.rBC6.Borderwidth = 4
         Me.rBC6.ButtonStyle = SpecialButton.ButtonStyles.Rectangle
         Me.rBC6.CheckedBorderColor = System.Drawing.Color.Transparent
-        Me.rBC6.CheckedColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.rBC6.CheckedColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rBC6.CheckedColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rBC6.CheckedColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rBC6.CheckedForeColor = System.Drawing.Color.Yellow
         Me.rBC6.CheckedImage = Nothing
         Me.rBC6.ClickedBorderColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(0, Byte), Integer))
@@ -613,8 +613,8 @@ Partial Class FontManager
         Me.rBC6.Font = New System.Drawing.Font("Arial Narrow", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.rBC6.ForeColor = System.Drawing.Color.White
         Me.rBC6.HoverBorderColor = System.Drawing.Color.White
-        Me.rBC6.HoverColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.rBC6.HoverColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rBC6.HoverColorA = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.rBC6.HoverColorB = System.Drawing.Color.FromArgb(CType(CType(170, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.rBC6.HoverForeColor = System.Drawing.Color.Yellow
         Me.rBC6.Image = Nothing
         Me.rBC6.Location = New System.Drawing.Point(2, 134)
