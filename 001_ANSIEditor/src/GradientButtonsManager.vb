@@ -44,7 +44,7 @@ Public Class GradientButtonsManager
             If TypeOf Btn Is RadioButton Then
                 ' Only radio buttons get a checked image. It passes Color.Yellow and the button's
                 ' flat border size where the other images pass 0 and 1.
-                mybtnimgs.CheckedImage = InterfaceRoutines.CreateBGImageForControl(Btn, fromCol, toCol, Drawing2D.LinearGradientMode.Vertical, Color.Yellow.ToArgb, CType(Btn, RadioButton).FlatAppearance.BorderSize)
+                mybtnimgs.CheckedImage = InterfaceRoutines.CreateBGImageForControl(Btn, fromCol, toCol, Drawing2D.LinearGradientMode.Vertical, ColorTranslator.ToOle(Color.Yellow), CType(Btn, RadioButton).FlatAppearance.BorderSize)
             End If
             ' Every handler casts Tag to BtnImgs, so Tag must not be replaced afterwards. The
             ' caller's value is kept in OrgTag.
