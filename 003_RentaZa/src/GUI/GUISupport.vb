@@ -138,10 +138,15 @@ Public Module GUISupport
 
         Dim bmp As New Bitmap(cntrl.Width, cntrl.Height)
         Dim grpcntrl As Graphics = Graphics.FromImage(bmp)
-        grpcntrl.FillRectangle(New Drawing2D.LinearGradientBrush(New Rectangle(0, 0, cntrl.Width, cntrl.Height), fromcolor, tocolor, mode), New Rectangle(0, 0, cntrl.Width, cntrl.Height))
+        Using gb As New Drawing2D.LinearGradientBrush(New Rectangle(0, 0, cntrl.Width, cntrl.Height), fromcolor, tocolor, mode)
+            grpcntrl.FillRectangle(gb, New Rectangle(0, 0, cntrl.Width, cntrl.Height))
+        End Using
         ' BorderColor is an OLE color value, so 0 is black. Shrinking the rectangle by BorderWidth
         ' keeps the right and bottom edges inside the bitmap.
-        grpcntrl.DrawRectangle(New Pen(ColorTranslator.FromOle(CInt(BorderColor)), BorderWidth), New Rectangle(0, 0, cntrl.Width - BorderWidth, cntrl.Height - BorderWidth))
+        Using bp As New Pen(ColorTranslator.FromOle(CInt(BorderColor)), BorderWidth)
+            grpcntrl.DrawRectangle(bp, New Rectangle(0, 0, cntrl.Width - BorderWidth, cntrl.Height - BorderWidth))
+        End Using
+        grpcntrl.Dispose()
         Return bmp
     End Function
 
