@@ -26,8 +26,9 @@ Public Class RTFEditor
         ' An empty CurrentFile means the text has not been saved or opened yet, so a name is asked
         ' for first.
         If CurrentFile = "" Then
-            SaveFileDialog1.ShowDialog()
-            CurrentFile = SaveFileDialog1.FileName
+            If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                CurrentFile = SaveFileDialog1.FileName
+            End If
         End If
         ' Writes only when a name is known; an empty name leaves the file, the title and Changed
         ' untouched.
@@ -52,7 +53,11 @@ Public Class RTFEditor
             Dim result As DialogResult = OpenFileDialog1.ShowDialog()
             If result = Windows.Forms.DialogResult.OK AndAlso Not OpenFileDialog1.FileName = "" Then
                 CurrentFile = OpenFileDialog1.FileName
-                rt.LoadFile(CurrentFile)
+                If System.IO.Path.GetExtension(CurrentFile).ToLower() = ".txt" Then
+                    rt.LoadFile(CurrentFile, RichTextBoxStreamType.PlainText)
+                Else
+                    rt.LoadFile(CurrentFile)
+                End If
                 Me.Text = CurrentFile
                 ' Cleared after LoadFile, because loading raises TextChanged, which sets Changed
                 ' again.
@@ -67,8 +72,7 @@ Public Class RTFEditor
     Private Sub saveas()
         ' Pre-fills the dialog with the current path.
         SaveFileDialog1.FileName = CurrentFile
-        SaveFileDialog1.ShowDialog()
-        If Not SaveFileDialog1.FileName = "" Then
+        If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso Not SaveFileDialog1.FileName = "" Then
             CurrentFile = SaveFileDialog1.FileName
             rt.SaveFile(CurrentFile)
             Me.Text = CurrentFile
@@ -92,7 +96,8 @@ Public Class RTFEditor
         End If
     End Sub
     ''' <summary>
-    ''' Sets Canceled only on Cancel; callers must reset it to False first and check it afterwards.
+    ''' Sets Canceled on Cancel, or on Yes when the text is still unsaved; callers must reset it to
+    ''' False first and check it afterwards.
     ''' </summary>
     Private Sub AskToSave()
         If Changed Then
@@ -101,7 +106,7 @@ Public Class RTFEditor
                 saveas()
             End If
 
-            If r = MsgBoxResult.Cancel Then
+            If r = MsgBoxResult.Cancel Or (r = MsgBoxResult.Yes And Changed) Then
                 Canceled = True
             End If
         End If
@@ -329,6 +334,11 @@ Public Class RTFEditor
 
             Dim rectShade4 As New Rectangle(Me.Width - 3, 0, 3, Me.Height)
             e.Graphics.FillRectangle(hbShade2, rectShade4)
+            brushFront.Dispose()
+            hbShade.Dispose()
+            hbShade2.Dispose()
+            lingradb.Dispose()
+            sf.Dispose()
 
         End Sub
 
