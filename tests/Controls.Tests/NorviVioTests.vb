@@ -209,6 +209,35 @@ Public Class RTFEditorTests
     End Sub
 
     <Fact>
+    Public Sub NewKeepsTheTextWhenItsSaveAsIsCancelled()
+        Using ed As New RTFEditor
+            ed.Show()
+            Dim rt = Find(Of RichTextBox)(ed, "rt")
+            rt.Text = "not saved yet"
+            Dim dlg = GetType(RTFEditor).GetProperty("SaveFileDialog1", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ed)
+            ' A folder of its own, as in OpensTheFileChosenInTheOpenDialog.
+            Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+            CType(dlg, FileDialog).InitialDirectory = folder
+            ' Yes to "Do you want to save?", then Cancel in the Save As dialog, as a user answers them.
+            Dim answer As New Timer With {.Interval = 200}
+            AddHandler answer.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(w) w IsNot ed).ToArray()
+                                            If f.Text = "Save" Then
+                                                f.DialogResult = DialogResult.Yes
+                                            Else
+                                                f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Cancel").PerformClick()
+                                            End If
+                                        Next
+                                    End Sub
+            answer.Start()
+            Item(ed, "NewToolStripMenuItem").PerformClick()
+            answer.Stop()
+            Directory.Delete(folder, True)
+            Assert.Equal("not saved yet", rt.Text.TrimEnd())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CutCopyAndPasteGoThroughTheClipboard()
         Using ed As New RTFEditor
             ed.Show()

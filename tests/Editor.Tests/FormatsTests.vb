@@ -255,6 +255,31 @@ Public Class FormatsTests
     End Sub
 
     <Fact>
+    Public Sub SauceEditorRefusesAWidthTheRecordCannotHold()
+        Dim o As New SauceMeta With {.Title = "Old", .CreatedDate = "20240131", .TInfo1 = 80, .TInfo2 = 25}
+        Using ed As New SauceMetaEditor(o, F("x.ans"), 80, 25)
+            ed.Show()
+            Application.DoEvents()
+            CType(ed.Controls.Find("txtTinfo1", True)(0), TextBox).Text = "40000"
+            Dim btn As Control = ed.Controls.Find("btnSaveMeta", True)(0)
+            Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+            ' Save answers with its message about the field, and the dialog stays open.
+            Dim shown As String = ""
+            EditorHome.AnswerDialogs(Sub(f)
+                                         shown = f.Text
+                                         f.DialogResult = DialogResult.OK
+                                     End Sub,
+                                     Sub()
+                                         btn.GetType().GetMethod("OnMouseDown", flags).Invoke(btn, {New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0)})
+                                         btn.GetType().GetMethod("OnClick", flags).Invoke(btn, {EventArgs.Empty})
+                                     End Sub)
+            Assert.Equal("Invalid Input", shown)
+            Assert.NotEqual(DialogResult.OK, ed.DialogResult)
+        End Using
+        Assert.Equal(CShort(80), o.TInfo1)
+    End Sub
+
+    <Fact>
     Public Sub SauceRecordRulesAndBadRecords()
         Dim o As New SauceMeta With {.Title = "T", .TInfo1 = 80, .TInfo2 = 25}
         o.AddComment("a comment")
