@@ -516,7 +516,7 @@ Public Class ATEFont
             Dim ret As Bitmap = Nothing
             ret = CreateSmallPreviewImage()
             If ret IsNot Nothing Then
-                Return DirectCast(ret.Clone(), Bitmap)
+                Return ret
             Else
                 Return Nothing
             End If
