@@ -37,11 +37,13 @@ Namespace Fonts
                 Return _selFont
             End Get
             Set(value As Integer)
-                ' CurrFont is rebuilt only when the index changes, and no SelectedFontChanged is
-                ' raised here.
+                ' CurrFont, HardSpace and EndMarker are rebuilt only when the ID changes, and no
+                ' SelectedFontChanged is raised here.
                 If Not value.Equals(_selFont) Then
                     _selFont = value
                     CurrFont = New FntMgr.FontImgSet(lstFonts.ToList.Find(Function(x) x.FontID = value), _useAltColors)
+                    _Hardspace = CurrFont.Font.HardSpace
+                    _EndMarker = CurrFont.Font.EndMarker
                 End If
             End Set
         End Property
