@@ -5,7 +5,7 @@ Namespace Global.Shell32
 ''' Represents the Shell32 Shell object (Shell.Application), whose NameSpace opens a folder or a
 ''' zip file as a Folder.
 ''' </summary>
-<ComImport(), Guid("D8F015C0-C278-11CE-A49E-444553540000"), CoClass(GetType(ShellClass))>
+<ComImport(), Guid("D8F015C0-C278-11CE-A49E-444553540000"), CoClass(GetType(ShellClass)), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)>
 Public Interface Shell
     <DispId(&H60020002)>
     Function [NameSpace](<[In](), MarshalAs(UnmanagedType.Struct)> ByVal vDir As Object) As <MarshalAs(UnmanagedType.Interface)> Folder
