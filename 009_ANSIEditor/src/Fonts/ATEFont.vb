@@ -253,7 +253,7 @@ PrepareCharCache:
           bm = CreatePreviewImage()
         End SyncLock
         If bm IsNot Nothing Then
-          Return CType(bm.Clone, Bitmap)
+          Return bm
         End If
         Return Nothing
       End Get
@@ -263,7 +263,7 @@ PrepareCharCache:
         Dim bm As Bitmap = Nothing
         bm = CreateSmallPreviewImage()
         If bm IsNot Nothing Then
-          Return CType(bm.Clone, Bitmap)
+          Return bm
         End If
         Return Nothing
       End Get
@@ -319,8 +319,7 @@ PrepareCharCache:
       screen.Clear()
       screen = Nothing
 
-      If bm IsNot Nothing Then Return CType(bm.Clone, Bitmap)
-      Return Nothing
+      Return bm
 
     End Function
     Public Function CreateSmallPreviewImage(Optional ByVal sOutFileName As String = "",
@@ -348,8 +347,8 @@ PrepareCharCache:
       pbm = bm
       ' Scaled to a 480x60 thumbnail.
       bm = CType(ResizeImage(pbm, New Size(480, 60), True, System.Drawing.Drawing2D.SmoothingMode.Default, System.Drawing.Drawing2D.InterpolationMode.Default), Bitmap)
-      If bm IsNot Nothing Then Return CType(bm.Clone, Bitmap)
-      Return Nothing
+      If pbm IsNot Nothing AndAlso pbm IsNot bm Then pbm.Dispose()
+      Return bm
 
     End Function
     ''' <summary>
