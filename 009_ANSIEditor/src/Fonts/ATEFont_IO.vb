@@ -19,8 +19,8 @@ Namespace Fonts
       End Get
     End Property
     ''' <summary>
-    ''' Returns False when a read is already running, when ReadFile fails, or when parsing throws. A
-    ''' file whose tags or sizes don't match still returns True and leaves the font as it was.
+    ''' Returns False when a read is already running, when ReadFile fails, when parsing throws, or
+    ''' when the file's tags or sizes don't match, which leaves the font as it was.
     ''' </summary>
     Public Function ReadFontFile(sFile As String) As Boolean
 
@@ -100,7 +100,7 @@ Namespace Fonts
       End Try
 
       _Importing = False
-      Return True
+      Return Not LastErr
 
     End Function
     Private Sub ReadAFNTChunk(ByRef obin As BinFileReader)
@@ -158,7 +158,7 @@ Namespace Fonts
     ''' Reads CHAR chunks until a different tag appears. Each chunk is placed by its own character
     ''' code, so file order does not matter. A code below 33, a chunk for an undefined slot, or a
     ''' length that disagrees with the stored dimensions stops reading. Chunks already loaded are
-    ''' kept, and FontDataCreationCompleted is not raised.
+    ''' kept, FontDataCreationCompleted is not raised, and the read fails.
     ''' </summary>
     Private Sub ReadCHARChunks(ByRef oBin As BinFileReader)
       Dim hdr As String = oBin.ReadFixLenString(4)
@@ -236,6 +236,8 @@ Namespace Fonts
       End Try
       If Not done Then
         RaiseEvent FontDataCreationCompleted(Me, EventArgs.Empty)
+      Else
+        Throw New IO.InvalidDataException("Invalid CHAR chunk data.")
       End If
     End Sub
     Public Sub WriteFontFile(sFile As String)
@@ -280,6 +282,7 @@ Namespace Fonts
         Catch ioex As IOException
           Throw ioex
         Catch ex As Exception
+          Throw
         End Try
       End If
 
@@ -470,6 +473,7 @@ Namespace Fonts
       If Not fl = f.FullName Then
         Try
           IO.File.Delete(fl)
+          IO.Directory.Delete(IO.Path.GetDirectoryName(fl), True)
         Catch aex As AccessViolationException
 
         End Try
