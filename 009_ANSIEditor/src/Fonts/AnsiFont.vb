@@ -70,6 +70,7 @@ Namespace Fonts
                 End If
             Next
 
+            If targetFont.ListThumbImage IsNot Nothing Then targetFont.ListThumbImage.Dispose()
             targetFont = Nothing
         End Sub
         Public Function Clone() As AnsiFont
