@@ -78,7 +78,7 @@ Namespace Fonts
             Try
                 Dim bEof As Boolean = False
                 Dim btmp As Byte()
-                Dim f As IO.FileStream = New IO.FileStream(sFileName, IO.FileMode.Open, IO.FileAccess.Read)
+                Using f As IO.FileStream = New IO.FileStream(sFileName, IO.FileMode.Open, IO.FileAccess.Read)
                 Dim binLen As New Stopwatch
 
                 binLen.Start()
@@ -93,7 +93,7 @@ Namespace Fonts
 
                 Me.Clear()
 
-                Do Until bEof
+                Do Until bEof OrElse f.Position + 4 > f.Length
                     ReDim btmp(3)
                     f.Read(btmp, 0, btmp.Length)
                     Dim btmplen As Integer = ConvertHexToDec(ConvertByteArrayToHex(btmp))
@@ -113,8 +113,9 @@ Namespace Fonts
 
                 f.Close()
                 f.Dispose()
+                End Using
             Catch ex As Exception
-
+                Throw
             End Try
         End Sub
 
@@ -160,6 +161,7 @@ Namespace Fonts
                     f.Dispose()
                 Catch
                 End Try
+                Throw
             End Try
         End Sub
 
@@ -182,6 +184,8 @@ Namespace Fonts
                 Catch ex As Exception
                     Throw New IO.IOException("Unable to Delete Font from Collection")
                 End Try
+            Else
+                Me.RemoveAt(Idx)
             End If
         End Sub
         ''' <summary>
@@ -252,6 +256,7 @@ Namespace Fonts
                 Catch
                 End Try
                 If f IsNot Nothing Then f.Dispose()
+                Throw
             End Try
         End Sub
 
@@ -302,7 +307,7 @@ Namespace Fonts
         ''' <remarks></remarks>
         Public Function LoadSingleItem(sFileName As String) As AnsiFont
             Try
-                Dim f As IO.FileStream = New IO.FileStream(sFileName, IO.FileMode.Open, IO.FileAccess.Read)
+                Using f As IO.FileStream = New IO.FileStream(sFileName, IO.FileMode.Open, IO.FileAccess.Read)
                 Dim binLen As New Stopwatch
                 Dim btmp As Byte()
 
@@ -333,6 +338,7 @@ Namespace Fonts
                 f.Close()
                 f.Dispose()
                 Return CType(oFont, AnsiFont)
+                End Using
             Catch ex As Exception
                 Return Nothing
             End Try
