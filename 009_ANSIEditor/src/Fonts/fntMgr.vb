@@ -270,11 +270,14 @@ Public Class FntMgr
 
         With Me
             ' Order matters. The character sets are set first. CurrFont must exist before
-            ' Hardspace, EndMarker and InitFontCharBuffer read it. _selFont must name a loaded
-            ' font, because SystemFont dereferences the font set it is given.
+            ' Hardspace, EndMarker and InitFontCharBuffer read it. SystemFont dereferences the
+            ' font set it is given, so when _selFont names no loaded font the first font of
+            ' lstFonts is used.
             GlobalSupport_Variables.aCharSets = New CharacterFKeys(Me)
             GlobalSupport_Variables.aCharSets.SetChrs(GlobalSupport_Variables.oSettings.SelFont)
-            CurrFont = New SystemFont(FindFontCharSet(_selFont), _useAltColors)
+            Dim fntSel As FntMgr_FontCharSet = FindFontCharSet(_selFont)
+            If fntSel Is Nothing Then fntSel = lstFonts.FirstOrDefault()
+            CurrFont = New SystemFont(fntSel, _useAltColors)
 
             GlobalSupport_Variables.Hardspace = CurrFont.Font.HardSpace
             GlobalSupport_Variables.EndMarker = CurrFont.Font.EndMarker
@@ -1039,8 +1042,9 @@ Public Class FntMgr
 
             End If
 
-            ' sSmallSql is filled only on the update path.
-            If SmallUpdate Then sSql = sSmallSql
+            ' sSmallSql is filled only on the update path; an insert always names the image
+            ' columns.
+            If SmallUpdate And um = eDBUpdateMethod.Update Then sSql = sSmallSql
 
             Try
                 Using DBCmd As New SqlServerCe.SqlCeConnection("Data Source=" & IO.Path.Combine(GlobalSupport_Variables.oSettings.FontsCollectionPath, "ATE-FontIndex.sdf"))
@@ -1056,7 +1060,7 @@ Public Class FntMgr
                         sqlCmd.Parameters.Add("@fonttyp", ATE.FontType.ToString.ToUpper)
                         sqlCmd.Parameters.Add("@charlist", ATE.CharList)
                         ' The image parameters are added only when the statement names them.
-                        If Not SmallUpdate Then
+                        If Not SmallUpdate Or um = eDBUpdateMethod.Insert Then
                             sqlCmd.Parameters.Add("@smallpreview", mySmallImage)
                             sqlCmd.Parameters.Add("@previewimage", myPvwImage)
                         End If
