@@ -58,8 +58,8 @@ Public Class FontCharSetComparer
         ' and system sort as the same.
         If p1.FontName = p2.FontName AndAlso p1.FontWidth = p2.FontWidth AndAlso p1.FontHeight = p2.FontHeight AndAlso
                 p1.System = p2.System Then Return 0
-        ' System is compared as text, so system 10 sorts before system 2.
-        If p1.System <> p2.System Then Return p1.System.ToString.CompareTo(p2.System.ToString)
+        ' System is compared as a number, so system 2 sorts before system 10.
+        If p1.System <> p2.System Then Return p1.System.CompareTo(p2.System)
         ' A Nothing FontName in p1 throws here when p2 has a name; the default is an empty string.
         If p1.FontName <> p2.FontName Then Return p1.FontName.CompareTo(p2.FontName)
         If p1.FontWidth <> p2.FontWidth Then Return p1.FontWidth.CompareTo(p2.FontWidth)
