@@ -3,9 +3,9 @@ Public Class FntMgr_Systems
     Inherits Hashtable
 
     Public Sub AddItem(ByVal ID As Integer, ByVal Name As String, ByVal Img As Image)
-        Dim it As New ComputerSystem(Name, Img)
+        Dim it As New ComputerSystem(Name, Img, ID)
         ' The key is the ID as text, so lookups need "3", not 3. The stored ComputerSystem keeps
-        ' ID -1.
+        ' the given ID too.
         Me.Add(CStr(ID), it)
     End Sub
 
