@@ -56,13 +56,13 @@ Partial Public Module GlobalSupport_Media
             If Fnt.Characters(w).Defined Then
                 Chr = Fnt.Characters(w)
                 If ich = 0 Then ich = Chr.MaxHeight
-                If (iCurrX + cw + (Chr.MaxWidth * cw) + Fnt.LetterSpacing > iw - cw) Then
+                If (iCurrX + cw + (Chr.MaxWidth * cw) + (Fnt.LetterSpacing * cw) > iw - cw) Then
                     icw = icw + (ich + 1)
                     iCurrX = 0
                     ich = 0
                 End If
                 If ich < Chr.MaxHeight Then ich = Chr.MaxHeight
-                iCurrX = iCurrX + (chh + (Chr.MaxWidth * cw) + Fnt.LetterSpacing)
+                iCurrX = iCurrX + (cw + (Chr.MaxWidth * cw) + (Fnt.LetterSpacing * cw))
             End If
         Next
 
