@@ -53,7 +53,7 @@ Public Module StringExtensions
         If isReverse = True Then iRegexOptions = iRegexOptions Or RegexOptions.RightToLeft
 
         ' determine if the regex matches our required format
-        If Regex.IsMatch(ssearch, "/(.*)/([gmisw]{0,})", RegexOptions.IgnoreCase Or RegexOptions.Singleline) Then
+        If Regex.IsMatch(ssearch, "^/(.*)/([gmisw]{0,})", RegexOptions.IgnoreCase Or RegexOptions.Singleline) Then
             ' must be a regular expression
             bUseDotNetRegEx = True
 
@@ -119,10 +119,17 @@ Public Module StringExtensions
             ' The options combine the letters after the closing slash, RightToLeft for reverse
             ' searches, and IgnoreCase when iComp is Text even without an i option.
             Dim r As Regex = New Regex(ssearch, iRegexOptions)
-            ' The window runs from zero-based iStart - 1 to the end of sstr. iStart must be
-            ' between 1 and sstr.Length + 1, or Match throws. For example sstr "xxabc", iStart 2
-            ' and "/abc/" search "xabc" and return 3.
-            Dim rm As Match = r.Match(sstr, iStart - 1, sstr.Length - iStart + 1)
+            ' For Instr the window runs from zero-based iStart - 1 to the end of sstr. iStart must
+            ' be between 1 and sstr.Length + 1, or Match throws. For example sstr "xxabc", iStart
+            ' 2 and "/abc/" search "xabc" and return 3. For InstrRev it covers sstr up to iStart,
+            ' or all of it for -1.
+            Dim rm As Match
+            If isReverse Then
+                If iStart = -1 Then iStart = sstr.Length
+                rm = r.Match(sstr, 0, iStart)
+            Else
+                rm = r.Match(sstr, iStart - 1, sstr.Length - iStart + 1)
+            End If
 
             'VB Instr function works on one based integers so add 1
             If rm.Success Then
@@ -159,7 +166,7 @@ Public Module StringExtensions
         Dim cCount As Integer = 0
 
         ' determine if the regex matches our required format
-        If Regex.IsMatch(ssearch, "/(.*)/([gmisw]{0,})", RegexOptions.IgnoreCase Or RegexOptions.Singleline) Then
+        If Regex.IsMatch(ssearch, "^/(.*)/([gmisw]{0,})", RegexOptions.IgnoreCase Or RegexOptions.Singleline) Then
             ' must be a regular expression
             bUseDotNetRegEx = True
 
