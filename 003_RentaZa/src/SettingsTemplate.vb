@@ -270,7 +270,7 @@ Public Class SettingsTemplate
         For Each m_ParameterInfoItem In m_ParameterInfo
             m_StringBuilder.Append("Name: " & m_ParameterInfoItem.Name & ", Type: " & _
                                    m_ParameterInfoItem.ParameterType.ToString & ", Value: " & _
-                                   m_ParameterInfoItem.Attributes.ToString & vbCrLf)
+                                   If(m_ParameterInfoItem.Position < parameterValues.Length, Convert.ToString(parameterValues(m_ParameterInfoItem.Position)), "") & vbCrLf)
         Next
         GetCurrentClassAndMethod = m_StringBuilder.ToString
         Exit Function
