@@ -12,6 +12,12 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub StringExtensions_InstrRevSearchesARegexBackFromItsStart()
+        Assert.Equal(10, StringExtensions.InstrRev("Hello World", "/l/", -1, CompareMethod.Binary))
+        Assert.Equal(4, StringExtensions.InstrRev("Hello World", "/l/", 5, CompareMethod.Binary))
+    End Sub
+
+    <Fact>
     Public Sub FileSystemTreeAdapter_GivesSubfoldersAndParent()
         Dim root As New IO.DirectoryInfo(IO.Path.Combine(IO.Path.GetTempPath(), "rz_tree_" & Guid.NewGuid().ToString("N")))
         root.CreateSubdirectory("a")

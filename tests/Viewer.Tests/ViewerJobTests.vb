@@ -121,6 +121,20 @@ Public Class ViewerJobTests
     End Sub
 
     <Fact>
+    Public Sub SavedCodePageFontThatIsGone_GivesWayToALoadedFont()
+        f.Ui(
+            Sub()
+                Dim keep As Integer = Fonts.FntMgr.selFont
+                Try
+                    Dim fm As New Fonts.FntMgr(Nothing, 200)
+                    Assert.NotNull(Fonts.FntMgr.CurrFont.Font)
+                Finally
+                    Dim restore As New Fonts.FntMgr(Nothing, keep)
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PcxPicture_IsReadThroughFreeImage()
         f.Ui(
             Sub()
@@ -153,6 +167,19 @@ Public Class ViewerJobTests
                 Assert.True(mMediaControl.MediaIsInitialized)
                 f.Form.ResetCanvas()
                 Assert.False(mc.Visible)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AudioFile_KeepsTheVolumeSetOnTheMediaControl()
+        f.Ui(
+            Sub()
+                Dim mc As MediaControl = Field(Of MediaControl)(f.Form, "MediaControl1")
+                f.Form.SelectionChange(New CShItem(Path.Combine(f.Art, "sound.wav")))
+                Assert.True(WaitFor(Function() mc.Visible))
+                mc.Volume = 30
+                Assert.Equal(30, mc.Volume)
+                f.Form.ResetCanvas()
             End Sub)
     End Sub
 
