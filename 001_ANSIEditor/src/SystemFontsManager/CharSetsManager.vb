@@ -101,7 +101,8 @@ Public Class CharSetsManager
             Using rdr
                 Do While rdr.Read()
 
-                    iconImage = Bin.BinFunctions.ByteArrayToBitmap(rdr.Item("IconImage"))
+                    iconImage = Nothing
+                    If Not IsDBNull(rdr.Item("IconImage")) Then iconImage = Bin.BinFunctions.ByteArrayToBitmap(rdr.Item("IconImage"))
                     If Not iconImage Is Nothing Then
                         ' Every system gets an image under its ID key. A fallback icon is used
                         ' when the stored image is missing or unreadable, so the key used by the
@@ -249,7 +250,8 @@ Public Class CharSetsManager
                 Dim iconImage As Image
                 Do While rdr.Read()
                     If bFirstEntry Then
-                        iconImage = Bin.BinFunctions.ByteArrayToBitmap(rdr.Item("IconImage"))
+                        iconImage = Nothing
+                        If Not IsDBNull(rdr.Item("IconImage")) Then iconImage = Bin.BinFunctions.ByteArrayToBitmap(rdr.Item("IconImage"))
                         If iconImage Is Nothing Then
                             iconImage = My.Resources.icoNewFile
                         End If
@@ -278,7 +280,8 @@ Public Class CharSetsManager
                         nTypLev2 = New TreeNode
                         nTypLev2 = nDoc.Nodes.Add("st-" & rdr.Item("SubType") & "|" & rdr.Item("SubTypeName"), rdr.Item("SubTypeName"), "subt", "subt")
 
-                        iconImage = Bin.BinFunctions.ByteArrayToBitmap(rdr.Item("IconImage"))
+                        iconImage = Nothing
+                        If Not IsDBNull(rdr.Item("IconImage")) Then iconImage = Bin.BinFunctions.ByteArrayToBitmap(rdr.Item("IconImage"))
                         If iconImage Is Nothing Then iconImage = My.Resources.icoNewFile
                         ' Each system's icon is added once, when its first row is read.
                         oImages.Images.Add(rdr.Item("SystemName"), iconImage)
