@@ -1013,6 +1013,9 @@ Public Class CharSetsManager
                 'Copy the font file to the Codpagefonts directory
                 Dim fontFileName As String = txtCharsetFontFile.Text
                 Dim fntDestPath As String = Path.Combine(oSettings.CodePageFontsLocation, Path.GetFileName(txtCharsetFontFile.Text))
+                If InStr(fontFileName, "\") = 0 Then
+                    fontFileName = Path.Combine(oSettings.CodePageFontsLocation, fontFileName)
+                End If
                 Try
                     ' The overwrite flag replaces a file of the same name already in the fonts
                     ' folder.
