@@ -21,7 +21,7 @@ Public Module SystemFontsMgr
         Dim bArray() As Byte
         Dim dpos As Long
         Dim toBits As Boolean = True
-        Dim arraySize As Long = (EditFontWidth / 8) * EditFontHeight * EditFontNumChars + IIf(toBits, 6, 0)
+        Dim arraySize As Long = ((EditFontWidth + 7) \ 8) * EditFontHeight * EditFontNumChars + IIf(toBits, 6, 0)
         ReDim bArray(arraySize - 1)
 
         dpos = 0
@@ -57,6 +57,10 @@ Public Module SystemFontsMgr
                     End If
                     datapos += 1
                 Next
+                If curByte <> 8 Then
+                    bArray(dpos) = nbyte
+                    dpos += 1
+                End If
             Next
         Next
         IO.File.WriteAllBytes(sFile, bArray)
