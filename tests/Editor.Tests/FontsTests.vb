@@ -151,6 +151,28 @@ Public Class FontsTests
     End Sub
 
     <Fact>
+    Public Sub SystemFontManager_AGlyphResetToAnotherSizeHasOnePixelCellPerPixel()
+        Using ed As New SystemFontsManager.FntCharEditor(8, 16)
+            ed.Reset(8, 8)
+            Assert.Equal(64, ed.Controls.Find("fp", True)(0).Controls.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SystemFontManager_RedoAfterANewEditKeepsTheNewEdit()
+        Dim glyph(127) As Byte
+        glyph(0) = 1
+        Using ed As New SystemFontsManager.FntCharEditor(8, 16, glyph)
+            ed.FlipHorizontal()
+            ed.Undo()
+            ed.InsertRow()
+            Dim edited As Byte() = CType(ed.CharacterData.Clone, Byte())
+            ed.Redo()
+            Assert.Equal(edited, ed.CharacterData)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheDraw_ReadsEveryFontOfAFileAndRenamesADuplicate()
         Dim tdf As TDFFontFile = ImportTdf(TdfFile("two.tdf", TdfFont("BLOCKY", Glyphs), TdfFont("BLOCKY", Glyphs)))
         Assert.Equal(2, tdf.AFNTList.Count)
