@@ -214,7 +214,7 @@ Partial Public Class FileTypeANS
     Private _FontWidth As Integer = -1
     Private _FontHeight As Integer = -1
     Private _State As eStatus = eStatus.NewObject
-    Private Canvas As New Bitmap(640, 20000, Imaging.PixelFormat.Format32bppArgb)
+    Private Canvas As Bitmap = Nothing
     Private _LastFrame As Bitmap = Canvas
     Private DrawingGraphics As Graphics = Nothing
     Private bFrameChanged As Boolean = True
@@ -383,6 +383,7 @@ Partial Public Class FileTypeANS
         If ocan.AnsiWidth <> maxX Then ocan.AnsiWidth = maxX
         ' PreInit must run after the canvas settings and before parsing, since it resets the
         ' cursor, the offsets and BPF.
+        If Canvas Is Nothing Then InitCanvas()
         PreInit()
 
         i = 0
@@ -907,14 +908,14 @@ Ende:
                 Application.DoEvents()
             End If
         End If
-        ' Trims the screen to the rows actually reached. Example: ending at Ypos 30 on a 50-row
-        ' screen leaves 31 rows.
-        If Ypos < ocan.Scr.Height - 1 Then
-            ocan.Scr.Size = New MySize(ocan.Scr.Width, Ypos + 1)
+        ' Trims the screen to the rows actually reached, keeping drawn rows below the cursor.
+        ' Example: ending at Ypos 30 on a 50-row screen with nothing drawn below leaves 31 rows.
+        Dim iLastRow As Integer = Math.Max(Ypos, CInt(ocan.Scr.LinesUsed(True)) - 1)
+        If iLastRow < ocan.Scr.Height - 1 Then
+            ocan.Scr.Size = New MySize(ocan.Scr.Width, iLastRow + 1)
         End If
         Try
-            ' Only the constructors create Canvas and DrawingGraphics, so from here on this
-            ' instance has no drawing surface for a later load that makes frames.
+            ' A later load makes Canvas and DrawingGraphics again through InitCanvas.
             DrawingGraphics.Dispose() : DrawingGraphics = Nothing
             Canvas.Dispose() : Canvas = Nothing
         Catch ex As Exception
@@ -1070,7 +1071,7 @@ Ende:
                 _LastFrame.Dispose()
                 _LastFrame = Nothing
                 SyncLock Canvas
-                    _LastFrame = CutoffFrame(CType(Canvas.Clone, Bitmap), YOffset)
+                    _LastFrame = CutoffFrame(Canvas, YOffset)
                 End SyncLock
             End SyncLock
             BackgroundImage = _LastFrame
@@ -1276,7 +1277,7 @@ Ende:
                 cg.Dispose()
                 cg = Nothing
                 TimeMeassure.RecordEnd(System.Reflection.MethodBase.GetCurrentMethod.Name)
-                Return CType(b2.Clone, Bitmap)
+                Return b2
             End If
         End If
 
@@ -1323,12 +1324,12 @@ Ende:
     ''' <summary>
     ''' Grows the drawing canvas to h text rows and keeps its content at the top. Past row 24,
     ''' YOffset is set so the last 25 rows form the visible window: h = 31 gives YOffset 6, showing
-    ''' rows 6 to 30. The old canvas becomes _LastFrame. Nothing happens when frames are off.
+    ''' rows 6 to 30. The old canvas becomes _LastFrame. When frames are off only YOffset is set.
     ''' </summary>
     Private Sub ScrollUpPaint(ByVal h As Integer)
+        If Ypos > 24 Then YOffset = h - 25
         If Not CreateFrames Then Exit Sub
         TimeMeassure.RecordStart(System.Reflection.MethodBase.GetCurrentMethod.Name)
-        If Ypos > 24 Then YOffset = h - 25
         SyncLock _LastFrame
             SyncLock Canvas
                 If DrawingGraphics IsNot Nothing Then DrawingGraphics.Dispose() : DrawingGraphics = Nothing
@@ -1404,7 +1405,7 @@ Ende:
         TimeMeassure.RecordStart(System.Reflection.MethodBase.GetCurrentMethod.Name)
         Dim ilastXPos As Integer = XPos
         Dim ilastYPos As Integer = Ypos
-        Dim lord As Boolean = True
+        Dim lord As Boolean = (sChar <> "-3")
         Dim iReturn As Boolean = True
         ' Only columns MinX to maxX - 1 are written, but the cursor moves even outside that range.
         ' "-1" writes a space, "-2" only advances and "-3" moves back one cell. The stored colour
