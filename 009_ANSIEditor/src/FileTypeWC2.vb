@@ -263,9 +263,9 @@ Partial Public Class FileTypeWC2
                                 Dim iConstant As Integer
                                 Dim iBack As Integer
                                 Dim iFore As Integer
-                                iConstant = CInt(sParams(1))
-                                iFore = CInt(sParams(2))
-                                iBack = CInt(sParams(3))
+                                iConstant = ChkNum(sParams(1))
+                                iFore = ChkNum(sParams(2))
+                                iBack = ChkNum(sParams(3))
                                 ' 0;0;40 is taken as a full reset. Any other combination sets
                                 ' Bold from the first field and leaves a colour unchanged if
                                 ' its code is outside 30-37 or 40-47.
