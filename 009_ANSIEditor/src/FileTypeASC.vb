@@ -172,6 +172,7 @@ Partial Public Class FileTypeASC
 
             ElseIf yFile(1) = &HFE AndAlso yFile(2) = &HFF Then
                 ' Uni-Code big endian
+                xenc = New System.Text.UnicodeEncoding(True, True)
                 nHeader = 3
             End If
 
@@ -280,9 +281,9 @@ Partial Public Class FileTypeASC
                             LinesUsed = Ypos
                         End If
                         XPos = MinX
-                        ' Any CR or LF that is followed by LF advances only one line, so CR LF
-                        ' is a single break.
-                        If UBound(yFile) >= iLoop + 1 AndAlso
+                        ' A CR that is followed by LF advances only one line, so CR LF is a
+                        ' single break; two LFs give two.
+                        If b = 13 AndAlso UBound(yFile) >= iLoop + 1 AndAlso
                            yFile(iLoop + 1) = 10 Then
                             iLoop = iLoop + 1
                         End If
