@@ -123,16 +123,16 @@ Public Class FigletFont
           CurrentLine += 1
         Next
         Dim z As Integer
-        ' Glyphs follow the comment block in code order 32 to 127, Height lines each. Code 32 is
+        ' Glyphs follow the comment block in code order 32 to 126, Height lines each. Code 32 is
         ' skipped by stepping past its lines.
-        For Z = 32 To 127
+        For Z = 32 To 126
           If Z = 32 Then
             ' we ignore this because all fonts including ansi fonts store this character.  we simply set the current line to after this one
             CurrentLine += Height
           Else
 
             Dim temp As Boolean = False
-            ' The slot index is the code minus 33, so "!" (33) is slot 0 and code 127 is slot 94.
+            ' The slot index is the code minus 33, so "!" (33) is slot 0 and "~" (126) is slot 93.
             _AnsiFont.Characters(Z - 33).Defined = True
             Dim MWW As Integer = 0
             Dim MWH As Integer = Height
@@ -257,6 +257,10 @@ Public Class FigletFont
       End If
 
     Next
+    Try
+      IO.Directory.Delete(path, True)
+    Catch ex As Exception
+    End Try
 
 
     Return ret
