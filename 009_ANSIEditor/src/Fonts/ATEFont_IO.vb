@@ -211,14 +211,14 @@ Namespace Fonts
 
               For Y = 0 To h - 1
                 _ChunkData.CHAR_CHUNKS(dc - 33).SMUSHBLOCK(idx) = New CHAR_SMUSH
-                _ChunkData.CHAR_CHUNKS(dc - 33).SMUSHBLOCK(idx).FAR = oBin.ReadSignedInt32BE
                 _ChunkData.CHAR_CHUNKS(dc - 33).SMUSHBLOCK(idx).NEAR = oBin.ReadSignedInt32BE
+                _ChunkData.CHAR_CHUNKS(dc - 33).SMUSHBLOCK(idx).FAR = oBin.ReadSignedInt32BE
                 idx += 1
               Next
               For X = 0 To w - 1
                 _ChunkData.CHAR_CHUNKS(dc - 33).SMUSHBLOCK(idx) = New CHAR_SMUSH
-                _ChunkData.CHAR_CHUNKS(dc - 33).SMUSHBLOCK(idx).FAR = oBin.ReadSignedInt32BE
                 _ChunkData.CHAR_CHUNKS(dc - 33).SMUSHBLOCK(idx).NEAR = oBin.ReadSignedInt32BE
+                _ChunkData.CHAR_CHUNKS(dc - 33).SMUSHBLOCK(idx).FAR = oBin.ReadSignedInt32BE
                 idx += 1
               Next
             Else
