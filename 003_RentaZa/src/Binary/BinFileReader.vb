@@ -176,7 +176,7 @@ Namespace Binary
         Public Sub Flush()
             Dim ex As Exception
             ' With an empty file name nothing is written. Otherwise the whole buffer replaces the
-            ' file; IOException propagates and any other exception is swallowed.
+            ' file; every exception propagates.
             If m_FileName <> "" Then
                 Try
                     'Done it this way purposefully to attempt to keep srlPort
@@ -185,6 +185,7 @@ Namespace Binary
                 Catch IOex As IOException
                     Throw IOex
                 Catch ex
+                    Throw
                 End Try
             End If
         End Sub
@@ -361,7 +362,7 @@ Namespace Binary
         Public Function ReadDWord() As UInt32
             ' Operands are evaluated left to right, so the first byte read is the least
             ' significant. For example, 01 02 03 04 gives &H04030201.
-            ReadDWord = CUInt(ReadByte() + ReadByte() * 256 + ReadByte() * 65536 + ReadByte() * 16777216)
+            ReadDWord = CUInt(ReadByte() + ReadByte() * 256 + ReadByte() * 65536 + ReadByte() * 16777216L)
         End Function
         Public Function ReadDWordLE() As UInt32
             Return ReadDWord()
@@ -370,13 +371,13 @@ Namespace Binary
         Public Function ReadQWord() As UInt64
             ' The Double literals make the sum a Double before CULng. The first byte read is the
             ' least significant.
-            ReadQWord = CULng((ReadByte() + (ReadByte() * 256) + (ReadByte() * 65536) + (ReadByte() * 16777216) + (ReadByte() * 4294967296.0) + (ReadByte() * 1099511627776.0) + (ReadByte() * 281474976710656.0) + (ReadByte() * 7.2057594037927936E+16)))
+            ReadQWord = CULng((ReadByte() + (ReadByte() * 256) + (ReadByte() * 65536) + (ReadByte() * 16777216L) + (ReadByte() * 4294967296.0) + (ReadByte() * 1099511627776.0) + (ReadByte() * 281474976710656.0) + (ReadByte() * 7.2057594037927936E+16)))
         End Function
 
         Public Function ReadDWordRev() As UInt32
             ' The first byte read is the most significant. For example, 01 02 03 04 gives
             ' &H01020304.
-            ReadDWordRev = CUInt((ReadByte() * 16777216) + (ReadByte() * 65536) + (ReadByte() * 256) + ReadByte())
+            ReadDWordRev = CUInt((ReadByte() * 16777216L) + (ReadByte() * 65536) + (ReadByte() * 256) + ReadByte())
         End Function
 
         Public Function ReadDWordBE() As UInt32
@@ -485,7 +486,7 @@ Namespace Binary
             If (_byte4 = -1) Then
                 Return -1
             End If
-            Return _byte1 + (_byte2 << 8) + (_byte3 << 16) + (_byte4 << 24)
+            Return _byte1 + (_byte2 << 8) + (_byte3 << 16) + (CLng(_byte4) << 24)
         End Function
 
         Public Sub WriteByte(ByVal bte As Byte)
@@ -767,14 +768,14 @@ Namespace Binary
                     End If
                 End If
                 If Dummy And bte = 0 Then EOString = True
-                If Not Dummy And I = 0 Then EOString = True
+                If Not Dummy And I <= 0 Then EOString = True
             Loop
         End Function
 
 #Region "Private Functions"
 
         ''' <summary>
-        ''' Any exception leaves m_Size at its previous value.
+        ''' Any exception sets m_Size to 0.
         ''' </summary>
         Private Sub GetFileSize()
             If m_FileName <> "" Then
@@ -787,6 +788,7 @@ Namespace Binary
                     End If
                     info = Nothing
                 Catch ex As Exception
+                    m_Size = 0
                 End Try
             Else
                 m_Size = 0
