@@ -184,6 +184,8 @@ Public Class FileTypeANS
         Screen = New ArrayList(ickies)
         For cnt As Integer = 1 To ickies : Screen.Add(CreateNewLine()) : Next
         hasBlinking = False
+        bHasSauce = False
+        Me.oSauce = New SauceMeta
         Dim oSauce As SauceMeta = Nothing
         Dim XPosBackup As Integer = 0
         Dim YPosBackup As Integer = 0
@@ -250,6 +252,7 @@ Public Class FileTypeANS
                                     ' iLoop is first moved onto the "S". The reader returns the
                                     ' position to continue from.
                                     iLoop = oSauce.GetFromByteArray(aAnsi, iLoop)
+                                    Me.oSauce = oSauce
                                     bHasSauce = True
                                 End If
                             End If
