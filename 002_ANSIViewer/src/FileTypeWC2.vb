@@ -83,6 +83,8 @@ Public Class FileTypeWC2
         Bold = 0
         Reversed = False
         LinesUsed = 0
+        bHasSauce = False
+        oSauce = New SauceMeta
 
         If Win32Imports.GetInputState() <> 0 Then Application.DoEvents()
 
@@ -122,6 +124,7 @@ Public Class FileTypeWC2
                                         ' position to resume from.
                                         iLoop += 1 - CInt(IIf(Ch = &H53, 1, 0))
                                         iLoop = oRet.GetFromByteArray(aAnsi, iLoop)
+                                        oSauce = oRet
                                         bHasSauce = True
                                     End If
                                 End If
