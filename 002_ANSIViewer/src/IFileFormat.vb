@@ -124,6 +124,8 @@ Public Class FileTypeASC
             Bold = 0
             Reversed = False
             LinesUsed = 0
+            .bHasSauce = False
+            Me.oSauce = New SauceMeta
             ' DoEvents runs only when input is pending, and event handlers can then run while
             ' Screen is only partly filled.
             If Win32Imports.GetInputState() <> 0 Then Application.DoEvents()
@@ -155,6 +157,7 @@ Public Class FileTypeASC
                                     iLoop += 1 - iBase
                                     'iloop points is on position 0 of sauce module!!
                                     iLoop = oSauce.GetFromByteArray(aAnsi, iLoop)
+                                    Me.oSauce = oSauce
                                     .bHasSauce = True
                                 End If
                             End If
@@ -380,6 +383,8 @@ Public Class FileTypeAVT
             Bold = 0
             Reversed = False
             LinesUsed = 0
+            .bHasSauce = False
+            Me.oSauce = New SauceMeta
             If Win32Imports.GetInputState() <> 0 Then Application.DoEvents()
             XPos = MinX
             Ypos = MinY
@@ -411,6 +416,7 @@ Public Class FileTypeAVT
                                             iLoop += 1 - iBase
                                             'iloop points is on position 0 of sauce module!!
                                             iLoop = oSauce.GetFromByteArray(aAnsi, iLoop)
+                                            Me.oSauce = oSauce
                                             .bHasSauce = True
                                         End If
                                     End If
