@@ -97,11 +97,11 @@ Public Class FileTypeWC3
 #Region "Import"
 
     ''' <summary>
-    ''' The canvas argument is not passed on; oPCB.Load always receives Nothing.
+    ''' The canvas argument is passed on to oPCB.Load.
     ''' </summary>
     Public Function Load(sFile As String, Optional canvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
         _FileName = sFile
-        oSauce = oPCB.Load(sFile, Nothing)
+        oSauce = oPCB.Load(sFile, canvas)
 
         Return oSauce
     End Function
@@ -109,7 +109,7 @@ Public Class FileTypeWC3
     Public Function Load(aFile As Byte(), Optional canvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
         ' A byte array has no path, so a default name is used.
         FileName = "New.WC3"
-        oSauce = oPCB.Load(aFile, Nothing)
+        oSauce = oPCB.Load(aFile, canvas)
         Return oSauce
     End Function
 
