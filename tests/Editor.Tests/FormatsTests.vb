@@ -187,6 +187,14 @@ Public Class FormatsTests
     End Sub
 
     <Fact>
+    Public Sub TextWithLfLineEndsKeepsItsEmptyLines()
+        File.WriteAllText(F("lf.asc"), "one" & vbLf & vbLf & "three" & vbLf)
+        Dim p As Page = Open(F("lf.asc"))
+        Assert.Equal("   ", Chars(p, 1, 3))
+        Assert.Equal("three", Chars(p, 2, 5))
+    End Sub
+
+    <Fact>
     Public Sub HtmlAndUnicodeExportsOpenAgain()
         Dim p As Page = SamplePage()
         File.WriteAllBytes(F("art.html"), p.toHTML())

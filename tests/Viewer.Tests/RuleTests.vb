@@ -95,6 +95,14 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub Wc2_AnEmptyColourParameterCountsAsZero()
+        Dim o As New FileTypeWC2(80)
+        o.Load(Bytes(Files.Esc & ";33;44mA"))
+        Dim sc As ScreenChar = CType(o.Screen(0)(0), ScreenChar)
+        Assert.Equal({65, 6, 1}, {CInt(sc.DosChar), CInt(sc.ForeColor), CInt(sc.BackColor)})
+    End Sub
+
+    <Fact>
     Public Sub XBin_TakesWidthAndCellsFromItsHeader()
         Dim xb As New List(Of Byte)(Encoding.ASCII.GetBytes("XBIN"))
         xb.AddRange(New Byte() {&H1A, 2, 0, 1, 0, 16, 0, 66, &H1E, 67, &H4F})

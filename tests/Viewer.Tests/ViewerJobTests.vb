@@ -64,6 +64,16 @@ Public Class ViewerJobTests
     End Sub
 
     <Fact>
+    Public Sub AnsiFile_EndingWithTheCursorHomeKeepsItsLowerRows()
+        File.WriteAllBytes(Path.Combine(f.Art, "home.ans"), Files.Cp437("1" & vbCrLf & "2" & vbCrLf & "3" & Files.Esc & "1;1H"))
+        f.Ui(
+            Sub()
+                Dim img As Bitmap = CType(View(f, "home.ans"), Bitmap)
+                Assert.Equal(3 * 16, img.Height)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AnimationMode_PlaysTheFileFrameByFrame()
         f.Ui(
             Sub()
