@@ -528,6 +528,7 @@ Public Class FntMgr
                     Dim pos As Long = FontCharBuffer.CalcPosition(schr.DosChar, schr.ForeColor(False), schr.BackColor)
 
                     Dim myBmp As Bitmap = FntChrBuffer.BufferedChar(pos)
+                    Dim bNew As Boolean = myBmp Is Nothing
                     If myBmp Is Nothing Then
                         myBmp = New Bitmap(cfont.Width, cfont.Height, PixelFormat.Format32bppArgb)
                         Dim gg = Graphics.FromImage(myBmp)
@@ -547,6 +548,7 @@ Public Class FntMgr
                     End If
 
                     g.DrawImage(myBmp, New Rectangle(x * cfont.Width, y * cfont.Height, cfont.Width, cfont.Height), rw, GraphicsUnit.Pixel)
+                    If bNew Then myBmp.Dispose()
 
                 Next
             Next
@@ -797,6 +799,7 @@ Public Class FntMgr
             Dim pos As Long = FontCharBuffer.CalcPosition(cr, CType(fc, Byte), CType(bc, Byte))
 
             Dim myBmp As Bitmap = FntChrBuffer.BufferedChar(pos)
+            Dim bNew As Boolean = myBmp Is Nothing
             Dim rw As New Rectangle(0, 0, curFnt.Width, curFnt.Height)
 
             If myBmp Is Nothing Then
@@ -815,6 +818,7 @@ Public Class FntMgr
             End If
 
             g.DrawImage(myBmp, rec, rw, GraphicsUnit.Pixel)
+            If bNew Then myBmp.Dispose()
 
         End If
 
