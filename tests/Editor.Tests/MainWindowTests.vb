@@ -91,6 +91,15 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub CapsLock_CapitalisesLettersButNotDigits()
+        EditorHome.NewWindow()
+        Win.CapsLockOn = True
+        Type("A1")
+        Key(Keys.D1, Keys.ShiftKey)
+        Assert.Equal("A1!", Row(0))
+    End Sub
+
+    <Fact>
     Public Sub EditingKeys_MoveTheCursorDeleteAndStartANewLine()
         EditorHome.NewWindow()
         If Not oPaintSettings.InsertModeOn Then Key(Keys.Insert)
@@ -244,6 +253,19 @@ Public Class MainWindowTests
         Finally
             File.Delete(f)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub SaveAs_OfferedForATextFile_PreselectsTextExport()
+        EditorHome.NewWindow()
+        ' In a folder of its own: Mono's dialog can stop for good when it is closed while it makes thumbnails of pictures.
+        Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString("N"))).FullName
+        Win.ActiveCanvas.FileName = Path.Combine(folder, "notes.TXT")
+        EditorHome.AnswerDialogs(Sub(f) If f.Text = "Save ANSI Text File As..." Then f.Controls.OfType(Of Button).First(Function(b) b.Text = "Cancel").PerformClick(),
+                                 Sub() Win.SaveAs(Win.ActiveCanvas))
+        Directory.Delete(folder, True)
+        Dim dlg As SaveFileDialog = CType(GetType(AnsiEditor).GetProperty("SaveFileDialog1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Win), SaveFileDialog)
+        Assert.Equal("*.TXT", dlg.Filter.Split("|"c)(dlg.FilterIndex * 2 - 1))
     End Sub
 
     <Fact>
