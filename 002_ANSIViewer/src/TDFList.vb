@@ -24,6 +24,7 @@ Inherits SplitContainer
     ''' </summary>
     Public bCancelPreviews As Boolean = False
     Private oAFnts As AnsiFonts = Nothing
+    Private oUiContext As SynchronizationContext = SynchronizationContext.Current
 
     Private WithEvents Preview As New PictureBox
     Private WithEvents CharsLabel As New Label
@@ -106,7 +107,13 @@ Inherits SplitContainer
         Next
 
         If oAFnts.Item(idx).PreviewInvalid Then
-            If oAFnts.Item(idx).PreviewUpdating Then
+            Dim bBusy As Boolean
+            ' Set before building so the worker skips this font.
+            SyncLock oAFnts
+                bBusy = oAFnts.Item(idx).PreviewUpdating
+                If Not bBusy Then oAFnts.Item(idx).PreviewUpdating = True
+            End SyncLock
+            If bBusy Then
                 ' Polls every 150 ms and keeps the UI responsive while the worker holds
                 ' PreviewUpdating.
                 Do While oAFnts.Item(idx).PreviewUpdating
@@ -124,8 +131,6 @@ Inherits SplitContainer
                 End If
 
             Else
-                ' Set before building so the worker skips this font.
-                oAFnts.Item(idx).PreviewUpdating = True
                 ' The placeholder is painted before the blocking build starts.
                 Me.Preview.Image = My.Resources.Loading
                 Me.Preview.Invalidate()
@@ -155,8 +160,10 @@ Inherits SplitContainer
                 Catch ex As Exception
                 Finally
                     ' Cleared even when the build throws, so waiting loops end. A failed build
-                    ' leaves PreviewInvalid set, and the error is swallowed.
+                    ' leaves PreviewInvalid set, and the error is swallowed; the placeholder goes
+                    ' unless another row was selected meanwhile.
                     oAFnts.Item(idx).PreviewUpdating = False
+                    If oAFnts.Item(idx).PreviewInvalid AndAlso Panels.Item(idx).isSelected Then Me.Preview.Image = Nothing
                 End Try
             End If
 
@@ -180,9 +187,9 @@ Inherits SplitContainer
         oTDFF = oTDFfile
         oAFnts = oTDFF.AFNTList
 
-        ' The worker starts before any row exists, which is why it checks Panels.Count. It is not
-        ' a background thread, so it keeps the process alive until the loop ends or
-        ' bCancelPreviews is set.
+        ' The worker starts before any row exists, which is why MarkPreviewReady checks
+        ' Panels.Count. It is not a background thread, so it keeps the process alive until the
+        ' loop ends or bCancelPreviews is set.
         oWorkerThread = New Thread(AddressOf UpdatePreviewImages)
         oWorkerThread.Priority = ThreadPriority.Highest
         oWorkerThread.Start()
@@ -241,8 +248,14 @@ Inherits SplitContainer
                         af = oAFnts.Item(idx)
                     End SyncLock
                     If bCancelPreviews Then Exit For
-                    If af.PreviewInvalid And Not af.PreviewUpdating Then
-                        oAFnts.Item(idx).PreviewUpdating = True
+                    Dim bClaimed As Boolean = False
+                    SyncLock oAFnts
+                        If af.PreviewInvalid And Not af.PreviewUpdating Then
+                            af.PreviewUpdating = True
+                            bClaimed = True
+                        End If
+                    End SyncLock
+                    If bClaimed Then
                         Try
                             Using bmp As Bitmap = GetPreviewImage(af)
                                 ' Exit For here still runs the Finally and disposes bmp.
@@ -251,9 +264,8 @@ Inherits SplitContainer
                                     SyncLock oAFnts
                                         oAFnts.Item(idx).PreviewImage = bmp.Clone()
                                         oAFnts.Item(idx).PreviewInvalid = False
-                                        If Panels.Count > idx Then
-                                            Panels.Item(idx).SetPreviewReady()
-                                        End If
+                                        ' Row tags are drawn on the UI thread.
+                                        oUiContext.Post(AddressOf MarkPreviewReady, idx)
                                     End SyncLock
                                 End If
                             End Using
@@ -271,6 +283,13 @@ Inherits SplitContainer
         End If
     End Sub
 
+    Private Sub MarkPreviewReady(ByVal state As Object)
+        Dim i As Integer = CInt(state)
+        If Panels.Count > i Then
+            Panels.Item(i).SetPreviewReady()
+        End If
+    End Sub
+
     ''' <summary>
     ''' Returns a clone that the caller must dispose. Returns Nothing when cancelled or when any
     ''' step throws.
@@ -284,14 +303,19 @@ Inherits SplitContainer
                 If bCancelPreviews Then Return Nothing
                 If scrn IsNot Nothing Then
                     bmp = MainModule.oFntMgr.ScreenToImage(scrn, 0, -1L, False, Nothing, Nothing)
-                    If bCancelPreviews Then Return Nothing
+                    If bCancelPreviews Then
+                        If bmp IsNot Nothing Then bmp.Dispose()
+                        Return Nothing
+                    End If
                     scrn.Clear()
                 End If
             End With
         Catch ex As Exception
         End Try
         If bmp IsNot Nothing Then
-            Return bmp.Clone()
+            Using bmp
+                Return bmp.Clone()
+            End Using
         End If
         Return Nothing
     End Function
@@ -332,7 +356,7 @@ Inherits SplitContainer
                                 Dim sAlign As StringAlignment = Nothing
                                 sAlign = StringAlignment.Near
 
-                                Dim fmt As New StringFormat(StringFormatFlags.FitBlackBox)
+                                Using fmt As New StringFormat(StringFormatFlags.FitBlackBox)
                                 fmt.Alignment = sAlign
                                 fmt.LineAlignment = StringAlignment.Near
 
@@ -367,6 +391,7 @@ Inherits SplitContainer
                                     grd.DrawString(sPush, fnt2, sbw, New Point(xOri, yOri), fmt)
                                     xOri += (sz2.Width + 2)
                                 End Using
+                                End Using
                             End Using
                         End Using
                     End Using
@@ -392,12 +417,13 @@ Inherits SplitContainer
                     Dim sAlign As StringAlignment = Nothing
                     sAlign = StringAlignment.Near
 
-                    Dim fmt As New StringFormat(StringFormatFlags.FitBlackBox)
+                    Using fmt As New StringFormat(StringFormatFlags.FitBlackBox)
                     fmt.Alignment = sAlign
                     fmt.LineAlignment = StringAlignment.Near
 
                     Using sb As New SolidBrush(Color.Green)
                         grd.DrawString("Preview Ready", fnt1, sb, New Point(500, 1), fmt)
+                    End Using
                     End Using
 
                 End Using
