@@ -28,10 +28,15 @@ Public Module mMediaControl 'Encapsulated Media Control Library
     Public WithEvents mediaForm As System.Windows.Forms.Form = Nothing
 
     ''' <summary>
-    ''' Delegate instance so the status getters can pass this function to mediaForm.Invoke when
-    ''' called off the UI thread.
+    ''' Delegate instances of mediaSendMCIString. The status getters pass oMCISendStringNoDupe,
+    ''' which sets ignoredupe, to mediaForm.Invoke when called off the UI thread.
     ''' </summary>
     Public oMCISendString As New dlgMCISendString(AddressOf mediaSendMCIString)
+    Private oMCISendStringNoDupe As New dlgMCISendString(AddressOf mediaSendMCIStringNoDupe)
+    Private Function mediaSendMCIStringNoDupe(ByVal cmd As String, ByVal ret As String, _
+                                              ByVal retlen As Integer, ByVal hwndCB As Integer) As Object
+        Return mediaSendMCIString(cmd, ret, retlen, hwndCB, True)
+    End Function
     Public Function mediaSendMCIString(ByVal cmd As String, _
                                          ByVal ret As String, _
                                          ByVal retlen As Integer, _
@@ -360,7 +365,7 @@ Public Module mMediaControl 'Encapsulated Media Control Library
         sRet = Space(128)
         ' mediaForm must be assigned before any getter is called.
         If mediaForm.InvokeRequired Then
-            sRet = mediaForm.Invoke(oMCISendString, "status " & sAlias & " length", sRet, 128, 0, True)
+            sRet = mediaForm.Invoke(oMCISendStringNoDupe, "status " & sAlias & " length", sRet, 128, 0)
         Else
             ' ignoredupe is True so repeated polling always queries MCI.
             sRet = mediaSendMCIString("status " & sAlias & " length", sRet, 128, 0, True) 'ignore dupe cmds
@@ -382,7 +387,7 @@ Public Module mMediaControl 'Encapsulated Media Control Library
 
         sRet = Space(128)
         If mediaForm.InvokeRequired Then
-            sRet = mediaForm.Invoke(oMCISendString, "status " & sAlias & " position", sRet, 128, 0, True)
+            sRet = mediaForm.Invoke(oMCISendStringNoDupe, "status " & sAlias & " position", sRet, 128, 0)
         Else
             sRet = mediaSendMCIString("status " & sAlias & " position", sRet, 128, 0, True) 'ignore dupe cmds
         End If
@@ -401,7 +406,7 @@ Public Module mMediaControl 'Encapsulated Media Control Library
 
         sRet = Space(128)
         If mediaForm.InvokeRequired Then
-            sRet = mediaForm.Invoke(oMCISendString, "status " & sAlias & " volume", sRet, 128, 0, True)
+            sRet = mediaForm.Invoke(oMCISendStringNoDupe, "status " & sAlias & " volume", sRet, 128, 0)
         Else
             sRet = mediaSendMCIString("status " & sAlias & " volume", sRet, 128, 0, True) 'ignore dupe cmds
         End If
@@ -420,7 +425,7 @@ Public Module mMediaControl 'Encapsulated Media Control Library
 
         sRet = Space(128)
         If mediaForm.InvokeRequired Then
-            sRet = mediaForm.Invoke(oMCISendString, "status " & sAlias & " mode", sRet, 128, 0, True)
+            sRet = mediaForm.Invoke(oMCISendStringNoDupe, "status " & sAlias & " mode", sRet, 128, 0)
         Else
             sRet = mediaSendMCIString("status " & sAlias & " mode", sRet, 128, 0, True) 'ignore dupe cmds
         End If
@@ -438,7 +443,7 @@ Public Module mMediaControl 'Encapsulated Media Control Library
 
         sRet = Space(128)
         If mediaForm.InvokeRequired Then
-            sRet = mediaForm.Invoke(oMCISendString, "status " & sAlias & " frame rate", sRet, 128, 0, True)
+            sRet = mediaForm.Invoke(oMCISendStringNoDupe, "status " & sAlias & " frame rate", sRet, 128, 0)
         Else
             sRet = mediaSendMCIString("status " & sAlias & " frame rate", sRet, 128, 0, True) 'ignore dupe cmds
         End If
@@ -457,7 +462,7 @@ Public Module mMediaControl 'Encapsulated Media Control Library
 
         sRet = Space(128)
         If mediaForm.InvokeRequired Then
-            sRet = mediaForm.Invoke(oMCISendString, "status " & sAlias & " frames skipped", sRet, 128, 0, True)
+            sRet = mediaForm.Invoke(oMCISendStringNoDupe, "status " & sAlias & " frames skipped", sRet, 128, 0)
         Else
             sRet = mediaSendMCIString("status " & sAlias & " frames skipped", sRet, 128, 0, True) 'ignore dupe cmds
         End If
@@ -476,7 +481,7 @@ Public Module mMediaControl 'Encapsulated Media Control Library
 
         sRet = Space(128)
         If mediaForm.InvokeRequired Then
-            sRet = mediaForm.Invoke(oMCISendString, "where " & sAlias & " window", sRet, 128, 0, True)
+            sRet = mediaForm.Invoke(oMCISendStringNoDupe, "where " & sAlias & " window", sRet, 128, 0)
         Else
             sRet = mediaSendMCIString("where " & sAlias & " window", sRet, 128, 0, True) 'ignore dupe cmds
         End If
