@@ -24,7 +24,7 @@ Namespace Data
                         ' right after the share name.
                         sRemainPath = Right(sPath, sPath.Length - 2)
                         sUNCName = getNetworkpath(UCase(sDriveName))
-                        sFullPath = sUNCName & sRemainPath
+                        If sUNCName <> "" Then sFullPath = sUNCName & sRemainPath
                     End If
                 End If
             Catch ex As Exception
