@@ -54,10 +54,11 @@ Namespace Data
 
                     ' Drive.Name looks like "Z:\". The call expects "Z:", so the backslash is
                     ' removed first.
-                    WNetGetConnection(Drive.Name.Replace("\", ""), UNCPath, UNCPath.Capacity)
-                    ' Both stored prefixes end in "\", so swapping one for the other keeps exactly
-                    ' one separator, e.g. "Z:\a.txt" becomes "\\srv\share\a.txt".
-                    m_Drives.Add(New clsNetDrive(Drive.Name, UNCPath.ToString & "\"))
+                    If WNetGetConnection(Drive.Name.Replace("\", ""), UNCPath, UNCPath.Capacity) = 0 AndAlso UNCPath.Length > 0 Then
+                        ' Both stored prefixes end in "\", so swapping one for the other keeps exactly
+                        ' one separator, e.g. "Z:\a.txt" becomes "\\srv\share\a.txt".
+                        m_Drives.Add(New clsNetDrive(Drive.Name, UNCPath.ToString & "\"))
+                    End If
                 End If
             Next
         End Sub
