@@ -93,7 +93,7 @@ Public Class Shortcut
 
     Public Property Arguments() As [String]
         Get
-            Dim s As New StringBuilder(MAX_PATH)
+            Dim s As New StringBuilder(INFOTIPSIZE)
             If _linkW IsNot Nothing Then
                 _linkW.GetArguments(s, s.Capacity)
             Else
@@ -112,7 +112,7 @@ Public Class Shortcut
 
     Public Property Description() As [String]
         Get
-            Dim s As New StringBuilder(MAX_PATH)
+            Dim s As New StringBuilder(INFOTIPSIZE)
             If _linkW IsNot Nothing Then
                 _linkW.GetDescription(s, s.Capacity)
             Else
@@ -268,10 +268,15 @@ Public Class Shortcut
     End Sub
 
     ''' <summary>
-    ''' Every getter uses this as its buffer size in characters, including those for arguments and
-    ''' description.
+    ''' Every path getter uses this as its buffer size in characters; arguments and description
+    ''' use INFOTIPSIZE.
     ''' </summary>
     Private Const MAX_PATH As Integer = 260
+
+    ''' <summary>
+    ''' Buffer size in characters for arguments and description (INFOTIPSIZE in commctrl.h).
+    ''' </summary>
+    Private Const INFOTIPSIZE As Integer = 1024
 
     ''' <summary>
     ''' Method order must match the COM interface's vtable order exactly, because calls are
