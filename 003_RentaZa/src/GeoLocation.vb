@@ -168,10 +168,10 @@ Public Structure GeoLocation
 
         url.AppendFormat("{0}?appid={1}", BASE_URL, YAHOO_API_KEY)
 
-        If Not Street = String.Empty Then url.AppendFormat("&street={0}", Street)
-        If Not City = String.Empty Then url.AppendFormat("&city={0}", City)
-        If Not State = String.Empty Then url.AppendFormat("&state={0}", State)
-        If Not Zip = String.Empty Then url.AppendFormat("&zip={0}", Zip)
+        If Not Street = String.Empty Then url.AppendFormat("&street={0}", Uri.EscapeDataString(Street))
+        If Not City = String.Empty Then url.AppendFormat("&city={0}", Uri.EscapeDataString(City))
+        If Not State = String.Empty Then url.AppendFormat("&state={0}", Uri.EscapeDataString(State))
+        If Not Zip = String.Empty Then url.AppendFormat("&zip={0}", Uri.EscapeDataString(Zip))
 
         ' XmlReader.Create with a URL fetches the response over the network. Network or HTTP
         ' failures throw from here.
@@ -182,9 +182,9 @@ Public Structure GeoLocation
                 ' response.
                 If reader.IsStartElement("Latitude") Then
 
-                    ' Double.Parse uses the current culture's decimal separator.
-                    loc.Latitude = Double.Parse(reader.ReadElementString())
-                    loc.Longitude = Double.Parse(reader.ReadElementString())
+                    ' Double.Parse uses the invariant culture's decimal separator.
+                    loc.Latitude = Double.Parse(reader.ReadElementString(), System.Globalization.CultureInfo.InvariantCulture)
+                    loc.Longitude = Double.Parse(reader.ReadElementString(), System.Globalization.CultureInfo.InvariantCulture)
                     Return loc
                 End If
             End While
@@ -216,6 +216,7 @@ Public Structure GeoLocation
     Public Function Compare(ByVal x As GeoLocation, ByVal y As GeoLocation) As Integer Implements System.Collections.Generic.IComparer(Of GeoLocation).Compare
         If x.Equals(y) Then Return 0
         If x.Latitude > y.Latitude Then Return 1
+        If x.Latitude < y.Latitude Then Return -1
         If x.Longitude > y.Longitude Then Return 1
         Return -1
     End Function
