@@ -284,7 +284,7 @@ Namespace Math
                                                 CSng(-System.Math.Cos(Angle) * AxV.Y ^ 2 + System.Math.Cos(Angle)),
                                                 CSng(-System.Math.Cos(Angle) * AxV.Y * AxV.Z + System.Math.Sin(Angle) * AxV.X),
                                                 0)
-            result.C = VectrixMath.VectrixInput(CSng(-System.Math.Cos(Angle) * AxV.X * AxV.Y + System.Math.Sin(Angle) * AxV.Y),
+            result.C = VectrixMath.VectrixInput(CSng(-System.Math.Cos(Angle) * AxV.X * AxV.Z + System.Math.Sin(Angle) * AxV.Y),
                                                 CSng(-System.Math.Cos(Angle) * AxV.Y * AxV.Z - System.Math.Sin(Angle) * AxV.X),
                                                 CSng(-System.Math.Cos(Angle) * AxV.Z ^ 2 + System.Math.Cos(Angle)),
                                                 0)
@@ -500,8 +500,8 @@ Namespace Math
                 Case -1
                     result = Pi
                 Case Else
-                    If System.Math.Abs(Number) < 1 Then
-                        result = System.Math.Atan(Number / System.Math.Sqrt(Number ^ 2 - 1)) + System.Math.Sign(Number - 1) * (2 * System.Math.Atan(1))
+                    If System.Math.Abs(Number) > 1 Then
+                        result = 2 * System.Math.Atan(1) - System.Math.Atan(System.Math.Sign(Number) / System.Math.Sqrt(Number ^ 2 - 1))
                     End If
             End Select
             Return result
@@ -515,8 +515,8 @@ Namespace Math
                 Case -1
                     result = -Pi / 2
                 Case Else
-                    If System.Math.Abs(Number) < 1 Then
-                        result = System.Math.Atan(Number / System.Math.Sqrt(Number ^ 2 - 1)) + (System.Math.Sign(Number) - 1) * (2 * System.Math.Atan(1))
+                    If System.Math.Abs(Number) > 1 Then
+                        result = System.Math.Atan(System.Math.Sign(Number) / System.Math.Sqrt(Number ^ 2 - 1))
                     End If
             End Select
             Return result
