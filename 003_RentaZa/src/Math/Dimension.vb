@@ -97,7 +97,7 @@ Public Class Dimension
     ''' Point Width
     ''' </summary>
     <System.ComponentModel.Browsable(True)> _
-    <System.ComponentModel.DefaultValue(1)> _
+    <System.ComponentModel.DefaultValue(0)> _
     <System.ComponentModel.NotifyParentProperty(True)> _
     <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Always)> _
     Public Property Width As Integer Implements IDimension.Width
@@ -112,7 +112,7 @@ Public Class Dimension
     ''' Point Heigth
     ''' </summary>
     <System.ComponentModel.Browsable(True)> _
-    <System.ComponentModel.DefaultValue(1)> _
+    <System.ComponentModel.DefaultValue(0)> _
     <System.ComponentModel.NotifyParentProperty(True)> _
     <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Always)> _
    Public Property Height As Integer Implements IDimension.Height
@@ -303,7 +303,8 @@ Public Class Dimension
         Return CBool(IIf((o1.Width * o1.Height > o2.Width * o2.Height), True, False))
     End Operator
     Public Shared Operator <(ByVal o1 As Dimension, ByVal o2 As Dimension) As Boolean
-        Return Not (o1 > o2)
+        If (o1 Is Nothing) Or (o2 Is Nothing) Then Return Not (o1 > o2)
+        Return CBool(IIf((o1.Width * o1.Height < o2.Width * o2.Height), True, False))
     End Operator
 
     Public Shared Operator >=(ByVal o1 As Dimension, ByVal o2 As Dimension) As Boolean
