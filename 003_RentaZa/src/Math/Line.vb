@@ -498,7 +498,7 @@ Partial Public Class Line
 #Region "IEquatable(Of Line) Members"
 
     Public Overloads Function Equals1(ByVal other As Line) As Boolean Implements System.IEquatable(Of Line).Equals
-        Return Me = other
+        Return other IsNot Nothing AndAlso Me = other
     End Function
 
     Public Overrides Function Equals(ByVal obj As Object) As Boolean
