@@ -51,9 +51,9 @@ Namespace Math
         Protected cx, cy As Single
         Public Sub New(sw As Single, sh As Single, n As Single, f As Single)
             MyBase.New(MathSupport.BaseMatrix.Null)
-            ' n equal to f passes this check, but both projections then divide by n − f and the
-            ' Single arithmetic yields Infinity.
-            If n <= 0 OrElse n > f Then Throw New Exception("invalid clipping planes")
+            ' n equal to f fails this check, since both projections divide by n − f and the
+            ' Single arithmetic would yield Infinity.
+            If n <= 0 OrElse n >= f Then Throw New Exception("invalid clipping planes")
             ' The half-screen sizes serve as the centre offset in the orthographic matrix and as
             ' the x and y scale in the perspective matrix.
             cx = sw / 2
