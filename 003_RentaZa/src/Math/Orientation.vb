@@ -31,8 +31,8 @@ Public Structure Orientation
         Current = New Orientation
         With Current
             .Roll = 0.0
-            .Pitch = ArcCos(VectorAngle(VectorInput(v.X, 0.0, v.Z), VectorInput(0.0, 0.0, 1.0)))
-            .Yaw = ArcCos(VectorAngle(VectorInput(v.X, v.Y, v.Z), VectorInput(v.X, 0.0, v.Z)))
+            .Yaw = ArcCos(VectorAngle(VectorInput(v.X, 0.0, v.Z), VectorInput(0.0, 0.0, 1.0)))
+            .Pitch = ArcCos(VectorAngle(VectorInput(v.X, v.Y, v.Z), VectorInput(v.X, 0.0, v.Z)))
         End With
         Output = Current
         ' The angles above come out unsigned, so X decides the sign of Yaw and Y decides the sign
