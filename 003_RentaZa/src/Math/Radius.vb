@@ -235,6 +235,7 @@ Public Structure Radius
 		Me._TopRight = CInt(Fix(Me._TopRight * dx))
 		Me._BottomLeft = CInt(Fix(Me._BottomLeft * dx))
 		Me._BottomRight = CInt(Fix(Me._BottomRight * dy))
+		Me.Validate()
 	End Sub
 
 	''' <summary>
