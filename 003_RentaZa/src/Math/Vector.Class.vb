@@ -125,10 +125,10 @@ Public Structure Vector
         Dim o As New Orientation
         With o
             .Roll = 0
-            ' Pitch is the angle between the XZ projection and +Z; Yaw is the angle between the
+            ' Yaw is the angle between the XZ projection and +Z; Pitch is the angle between the
             ' vector and that projection.
-            .Pitch = MathSupport.ArcCos(VectorMath.VectorAngle(VectorInput(CSng(v.X), 0, CSng(v.Z)), VectorInput(0, 0, 1)))
-            .Yaw = MathSupport.ArcCos(VectorMath.VectorAngle(VectorInput(CSng(v.X), CSng(v.Y), CSng(v.Z)), VectorInput(CSng(v.X), 0, CSng(v.Z))))
+            .Yaw = MathSupport.ArcCos(VectorMath.VectorAngle(VectorInput(CSng(v.X), 0, CSng(v.Z)), VectorInput(0, 0, 1)))
+            .Pitch = MathSupport.ArcCos(VectorMath.VectorAngle(VectorInput(CSng(v.X), CSng(v.Y), CSng(v.Z)), VectorInput(CSng(v.X), 0, CSng(v.Z))))
             If v.X < 0 Then .Yaw = -.Yaw
             If v.Y > 0 Then .Pitch = -.Pitch
         End With
