@@ -221,7 +221,7 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
         If A.X = B.X AndAlso A.Y > B.Y Then Return True
     End Operator
     Public Shared Operator <(A As Vector2, B As Vector2) As Boolean
-        Return Not (A > B)
+        Return B > A
     End Operator
     ''' <summary>
     ''' Uses the same X-then-Y order as the &gt; operator, with equality allowed on Y. A False
@@ -396,7 +396,7 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
     ''' </summary>
     Public Function Angle(B As Vector2) As Double
         If Me <> Null AndAlso B <> Null Then
-            Dim result As Double = (System.Math.Acos(VectorDotProduct(VectorNormalize(Me), VectorNormalize(B))))
+            Dim result As Double = (System.Math.Acos(System.Math.Min(1.0, System.Math.Max(-1.0, VectorDotProduct(VectorNormalize(Me), VectorNormalize(B))))))
             Return result
         End If
         Return Nothing
@@ -573,7 +573,7 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
     End Function
     Public Shared Function VectorAngle(A As Vector2, B As Vector2) As Double
         If A <> Null AndAlso B <> Null Then
-            Dim result As Double = (System.Math.Acos(VectorDotProduct(VectorNormalize(A), VectorNormalize(B))))
+            Dim result As Double = (System.Math.Acos(System.Math.Min(1.0, System.Math.Max(-1.0, VectorDotProduct(VectorNormalize(A), VectorNormalize(B))))))
             Return result
         End If
         Return Nothing
@@ -761,14 +761,17 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
         End Function
 
         ''' <summary>
-        ''' Spaces are removed, and the text must then split on commas into exactly two parts. Any
+        ''' Spaces are removed, and the text must then split on commas into exactly two parts, or
+        ''' else the original text must split on comma-space into exactly two parts. Any
         ''' other count, or a part CDbl cannot read in the current culture, gives (0, 0) instead of
         ''' an error. "3, 4" becomes (3, 4).
         ''' </summary>
         Public Overrides Function ConvertFrom(context As ITypeDescriptorContext, culture As CultureInfo, value As Object) As Object
             If TypeOf value Is String Then
+                Dim parts As String() = Split(CStr(value), ", ")
                 value = Replace(CStr(value), " ", "")
                 Dim result As String() = Split(CStr(value), ",")
+                If result.Length <> 2 AndAlso parts.Length = 2 Then result = New String() {Replace(parts(0), " ", ""), Replace(parts(1), " ", "")}
                 If result.Length = 2 Then
                     Try
                         Dim x As Double = CDbl(result(0))
