@@ -502,10 +502,10 @@ Namespace Math
         End Operator
 
         Public Shared Widening Operator CType(v As Vector3) As Orientation
-            ' Pitch is taken from the angle in the XZ plane measured from +Z, and Yaw from the
+            ' Yaw is taken from the angle in the XZ plane measured from +Z, and Pitch from the
             ' angle between v and its XZ projection. VectorAngle yields 0 when a projection is the
             ' zero vector, as for a vector along Y.
-            Dim o As New Orientation With {.Roll = 0, .Pitch = MathSupport.ArcCos(VectorMath.VectorAngle(VectorMath.VectorInput(v.X, 0, v.Z), VectorMath.VectorInput(0, 0, 1))), .Yaw = MathSupport.ArcCos(VectorMath.VectorAngle(VectorMath.VectorInput(v.X, v.Y, v.Z), VectorMath.VectorInput(v.X, 0, v.Z)))}
+            Dim o As New Orientation With {.Roll = 0, .Yaw = MathSupport.ArcCos(VectorMath.VectorAngle(VectorMath.VectorInput(v.X, 0, v.Z), VectorMath.VectorInput(0, 0, 1))), .Pitch = MathSupport.ArcCos(VectorMath.VectorAngle(VectorMath.VectorInput(v.X, v.Y, v.Z), VectorMath.VectorInput(v.X, 0, v.Z)))}
             ' Signs are restored afterwards because the cosine alone cannot tell the two sides
             ' apart. Negative X negates Yaw, and positive Y negates Pitch.
             If v.X < 0 Then o.Yaw = -o.Yaw
@@ -1028,7 +1028,7 @@ Namespace Math
             Dim t As New Vector3(X, 0, Z)
             ' Y receives the angle between this vector and its XZ projection, and Z the angle
             ' between that projection and +Z. The widening Orientation conversion and
-            ' VectorToOrientation store these two angles in the opposite slots.
+            ' VectorToOrientation store these two angles in the same slots.
             Dim Ang As New Vector3(0, MathSupport.acosEx(VectorAngle(t, Me)), MathSupport.acosEx(VectorAngle(t, Vector3.VectorForward)))
             If Me.X < 0 Then
                 Ang.yaw *= -1
@@ -1370,7 +1370,7 @@ Namespace Math
         Public Shared Function VectorToOrientation(A As Vector3) As Vector3
             ' This matches the widening conversion to Orientation, but returns the angles packed
             ' into a Vector3 as roll = 0, pitch in Y and yaw in Z.
-            Dim Ang As New Vector3(0, MathSupport.ArcCos(VectorAngle(New Vector3(A.X, 0, A.Z), New Vector3(0, 0, 1))), MathSupport.ArcCos(VectorAngle(New Vector3(A.X, A.Y, A.Z), New Vector3(A.X, 0, A.Z))))
+            Dim Ang As New Vector3(0, MathSupport.ArcCos(VectorAngle(New Vector3(A.X, A.Y, A.Z), New Vector3(A.X, 0, A.Z))), MathSupport.ArcCos(VectorAngle(New Vector3(A.X, 0, A.Z), New Vector3(0, 0, 1))))
             If A.X < 0 Then Ang.yaw = -Ang.yaw
             If A.Y > 0 Then Ang.pitch = -Ang.pitch
             Return Ang
@@ -1414,9 +1414,12 @@ Namespace Math
                 If (TypeOf value Is String) Then
                     ' Spaces are removed before splitting. The text must then hold exactly three
                     ' comma-separated terms, so "1, 2.5, -3" becomes (1,2.5,-3) while "1,2" gives
-                    ' VectorNull.
+                    ' VectorNull. Where the decimal separator is a comma, the text as ToString
+                    ' writes it, "1,5, 2, -3", splits on comma-space instead.
+                    Dim parts() As String = Split(value, ", ")
                     value = Replace(value, " ", "")
                     Dim terms() As String = Split(value, ",")
+                    If terms.Length <> 3 AndAlso parts.Length = 3 Then terms = parts
                     If terms.Length = 3 Then
                         Dim a As Double = 0.0, b As Double = 0.0, c As Double = 0.0
                         Try
