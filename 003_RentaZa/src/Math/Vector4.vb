@@ -515,7 +515,7 @@ Public Structure Vector4
 
         Public Overrides Function ConvertTo(context As System.ComponentModel.ITypeDescriptorContext, culture As System.Globalization.CultureInfo, value As Object, destinationType As System.Type) As Object
             If destinationType Is GetType(String) Then
-                If value Is Nothing Then Return "{{X:0 Y:0 Z:0 W:0}}"
+                If value Is Nothing Then Return "{X:0 Y:0 Z:0 W:0}"
 
                 Dim _4DVector4 As Vector4
                 ' DirectCast throws when value is not a Vector4.
@@ -550,12 +550,12 @@ Public Structure Vector4
                         w = CDbl(Split(v(3), ":")(1))
                         Return New Vector4(x, y, z, w)
                     Catch ex As Exception
-                        ' Any parse failure returns the null vector instead of throwing, so a bad
-                        ' edit resets all four components to 0.
-                        Return VectorNull
+                        ' Any parse failure is reported as a format error, so a bad edit is
+                        ' rejected and the vector keeps its value.
+                        Throw New FormatException("Cannot convert the text to a Vector4.", ex)
                     End Try
                 Else
-                    ' Extra or doubled spaces change the token count and also give the null
+                    ' Extra or doubled spaces change the token count and give the null
                     ' vector.
                     Return VectorNull
                 End If
