@@ -384,8 +384,8 @@ Public Module VectorMath
     Public Function VectorAngle2(a As Vector, b As Vector) As Double
         If Not VectorCompare(a, VectorNull()) AndAlso Not VectorCompare(b, VectorNull()) Then
             Dim result = System.Math.Acos(VectorDotProduct(VectorNormalize(a), VectorNormalize(b)))
-            ' Acos yields 0..π; anything above π/2 is reduced by π/2, e.g. 120° comes back as 30°.
-            Return If(result > MathSupport.DegreeToRadian(90), result - MathSupport.DegreeToRadian(90), result)
+            ' Acos yields 0..π, e.g. 120° comes back as 120° expressed in radians.
+            Return result
         End If
         Return 0
     End Function
