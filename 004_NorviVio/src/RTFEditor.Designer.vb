@@ -350,8 +350,8 @@ Partial Class RTFEditor
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(582, 432)
         Me.Controls.Add(Me.MenuStrip1)
-        Me.Controls.Add(Me.rt)
         Me.Controls.Add(Me.btnOkay)
+        Me.Controls.Add(Me.rt)
         Me.DoubleBuffered = True
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.KeyPreview = True
