@@ -86,7 +86,9 @@ Public Class VolumeControl
                         m_VolumeSave = m_Volume
                         m_Volume = 0
                     Else
-                        m_Volume = m_VolumeSave
+                        If m_Volume = 0 Then
+                            m_Volume = m_VolumeSave
+                        End If
                     End If
                     Me.Invalidate()
                     RaiseEvent MuteToggledEventHandler(Me, Me.m_isMuted)
@@ -397,7 +399,7 @@ Public Class VolumeControl
                 e.Graphics.FillRectangle(SB, irect)
                 SB.Dispose()
             End Using
-            Using wireline As New Pen(New SolidBrush(Me.m_LineBorderColor), Me.m_BorderSize)
+            Using wireline As New Pen(Me.m_LineBorderColor, Me.m_BorderSize)
                 e.Graphics.DrawRectangle(wireline, irect)
                 wireline.Dispose()
             End Using
@@ -415,7 +417,7 @@ Public Class VolumeControl
             e.Graphics.CompositingQuality = System.Drawing.Drawing2D.CompositingQuality.Default
             e.Graphics.CompositingMode = Drawing2D.CompositingMode.SourceOver
             e.Graphics.InterpolationMode = Drawing2D.InterpolationMode.NearestNeighbor
-            Using wireline As New Pen(New SolidBrush(Color.Gray), 1)
+            Using wireline As New Pen(Color.Gray, 1)
                 e.Graphics.DrawRectangle(wireline, rMute)
                 wireline.Dispose()
             End Using
@@ -544,7 +546,9 @@ Public Class VolumeControl
             mStream = New MemoryStream()
             mStream.Write(Img, 0, Img.Length)
             mStream.Position = 0
-            bi = New Bitmap(mStream, False)
+            Using tmp As New Bitmap(mStream, False)
+                bi = New Bitmap(tmp)
+            End Using
 
             mStream.Close()
             mStream.Dispose()
