@@ -104,7 +104,9 @@ Public Class ColorPickerTool
             ' DosChar must fit 0 to 255 or the Byte conversion overflows.
             Dim TheChar As Bitmap = FntMgr.CharToImage(CType(ch, Byte), 0S, 7S, 3, Can.CustomFont)
             GlobalSupport_Media.ChangeImageColor(TheChar, FntMgr.aColors(7), Color.Transparent)
+            Dim OldChar As Image = cpChar.Image
             cpChar.Image = TheChar
+            If OldChar IsNot Nothing AndAlso OldChar IsNot TheChar Then OldChar.Dispose()
             lChar.Text = ch.ToString
 
             ' Force refresh of local toolbox
