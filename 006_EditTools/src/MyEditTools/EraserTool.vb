@@ -133,14 +133,13 @@ Namespace MyEditTools
 				' cell gives a 24x48 bitmap.
 				Using b As New Bitmap(FntMgr.CurrFont.Width * Size, FntMgr.CurrFont.Height * Size)
 					Dim r As New Rectangle(0, 0, b.Width, b.Height)
-					Dim cbrush As New SolidBrush(c)
-
-					Dim g As Graphics = Graphics.FromImage(b)
+					Using cbrush As New SolidBrush(c), g As Graphics = Graphics.FromImage(b)
 					g.FillRectangle(cbrush, r)
 
-					Using backpen As New Pen(New SolidBrush(Color.White), 1), forepen As New Pen(New SolidBrush(Color.Gray), 1)
+					Using backpen As New Pen(Color.White, 1), forepen As New Pen(Color.Gray, 1)
 						g.DrawLines(backpen, {New Point(b.Width - 2, 0), New Point(0, 0), New Point(0, b.Height - 2)})
 						g.DrawLines(forepen, {New Point(b.Width - 1, 0), New Point(b.Width - 1, b.Height - 1), New Point(0, b.Height - 1)})
+					End Using
 					End Using
 
 
@@ -191,8 +190,8 @@ Namespace MyEditTools
 
 			If PaintXL < 0 Then
 				PaintXL = 0
-				If PaintYL < 0 Then PaintYL = 0
 			End If
+			If PaintYL < 0 Then PaintYL = 0
 			If PaintXH > targetCanvas.PageSize.Width - 1 Then
 				PaintXH = targetCanvas.PageSize.Width - 1
 			End If
