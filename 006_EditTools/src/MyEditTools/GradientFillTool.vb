@@ -43,10 +43,11 @@ Partial Public Class GradientFillTool
                 ' The pen and brush exist only while selecting; PaintEventHandler uses them only
                 ' in that state.
                 If _isSelecting Then
-                    GradientPen = New Pen(New SolidBrush(Color.FromArgb(192, 255, 255, 255)), 2)
+                    GradientPen = New Pen(Color.FromArgb(192, 255, 255, 255), 2)
                     GradientBrush = New SolidBrush(Color.FromArgb(192, 255, 255, 0))
                 Else
                     If GradientPen IsNot Nothing Then GradientPen.Dispose()
+                    If GradientBrush IsNot Nothing Then GradientBrush.Dispose()
                 End If
             End If
         End Set
@@ -125,7 +126,9 @@ Partial Public Class GradientFillTool
                 End If
 
                 If GradientColorsChangedModified Then
-                    pGradientColors.Controls.Clear()
+                    ClearGradientButtons()
+                    ' A new list: the tracked one may be this very list.
+                    GradientColors = New List(Of Short)
                     If lstGradientColors.Count > 0 Then
                         ' During a bulk load the limit message is shown only for the last entry,
                         ' so a long list warns once.
@@ -280,8 +283,14 @@ Partial Public Class GradientFillTool
         TriggerTrackedPropertiesUpdate()
     End Sub
 
+    Private Sub ClearGradientButtons()
+        While pGradientColors.Controls.Count > 0
+            pGradientColors.Controls(0).Dispose()
+        End While
+    End Sub
+
     Private Sub btnGradientClear_Click(Sender As Object, e As EventArgs)
-        pGradientColors.Controls.Clear()
+        ClearGradientButtons()
         GradientColors.Clear()
         TriggerTrackedPropertiesUpdate()
     End Sub
@@ -342,7 +351,7 @@ Partial Public Class GradientFillTool
     Private Sub Select_PreDefinedGradients(sender As Object, e As EventArgs)
         Dim index As Integer = PreDefinedGradients.SelectedIndex
         If index > -1 Then
-            pGradientColors.Controls.Clear()
+            ClearGradientButtons()
             GradientColors.Clear()
             Dim sGradient As String = Me.PreDefinedGradients.Items(index)
             Dim nCols() As String = Split(sGradient, ",")
