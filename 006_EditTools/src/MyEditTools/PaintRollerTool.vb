@@ -267,25 +267,26 @@ Public Class PaintRollerTool
     Private Function CreatePaintRollerBrushCursor(ByVal Size As Integer, ByVal Col As Color) As Cursor
         If Size < 1 Then Size = 1
         Try
-            Dim CursorBMP As New Bitmap(FntMgr.CurrFont.Width * Size, FntMgr.CurrFont.Height * Size)
+            Using CursorBMP As New Bitmap(FntMgr.CurrFont.Width * Size, FntMgr.CurrFont.Height * Size)
 
             Dim CursorBMPRect As New Rectangle(0, 0, CursorBMP.Width, CursorBMP.Height)
-            Dim Brush = New SolidBrush(Col)
-            Dim gr As Graphics = Graphics.FromImage(CursorBMP)
+            Using Brush As New SolidBrush(Col), gr As Graphics = Graphics.FromImage(CursorBMP)
 
             gr.FillRectangle(Brush, CursorBMPRect)
 
-            Using WhitePen As New Pen(New SolidBrush(Color.White), 1)
+            Using WhitePen As New Pen(Color.White, 1)
                 gr.DrawLines(WhitePen, {New Point(CursorBMP.Width - 2, 0), New Point(0, 0), New Point(0, CursorBMP.Height - 2)})
                 WhitePen.Dispose()
             End Using
 
-            Using BlackPen As New Pen(New SolidBrush(Color.Gray), 1)
+            Using BlackPen As New Pen(Color.Gray, 1)
                 gr.DrawLines(BlackPen, {New Point(CursorBMP.Width - 1, 0), New Point(CursorBMP.Width - 1, CursorBMP.Height - 1), New Point(0, CursorBMP.Height - 1)})
                 BlackPen.Dispose()
             End Using
+            End Using
 
             Return GlobalSupport_Media.CreateCursor(CursorBMP, CursorBMP.Width / 2, CursorBMP.Height / 2)
+            End Using
 
         Catch ex As Exception
             Return Cursors.Default
@@ -340,8 +341,8 @@ Public Class PaintRollerTool
 
         If FirstBrushChar < 0 Then
             FirstBrushChar = 0
-            If FirstBrushLine < 0 Then FirstBrushLine = 0
         End If
+        If FirstBrushLine < 0 Then FirstBrushLine = 0
         ' The right and bottom edges are clipped to the page so the loops stop at the last column
         ' and line.
         If LastBrushChar > FrontCanvas.PageSize.Width - 1 Then LastBrushChar = FrontCanvas.PageSize.Width - 1
