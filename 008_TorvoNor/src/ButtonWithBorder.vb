@@ -70,10 +70,10 @@ Public Class ButtonWithBorder
             Case Windows.Forms.BorderStyle.None
 
             Case Windows.Forms.BorderStyle.FixedSingle
-                ControlPaint.DrawBorder(pevent.Graphics, pevent.ClipRectangle, _BorderColor, _ButtonBorderStyle)
+                ControlPaint.DrawBorder(pevent.Graphics, ClientRectangle, _BorderColor, _ButtonBorderStyle)
             Case Windows.Forms.BorderStyle.Fixed3D
                 ' The 3D border ignores BorderColor and ButtonBorderStyle.
-                ControlPaint.DrawBorder3D(pevent.Graphics, pevent.ClipRectangle)
+                ControlPaint.DrawBorder3D(pevent.Graphics, ClientRectangle)
         End Select
     End Sub
 End Class
