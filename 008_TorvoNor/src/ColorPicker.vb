@@ -417,8 +417,9 @@ Public Class ColorPicker
 
 
         Using g As Graphics = Canvas.CreateGraphics()
-            Dim br As Brush = New SolidBrush(Col)
-            g.DrawPolygon(New Pen(br, 1), pts)
+            Using br As Brush = New SolidBrush(Col), p As New Pen(br, 1)
+                g.DrawPolygon(p, pts)
+            End Using
         End Using
     End Sub
 
