@@ -13,7 +13,7 @@ Public Class EnumDropDownBox
 
 #Region "Public Interface"
 
-    <NotifyParentPropertyAttribute(True), ParenthesizePropertyNameAttribute(True), BrowsableAttribute(True), DefaultValueAttribute(False), EditorBrowsable(System.ComponentModel.EditorBrowsableState.Always), Editor(GetType(EnumSelectionStyleEditor), GetType(UITypeEditor))>
+    <NotifyParentPropertyAttribute(True), ParenthesizePropertyNameAttribute(True), BrowsableAttribute(True), DefaultValueAttribute(""), EditorBrowsable(System.ComponentModel.EditorBrowsableState.Always), Editor(GetType(EnumSelectionStyleEditor), GetType(UITypeEditor))>
     Public Property EnumType() As String
         Get
             Return _EnumType
@@ -209,7 +209,7 @@ Friend Class EnumSelectionStyleEditor
             End If
         Next
 
-        listbox_box.SelectedValue = If(value.ToString = "", "Selection", value.ToString)
+        listbox_box.SelectedIndex = listbox_box.Items.IndexOf(value.ToString)
 
         'This does the work of showing the dropdown list;
         'It will not return until the dropDown GUI is closed
