@@ -134,6 +134,7 @@ Public Class LabeledButtonTextBox
     Protected Overrides Sub OnParentChanged(e As EventArgs)
         If Not Parent Is Nothing Then
             Me.Parent.Controls.Add(_button)
+            RemoveHandler _button.Click, AddressOf Me.OnButtonClick
             AddHandler _button.Click, AddressOf Me.OnButtonClick
             setControlsPosition()
         End If
