@@ -107,7 +107,7 @@ Public Class LabeledText
             Return CBool(_TextBox.ScrollBars)
         End Get
         Set(value As Boolean)
-            _TextBox.ScrollBars = CType(CInt(value), ScrollBars)
+            _TextBox.ScrollBars = If(value, System.Windows.Forms.ScrollBars.Both, System.Windows.Forms.ScrollBars.None)
             Me.Invalidate()
         End Set
     End Property
@@ -260,8 +260,8 @@ Public Class LabeledText
             _Label.Text = _LabelText
             _Label.AutoSize = True
             _Label.Top = Me.Top + 3
-            ' With a 31-wide label and a 100-wide box this gives a width of 131.
-            Me.Width = _TextBox.Width + If(_Label IsNot Nothing, _Label.Width, 0)
+            ' With a 31-wide label, an offset of 5 and a 100-wide box this gives a width of 136.
+            Me.Width = _TextBox.Width + If(_Label IsNot Nothing, _Label.Width, 0) + _offset
             ' With a 31-wide label and an offset of 5 the box starts at x = 36.
             _TextBox.Left = _Label.Width + _offset
             ' The control is exactly as tall as the box, so a multiline or resized box grows or
