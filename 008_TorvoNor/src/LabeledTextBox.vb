@@ -91,6 +91,8 @@ Public Class LabeledTextBox
             ' parent it had before.
             Me.Parent.Controls.Add(_label)
             setControlsPosition()
+        ElseIf _label IsNot Nothing AndAlso _label.Parent IsNot Nothing Then
+            _label.Parent.Controls.Remove(_label)
         End If
         MyBase.OnParentChanged(e)
     End Sub
