@@ -165,15 +165,11 @@ Partial Public Class SpecialButton
                 sf.Alignment = StringAlignment.Far
         End Select
         ' Show always underlines the prefixed letter. None prints the ampersand as a literal
-        ' character. Hide drops the ampersand without an underline.
+        ' character, whatever the keyboard cues, as UseMnemonic False asks.
         If UseMnemonic Then
             sf.HotkeyPrefix = Drawing.Text.HotkeyPrefix.Show
         Else
-            If (Me.ShowKeyboardCues = False) Then
-                sf.HotkeyPrefix = Drawing.Text.HotkeyPrefix.None
-            Else
-                sf.HotkeyPrefix = Drawing.Text.HotkeyPrefix.Hide
-            End If
+            sf.HotkeyPrefix = Drawing.Text.HotkeyPrefix.None
         End If
         Return sf
     End Function
@@ -418,7 +414,7 @@ Partial Public Class SpecialButton
                             tPoint.Y = sY - roundtip
                             tPoint.X = sX
                         Case ContentAlignment.TopRight
-                            tPoint.Y = sY
+                            tPoint.Y = sY - roundtip
                             tPoint.X = sX + (sW - Math.Floor(size.Width - mnSize.Width))
                         Case Else
                             tPoint.Y = sY - roundtip + (sH - Math.Floor(size.Height)) / 2
