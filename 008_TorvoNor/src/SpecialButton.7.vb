@@ -181,7 +181,7 @@ End Class
             ' This runs once per type, so every XPTabPage shares one result for the life of the
             ' process.
             Dim os As OperatingSystem = Environment.OSVersion
-            If os.Platform = PlatformID.Win32NT AndAlso os.Version.Major >= 5 AndAlso os.Version.Minor > 0 Then
+            If os.Platform = PlatformID.Win32NT AndAlso (os.Version.Major > 5 OrElse (os.Version.Major = 5 AndAlso os.Version.Minor > 0)) Then
                 _isXP = True
             End If
             os = Nothing
@@ -193,9 +193,9 @@ End Class
                 ' OpenThemeData is declared Unicode because the class list is passed as a wide
                 ' string.
                 Dim myTheme As IntPtr = XPTabPage.OpenThemeData(Me.Handle, "Tab")
-                ' The rectangle is shifted by the negative clip origin and passed as both the draw
-                ' and the clip rectangle.
-                Dim r As Rectangle = New Rectangle(-pevent.ClipRectangle.Left, -pevent.ClipRectangle.Top, Me.ClientRectangle.Width, Me.ClientRectangle.Height)
+                ' The rectangle starts at the client origin, so its width and height also serve as
+                ' the right and bottom edges, and it is passed as both the draw and the clip rectangle.
+                Dim r As Rectangle = New Rectangle(0, 0, Me.ClientRectangle.Width, Me.ClientRectangle.Height)
                 ' The Graphics object must not be drawn on until ReleaseHdc hands the device
                 ' context back.
                 Dim pDC As IntPtr = pevent.Graphics.GetHdc
