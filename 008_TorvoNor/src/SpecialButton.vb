@@ -286,9 +286,10 @@ Partial Public Class SpecialButton
                 ' Before the handle exists, only m_isMnemonic changes here and
                 ' m_TextFormatFlags is left as it was.
                 If Me.IsHandleCreated Then
+                    m_TextFormatFlags = m_TextFormatFlags And Not (System.Windows.Forms.TextFormatFlags.NoPrefix Or System.Windows.Forms.TextFormatFlags.HidePrefix)
                     If Not UseMnemonic Then
-                        ' This setter only ORs flags in. Nothing here clears NoPrefix or
-                        ' HidePrefix when the value flips back.
+                        ' NoPrefix and HidePrefix are cleared above, then the one that fits
+                        ' the new value is ORed back in.
                         m_TextFormatFlags = m_TextFormatFlags Or System.Windows.Forms.TextFormatFlags.NoPrefix
                     ElseIf Not Me.ShowKeyboardCues Then
                         ' With mnemonics on but keyboard cues hidden, HidePrefix still treats
