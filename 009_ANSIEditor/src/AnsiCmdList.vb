@@ -134,6 +134,7 @@ Public Class AnsiCmdList
         ' At the last item the position stays put. From -1 on a non-empty list it moves to 0.
         If Me.Count > 0 And _CurrentPosition + 1 < Me.Count Then
             _CurrentPosition = _CurrentPosition + 1
+            result = True
         End If
         Return result
     End Function
@@ -144,6 +145,7 @@ Public Class AnsiCmdList
         ' The position never moves below 0 here.
         If Me.Count > 0 And _CurrentPosition - 1 >= 0 Then
             _CurrentPosition = _CurrentPosition - 1
+            result = True
         End If
         Return result
     End Function
