@@ -87,6 +87,7 @@ Public Class AnsiColorDropDownBox
     Public Sub New(ByVal isbk As Boolean, pal As Color())
         Me.SuspendLayout()
         _isBackColors = isbk
+        _customPal = pal
         ' Owner drawing is needed for DrawItem to fire and paint the swatches. DropDownList keeps
         ' the text limited to listed entries.
         Me.DrawMode = DrawMode.OwnerDrawFixed
@@ -143,7 +144,12 @@ Public Class AnsiColorDropDownBox
         Public Function toStringArray() As String()
             Dim oCol As Color
             Dim ls As New List(Of String)
+            Dim keys As New List(Of String)
             For Each k As Object In Me.Keys
+                keys.Add(CStr(k))
+            Next
+            keys.Sort(Function(a As String, b As String) If(a.Length <> b.Length, a.Length.CompareTo(b.Length), String.CompareOrdinal(a, b)))
+            For Each k As String In keys
                 oCol = Me(k)
                 ' Produces the item text for a custom palette, e.g. "R:170, G:85, B:0".
                 ls.Add("R:" & oCol.R.ToString() & ", G:" & oCol.G.ToString() & ", B:" & oCol.B.ToString())
