@@ -394,7 +394,7 @@ Partial Public Class Area
                 Dim b1 As Integer = Math.Floor(sizediff / 2), remainder As Integer = 0
                 ' b2 adds the odd remainder, so b1 + b2 = sizediff. Example: Width 5, Height 2
                 ' gives sizediff 3, b1 1 and b2 2.
-                Dim b2 As Integer = CInt(Math.Floor(sizediff / 2)) + If(Math.DivRem(sizediff, 2, remainder) > 0, 1, 0)
+                Dim b2 As Integer = Math.DivRem(sizediff, 2, remainder) + If(remainder > 0, 1, 0)
                 ' This must be read before any corner moves, because Width and Height are computed
                 ' from the live fields.
                 Dim hw As Boolean = (Width > Height)
