@@ -100,6 +100,9 @@ Public MustInherit Class BitmapFont
     Friend MustOverride Sub InitFont()
 
     Public Sub ReInitializeFont()
+        For Each glyph As Bitmap In Me.dictimg.Values
+            glyph.Dispose()
+        Next
         ' These are cleared first because Dictionary.Add throws on a key that is already present.
         Me.dictbin.Clear()
         Me.dictimg.Clear()
@@ -251,6 +254,7 @@ Public Class SelectionCoordsFont
     End Sub
 
     Public Sub New()
+        ReInitializeFont()
     End Sub
 
 End Class
