@@ -156,6 +156,7 @@ Public Class FileTypeBIN
                 ' Progress is a percentage of UBound. With UBound 4000 the multiplier is 0.025 and
                 ' index 2000 reports 50. An event is raised only when the rounded value rises.
                 multiplier = 100 / UBound(aData)
+                iLastPos = 0
                 While iLoop <= UBound(aData)
                     Dim bByte As Boolean = True
                     b = aData(iLoop)
