@@ -153,6 +153,7 @@ Public Class FileTypePCB
             SetState(eStatus.ImportFile)
             RaiseEvent ProgressChanged(Me, 0)
             multiplier = 100.0 / UBound(aFile)
+            iLastPos = 0
             Do Until iLoop > UBound(aFile)
                 bShowChar = True
                 CurChar = aFile(iLoop)
@@ -196,19 +197,21 @@ Public Class FileTypePCB
                             bShowChar = False
                         Else ' Check for Remarks, Pause
                             Dim bCheckChar As Boolean = True
-                            If UBound(aFile) >= (iLoop + 5) Then
+                            If UBound(aFile) >= (iLoop + 3) Then
                                 sCode = ""
-                                For z = 1 To 5
+                                For z = 0 To Math.Min(4, UBound(aFile) - iLoop)
                                     sCode = sCode & Chr(aFile(iLoop + z))
                                 Next
-                                If sCode = Left("CLS" & ChrW(e_control.AT), 4) Or sCode = Left("PON" & ChrW(e_control.AT), 4) Then
+                                If Left(sCode, 4) = Left("CLS" & ChrW(e_control.AT), 4) Or Left(sCode, 4) = Left("PON" & ChrW(e_control.AT), 4) Then
+                                    iLoop += 3
+                                    iLast = 0
+                                    bCheckChar = False
+                                    bShowChar = False
+                                ElseIf sCode = "POFF" & ChrW(e_control.AT) Then
                                     iLoop += 4
                                     iLast = 0
                                     bCheckChar = False
-                                ElseIf sCode = "POFF" & ChrW(e_control.AT) Then
-                                    iLoop += 5
-                                    iLast = 0
-                                    bCheckChar = False
+                                    bShowChar = False
                                 End If
                             End If
                             ' An "@" that starts no recognised code is drawn literally. The
