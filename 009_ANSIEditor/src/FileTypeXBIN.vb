@@ -234,14 +234,14 @@ Partial Public Class FileTypeXBIN
             Try
                 Head = BytesToHead(temp)
             Catch ex As Exception
-                Exit Sub
+                GoTo LoadEnd
             End Try
-            If Head.ID.ToString <> "XBIN" Then Exit Sub
+            If Head.ID.ToString <> "XBIN" Then GoTo LoadEnd
             If (Head.Flags And eFlags.Chars512) = eFlags.Chars512 Then
                 'not supported
-                Exit Sub
+                GoTo LoadEnd
             End If
-            If Head.Width <= 0 Or Head.Height < 0 Then Exit Sub
+            If Head.Width <= 0 Or Head.Height < 0 Then GoTo LoadEnd
             maxX = Head.Width
             LinesUsed = Head.Height
             ocan.PageSize = New MySize(Head.Width, Head.Height)
@@ -302,6 +302,7 @@ Partial Public Class FileTypeXBIN
             SetState(eStatus.ImportFile)
             RaiseEvent ProgressChanged(Me, 0)
             multiplier = 100 / UBound(a)
+            iLastPos = 0
             Do Until TerminateF
                 If iPos >= a.Length Then Exit Do
                 If iCompressed Then
@@ -448,6 +449,7 @@ Partial Public Class FileTypeXBIN
                 End If
             End If
         End If
+LoadEnd:
         ocan.Scr.trapUndo = True
         ocan.Scr.PageSaved()
         _ScreenCanvas = ocan.Scr
@@ -482,7 +484,8 @@ Partial Public Class FileTypeXBIN
     Function PalToColors(ByVal p As Pal) As Color()
         Dim ret(15) As Color
         For i As Integer = 0 To p.Colors.Length - 1
-            ret(i) = Color.FromArgb(255, p.Colors(i).R * 255 / 64, p.Colors(i).G * 255 / 64, p.Colors(i).B * 255 / 64)
+            ' Saves made before wrote 64 for a full channel; Min reads that as 255 too.
+            ret(i) = Color.FromArgb(255, Math.Min(255, p.Colors(i).R * 255 / 63), Math.Min(255, p.Colors(i).G * 255 / 63), Math.Min(255, p.Colors(i).B * 255 / 63))
         Next
         Return ret
     End Function
@@ -526,9 +529,9 @@ Partial Public Class FileTypeXBIN
         Dim r As Byte() = {}
         ReDim r(47)
         For n As Integer = 0 To 15
-            r(n * 3) = c(n).R / 255 * 64
-            r(n * 3 + 1) = c(n).G / 255 * 64
-            r(n * 3 + 2) = c(n).B / 255 * 64
+            r(n * 3) = c(n).R / 255 * 63
+            r(n * 3 + 1) = c(n).G / 255 * 63
+            r(n * 3 + 2) = c(n).B / 255 * 63
         Next
         Return r
     End Function
@@ -584,7 +587,7 @@ Partial Public Class FileTypeXBIN
                 For x As Integer = 0 To maxX - 1
                     Dim c As Byte = spcchar
                     Dim col As Byte = 7
-                    Dim bg As Byte = spcchar
+                    Dim bg As Byte = 0
                     If x < oScr.Width Then
                         With oScr(x, y)
                             bg = .BackColor
