@@ -30,7 +30,7 @@ Public Class FontCharBuffer
             ' highest index, so ReDim makes 65536 slots.
             Pos = (NumChars - 1) + (CLng(NumFc - 1) << 8) + (CLng(NumBC - 1) << 12)
         Else
-            Pos = ((NumBC - 1) And 255) << 16 Or ((NumFc - 1) And 255) << 8 Or (NumColors - 1 And 255)
+            Pos = ((NumBC - 1) And 255) << 16 Or ((NumFc - 1) And 255) << 8 Or (NumChars - 1 And 255)
         End If
         bUpdating = True
         ReDim _Buffer(Pos)
