@@ -170,9 +170,12 @@ Namespace Fonts
         End Sub
         Public Sub New(ByVal w As Integer, ByVal h As Integer, Optional ByVal cw As Byte = 8, Optional ByVal ch As Byte = 16)
             Me.New()
+            CharW = cw
+            CharH = ch
 
             ' A zero or negative size leaves the document with no rows.
             If w > 0 And h > 0 Then
+                _Width = w
 
                 For h1 = 0 To h - 1
                     Me.Add(New TextRow(w))
