@@ -438,7 +438,7 @@ Namespace Fonts
                                 For y As Integer = 0 To mh - 12 - 1
                                     'begin scanning rows
                                     isInit = True
-                                    For x As Integer = 0 To mw - 1
+                                    For x As Integer = minw To minw + mw - 1
                                         If fnt.Characters(c).CharData(y)(x).isInit = False Then isInit = False 'isInit If anything is here
                                     Next
                                     If Not isInit Then Exit For
