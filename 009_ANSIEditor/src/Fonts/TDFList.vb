@@ -99,6 +99,7 @@ Namespace Fonts
             ' DoEvents processes pending messages, so a click on another row can re-enter
             ' SelectFont before this call finishes.
             Windows.Forms.Application.DoEvents()
+            If Not Panels(idx).isSelected Then Exit Sub
             ' Spaces are shown as bullets so they stay visible in the list of available
             ' characters.
             CharsLabel.Text = "Font: " & oAFnts(idx).Name.Trim & ", Chars: " & oAFnts(idx).AvailableCharList.Replace(" ", "•")
