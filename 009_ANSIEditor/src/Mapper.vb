@@ -292,7 +292,9 @@ Public Class clsZipFolder
         Dim blnUseFile As Boolean = False
         ' The ".dll" suffix gives a path that does not exist yet, so the FileMode.CreateNew
         ' write below does not collide with an existing file.
-        zipControlAssemblyDLL = IO.Path.GetTempFileName() & ".dll"
+        Dim sTempBase As String = IO.Path.GetTempFileName()
+        zipControlAssemblyDLL = sTempBase & ".dll"
+        File.Delete(sTempBase)
 
 
         ' A copy beside the executable is used in preference to the embedded resource, and
@@ -349,7 +351,11 @@ Public Class clsZipFolder
         End If
 
         If File.Exists(zipControlAssemblyDLL) Then
-            zip = Reflection.Assembly.LoadFrom(zipControlAssemblyDLL)
+            If blnUseFile Then
+                zip = Reflection.Assembly.LoadFrom(zipControlAssemblyDLL)
+            Else
+                zip = Reflection.Assembly.Load(File.ReadAllBytes(zipControlAssemblyDLL))
+            End If
         End If
 
         ' zip stays Nothing when no DLL file exists, so the whole zip step is skipped without
@@ -457,18 +463,21 @@ Public Class clsZipFolder
             ' The folder must be added before Save runs, or the archive is written without it.
             arrs(0) = sDirPath
 
-            'Call the "AddDirectory" Method
-            result = zipMethodInfoD.Invoke(zipControlInstance, arrs)
+            Try
+                'Call the "AddDirectory" Method
+                result = zipMethodInfoD.Invoke(zipControlInstance, arrs)
 
-            'Alloc new values and recall a Method
-            ReDim arrs(0)
-            arrs(0) = sZipFile
+                'Alloc new values and recall a Method
+                ReDim arrs(0)
+                arrs(0) = sZipFile
 
-            'Call the "Save" Method
-            zipZip.Invoke(zipControlInstance, arrs)
+                'Call the "Save" Method
+                zipZip.Invoke(zipControlInstance, arrs)
 
-            ' Nothing as the argument array suits a parameterless Dispose.
-            zipDisposeSub.Invoke(zipControlInstance, Nothing)
+            Finally
+                ' Nothing as the argument array suits a parameterless Dispose.
+                zipDisposeSub.Invoke(zipControlInstance, Nothing)
+            End Try
             zipControlInstance = Nothing
         End If
         zip = Nothing
