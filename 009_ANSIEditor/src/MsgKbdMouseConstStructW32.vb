@@ -367,7 +367,7 @@ Public SPI_GETWHEELSCROLLLINES As Integer = &H68
 ''' deltas below 120.
 ''' </summary>
 Public WHEEL_DELTA As Integer = &H78
-Public WHEEL_PAGESCROLL As Integer = &HFFFF
+Public WHEEL_PAGESCROLL As Integer = &HFFFFFFFF
 
  ' Virtual Keys, Standard Set
  ' from WINUSER.H
