@@ -156,7 +156,7 @@
         End If
     End Operator
     Public Overloads Shared Operator <(o1 As MySize, o2 As MySize) As Boolean
-        Return Not o1 > o2
+        Return If(o1 Is Nothing Or o2 Is Nothing, Not o1 > o2, o2 > o1)
     End Operator
     Public Overloads Shared Operator >=(o1 As MySize, o2 As MySize) As Boolean
         If o1 Is Nothing Or o2 Is Nothing Then
