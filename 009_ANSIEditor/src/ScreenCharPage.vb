@@ -16,8 +16,8 @@ Public Class ScreenCharPage
     Private _LinesUsed As Integer = -1
 
     ''' <summary>
-    ''' The undo and redo stacks are not serialized, and the deserializing constructor does not
-    ''' create them.
+    ''' The undo and redo stacks are not serialized; they are created again once the page has been
+    ''' deserialized.
     ''' </summary>
     <NonSerialized()>
     Private WithEvents _UndoStack As UndoCollection = Nothing
@@ -378,7 +378,7 @@ Public Class ScreenCharPage
 
     ''' <summary>
     ''' Copies TopLeft through BottomRight inclusive. Example: TopLeft (2,3) and BottomRight (5,4)
-    ''' copy a 4 x 2 block into cells (0,0)..(3,1). This constructor does not call InitOther.
+    ''' copy a 4 x 2 block into cells (0,0)..(3,1). This constructor calls InitOther after the copy.
     ''' </summary>
     Sub New(o As IScreenCharPage, a As IArea)
         If o Is Nothing Or a Is Nothing Then Exit Sub
@@ -394,6 +394,7 @@ Public Class ScreenCharPage
                 Me.ScreenChar(c, r).Clone(o.ScreenChar(fcols, frows))
             Next
         Next
+        Me.InitOther()
     End Sub
 
     Sub New(o As List(Of ScreenChar()))
@@ -519,12 +520,12 @@ Public Class ScreenCharPage
 
             For y = 0 To Me.Height - 1
                 For x = 0 To Me.Width - 1
-                    usesascii(1, Me.ScreenChar(x, y).BackColor) = 1
+                    If Me.ScreenChar(x, y).BackColor <= 15 Then usesascii(1, Me.ScreenChar(x, y).BackColor) = 1
                     If Not ((Me.ScreenChar(x, y).DosChar = _DefaultChar) Or
                             (Me.ScreenChar(x, y).DosChar = _HardSpace) Or
                             (Me.ScreenChar(x, y).DosChar = _EndMarker)) Then
 
-                        usesascii(0, Me.ScreenChar(x, y).ForeColor(False)) = 1
+                        If Me.ScreenChar(x, y).ForeColor(False) <= 15 Then usesascii(0, Me.ScreenChar(x, y).ForeColor(False)) = 1
 
 
                     End If
@@ -613,7 +614,17 @@ Public Class ScreenCharPage
             Select Case FromStack.Action
                 Case eScreenAction.ColorMap, eScreenAction.Reset
                     Me.trapUndo = False
+                    ' Reset ends in PageSaved, which empties both stacks and marks the page saved,
+                    ' so the stacks are set aside meanwhile and the page keeps its state.
+                    Dim u As UndoCollection = Me._UndoStack, r As UndoCollection = Me._RedoStack
+                    Dim bNeverSaved As Boolean = Me._NeverSaved, bUnsaved As Boolean = Me._UnsavedChanges
+                    Me._UndoStack = New UndoCollection
+                    Me._RedoStack = New UndoCollection
                     Me.Reset(FromStack.Screen)
+                    Me._UndoStack = u
+                    Me._RedoStack = r
+                    Me._NeverSaved = bNeverSaved
+                    Me.UnsavedChanges = bUnsaved
                     Me.trapUndo = True
                     RaiseEvent RefreshRedrawRequired(Me, EventArgs.Empty)
                 Case eScreenAction.Backspace
@@ -892,7 +903,8 @@ Public Class ScreenCharPage
 
                 RaiseEvent RefreshRedrawRequired(Me, EventArgs.Empty)
             Catch ex As Exception
-
+                Console.WriteLine(ex.Message & vbCr & vbLf & ex.StackTrace)
+                RaiseEvent RefreshRedrawRequired(Me, EventArgs.Empty)
             End Try
         End If
     End Sub
@@ -1055,7 +1067,8 @@ Public Class ScreenCharPage
     End Sub
 
     Public Function Add(value As IScreenCharLine) As Integer Implements IScreenCharPage.Add
-        InsertLine(Me.Count - 1)
+        InsertLine(Me.Count)
+        MyBase.Item(Me.Count - 1) = value
         Return Me.Count - 1
     End Function
 
@@ -1092,20 +1105,25 @@ Public Class ScreenCharPage
         For i As Integer = 0 To s.Count - 1
             t = s.Item(i)
             If TypeOf t Is List(Of ScreenChar) Then
-                o.Item(i) = CType(s.Item(i), List(Of ScreenChar))
+                CopyRow(o, i, t, n)
             ElseIf TypeOf t Is ScreenChar() Then
-                o.Item(i) = CType(s.Item(i), ScreenChar())
+                CopyRow(o, i, t, n)
             ElseIf TypeOf t Is ArrayList Then
-                o.Item(i) = CType(s.Item(i), ArrayList)
+                CopyRow(o, i, t, n)
             End If
         Next
         Return o
     End Operator
+    Private Shared Sub CopyRow(o As ScreenCharPage, y As Integer, row As Object, n As Integer)
+        For x As Integer = 0 To n - 1
+            o.ScreenChar(x, y).Clone(row(x))
+        Next
+    End Sub
     Public Shared Narrowing Operator CType(s As Collection) As ScreenCharPage
         If s Is Nothing Then Return Nothing
         If s.Count = 0 Then Return New ScreenCharPage(0, 0)
         Dim t As Object
-        t = s.Item(0)
+        t = s.Item(1)
         Dim n As Integer = 0
         If TypeOf t Is List(Of ScreenChar) Then
             n = t.Count
@@ -1116,13 +1134,13 @@ Public Class ScreenCharPage
         End If
         Dim o As New ScreenCharPage(n, s.Count)
         For i As Integer = 0 To s.Count - 1
-            t = s.Item(i)
+            t = s.Item(i + 1)
             If TypeOf t Is List(Of ScreenChar) Then
-                o.Item(i) = CType(s.Item(i), ScreenCharLine)
+                CopyRow(o, i, t, n)
             ElseIf TypeOf t Is ScreenChar() Then
-                o.Item(i) = CType(s.Item(i), ScreenCharLine)
+                CopyRow(o, i, t, n)
             ElseIf TypeOf t Is ArrayList Then
-                o.Item(i) = CType(s.Item(i), ScreenCharLine)
+                CopyRow(o, i, t, n)
             End If
         Next
         Return o
@@ -1247,6 +1265,11 @@ Public Class ScreenCharPage
             sc = CType(info.GetValue(nm, GetType(ScreenCharLine)), ScreenCharLine)
             MyBase.Add(sc)
         Next l
+    End Sub
+
+    <System.Runtime.Serialization.OnDeserialized()>
+    Private Sub OnPageDeserialized(context As System.Runtime.Serialization.StreamingContext)
+        Me.InitOther()
     End Sub
 
     <System.Security.Permissions.SecurityPermissionAttribute(System.Security.Permissions.SecurityAction.LinkDemand, Flags:=System.Security.Permissions.SecurityPermissionFlag.SerializationFormatter)> _
