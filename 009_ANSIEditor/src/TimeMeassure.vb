@@ -11,7 +11,7 @@ Public Class TimeMeassure
     Private Shared IdleTime As Long = 0
     Public Shared Sub RecordStart(ByVal method As String)
         If isRunning Then
-            sta.Push(method)
+            sta.Push(CurrMethod)
             If Not CurrMethod = "" And Not CurrMethod = method Then
                 sw.Stop()
                 ' The time spent so far is credited to the method that was current before this
@@ -22,6 +22,7 @@ Public Class TimeMeassure
             ElseIf CurrMethod = "" Then
                 ' With no current method, the elapsed time is added under the key "Idle Time".
                 UpdateDict("Idle Time", sw.ElapsedMilliseconds)
+                sw.Reset()
             End If
             CurrMethod = method
             sw.Start()
@@ -51,6 +52,8 @@ Public Class TimeMeassure
         isRunning = False
         CurrMethod = ""
         sw.Stop()
+        sw.Reset()
+        sta.Clear()
         dic.Clear()
         IdleTime = 0
 
