@@ -73,7 +73,7 @@ Public Class WebRequestState
         If Not waithw Is Nothing Then
             If Not result Is Nothing Then
                 Try
-                    waithw.Unregister(CType(result, WaitHandle))
+                    waithw.Unregister(Nothing)
                 Catch ex As Exception
 
                 End Try
