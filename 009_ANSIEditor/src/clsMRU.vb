@@ -96,7 +96,8 @@ Public Class clsMRU
 
     Public Property MaxEntries() As Integer
         Get
-            ' Reading throws until a value from 1 to 50 has been assigned.
+            ' Reading throws until a value from 1 to 50 has been assigned. Values above 36 are
+            ' held as 36, the number of slots the history characters can name.
             If intMaxEntries > 0 Then
                 Return intMaxEntries
             Else
@@ -105,7 +106,7 @@ Public Class clsMRU
         End Get
         Set(ByVal value As Integer)
             If value > 0 And value <= 50 Then
-                intMaxEntries = value
+                intMaxEntries = Math.Min(value, 36)
             Else
                 Throw New MRUException(MRUException.MRUExceptionType.MaxEntriesOutOfRange, value)
             End If
@@ -169,7 +170,7 @@ Public Class clsMRU
                 strHistory = Replace(strHistory,
                                      CType(chrEntry, String), "")
 
-            ElseIf intEntry > stcEntryCollection.Count Then
+            ElseIf intEntry >= stcEntryCollection.Count Then
                 strHistory = Replace(strHistory,
                                      CType(chrEntry, String), "")
 
@@ -289,6 +290,7 @@ Public Class clsMRU
                         'it is an empty entry, so we point it to the new entry.
                         strHistory = CType(chrEntry, String) + Replace(strHistory, CType(chrEntry, String), "")
                         stcEntryCollection.Item(intLocation) = strAddEntry
+                        Exit For
                     End If
                 Else
                     'No more empties so we set the pointer and assign the
