@@ -76,8 +76,8 @@ Public Structure Vectrix
         ' Roll is always 0; only X, Y and Z feed Pitch and Yaw.
         Dim Result As Orientation = Nothing
         Result.Roll = 0
-        Result.Pitch = ArcCos(VectorAngle(VectorInput(v.X, 0, v.Z), VectorInput(0, 0, 1)))
-        Result.Yaw = ArcCos(VectorAngle(VectorInput(v.X, v.Y, v.Z), VectorInput(v.X, 0, v.Z)))
+        Result.Yaw = ArcCos(VectorAngle(VectorInput(v.X, 0, v.Z), VectorInput(0, 0, 1)))
+        Result.Pitch = ArcCos(VectorAngle(VectorInput(v.X, v.Y, v.Z), VectorInput(v.X, 0, v.Z)))
 
         Dim o As Orientation = Result
         ' The sign comes from the components: Yaw is negated for negative X, and Pitch for
