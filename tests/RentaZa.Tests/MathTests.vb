@@ -41,6 +41,21 @@ Public Class MathTests
     End Sub
 
     <Fact>
+    Public Sub VectorToOrientation_RoundTripsTheDirection()
+        ' Heading goes to Yaw and elevation to Pitch, so converting back gives the same direction.
+        Dim n As Double = 1 / System.Math.Sqrt(3)
+        Dim v3 As Vector3 = CType(CType(New Vector3(-1, 1, 1), Orientation), Vector3)
+        Assert.Equal(-n, v3.X, 4)
+        Assert.Equal(n, v3.Y, 4)
+        Assert.Equal(n, v3.Z, 4)
+        Dim o As Orientation = VectorMath.VectorInput(-1, 1, 1)
+        Dim v As Vector = o
+        Assert.Equal(-n, v.X, 4)
+        Assert.Equal(n, v.Y, 4)
+        Assert.Equal(n, v.Z, 4)
+    End Sub
+
+    <Fact>
     Public Sub ProjectTrans_RejectsInvalidClippingPlanes()
         Assert.Throws(Of Exception)(Function() New ProjectPerspectTrans(640, 480, 1.3, 10, 1, 0.5))
         Dim p As New ProjectPerspectTrans(640, 480, 1, 1, 101, 1)
@@ -88,6 +103,28 @@ Public Class MathTests
         Dim d As Dimension = CType(dc.ConvertFrom("640, 480"), Dimension)
         Assert.Equal(640 * 480, d.Area)
         Assert.Throws(Of InvalidCastException)(Function() dc.ConvertFrom("640"))
+    End Sub
+
+    <Fact>
+    Public Sub VectorConverters_ReadBackTheirTextUnderACommaDecimalCulture()
+        Dim saved As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim c3 As TypeConverter = TypeDescriptor.GetConverter(GetType(Vector3))
+            Dim v3 As Vector3 = CType(c3.ConvertFrom(c3.ConvertToString(New Vector3(1.5, -2, 3.25))), Vector3)
+            Assert.Equal({1.5, -2.0, 3.25}, {v3.X, v3.Y, v3.Z})
+            Dim c2 As TypeConverter = TypeDescriptor.GetConverter(GetType(Vector2))
+            Dim v2 As Vector2 = CType(c2.ConvertFrom(c2.ConvertToString(New Vector2(0.5, 2.75))), Vector2)
+            Assert.Equal({0.5, 2.75}, {v2.X, v2.Y})
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = saved
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Vector2Angle_IsZeroForTheSameVector()
+        Dim v As New Vector2(3, 4)
+        Assert.Equal(0.0, Vector2.VectorAngle(v, v), Tol)
     End Sub
 
     <Fact>
