@@ -137,6 +137,8 @@ Public Class LabeledButtonTextBox
             RemoveHandler _button.Click, AddressOf Me.OnButtonClick
             AddHandler _button.Click, AddressOf Me.OnButtonClick
             setControlsPosition()
+        ElseIf Not _button.Parent Is Nothing Then
+            _button.Parent.Controls.Remove(_button)
         End If
         MyBase.OnParentChanged(e)
     End Sub
