@@ -437,7 +437,7 @@ Public Class InputFile
         Dim usCulture = New System.Globalization.CultureInfo("en-US", False)
         ' "F" uses NumberDecimalDigits. The result is parsed back, rounded to numdigits and
         ' printed in en-US, which drops trailing zeros, so 1.5 gives "1.5", not "1.50".
-        Return Math.Round(CSng(Value.ToString("F", SetCultureInfo(numdigits))), numdigits).ToString(usCulture)
+        Return Math.Round(Single.Parse(Value.ToString("F", SetCultureInfo(numdigits)), usCulture), numdigits).ToString(usCulture)
     End Function
 
     ''' <summary>
