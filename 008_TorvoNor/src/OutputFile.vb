@@ -144,7 +144,7 @@ Public Class OutputFile
         End Set
     End Property
 
-    <Category("File Dialog"), DefaultValue("Desktop")>
+    <Category("File Dialog")>
     Property InitialDirectory() As String
         Get
             Return _SaveFileDialog.InitialDirectory
@@ -153,6 +153,14 @@ Public Class OutputFile
             _SaveFileDialog.InitialDirectory = Value
         End Set
     End Property
+
+    Private Function ShouldSerializeInitialDirectory() As Boolean
+        Return InitialDirectory <> FileIO.SpecialDirectories.Desktop
+    End Function
+
+    Private Sub ResetInitialDirectory()
+        InitialDirectory = FileIO.SpecialDirectories.Desktop
+    End Sub
 
     <Category("File Dialog"), DefaultValue(True)>
     Property OverwritePrompt() As Boolean
