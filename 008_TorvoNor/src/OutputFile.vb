@@ -359,7 +359,7 @@ Public Class OutputFile
 
         ' Starts the dialog in the folder of the current path, but only if that folder exists.
         ' Otherwise the last directory and name set on the dialog are kept.
-        If Text <> "" AndAlso IO.Directory.Exists(IO.Path.GetDirectoryName(Text)) Then
+        If Text <> "" AndAlso Text.IndexOfAny(IO.Path.GetInvalidPathChars()) = -1 AndAlso IO.Directory.Exists(IO.Path.GetDirectoryName(Text)) Then
             _SaveFileDialog.InitialDirectory = IO.Path.GetDirectoryName(Text)
             _SaveFileDialog.FileName = IO.Path.GetFileName(Text)
         End If
