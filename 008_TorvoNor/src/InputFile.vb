@@ -169,7 +169,6 @@ Public Class InputFile
             _OpenFileDialog.FilterIndex = value
         End Set
     End Property
-    <DefaultValue("Desktop")> _
     <Category("File Dialog")> _
     Public Property InitialDirectory As String
         Get
@@ -179,6 +178,14 @@ Public Class InputFile
             _OpenFileDialog.InitialDirectory = value
         End Set
     End Property
+
+    Private Function ShouldSerializeInitialDirectory() As Boolean
+        Return InitialDirectory <> Microsoft.VisualBasic.FileIO.SpecialDirectories.Desktop
+    End Function
+
+    Private Sub ResetInitialDirectory()
+        InitialDirectory = Microsoft.VisualBasic.FileIO.SpecialDirectories.Desktop
+    End Sub
 
     <DefaultValue(False)> _
     <Category("File Dialog")> _
