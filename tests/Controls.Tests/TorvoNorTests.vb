@@ -189,6 +189,22 @@ Public Class InputControlTests
     End Sub
 
     <Fact>
+    Public Sub LabeledButtonTextBoxMovedToAPanelRaisesOneClickAndLeavesNothingBehind()
+        Dim t As New LabeledButtonTextBox With {.Left = 50, .Width = 100, .LabelText = "Path:", .buttonText = "...", .drawButton = True}
+        Dim clicks As Integer = 0
+        AddHandler t.LabeledButtonClick, Sub() clicks += 1
+        Dim p As New Panel With {.Size = New Size(300, 50)}
+        Using f = Host(t, p)
+            p.Controls.Add(t)
+            p.Controls.OfType(Of Button)().Single().PerformClick()
+            Assert.Equal(1, clicks)
+            p.Controls.Remove(t)
+            Assert.Empty(p.Controls.OfType(Of Label)())
+            Assert.Empty(p.Controls.OfType(Of Button)())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LabeledButtonTextBoxShowsItsButtonAndRaisesItsClick()
         Dim t As New LabeledButtonTextBox With {.Left = 50, .Width = 100, .buttonText = "..."}
         Dim clicked As Boolean = False
@@ -209,6 +225,17 @@ Public Class InputControlTests
         Assert.Equal("1024 B", InputFile.FormatFileSize(1024))
         Assert.Equal("1.5 KB", InputFile.FormatFileSize(1536))
         Assert.Equal("2 GB", InputFile.FormatFileSize(2048000000))
+    End Sub
+
+    <Fact>
+    Public Sub InputFileFormatsSizesWithADotUnderACommaCulture()
+        Dim before = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Assert.Equal("1.5 KB", InputFile.FormatFileSize(1536))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = before
+        End Try
     End Sub
 
     <Fact>
@@ -238,6 +265,19 @@ Public Class InputControlTests
             Assert.Equal(3, tb.MaxLength)
             tb.Text = "abc"
             Assert.Equal("abc", lt.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LabeledTextShowsAllOfItsBoxAndTakesScrollbars()
+        Dim lt As New LabeledText With {.LabelText = "Title", .offset = 5}
+        Using Host(lt)
+            Dim tb = lt.Controls.OfType(Of TextBox)().Single()
+            Assert.InRange(tb.Right, 0, lt.ClientSize.Width)
+            lt.Multiline = True
+            lt.Scrollbars = True
+            Assert.Equal(ScrollBars.Both, tb.ScrollBars)
+            Assert.True(lt.Scrollbars)
         End Using
     End Sub
 
