@@ -178,9 +178,10 @@ Public Class ModalMessage
 
     Protected Overrides Sub OnFormClosed(e As System.Windows.Forms.FormClosedEventArgs)
         MyBase.OnFormClosed(e)
-        If Me.ParentForm IsNot Nothing AndAlso TypeOf (Me.ParentForm) Is ICustomKeyboardControl Then
-            CType(Me.ParentForm, ICustomKeyboardControl).ResetKeyState()
-            CType(Me.ParentForm, ICustomKeyboardControl).ResetHoldDownTimer()
+        Dim frmOwner As Form = If(Me.ParentForm, Me.Owner)
+        If frmOwner IsNot Nothing AndAlso TypeOf (frmOwner) Is ICustomKeyboardControl Then
+            CType(frmOwner, ICustomKeyboardControl).ResetKeyState()
+            CType(frmOwner, ICustomKeyboardControl).ResetHoldDownTimer()
         End If
     End Sub
 
