@@ -140,6 +140,21 @@ Public Class VolumeControlTests
             Paint(vol).Dispose()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ALevelClickedWhileMutedStaysWhenUnmuted()
+        Dim vol As New VolumeControl With {.Size = New Size(200, 20), .Volume = 50}
+        Dim reported As New List(Of Integer)
+        AddHandler vol.VolumeChangedEventHandler, Sub(s, v) reported.Add(v)
+        Using Host(vol)
+            Click(vol, vol.Width - 5, 5)
+            Assert.True(vol.isMuted)
+            Click(vol, 1, 5)
+            vol.isMuted = False
+            Assert.Equal(5, vol.Volume)
+            Assert.Equal({5}, reported.ToArray())
+        End Using
+    End Sub
 End Class
 
 Public Class RTFEditorTests
@@ -234,6 +249,15 @@ Public Class RTFEditorTests
             answer.Stop()
             Directory.Delete(folder, True)
             Assert.Equal("not saved yet", rt.Text.TrimEnd())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheOkayButtonIsOnTopAndClosesTheEditor()
+        Using ed As New RTFEditor
+            Dim btn = Find(Of Control)(ed, "btnOkay")
+            Dim r = ShowDialog(ed, Sub() Raise(ed.GetChildAtPoint(New Point(btn.Left + 5, btn.Top + 5)), "OnClick", EventArgs.Empty))
+            Assert.Equal(DialogResult.OK, r)
         End Using
     End Sub
 
