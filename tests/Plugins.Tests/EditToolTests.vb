@@ -84,6 +84,18 @@ Public Class EditToolTests
     End Sub
 
     <Fact>
+    Public Sub GradientFillReselectedWithOtherColoursFillsWithThoseOnly()
+        Dim p = NewPage()
+        SetCells(p, 0, 0, 79, 24, 219, 7, 0)
+        Use(Of GradientFillTool)(p, "SpaceIsBoundary", "True", "GradientColors", "1,9")
+        Dim t = Use(Of GradientFillTool)(p, "GradientColors", "4,12,14")
+        t.GradientType = EditTools.eGradientType.Radial
+        Drag(p, 0, 0, 6, 0)
+        ' 6 cells and 3 colours: a band every 2 cells from the source
+        Assert.Equal({4, 12, 14}, {0, 2, 30}.Select(Function(x) Cell(p, x, 0).ForeColor(False)))
+    End Sub
+
+    <Fact>
     Public Sub PaintRollerRecoloursTheForeColourOnlyAndKeepsTheCharacters()
         Dim p = NewPage()
         SetCells(p, 0, 0, 9, 0, 65, 2, 3)
