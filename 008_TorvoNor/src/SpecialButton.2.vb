@@ -134,8 +134,10 @@ Partial Public Class SpecialButton
 
     End Sub
 
-    Protected Overloads Sub OnSizeChanged(e As EventArgs)
+    Protected Overrides Sub OnSizeChanged(e As EventArgs)
         MyBase.OnSizeChanged(e)
+        ' Before the handle exists the first paint computes the points.
+        If Not IsHandleCreated Then Exit Sub
         Width = Width
         Height = Height
         GetPoints()
