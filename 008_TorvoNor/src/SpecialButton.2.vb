@@ -166,11 +166,12 @@ Partial Public Class SpecialButton
     End Sub
 
     ''' <summary>
-    ''' Returns True only when the letter after the first "&amp;" in Text matches charCode, ignoring
-    ''' case. If "&amp;" is the last character, reading the next character throws, and the Catch
+    ''' Returns True only when the button is enabled and visible and the letter after the first
+    ''' "&amp;" in Text matches charCode, ignoring case. If "&amp;" is the last character, reading the next character throws, and the Catch
     ''' returns False.
     ''' </summary>
     Protected Overrides Function ProcessMnemonic(charCode As Char) As Boolean
+        If Not (Enabled AndAlso Visible) Then Return False
         Try
             Dim sMnemonic As Integer = Text.IndexOf("&")
             If sMnemonic > -1 And sMnemonic < Text.Length Then
