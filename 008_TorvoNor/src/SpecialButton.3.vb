@@ -159,6 +159,7 @@ Partial Public Class SpecialButton
                                 focusPen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
                                 focusPen.Alignment = penalign
                                 DrawRoundRect(e, lgBrush, focusPen, rctfocus, False, _FocusBorderColor, False)
+                                focusPen.Dispose()
                             Else
                                 ChromeEffectPaint(e)
                                 p2 = IIf(_Borderwidth <= 0, Nothing, New Pen(colClr1, _Borderwidth))
@@ -223,6 +224,7 @@ Partial Public Class SpecialButton
                                 focusPen.Alignment = penalign
                                 focusPen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
                                 DrawRoundRect(e, lgBrush, focusPen, rctfocus, False, _FocusBorderColor, False)
+                                focusPen.Dispose()
                             End If
                             If Me._ButtonStyle = ButtonStyles.Chrome Then
                                 e.Graphics.DrawImage(CType(resources.GetObject("chrome"), Image), RectF2Rect(rect), RectF2Rect(CType(resources.GetObject("chrome"), Image).GetBounds(GraphicsUnit.Pixel)), GraphicsUnit.Pixel)
