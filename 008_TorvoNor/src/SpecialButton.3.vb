@@ -486,8 +486,13 @@ Partial Public Class SpecialButton
             ' throws, and any value above 255 makes FromArgb throw.
             c = Color.FromArgb(Int32.Parse(matches(0).ToString()), Int32.Parse(matches(1).ToString()), Int32.Parse(matches(2).ToString()), Int32.Parse(matches(3).ToString()))
         Else
-
-            c = Color.FromName(colorText)
+            ' ConvertColorToString writes a known colour as its KnownColor number.
+            Dim knownValue As Integer
+            If Integer.TryParse(colorText, knownValue) Then
+                c = Color.FromKnownColor(CType(knownValue, KnownColor))
+            Else
+                c = Color.FromName(colorText)
+            End If
         End If
 
         Return c
