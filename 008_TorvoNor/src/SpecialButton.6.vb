@@ -148,7 +148,7 @@ Partial Public Class SpecialButton
                 Using p1 As New Pen(DkShdw2, edge)
                     'RIGHT
                     p1.Alignment = PenAlignment.Center
-                    g.DrawLine(p1, New Point(r.X + r.Width - 2 * edge, r.Y + 2 * edge), New Point(r.X + r.Width - 2 * edge, r.Y + r.Height - edge))
+                    g.DrawLine(p1, New Point(r.X + r.Width - 2 * edge, r.Y + 2 * edge), New Point(r.X + r.Width - 2 * edge, r.Y + r.Height - 2 * edge))
                 End Using
                 Using p2 As New Pen(DkShdw3, edge)
                     p2.Alignment = PenAlignment.Center
