@@ -143,6 +143,20 @@ Public Class SpecialButtonTests
     End Sub
 
     <Fact>
+    Public Sub HiddenButtonIgnoresItsMnemonic()
+        Dim b As New SpecialButton With {.Text = "&Go", .DialogResult = DialogResult.Retry}
+        Dim clicks As Integer = 0
+        AddHandler b.Click, Sub() clicks += 1
+        Dim processMnemonic = GetType(SpecialButton).GetMethod("ProcessMnemonic", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Using f = Host(b)
+            b.Visible = False
+            Assert.False(CBool(processMnemonic.Invoke(b, New Object() {"g"c})))
+            Assert.Equal(0, clicks)
+            Assert.Equal(DialogResult.None, f.DialogResult)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EnterOnTheFocusedButtonClicksIt()
         Dim b As New SpecialButton With {.DialogResult = DialogResult.Yes}
         Dim clicks As Integer = 0
@@ -161,6 +175,11 @@ Public Class SpecialButtonTests
         Assert.Equal(Color.FromArgb(150, 50, 0), SpecialButton.DimTheColor(Color.FromArgb(200, 100, 10), -50))
         Assert.Equal(Color.FromArgb(255, 255, 255), SpecialButton.DimTheColor(Color.FromArgb(250, 250, 250), 50))
         Assert.Equal(New Rectangle(10, 20, 30, 40), SpecialButton.ConvertStringToRectangle("{X=10,Y=20,Width=30,Height=40}"))
+    End Sub
+
+    <Fact>
+    Public Sub KnownColourStringsRoundTrip()
+        Assert.Equal(Color.Red, SpecialButton.ConvertStringToColor(SpecialButton.ConvertColorToString(Color.Red)))
     End Sub
 
     <Fact>
