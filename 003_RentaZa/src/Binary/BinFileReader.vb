@@ -117,7 +117,6 @@ Namespace Binary
                     li_size = numbytes
                 End If
 
-                ReDim m_Data(li_size - 1)
                 Try
                     fs = fi.OpenRead()  ' read the file
                 Catch ex As IOException
@@ -127,6 +126,7 @@ Namespace Binary
                 End Try
 
                 If ReadFile Then
+                    ReDim m_Data(li_size - 1)
                     fs.Read(m_Data, 0, CInt(li_size))
                     fs.Close()
                     fs.Dispose()
@@ -369,9 +369,9 @@ Namespace Binary
         End Function
 
         Public Function ReadQWord() As UInt64
-            ' The Double literals make the sum a Double before CULng. The first byte read is the
+            ' Each byte is widened to ULong before weighting. The first byte read is the
             ' least significant.
-            ReadQWord = CULng((ReadByte() + (ReadByte() * 256) + (ReadByte() * 65536) + (ReadByte() * 16777216L) + (ReadByte() * 4294967296.0) + (ReadByte() * 1099511627776.0) + (ReadByte() * 281474976710656.0) + (ReadByte() * 7.2057594037927936E+16)))
+            ReadQWord = CULng(ReadByte()) + CULng(ReadByte()) * 256UL + CULng(ReadByte()) * 65536UL + CULng(ReadByte()) * 16777216UL + CULng(ReadByte()) * 4294967296UL + CULng(ReadByte()) * 1099511627776UL + CULng(ReadByte()) * 281474976710656UL + CULng(ReadByte()) * 72057594037927936UL
         End Function
 
         Public Function ReadDWordRev() As UInt32
@@ -431,12 +431,12 @@ Namespace Binary
 
         Public Function ReadUInt16() As Integer
             Dim _byte1 As Integer
-            _byte1 = ReadByte()
+            _byte1 = ReadByteOrEnd()
             If (_byte1 = -1) Then
                 Return -1
             End If
             Dim _byte2 As Integer
-            _byte2 = ReadByte()
+            _byte2 = ReadByteOrEnd()
             If (_byte2 = -1) Then
                 Return -1
             End If
@@ -448,17 +448,17 @@ Namespace Binary
         ''' </summary>
         Public Function ReadUInt24() As Integer
             Dim _byte1 As Integer
-            _byte1 = ReadByte()
+            _byte1 = ReadByteOrEnd()
             If (_byte1 = -1) Then
                 Return -1
             End If
             Dim _byte2 As Integer
-            _byte2 = ReadByte()
+            _byte2 = ReadByteOrEnd()
             If (_byte2 = -1) Then
                 Return -1
             End If
             Dim _byte3 As Integer
-            _byte3 = ReadByte()
+            _byte3 = ReadByteOrEnd()
             If (_byte3 = -1) Then
                 Return -1
             End If
@@ -467,22 +467,22 @@ Namespace Binary
 
         Public Function ReadUInt32() As Long
             Dim _byte1 As Integer
-            _byte1 = ReadByte()
+            _byte1 = ReadByteOrEnd()
             If (_byte1 = -1) Then
                 Return -1
             End If
             Dim _byte2 As Integer
-            _byte2 = ReadByte()
+            _byte2 = ReadByteOrEnd()
             If (_byte2 = -1) Then
                 Return -1
             End If
             Dim _byte3 As Integer
-            _byte3 = ReadByte()
+            _byte3 = ReadByteOrEnd()
             If (_byte3 = -1) Then
                 Return -1
             End If
             Dim _byte4 As Integer
-            _byte4 = ReadByte()
+            _byte4 = ReadByteOrEnd()
             If (_byte4 = -1) Then
                 Return -1
             End If
@@ -490,6 +490,7 @@ Namespace Binary
         End Function
 
         Public Sub WriteByte(ByVal bte As Byte)
+            If m_CurrentPosition >= m_EOF Then Resize(m_CurrentPosition + 1)
             Dim l As Long = Seek() - 1
             m_Data(l) = bte
         End Sub
@@ -610,7 +611,7 @@ Namespace Binary
                 ' limit, which ends the loop. For example, with maxBytes 5000, chunks count 4097
                 ' then 903, returning 5000.
                 write = If(maxBytes = -1 OrElse (totalBytes + read <= maxBytes), read, CInt(maxBytes - totalBytes))
-                output.Write(buffer, 0, read)
+                output.Write(buffer, 0, write)
                 totalBytes += write
             Loop While write = read
             Return totalBytes
@@ -743,7 +744,7 @@ Namespace Binary
             'Read Bytes until EOString is reached
             ' either at maximum length or at the StringEndingNullByte
 
-            Do While Not EOString
+            Do While Not EOString AndAlso m_CurrentPosition < m_EOF
                 bte1 = ReadByte ' Read'em
                 j = j + 1
                 bte = bte1
@@ -753,9 +754,9 @@ Namespace Binary
                     j = j + 1
                     'Unicode Conversion with EndianSwap:
 
-                    bte = CByte(bte + bte2)
+                    bte = CByte(bte Or bte2)
                     I = I - 1
-                    ' In the two-byte branch, bte is the sum of the pair, so only a 00 00 pair
+                    ' In the two-byte branch, bte combines the pair, so only a 00 00 pair
                     ' ends an unbounded string.
                     If (Not Dummy) Or (Dummy And bte <> 0) Then
                         'Merge if Littleendian OR Bigendian
@@ -773,6 +774,11 @@ Namespace Binary
         End Function
 
 #Region "Private Functions"
+
+        Private Function ReadByteOrEnd() As Integer
+            If m_CurrentPosition >= m_EOF Then Return -1
+            Return ReadByte()
+        End Function
 
         ''' <summary>
         ''' Any exception sets m_Size to 0.
