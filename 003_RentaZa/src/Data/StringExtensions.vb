@@ -53,7 +53,7 @@ Public Module StringExtensions
         If isReverse = True Then iRegexOptions = iRegexOptions Or RegexOptions.RightToLeft
 
         ' determine if the regex matches our required format
-        If Regex.IsMatch(ssearch, "^/(.*)/([gmisw]{0,})", RegexOptions.IgnoreCase Or RegexOptions.Singleline) Then
+        If Regex.IsMatch(ssearch, "^/(.*)/([gmisw]{0,})$", RegexOptions.IgnoreCase Or RegexOptions.Singleline) Then
             ' must be a regular expression
             bUseDotNetRegEx = True
 
@@ -76,8 +76,8 @@ Public Module StringExtensions
                     ' For "/ab+c/gi" at this point: the leading slash is gone, the last slash sits
                     ' at position 5 of "ab+c/gi", sOptionsString is "gi" and ssearch is "ab+c".
                     sIndivOption = Microsoft.VisualBasic.Mid(sOptionsString, cCount, 1)
-                    ' Option letters are case-insensitive. Letters other than g, m, s, i and w are
-                    ' ignored.
+                    ' Option letters are case-insensitive. Only g, m, s, i and w get here: other
+                    ' letters after the last slash make the search string plain text.
                     Select Case UCase(sIndivOption)
                         Case "G"
                             ' global replace. Does not apply to
@@ -166,7 +166,7 @@ Public Module StringExtensions
         Dim cCount As Integer = 0
 
         ' determine if the regex matches our required format
-        If Regex.IsMatch(ssearch, "^/(.*)/([gmisw]{0,})", RegexOptions.IgnoreCase Or RegexOptions.Singleline) Then
+        If Regex.IsMatch(ssearch, "^/(.*)/([gmisw]{0,})$", RegexOptions.IgnoreCase Or RegexOptions.Singleline) Then
             ' must be a regular expression
             bUseDotNetRegEx = True
 
