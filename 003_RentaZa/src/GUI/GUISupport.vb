@@ -10,7 +10,7 @@ Public Module GUISupport
     ''' every comma.
     ''' </summary>
     Public Sub SaveDataGridViewDataInFile(ByVal fName As String, ByVal DataGridView1 As DataGridView)
-        Dim w As New System.IO.StreamWriter(fName)
+        Using w As New System.IO.StreamWriter(fName)
         ' These Int16 counters overflow past 32767 columns or rows.
         Dim i, j As Int16
 
@@ -23,18 +23,19 @@ Public Module GUISupport
         ' grid allows adding rows.
         For i = 0 To DataGridView1.Rows.Count - 2
             For j = 0 To DataGridView1.Columns.Count - 1
-                w.Write(DataGridView1.Rows(i).Cells(j).Value + ",")
+                w.Write(DataGridView1.Rows(i).Cells(j).Value & ",")
             Next
             w.WriteLine()
         Next
         w.Close()
+        End Using
     End Sub
 
     ''' <summary>
     ''' This replaces all columns and rows of the grid. Lines before the first marker are ignored.
     ''' </summary>
     Public Sub ReadFileToDataGridView(ByVal fname As String, ByRef DataGridView1 As DataGridView)
-        Dim dr As New System.IO.StreamReader(fname)
+        Using dr As New System.IO.StreamReader(fname)
         Dim s, sResult As String
         Dim bColumn As Boolean
         Dim bRow As Boolean
@@ -68,7 +69,7 @@ Public Module GUISupport
             Dim ch As Char
             sResult = ""
             y = 0
-            If bRow Then
+            If bRow AndAlso s IsNot Nothing Then
                 DataGridView1.Rows.Add()
                 ' Each comma closes a cell, and text after the last comma is dropped, which
                 ' matches the trailing comma Save writes. A line with more cells than columns
@@ -86,6 +87,7 @@ Public Module GUISupport
             End If
         Loop
         dr.Close()
+        End Using
 
     End Sub
 
@@ -101,7 +103,7 @@ Public Module GUISupport
         Else
             Dim s As String = Trim(ImageURL)
             Try
-                If Not s.ToLower.StartsWith("http://") Then
+                If Not s.ToLower.StartsWith("http://") AndAlso Not s.ToLower.StartsWith("https://") Then
                     s = "http://" & s
                 End If
 
