@@ -20,6 +20,30 @@ Public Class BinaryTests
     End Sub
 
     <Fact>
+    Public Sub BinFileReader_WriteCharsAtTheEndAppends()
+        Dim f As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllBytes(f, {&H41, &H42})
+        Dim r As New BinFileReader(f)
+        r.ReadFile()
+        r.Seek(2)
+        r.WriteChars("CD")
+        r.Flush()
+        Assert.Equal(New Byte() {&H41, &H42, &H43, &H44}, IO.File.ReadAllBytes(f))
+        IO.File.Delete(f)
+    End Sub
+
+    <Fact>
+    Public Sub BinFileReader_ReadStringOfTwoByteCharacters()
+        Dim f As String = IO.Path.GetTempFileName()
+        ' Header 01 FF FE (two-byte characters, first byte of a pair high), U+D55C, then 00 00.
+        IO.File.WriteAllBytes(f, {1, &HFF, &HFE, &HD5, &H5C, 0, 0})
+        Dim r As New BinFileReader(f)
+        r.ReadFile()
+        Assert.Equal(ChrW(&HD55C), r.ReadString())
+        IO.File.Delete(f)
+    End Sub
+
+    <Fact>
     Public Sub BinFunctions_BitsAreNumberedOneToEightFromTheLowest()
         Assert.True(BinFunctions.ExamineBit(&H80, 8))
         Assert.False(BinFunctions.ExamineBit(&H80, 1))

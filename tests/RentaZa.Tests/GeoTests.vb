@@ -49,4 +49,20 @@ Public Class GeoTests
     Public Sub GetLocation_UnknownAddressGivesZeroZero()
         Assert.Equal(New GeoLocation(), GeoLocation.GetLocation("", "Atlantis", "", ""))
     End Sub
+
+    <Fact>
+    Public Sub GetLocation_KeepsTheRestOfTheAddressAfterAHashInTheStreet()
+        Assert.Equal(New GeoLocation(42.3576, -71.0651), GeoLocation.GetLocation("1 Main St #4", "Boston", "MA", ""))
+    End Sub
+
+    <Fact>
+    Public Sub GetLocation_ReadsTheCoordinatesUnderACommaDecimalCulture()
+        Dim before As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Assert.Equal(New GeoLocation(42.3576, -71.0651), GeoLocation.GetLocation("", "Boston", "MA", ""))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = before
+        End Try
+    End Sub
 End Class

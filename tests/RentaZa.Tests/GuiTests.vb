@@ -21,6 +21,33 @@ Public Class GuiTests
     End Sub
 
     <Fact>
+    Public Sub DataGridView_SavesNumericCells()
+        Dim f As String = IO.Path.GetTempFileName()
+        Using g As New DataGridView()
+            g.Columns.Add("A", "A")
+            g.Columns.Add("B", "B")
+            g.Rows.Add(1, 25)
+            GUISupport.SaveDataGridViewDataInFile(f, g)
+        End Using
+        Assert.Equal({"[column]", "A", "B", "[row]", "1,25,"}, IO.File.ReadAllLines(f))
+        IO.File.Delete(f)
+    End Sub
+
+    <Fact>
+    Public Sub DataGridView_LoadsAFileWithoutRows()
+        Dim f As String = IO.Path.GetTempFileName()
+        Using g As New DataGridView()
+            g.Columns.Add("A", "A")
+            GUISupport.SaveDataGridViewDataInFile(f, g)
+        End Using
+        Dim back As New DataGridView() With {.AllowUserToAddRows = False}
+        GUISupport.ReadFileToDataGridView(f, back)
+        Assert.Equal("A", back.Columns(0).HeaderText)
+        Assert.Equal(0, back.Rows.Count)
+        IO.File.Delete(f)
+    End Sub
+
+    <Fact>
     Public Sub LoadWebImageToPictureBox_AddsHttpAndFailsQuietly()
         Dim png() As Byte
         Using b As New Bitmap(2, 2)
