@@ -482,9 +482,9 @@ Public Class FileTypeXBIN
 	Function PalToColors(ByVal p As Pal) As Color()
 		Dim c(15) As Color
 		For i As Integer = 0 To p.Colors.Length - 1
-			' Palette bytes are scaled by 255/64. For example, 63 gives 251, and 32 gives 127.5,
-			' which CInt rounds to 128.
-			c(i) = Color.FromArgb(255, CInt(p.Colors(i).R * 255 / 64), CInt(p.Colors(i).G * 255 / 64), CInt(p.Colors(i).B * 255 / 64))
+			' Palette bytes (0 to 63) are scaled by 255/63. For example, 63 gives 255, and 32 gives
+			' 129.52, which CInt rounds to 130. The editor's older saves wrote 64, which stays 255.
+			c(i) = Color.FromArgb(255, CInt(Math.Min(255, p.Colors(i).R * 255 / 63)), CInt(Math.Min(255, p.Colors(i).G * 255 / 63)), CInt(Math.Min(255, p.Colors(i).B * 255 / 63)))
 		Next
 		Return c
 	End Function
