@@ -153,6 +153,7 @@ Partial Public Class FileTypeASC
                 nHeader = 6
             ElseIf yFile(1) = &H0 AndAlso yFile(2) = &H0 AndAlso
                 yFile(3) = &HFE AndAlso yFile(4) = &HFF Then
+                xenc = New System.Text.UTF32Encoding(True, True)
                 nHeader = 5
             ElseIf yFile(1) = &HFF AndAlso yFile(2) = &HFE AndAlso
                 yFile(3) = &H0 AndAlso yFile(4) = &H0 Then
