@@ -62,6 +62,7 @@ Public Class FileTypeASC
                 intOffset = 6
             ElseIf (aAnsi(1) = &H0 AndAlso aAnsi(2) = &H0 AndAlso aAnsi(3) = &HFE AndAlso aAnsi(4) = &HFF) Then
                 '// UTF-32BE
+                utfEnc = New Text.UTF32Encoding(True, True)
                 intOffset = 5
             ElseIf (aAnsi(1) = &HFF AndAlso aAnsi(2) = &HFE AndAlso aAnsi(3) = &H0 AndAlso aAnsi(4) = &H0) Then
                 '// UTF-32LE
