@@ -308,8 +308,8 @@ Partial Public Class FileTypeASC
 
                 iLoop = iLoop + 1
 
-                If Math.Round(multiplier * iLoop, 0) > iLastPos Then
-                    iLastPos = CInt(Math.Round(multiplier * iLoop, 0))
+                If Math.Round(multiplier * (iLoop - 1), 0) > iLastPos Then
+                    iLastPos = CInt(Math.Round(multiplier * (iLoop - 1), 0))
                     RaiseEvent ProgressChanged(Me, iLastPos)
                 End If
                 If GetInputState() <> 0 Then
