@@ -479,9 +479,12 @@ Partial Public Class FileTypeASC
                     For k = 0 To lLpos
                         oChar = oScr.Item(k, lStep)
                         ' Hard spaces are written out as spcchar, because the file format has
-                        ' no hard-space byte.
-                        If oChar.DosChar = hardspc Then oChar.Update(CByte(spcchar))
-                        oRet.Add(oChar.DosChar)
+                        ' no hard-space byte. The page's cell keeps its hard space.
+                        If oChar.DosChar = hardspc Then
+                            oRet.Add(spcchar)
+                        Else
+                            oRet.Add(oChar.DosChar)
+                        End If
                     Next
                 End If
                 ' Every written row ends with CR LF, including blank rows.
