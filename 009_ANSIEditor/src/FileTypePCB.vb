@@ -526,9 +526,6 @@ Public Class FileTypePCB
                 If lastZ <> -1 Then
                     For i = startX To lastZ
                         objChar = oScr(i, z)
-                        ' Hard spaces are replaced with spcchar through Update on the page's
-                        ' cell before being written.
-                        If objChar.DosChar = hardspc Then objChar.Update(spcchar)
                         ' A colour code is written only when the foreground or background
                         ' changes. A cell with background 1 and value 14 writes "@X1E".
                         If objChar.ForeColor(False) <> lastfc Or objChar.BackColor <> lastBackColor Then
@@ -536,7 +533,9 @@ Public Class FileTypePCB
                             lastBackColor = objChar.BackColor
                             bin.AddRange(New Byte() {&H40, &H58, Asc(Hex(lastBackColor).ToString.ToUpper()), Asc(Hex(lastfc).ToString.ToUpper())})
                         End If
-                        bin.Add(objChar.DosChar)
+                        ' Hard spaces are written as spcchar; the page's cell keeps its hard
+                        ' space.
+                        bin.Add(If(objChar.DosChar = hardspc, spcchar, objChar.DosChar))
                     Next
                 End If
                 ' A row ending in column 80 wraps by itself and gets no CR LF.
