@@ -1541,7 +1541,8 @@ Ende:
 
                     For outCharCount As Integer = 0 To iLposXX
 
-                        Dim outChar As IScreenChar = oScr(outCharCount, iOzLineNum)
+                        ' A copy, so the changes below for the output leave the page's cell as it is.
+                        Dim outChar As IScreenChar = New ScreenChar(CType(oScr(outCharCount, iOzLineNum), ScreenChar))
 
                         Dim iOutCharLen As Integer = 1
 
