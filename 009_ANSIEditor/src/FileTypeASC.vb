@@ -507,10 +507,12 @@ Partial Public Class FileTypeASC
         Dim yRev As Byte() = GetBytes(ocan, opt)
 
         Try
-            ' The old file is deleted before the write. If the write fails after that, nothing
-            ' is left at sFile and False is returned.
+            ' The bytes are written to a side file first, and the old file is only replaced
+            ' once that write succeeds. If the write fails, False is returned.
+            Dim sTemp As String = sFile & ".tmp"
+            System.IO.File.WriteAllBytes(sTemp, yRev)
             If System.IO.File.Exists(sFile) Then System.IO.File.Delete(sFile)
-            System.IO.File.WriteAllBytes(sFile, yRev)
+            System.IO.File.Move(sTemp, sFile)
             Return True
         Catch ex As Exception
             Return False
