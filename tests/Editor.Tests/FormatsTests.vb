@@ -101,6 +101,48 @@ Public Class FormatsTests
     End Sub
 
     <Theory>
+    <InlineData(".ANS")>
+    <InlineData(".ASC")>
+    <InlineData(".PCB")>
+    Public Sub SavingLeavesHardSpacesOnThePage(ext As String)
+        Dim p As Page = SamplePage()
+        Dim hs As Byte = p.CustomFont.Font.HardSpace
+        p.Scr(3, 4).Update(hs, 7, 0)
+        p.Scr(4, 4).Update(65, 7, 0)
+        p.SaveToFile(F("hs" & ext), 0, True)
+        Assert.Equal(hs, p.Scr(3, 4).DosChar)
+    End Sub
+
+    <Fact>
+    Public Sub PcbClearScreenAndPauseCodesAreNotDrawn()
+        File.WriteAllText(F("codes.pcb"), "@CLS@@X1EHi@PON@!@POFF@.")
+        Dim p As Page = Open(F("codes.pcb"))
+        Assert.Equal("Hi!.", Chars(p, 0, 4))
+        Assert.Equal({14, 1}, {CInt(p.Scr(0, 0).ForeColor(False)), CInt(p.Scr(0, 0).BackColor)})
+    End Sub
+
+    <Fact>
+    Public Sub XBinPaletteOf63IsFullIntensity()
+        ' Header: 80 x 1 cells, 16-line font, palette flag; then 16 RGB triplets of 0 to 63.
+        Dim b As New List(Of Byte)(Text.Encoding.ASCII.GetBytes("XBIN"))
+        b.AddRange({26, 80, 0, 1, 0, 16, 1})
+        For i As Integer = 0 To 15
+            b.AddRange({CByte(i * 4), CByte(i * 4), CByte(i * 4)})
+        Next
+        ' Entry 15 is 63 as the format holds it; entry 14 is 64, as earlier saves wrote 255.
+        b(11 + 45) = 63 : b(11 + 46) = 63 : b(11 + 47) = 63
+        b(11 + 42) = 64 : b(11 + 43) = 64 : b(11 + 44) = 64
+        For x As Integer = 0 To 79
+            b.AddRange({65, 15})
+        Next
+        File.WriteAllBytes(F("pal.xb"), b.ToArray)
+        Dim p As Page = Open(F("pal.xb"))
+        Assert.True(p.bHasCustomPal)
+        Assert.Equal(Color.FromArgb(255, 255, 255, 255).ToArgb, p.CustomPal(15).ToArgb)
+        Assert.Equal(Color.FromArgb(255, 255, 255, 255).ToArgb, p.CustomPal(14).ToArgb)
+    End Sub
+
+    <Theory>
     <InlineData(".ADF")>
     <InlineData(".IDF")>
     <InlineData(".TND")>
