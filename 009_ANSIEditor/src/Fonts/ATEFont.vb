@@ -94,16 +94,15 @@ PrepareCharCache:
               ' Copy Smush Block Values
               idx = 0
               ' Column (V) points go first and row (H) points after them, matching the VSmush and
-              ' HSmush offsets. A Nothing point is skipped without advancing idx, so later points
-              ' move down one slot and the last slots keep -1.
+              ' HSmush offsets. A Nothing point still takes its slot, which keeps -1.
               If Not fnt.Characters(c).VSmushPoints Is Nothing Then
                 For ic = 0 To fnt.Characters(c).VSmushPoints.Length - 1
                   If Not fnt.Characters(c).VSmushPoints(ic) Is Nothing Then
                     _ChunkData.CHAR_CHUNKS(c).SMUSHBLOCK(idx) = New CHAR_SMUSH
                     _ChunkData.CHAR_CHUNKS(c).SMUSHBLOCK(idx).FAR = fnt.Characters(c).VSmushPoints(ic).far
                     _ChunkData.CHAR_CHUNKS(c).SMUSHBLOCK(idx).NEAR = fnt.Characters(c).VSmushPoints(ic).near
-                    idx += 1
                   End If
+                  idx += 1
                 Next
               End If
               If Not fnt.Characters(c).HSmushPoints Is Nothing Then
@@ -112,8 +111,8 @@ PrepareCharCache:
                     _ChunkData.CHAR_CHUNKS(c).SMUSHBLOCK(idx) = New CHAR_SMUSH
                     _ChunkData.CHAR_CHUNKS(c).SMUSHBLOCK(idx).FAR = fnt.Characters(c).HSmushPoints(ic).far
                     _ChunkData.CHAR_CHUNKS(c).SMUSHBLOCK(idx).NEAR = fnt.Characters(c).HSmushPoints(ic).near
-                    idx += 1
                   End If
+                  idx += 1
                 Next
               End If
             Else
