@@ -474,6 +474,8 @@ Namespace Fonts
         Try
           IO.File.Delete(fl)
           IO.Directory.Delete(IO.Path.GetDirectoryName(fl), True)
+        Catch ioex As IOException
+        Catch uex As UnauthorizedAccessException
         Catch aex As AccessViolationException
 
         End Try
