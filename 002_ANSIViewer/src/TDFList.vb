@@ -120,6 +120,8 @@ Inherits SplitContainer
                     Thread.Sleep(150)
                     Application.DoEvents()
                 Loop
+                ' A row clicked while waiting has taken over the preview and the label.
+                If Not Panels.Item(idx).isSelected Then Exit Sub
                 ' Still invalid means the worker's build failed or was cancelled. PreviewUpdating
                 ' is now False, so the recursive call builds the preview here.
                 If oAFnts.Item(idx).PreviewInvalid Then
@@ -138,24 +140,27 @@ Inherits SplitContainer
 
                 Try
                     Using bmp As Bitmap = GetPreviewImage(oAFnts.Item(idx))
-                        ' Same lock the worker takes when it stores a preview.
-                        SyncLock oAFnts
-                            If bmp IsNot Nothing Then
+                        If bmp IsNot Nothing Then
+                            ' Same lock the worker takes when it stores a preview. DoEvents stays
+                            ' outside it: a click it runs may wait for the worker, which needs the
+                            ' lock to finish.
+                            SyncLock oAFnts
                                 ' Two separate clones are made, one for the font and one for the
                                 ' PictureBox. Both must outlive bmp, which is disposed when the
                                 ' Using block ends.
                                 oAFnts.Item(idx).PreviewImage = bmp.Clone()
                                 oAFnts.Item(idx).PreviewInvalid = False
-                                Me.Preview.Image = bmp.Clone()
-                                ' idx may not have a row yet.
-                                If Panels.Count > idx Then
-                                    Panels.Item(idx).SetPreviewReady()
-                                End If
-
-                                Me.Preview.Invalidate()
-                                Application.DoEvents()
+                            End SyncLock
+                            ' A row clicked during the placeholder's DoEvents keeps its preview.
+                            If Panels.Item(idx).isSelected Then Me.Preview.Image = bmp.Clone()
+                            ' idx may not have a row yet.
+                            If Panels.Count > idx Then
+                                Panels.Item(idx).SetPreviewReady()
                             End If
-                        End SyncLock
+
+                            Me.Preview.Invalidate()
+                            Application.DoEvents()
+                        End If
                     End Using
                 Catch ex As Exception
                 Finally
@@ -173,6 +178,8 @@ Inherits SplitContainer
             Application.DoEvents()
         End If
 
+        ' A click run by DoEvents above has shown its own font, which keeps the label.
+        If Not Panels.Item(idx).isSelected Then Exit Sub
         ' Spaces are shown as bullets so they stay visible in the list.
         Me.CharsLabel.Text = "Font: " & oAFnts.Item(idx).Name.Trim() & ", Chars: " & oAFnts.Item(idx).AvailableCharList.Replace(" ", "•")
 
