@@ -250,6 +250,7 @@ Namespace Fonts
                 titleFont.Dispose()
                 infoFont.Dispose()
                 infoFontSmall.Dispose()
+                DrawFormat.Dispose()
                 tImgG.Dispose()
                 ' The panel keeps a clone, so the working bitmap can be disposed straight after.
                 Me.BackgroundImage = tImg.Clone
