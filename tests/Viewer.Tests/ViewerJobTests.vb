@@ -205,6 +205,29 @@ Public Class ViewerJobTests
     End Sub
 
     <Fact>
+    Public Sub TheDrawFontFile_ARowClickedWhileAnotherRowLoadsKeepsTheLabel()
+        ' A second font, "OtherOne", after the one of font.tdf.
+        Dim one As Byte() = Files.TheDrawFont()
+        Dim two As Byte() = one.Skip(20).ToArray()
+        Encoding.ASCII.GetBytes("OtherOne").CopyTo(two, 5)
+        File.WriteAllBytes(Path.Combine(f.Art, "two.tdf"), one.Concat(two).ToArray())
+        f.Ui(
+            Sub()
+                Dim panel As Control = Field(Of SplitContainer)(f.Form, "SplitContainer1").Panel2
+                f.Form.SelectionChange(New CShItem(Path.Combine(f.Art, "two.tdf")))
+                Assert.True(WaitFor(Function() panel.Controls.OfType(Of TDFList)().Any()))
+                Dim lst As TDFList = panel.Controls.OfType(Of TDFList)().First()
+                Dim rows As List(Of TDFList.TDFPanel) = Field(Of List(Of TDFList.TDFPanel))(lst, "Panels")
+                ' The click on the first row waits in the queue and runs inside the second row's DoEvents.
+                lst.BeginInvoke(New Action(Sub() Ui.Raise(rows(0), "OnClick", EventArgs.Empty)))
+                Ui.Raise(rows(1), "OnClick", EventArgs.Empty)
+                Assert.True(rows(0).isSelected)
+                Assert.StartsWith("Font: TestFont,", Field(Of Label)(lst, "CharsLabel").Text)
+                f.Form.ResetCanvas()
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Export_WritesTheTextAsUnicodeAndAsHtml()
         f.Ui(
             Sub()
