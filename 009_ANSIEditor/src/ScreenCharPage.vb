@@ -1162,11 +1162,11 @@ Public Class ScreenCharPage
         For i As Integer = 0 To s.Length - 1
             t = s(i)
             If TypeOf t Is List(Of ScreenChar) Then
-                o.Item(i) = CType(s(i), ScreenCharLine)
+                CopyRow(o, i, t, n)
             ElseIf TypeOf t Is ScreenChar() Then
-                o.Item(i) = CType(s(i), ScreenCharLine)
+                CopyRow(o, i, t, n)
             ElseIf TypeOf t Is ArrayList Then
-                o.Item(i) = CType(s(i), ScreenCharLine)
+                CopyRow(o, i, t, n)
             End If
         Next
         Return o
