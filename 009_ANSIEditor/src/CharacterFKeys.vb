@@ -51,7 +51,7 @@ Public Class CharacterFKeys
         New Byte() {160, 161, 162, 163, 164, 165, 166, 167, 168, 169, 170, 171},
         New Byte() {172, 173, 174, 175, 176, 177, 178, 179, 180, 181, 182, 183},
         New Byte() {184, 185, 186, 187, 188, 189, 190, 191, 192, 193, 194, 195},
-        New Byte() {196, 197, 198, 199, 200, 201, 202, 202, 203, 204, 205, 205}
+        New Byte() {196, 197, 198, 199, 200, 201, 202, 203, 204, 205, 206, 207}
         }
         ' Every matching font ID gets this same table. Dictionary.Add throws if one font turns up
         ' in both this search and the Set 2 search.
@@ -70,7 +70,7 @@ Public Class CharacterFKeys
         New Byte() {160, 161, 162, 163, 164, 165, 166, 167, 168, 169, 170, 171},
         New Byte() {172, 173, 174, 175, 176, 177, 178, 179, 180, 181, 182, 183},
         New Byte() {184, 185, 186, 187, 188, 189, 190, 191, 192, 193, 194, 195},
-        New Byte() {196, 197, 198, 199, 200, 201, 202, 202, 203, 204, 205, 205}
+        New Byte() {196, 197, 198, 199, 200, 201, 202, 203, 204, 205, 206, 207}
         }
         For Each it In fm.FinFontCharSets(-99, -99, -99, -99, ".*Set 2.*", "Commodore_C64", ".*")
             defs.Add(it.FontID, sel)
