@@ -199,6 +199,19 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub Undo_TakesBackAClearedScreenAndKeepsTheStepsBefore()
+        EditorHome.NewWindow()
+        Type("AB")
+        Win.toolmnuClearScr_Click(Nothing, EventArgs.Empty)
+        Assert.Equal("", Row(0))
+        Key(Keys.Z, Keys.ControlKey)
+        Assert.Equal("ab", Row(0))
+        Assert.True(Win.ActiveCanvas.UnsavedChanges)
+        Key(Keys.Z, Keys.ControlKey)
+        Assert.Equal("a", Row(0))
+    End Sub
+
+    <Fact>
     Public Sub UseAlternateColors_RecoloursTheOpenPageBothWays()
         EditorHome.NewWindow()
         Key(Keys.NumPad4, Keys.ControlKey)
@@ -252,6 +265,22 @@ Public Class MainWindowTests
             Assert.Contains(MenuItem("toolmnuRecent").DropDownItems.Cast(Of ToolStripItem), Function(i) i.Text.Contains(Path.GetFileName(f)))
         Finally
             File.Delete(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RecentFiles_AStoredEntryOnTheLastSlotLeavesTheListBuilt()
+        EditorHome.NewWindow()
+        Dim old As String() = oSettings.RecentFile
+        Try
+            ' Ten stored strings: the history, then slots 1 to 9. Its "9" names slot 10.
+            oSettings.RecentFile = {"90", "/tmp/one.ans", "", "", "", "", "", "", "", ""}
+            oSettings.Save()
+            EditorHome.NewWindow()
+            Assert.Equal({"1 - /tmp/one.ans"}, MenuItem("toolmnuRecent").DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text.Replace("&", "")).ToArray)
+        Finally
+            oSettings.RecentFile = old
+            oSettings.Save()
         End Try
     End Sub
 
