@@ -292,7 +292,7 @@ Public Class MainWindowTests
         Win.ActiveCanvas.FileName = Path.Combine(folder, "notes.TXT")
         EditorHome.AnswerDialogs(Sub(f) If f.Text = "Save ANSI Text File As..." Then f.Controls.OfType(Of Button).First(Function(b) b.Text = "Cancel").PerformClick(),
                                  Sub() Win.SaveAs(Win.ActiveCanvas))
-        Directory.Delete(folder, True)
+        ' The folder stays: Mono's file dialog opens next in its last folder and refuses to save while that folder is gone.
         Dim dlg As SaveFileDialog = CType(GetType(AnsiEditor).GetProperty("SaveFileDialog1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Win), SaveFileDialog)
         Assert.Equal("*.TXT", dlg.Filter.Split("|"c)(dlg.FilterIndex * 2 - 1))
     End Sub
