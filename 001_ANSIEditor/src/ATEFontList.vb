@@ -903,9 +903,9 @@ Partial Public Class ATEFontList
                         End If
                     End If
                     sf.Alignment = StringAlignment.Near
-                    Using idthvBar As New LinearGradientBrush(headers(i).Rec, Color.DarkRed, Color.Orange, LinearGradientMode.Vertical)
-                        g.FillRectangle(idthvBar, headers(i).Rec)
-                        idthvBar.Dispose()
+                    Using headerBrush As New LinearGradientBrush(headers(i).Rec, Color.DarkRed, Color.Orange, LinearGradientMode.Vertical)
+                        g.FillRectangle(headerBrush, headers(i).Rec)
+                        headerBrush.Dispose()
                     End Using
                     g.DrawImage(My.Resources.ButtonGrayStripe01050, headers(i).Rec.X, headers(i).Rec.Y, headers(i).Rec.Width, headers(i).Rec.Height)
                     Using sFont As New Font("Helvetica", 10, FontStyle.Bold)
@@ -918,9 +918,9 @@ Partial Public Class ATEFontList
             ' header panel.
             If nX <= 1 Then Return
             Dim eX As New Rectangle(Me.Width - nX, 0, nX, 20)
-            Using idthvBar As New LinearGradientBrush(eX, Color.DarkRed, Color.Orange, LinearGradientMode.Vertical)
-                g.FillRectangle(idthvBar, eX)
-                idthvBar.Dispose()
+            Using headerBrush As New LinearGradientBrush(eX, Color.DarkRed, Color.Orange, LinearGradientMode.Vertical)
+                g.FillRectangle(headerBrush, eX)
+                headerBrush.Dispose()
             End Using
             g.DrawImage(My.Resources.ButtonGrayStripe01050, eX.X, eX.Y, eX.Width, eX.Height)
 
