@@ -346,7 +346,7 @@ Partial Public Class AnsiEditor
         End If
     End Sub
 
-    Private Sub BlickChkCStatehanged(ByVal Sender As Object, ByVal e As System.EventArgs)
+    Private Sub BlinkChkStateChanged(ByVal Sender As Object, ByVal e As System.EventArgs)
         If GlobalSupport.GlobalSupport_Variables.oPaintSettings IsNot Nothing AndAlso GlobalSupport.GlobalSupport_Variables.oPaintSettings.BlinkOn <> CType(Sender, ColorSelection).BlinkOn Then
             GlobalSupport.GlobalSupport_Variables.oPaintSettings.BlinkOn = CType(Sender, ColorSelection).BlinkOn
         End If

@@ -59,7 +59,7 @@ Partial Public Class AnsiEditor
         AddHandler ColorSelection1.SelectedForeColorChanged, AddressOf FCColorChanged
         AddHandler ColorSelection1.SelectedBackColorChanged, AddressOf BCColorChanged
         AddHandler ColorSelection1.IceColorsChanged, AddressOf IceColorChanged
-        AddHandler ColorSelection1.BlinkOnChanged, AddressOf BlickChkCStatehanged
+        AddHandler ColorSelection1.BlinkOnChanged, AddressOf BlinkChkStateChanged
         AddHandler CharSetSelection1.SelectedCharSetChanged, AddressOf ChrSetSelected
 
         AddHandler toolmnuQuit.Click, AddressOf mnuQuit_Click

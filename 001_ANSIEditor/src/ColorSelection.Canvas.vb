@@ -10,7 +10,7 @@ Partial Class ColorSelection
         For Each b As TorvoNor.SpecialButton In BCLst
             AddHandler b.Click, AddressOf BCColorChanged
         Next
-        AddHandler chkBlink.CheckChanged, AddressOf BlickChkCStatehanged
+        AddHandler chkBlink.CheckChanged, AddressOf BlinkChkStateChanged
         AddHandler pFC.Paint, AddressOf FCPaint
         AddHandler pBC.Paint, AddressOf BCPaint
     End Sub

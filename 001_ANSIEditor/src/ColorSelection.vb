@@ -113,7 +113,7 @@ Public Class ColorSelection
                 _BlinkOn = Value
                 If Not _isLoading Then
                     ' Setting the checkbox raises its state change, and the _BlinkOn check in
-                    ' BlickChkCStatehanged stops it from reentering.
+                    ' BlinkChkStateChanged stops it from reentering.
                     chkBlink.Checked = Value
                     Me.Invalidate()
                     RaiseEvent BlinkOnChanged(Me, EventArgs.Empty)
@@ -559,7 +559,7 @@ Public Class ColorSelection
         End Try
     End Sub
 
-    Private Sub BlickChkCStatehanged(ByVal Sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BlinkChkStateChanged(ByVal Sender As System.Object, ByVal e As System.EventArgs)
         If _BlinkOn <> DirectCast(Sender, TorvoNor.SpecialButton).Checked Then
             BlinkOn = DirectCast(Sender, TorvoNor.SpecialButton).Checked
         End If
