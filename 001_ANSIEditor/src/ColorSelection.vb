@@ -398,14 +398,14 @@ Public Class ColorSelection
         OverFlowPanel.BackgroundImageLayout = ImageLayout.Center
         OverFlowPanel.Visible = False
         If oCanvas IsNot Nothing Then UpdateOverFlowPanelPalette()
-        Dim OvPnp As Point = PositionOverFlowPanel()
+        Dim panelLocation As Point = PositionOverFlowPanel()
 
         ' The panel is added to the parent form, not to this control, so it can extend past this
         ' control's bounds. Without a parent form it is never shown.
         Dim mf As Form = Me.ParentForm
         If mf IsNot Nothing Then
             mf.Controls.Add(OverFlowPanel)
-            OverFlowPanel.Location = OvPnp
+            OverFlowPanel.Location = panelLocation
             OverFlowPanel.BringToFront()
         End If
     End Sub
