@@ -389,8 +389,8 @@ Partial Public Class AnsiEditor
 
         If delta <> 0 And 0 > 0 Then
             If oPaintSettings.FontManagerActive And Not oPaintSettings.FontManagerEditMode Then
-                Dim iCi As Integer = 26 * Math.Sign(delta)
-                ActiveTab.TabStripPage.FontList.items.AutoScrollPosition = New Drawing.Point(0, -ActiveTab.TabStripPage.FontList.items.AutoScrollPosition.Y - iCi)
+                Dim scrollStep As Integer = 26 * Math.Sign(delta)
+                ActiveTab.TabStripPage.FontList.items.AutoScrollPosition = New Drawing.Point(0, -ActiveTab.TabStripPage.FontList.items.AutoScrollPosition.Y - scrollStep)
                 ActiveTab.TabStripPage.FontList.Invalidate()
             End If
         End If
