@@ -272,7 +272,7 @@ Partial Public Class AnsiEditor
             startInfo.WorkingDirectory = App_Path()
             ' A start failure is ignored without a message. Only a missing executable is reported.
             Try
-                Dim truc As Process = Process.Start(startInfo)
+                Process.Start(startInfo)
             Catch ex As Exception
             End Try
 
@@ -294,7 +294,7 @@ Partial Public Class AnsiEditor
         startInfo.CreateNoWindow = True
         startInfo.WorkingDirectory = App_Path()
         Try
-            Dim truc As Process = Process.Start(startInfo)
+            Process.Start(startInfo)
         Catch ex As Exception
         End Try
 
@@ -314,7 +314,7 @@ Partial Public Class AnsiEditor
         startInfo.WorkingDirectory = App_Path()
 
         Try
-            Dim truc As Process = Process.Start(startInfo)
+            Process.Start(startInfo)
         Catch ex As Exception
         End Try
 
