@@ -919,14 +919,14 @@ Public Class ATEFontListView : Inherits ListView
             If fSelected = False Then
                 ' The "ASCII" check must match the text written by AddItem and UpdateItem. The
                 ' ASCII type shows blue, or yellow on the selected gradient.
-                If e.ColumnIndex = eColumns.FontType And CStr(e.SubItem.Text.ToString) = "ASCII" Then
+                If e.ColumnIndex = eColumns.FontType And e.SubItem.Text.ToString = "ASCII" Then
                     'ASCIIFONT
                     e.Graphics.DrawString(e.SubItem.Text, fnt, Brushes.Blue, e.Bounds, format)
                 Else
                     e.Graphics.DrawString(e.SubItem.Text, fnt, Brushes.Black, e.Bounds, format)
                 End If
             Else
-                If e.ColumnIndex = eColumns.FontType And CStr(e.SubItem.Text.ToString) = "ASCII" Then
+                If e.ColumnIndex = eColumns.FontType And e.SubItem.Text.ToString = "ASCII" Then
                     e.Graphics.DrawString(e.SubItem.Text, fnt, Brushes.Yellow, e.Bounds, format)
                 Else
                     e.Graphics.DrawString(e.SubItem.Text, fnt, Brushes.White, e.Bounds, format)

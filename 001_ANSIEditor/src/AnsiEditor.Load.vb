@@ -196,7 +196,7 @@ Partial Public Class AnsiEditor
             Else
                 oScrn = Screen.AllScreens(oSettings.DefaultEditorScreen)
             End If
-            Dim oPoint As New Point(CInt(oSettings.DefaultEditorPosX), CInt(oSettings.DefaultEditorPosY))
+            Dim oPoint As New Point(oSettings.DefaultEditorPosX, oSettings.DefaultEditorPosY)
             ' The saved position is absolute. A point inside the chosen screen becomes an offset
             ' and is added back at the Location line, so X=2000 on a screen starting at 1920 gives
             ' offset 80 and Location 2000. A point outside that screen puts the window at the
@@ -216,7 +216,7 @@ Partial Public Class AnsiEditor
             If oSettings.DefaultEditorWindowMode = eWindowMode.Maximized Then
                 Me.WindowState = FormWindowState.Maximized
             Else
-                Me.Size = New Point(CInt(oSettings.DefaultEditorWidth), CInt(oSettings.DefaultEditorHeight))
+                Me.Size = New Point(oSettings.DefaultEditorWidth, oSettings.DefaultEditorHeight)
             End If
         End If
 

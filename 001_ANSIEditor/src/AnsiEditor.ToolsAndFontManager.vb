@@ -394,8 +394,8 @@ Partial Class AnsiEditor
 
         ' param must be a String array, with the zip path at index 0 and the folder to archive at
         ' index 1.
-        sZipPath = CStr(CType(param, String())(0))
-        sInputFolder = CStr(CType(param, String())(1))
+        sZipPath = CType(param, String())(0)
+        sInputFolder = CType(param, String())(1)
 
         'check for existing Zip and remove if nessesary
         Try
@@ -425,7 +425,7 @@ Partial Class AnsiEditor
             Case ZipProgressEventType.Saving_Started
                 ' The progress total is the file count of oSettings.FontsCollectionPath. An empty
                 ' folder cancels the backup instead of starting the bar.
-                Dim fontsDir As New DirectoryInfo(CStr(oSettings.FontsCollectionPath))
+                Dim fontsDir As New DirectoryInfo(oSettings.FontsCollectionPath)
                 Dim fileCount As Integer = fontsDir.GetFiles().Count()
                 If fileCount = 0 Then
                     bCancelZip = True

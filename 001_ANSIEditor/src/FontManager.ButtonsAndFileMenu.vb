@@ -234,7 +234,7 @@ Partial Public Class FontManager
         Application.UseWaitCursor = True
         Application.DoEvents()
         ' Record Screen Dimensions
-        Dim W As Integer = CType(charImage.ColumnsUsed(True), Integer)
+        Dim W As Integer = charImage.ColumnsUsed(True)
         Dim H As Integer = CType(charImage.LinesUsed(True), Integer)
         ' Record the canvas change on the font before charImage.UnsavedChanges is cleared at the
         ' end of this routine.
