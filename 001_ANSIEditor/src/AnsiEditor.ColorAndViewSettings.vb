@@ -202,9 +202,9 @@ Partial Public Class AnsiEditor : Inherits KeyboardAndMouseV3
     Public Sub Handler_InsertModeOnChanged(oldVal As Boolean, newVal As Boolean)
         If toolmnuInsert.Checked <> newVal Then
             toolmnuInsert.Checked = newVal
-            ' 256 is WM_KEYDOWN. The Insert key code is sent to the main window so its keyboard
+            ' A WM_KEYDOWN with the Insert key code is sent to the main window so its keyboard
             ' handling toggles insert mode as if the key were pressed.
-            Win32Imports.SendMessage(MainModule.oMain.Handle, 256, CInt(MsgKbdMouseConstStructW32.VK_INSERT), 0)
+            Win32Imports.SendMessage(MainModule.oMain.Handle, MsgKbdMouseConstStructW32.WM_KEYDOWN, CInt(MsgKbdMouseConstStructW32.VK_INSERT), 0)
         End If
 
         ' The texts follow the menu check, which was set to newVal just above if it differed.

@@ -234,10 +234,10 @@ Partial Public Class AnsiEditor
         Dim bInsertState As Boolean = ((iInsertState And i2) <> 0)
 
         If oPaintSettings.InsertModeOn <> bInsertState Then
-            ' 256 is WM_KEYDOWN. It is sent only when the stored insert mode and the key state
+            ' WM_KEYDOWN is sent only when the stored insert mode and the key state
             ' disagree. SendMessage is synchronous, so it is handled before the Handler_ calls
             ' below read oPaintSettings.InsertModeOn.
-            Win32Imports.SendMessage(oMain.Handle, 256, MsgKbdMouseConstStructW32.VK_INSERT, 0)
+            Win32Imports.SendMessage(oMain.Handle, MsgKbdMouseConstStructW32.WM_KEYDOWN, MsgKbdMouseConstStructW32.VK_INSERT, 0)
         End If
 
         ' Each handler gets an assumed old value and the current setting, so the controls show the

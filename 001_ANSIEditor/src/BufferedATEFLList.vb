@@ -379,8 +379,8 @@ Public Class BufferedATEFLList
     Dim searchstr As String = ""
     Dim lLastLetterInput As Long = 0
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, keyData As System.Windows.Forms.Keys) As Boolean
-        ' &H100 is WM_KEYDOWN. Any other message resets the type-ahead timer.
-        If msg.Msg = &H100 Then
+        ' Any message other than WM_KEYDOWN resets the type-ahead timer.
+        If msg.Msg = MsgKbdMouseConstStructW32.WM_KEYDOWN Then
             ' keyData includes modifier bits. Ctrl+letter or Shift+letter is therefore outside
             ' A..Z and goes to the other branch.
             If keyData >= Keys.A And keyData <= Keys.Z Then
