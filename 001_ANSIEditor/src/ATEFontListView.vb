@@ -127,7 +127,7 @@ Public Class ATEFontListView : Inherits ListView
 
         Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
             MyBase.WndProc(m)
-            If (m.Msg = &H20) Then
+            If (m.Msg = eMessages.WM_SETCURSOR) Then
                 If (m.LParam = Cursors.Arrow.Handle) Or (m.LParam = Cursors.Default.Handle) Then
                 End If
             End If
@@ -799,7 +799,7 @@ Public Class ATEFontListView : Inherits ListView
     End Sub
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         MyBase.WndProc(m)
-        If (m.Msg = &H20) Then
+        If (m.Msg = eMessages.WM_SETCURSOR) Then
             If (m.LParam = Cursors.Arrow.Handle) Or (m.LParam = Cursors.Default.Handle) Then
             End If
         End If
@@ -842,7 +842,7 @@ Public Class ATEFontListView : Inherits ListView
             ' WM_PRINTCLIENT with PRF_CLIENT (4) asks the native list view to draw its client area
             ' into the HDC of e.Graphics. This runs only when the UserPaint style is set, and the
             ' constructor does not set it.
-            r.Msg = &H318
+            r.Msg = eMessages.WM_PRINTCLIENT
             r.WParam = e.Graphics.GetHdc()
             r.LParam = CType(4, IntPtr)
             DefWndProc(r)
