@@ -230,8 +230,7 @@ Partial Public Class AnsiEditor
         ' example, -32767 (&H8001) widens to an Integer with the same bits, and And 1 gives 1,
         ' so bInsertState is True.
         Dim iInsertState As Short = Win32Imports.GetKeyState(MsgKbdMouseConstStructW32.VK_INSERT)
-        Dim i2 As Integer = &H1
-        Dim bInsertState As Boolean = ((iInsertState And i2) <> 0)
+        Dim bInsertState As Boolean = ((iInsertState And &H1) <> 0)
 
         If oPaintSettings.InsertModeOn <> bInsertState Then
             ' WM_KEYDOWN is sent only when the stored insert mode and the key state
