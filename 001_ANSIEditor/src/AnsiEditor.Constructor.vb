@@ -71,7 +71,7 @@ Partial Public Class AnsiEditor
         FadeTimer.Stop()
         AddHandler FadeTimer.Tick, AddressOf MainModule.FadeTimerTick
 
-        AddHandler TS.SelectedTabChanged, AddressOf be
+        AddHandler TS.SelectedTabChanged, AddressOf TS_SelectedTabChanged
 
         AddHandler KeyBoardInputNotification, AddressOf Handle_KeyBoardInputNotification
 

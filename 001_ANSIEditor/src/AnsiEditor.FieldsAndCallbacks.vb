@@ -32,7 +32,7 @@ Partial Public Class AnsiEditor
     ''' <summary>
     ''' The tab strip selected another tab.
     ''' </summary>
-    Private Sub be(sender As Object, t As Tab)
+    Private Sub TS_SelectedTabChanged(sender As Object, t As Tab)
         SelectedTabChanged(sender, t)
     End Sub
 
