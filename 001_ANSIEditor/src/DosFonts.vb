@@ -313,13 +313,13 @@ Public Class DosFont
     Try
       ' The WPF bitmap is encoded as BMP into memory and reloaded to get a System.Drawing.Bitmap.
       Dim Image8 As System.Windows.Media.Imaging.BitmapSource = System.Windows.Media.Imaging.BitmapSource.Create(NewImageSize, ImageHeight, 96, 96, CrntPixelFormat, Palette, ImageData, ImageStride)
-      Dim wid As BmpBitmapEncoder = New BmpBitmapEncoder()
+      Dim encoder As BmpBitmapEncoder = New BmpBitmapEncoder()
 
-      wid.Frames.Add(System.Windows.Media.Imaging.BitmapFrame.Create(Image8))
+      encoder.Frames.Add(System.Windows.Media.Imaging.BitmapFrame.Create(Image8))
       ' The stream is left open because GDI+ needs the source stream for the lifetime of an image
       ' loaded from it.
       Dim ms As New MemoryStream()
-      wid.Save(ms)
+      encoder.Save(ms)
       AnsiCanvasToBitmap = Bitmap.FromStream(ms)
     Catch ex As Exception
       ' Any failure while creating or encoding the image yields a 100x100 8-bit image instead of
