@@ -179,7 +179,7 @@ Public Class DosFont
   ''' Returns a string as an Image
   ''' </summary>
   Function StringToImage(f As eDosFont, sText As String, Optional fc As Byte = 7, Optional bc As Byte = 0, Optional padding As Byte = 3) As Bitmap
-    Dim F2 As FontImgs
+    Dim fontImages As FontImgs
     Dim img As Bitmap, gr As Graphics
     Dim SrcImg As Image, tx As Long, ti As Long, tc As Byte
     ' One cell per character plus padding on both sides. For example, "ABC" in 80x25 with padding
@@ -190,12 +190,12 @@ Public Class DosFont
     If bc < 8 Then gr.FillRectangle(aPens(bc), New RectangleF(0, 0, img.Width, img.Height))
     tx = padding
     SrcImg = Fonts(f).Sets(fc)
-    F2 = Fonts(f)
+    fontImages = Fonts(f)
     For ti = 1 To sText.Length
       ' Asc maps each character through the system ANSI code page to its glyph index.
       tc = Asc(Mid(sText, ti, 1))
-      gr.DrawImage(SrcImg, New RectangleF(tx, padding, F2.Bounds(tc).Width, F2.Bounds(tc).Height), Fonts(f).Bounds(tc), GraphicsUnit.Pixel)
-      tx += F2.Width
+      gr.DrawImage(SrcImg, New RectangleF(tx, padding, fontImages.Bounds(tc).Width, fontImages.Bounds(tc).Height), Fonts(f).Bounds(tc), GraphicsUnit.Pixel)
+      tx += fontImages.Width
     Next
     gr.Dispose()
     Return img
@@ -204,7 +204,7 @@ Public Class DosFont
   ''' Returns a screen capture as an image
   ''' </summary>
   Function ScreenToImage(f As eDosFont, scr As ArrayList, Optional yoff As Integer = 0, Optional numlines As Long = -1, Optional ShowHardSpaces As Boolean = False) As Image
-    Dim F2 As FontImgs = Fonts(f)
+    Dim fontImages As FontImgs = Fonts(f)
     Dim mx, l As Integer, img As Bitmap, g As Graphics, y As Long, x As Integer
     Dim b As Drawing2D.HatchBrush
 
@@ -216,7 +216,7 @@ Public Class DosFont
     If numlines > 0 Then mx = scr(0).length
     ' For example, yoff 2 and numlines 10 give an 8-row image with row 2 at the top.
     l = numlines - yoff
-    img = New Bitmap(mx * F2.Width, l * F2.Height)
+    img = New Bitmap(mx * fontImages.Width, l * fontImages.Height)
     g = Graphics.FromImage(img)
     b = New Drawing2D.HatchBrush(Drawing2D.HatchStyle.Wave, Color.FromArgb(192, 128, 128, 128), Color.Transparent)
     Try
@@ -225,11 +225,11 @@ Public Class DosFont
         ' Hard spaces get a black fill under the hatch, so the hatch's transparent gaps show
         ' black.
         If scr(y)(x).DosChar = 0 And ShowHardSpaces Then
-          g.FillRectangle(aPens(0), New RectangleF(x * F2.Width, (y - yoff) * F2.Height, F2.Width, F2.Height))
-          g.FillRectangle(b, New RectangleF(x * F2.Width, (y - yoff) * F2.Height, F2.Width, F2.Height))
+          g.FillRectangle(aPens(0), New RectangleF(x * fontImages.Width, (y - yoff) * fontImages.Height, fontImages.Width, fontImages.Height))
+          g.FillRectangle(b, New RectangleF(x * fontImages.Width, (y - yoff) * fontImages.Height, fontImages.Width, fontImages.Height))
         Else
-          g.FillRectangle(aPens(scr(y)(x).BackColor), New RectangleF(x * F2.Width, (y - yoff) * F2.Height, F2.Width, F2.Height))
-          g.DrawImage(F2.Sets(scr(y)(x).ForeColor), New RectangleF(x * F2.Width, (y - yoff) * F2.Height, F2.Width, F2.Height), Fonts(f).Bounds(scr(y)(x).DosChar), GraphicsUnit.Pixel)
+          g.FillRectangle(aPens(scr(y)(x).BackColor), New RectangleF(x * fontImages.Width, (y - yoff) * fontImages.Height, fontImages.Width, fontImages.Height))
+          g.DrawImage(fontImages.Sets(scr(y)(x).ForeColor), New RectangleF(x * fontImages.Width, (y - yoff) * fontImages.Height, fontImages.Width, fontImages.Height), Fonts(f).Bounds(scr(y)(x).DosChar), GraphicsUnit.Pixel)
         End If
       Next
     Next
