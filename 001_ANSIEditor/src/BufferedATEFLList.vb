@@ -132,16 +132,16 @@ Public Class BufferedATEFLList
                     ' as final, and the task stops as soon as Count reaches zero.
                     bc.CompleteAdding()
                     Using PreviewTask As Task = Task.Factory.StartNew(Sub()
-                                                                          Dim stop1 As Boolean = True
-                                                                          While stop1
+                                                                          Dim tookIndex As Boolean = True
+                                                                          While tookIndex
                                                                               Dim cur As Integer = -1
                                                                               If bc.Count > 0 Then
                                                                                   cur = bc.Take()
-                                                                                  stop1 = True
+                                                                                  tookIndex = True
                                                                               Else
-                                                                                  stop1 = False
+                                                                                  tookIndex = False
                                                                               End If
-                                                                              If stop1 Then
+                                                                              If tookIndex Then
                                                                                   Try
                                                                                   ' Each preview reads its font file and renders a
                                                                                   ' screen image. This is the slow part that the task
