@@ -146,9 +146,9 @@ Public Class BufferedATEFLList
                                                                                   ' Each preview reads its font file and renders a
                                                                                   ' screen image. This is the slow part that the task
                                                                                   ' runs off the UI thread.
-                                                                                  Dim fontID As String = Fonts.ATEFont.GetFontFileName(Me.Items.Item(cur).sID)
+                                                                                  Dim fontFile As String = Fonts.ATEFont.GetFontFileName(Me.Items.Item(cur).sID)
                                                                                   Dim oFont As New Fonts.ATEFont
-                                                                                  oFont.ReadFontFile(fontID)
+                                                                                  oFont.ReadFontFile(fontFile)
                                                                                   Dim img As Bitmap = Nothing
                                                                                   Dim bytes() As Byte
                                                                                   If _UseDefaultPreviewText Then
