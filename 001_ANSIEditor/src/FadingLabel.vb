@@ -113,7 +113,7 @@ Public Class FadingLabel
         End Set
     End Property
 
-    Private Sub test(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
+    Private Sub FadingLabel_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
     End Sub
 
     ''' <summary>
