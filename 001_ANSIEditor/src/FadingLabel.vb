@@ -460,11 +460,11 @@ Public Class FadingLabel
         Dim xheight As Integer
         ' If the snapshot fails, the error is swallowed and the cross form stays plain black.
         Try
-            xheight = m_UnderObject.Width
-            xwidth = m_UnderObject.Height
+            xwidth = m_UnderObject.Width
+            xheight = m_UnderObject.Height
 
-            b = New Bitmap(xheight, xwidth)
-            m_UnderObject.DrawToBitmap(b, New Rectangle(0, 0, xheight, xwidth))
+            b = New Bitmap(xwidth, xheight)
+            m_UnderObject.DrawToBitmap(b, New Rectangle(0, 0, xwidth, xheight))
         Catch ex As Exception
         End Try
 
