@@ -21,17 +21,17 @@ Public Class AnsiCharPattern
     ''' operand may be Nothing.
     ''' </summary>
     Public Shared Operator =(ByVal cp1 As AnsiCharPattern, ByVal cp2 As AnsiCharPattern) As Boolean
-        Dim er As Boolean = True
+        Dim isEqual As Boolean = True
         If (RGB.Similar(cp1.c1, cp2.c1, colortolerance) AndAlso RGB.Similar(cp1.c2, cp2.c2, colortolerance)) Then
             ' Casting to CharPattern picks the base operator, so the dot patterns are compared
             ' without recursing into this one.
             If DirectCast(cp1, CharPattern) <> DirectCast(cp2, CharPattern) Then
-                er = False
+                isEqual = False
             End If
         Else
-            er = False
+            isEqual = False
         End If
-        Return er
+        Return isEqual
     End Operator
     Public Shared Operator <>(ByVal cp1 As AnsiCharPattern, ByVal cp2 As AnsiCharPattern) As Boolean
         Return Not (cp1 = cp2)
