@@ -191,7 +191,7 @@ Public Class ATEFontList
         Me.Panel1.Padding = Me.Panel1.Margin
         Me.Panel2.BackColor = Color.Silver
 
-        header = New ATEFolumnHeader
+        header = New ATEColumnHeader
         header.Width = Me.Width
         header.Name = "header"
 
@@ -407,7 +407,7 @@ Public Class ATEFontList
     Public SortColumn As String = "Name"
     Public SortDirection As String = "ASC"
     Public WithEvents items As BufferedATEFLList = Nothing
-    Public WithEvents header As ATEFolumnHeader
+    Public WithEvents header As ATEColumnHeader
     Public Sub InitializeList(Optional ByVal sel As String = "", Optional sortCol As String = "Name", Optional sortdir As String = "ASC")
         Me.Panel2.SuspendLayout()
         If items IsNot Nothing Then
@@ -775,7 +775,7 @@ End Class
 #Region "HEADER STYLES"
 Partial Public Class ATEFontList
 
-    Public Class ATEFolumnHeader
+    Public Class ATEColumnHeader
         Inherits Label
         Public Delegate Sub SortColumnEventHandler(ByVal Col As String, Direction As String)
         Public Event SortColumn As SortColumnEventHandler
