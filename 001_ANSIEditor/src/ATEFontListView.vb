@@ -702,7 +702,7 @@ Public Class ATEFontListView : Inherits ListView
             Me.IdxCnt += 1
             ' Renumbering after the sort makes # show display position, padded to the final row
             ' count. With 12 rows the width is 2, giving " 9." and "12." of equal width.
-            Me.Items(x).SubItems(0).Text = Me.IdxCnt.ToString.PadLeft(Me.Items.Count.ToString.Length, " "c) & "."
+            Me.Items(x).SubItems(eColumns.Num).Text = Me.IdxCnt.ToString.PadLeft(Me.Items.Count.ToString.Length, " "c) & "."
         Next
         If _SelectedItem IsNot Nothing Then _SelectedIndex = _SelectedItem.Index
 
