@@ -72,7 +72,7 @@ Public Class SplashForm
 		FadeInTimer.Start()
 	End Sub
 
-	Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles chkShowSplash.CheckedChanged
+	Private Sub chkShowSplash_CheckedChanged(sender As Object, e As EventArgs) Handles chkShowSplash.CheckedChanged
 		' This also runs while InitializeComponent sets Checked to True, so oSettings must exist
 		' before the form is built. Each toggle is saved at once.
 		oSettings.ShowSplash = chkShowSplash.Checked
