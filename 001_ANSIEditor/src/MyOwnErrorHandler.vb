@@ -8,7 +8,7 @@ Imports System.Reflection
 Public Class MyOwnErrorHandler
     Inherits EventArgs
 
-    Private _CurrentMethodFullName As String
+    Private _DeclaringTypeFullName As String
     Private _FullMessage As String = ""
     Private _OriginalException As Exception
     Private _CurrentMethod As System.Reflection.MethodBase
@@ -22,7 +22,7 @@ Public Class MyOwnErrorHandler
     ''' </summary>
     Public ReadOnly Property FullMethodName() As String
         Get
-            Return _CurrentMethodFullName
+            Return _DeclaringTypeFullName
         End Get
     End Property
     Public Property OriginalException() As Exception
@@ -93,7 +93,7 @@ Public Class MyOwnErrorHandler
     Public Sub New(ByRef asm As Assembly, ByRef m As MethodBase, ByRef orgex As Exception, Optional ByVal sMsg As String = "")
         MyBase.New()
 
-        _CurrentMethodFullName = m.DeclaringType.FullName
+        _DeclaringTypeFullName = m.DeclaringType.FullName
         _OriginalException = orgex
         _CurrentMethod = m
         _Assembly = asm
@@ -102,7 +102,7 @@ Public Class MyOwnErrorHandler
         _Message = sMsg
 
         _FullMessage = "Assembly: " & _Assembly.FullName & vbCrLf
-        _FullMessage &= "Method: " & _CurrentMethod.Name & " (" & _CurrentMethodFullName & ")" & vbCrLf
+        _FullMessage &= "Method: " & _CurrentMethod.Name & " (" & _DeclaringTypeFullName & ")" & vbCrLf
         _FullMessage &= "Caller: " & _CallingMethodName & vbCrLf
         ' The caller's message line appears only when a non-empty text was given.
         If _Message <> "" Then
