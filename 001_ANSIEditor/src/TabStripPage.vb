@@ -311,16 +311,16 @@ Imports System.Threading
                 End Select
             End If
             If bCopyCharMode Then
-                Dim t_src As String = Chr(pFontEditor.SelectedChar)
-                Dim t_tgt As String = Chr(pFontEditor.PreviousChar)
+                Dim targetChar As String = Chr(pFontEditor.SelectedChar)
+                Dim sourceChar As String = Chr(pFontEditor.PreviousChar)
                 Dim idx As Integer = pFontEditor.WorkFont.Characters.FindListIndex(Chr(pFontEditor.SelectedChar))
                 Dim bChExists As Boolean = False
                 If idx <> -1 Then
                     bChExists = pFontEditor.WorkFont.Characters(idx).Defined
-                    If t_src = t_tgt Then
+                    If targetChar = sourceChar Then
                         oMain.SendFadeMessage("Source and Target Characters are the Same!", True)
                     ElseIf bChExists Then
-                        If MsgBox("There already exists a definition for character '" & t_src & "'." & vbCrLf & " Do you want to overwrite it?", MsgBoxStyle.YesNo, "Character Exists") = MsgBoxResult.Yes Then
+                        If MsgBox("There already exists a definition for character '" & targetChar & "'." & vbCrLf & " Do you want to overwrite it?", MsgBoxStyle.YesNo, "Character Exists") = MsgBoxResult.Yes Then
                             bOverwriteprogramatically = True
                         End If
                     Else
@@ -347,7 +347,7 @@ Imports System.Threading
                             Next
                             pFontEditor.WorkFont.PreviewInvalid = True
 
-                            CType(InterfaceRoutines.controlByName("c" & Asc(t_src), pFontEditor.pLetters, 3), System.Windows.Forms.CheckBox).Checked = True
+                            CType(InterfaceRoutines.controlByName("c" & Asc(targetChar), pFontEditor.pLetters, 3), System.Windows.Forms.CheckBox).Checked = True
                             UnsavedFontChanges = True
                             Canvas.UnsavedChanges = True
                             oPaintSettings.FontManagerCopyCharMode = False
@@ -367,7 +367,7 @@ Imports System.Threading
                                 End If
                             End If
                             ActionTriggered(Nothing, AnsiFontEditPanel.eAction.AbortCopy)
-                            oMain.SendFadeMessage("Character definition successfully copied from '" & Chr(pFontEditor.PreviousChar) & "' to '" & t_src & "'", False)
+                            oMain.SendFadeMessage("Character definition successfully copied from '" & Chr(pFontEditor.PreviousChar) & "' to '" & targetChar & "'", False)
                         End If
                     Else
                         pFontEditor.RevertSelectChar()
