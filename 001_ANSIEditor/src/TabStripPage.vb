@@ -1433,13 +1433,13 @@ Imports System.Threading
                         If t_title_baseline.Length > 25 Then t_title_baseline = Strings.Left(t_title_baseline, 24)
                         Dim idxcnt As Integer = 2
                         Dim t_title_indexed As String = t_title_baseline & idxcnt.ToString
-                        Dim bFootFES As Boolean = False
+                        Dim bDone As Boolean = False
                         Dim bSkipfont As Boolean = False
-                        Do Until bFootFES
+                        Do Until bDone
                             newfont.Name = t_title_indexed
-                            Dim fontname As Integer = FontList.items.FindIdxByName(newfont.Name)
-                            If fontname = -1 Then
-                                bFootFES = True
+                            Dim nameIdx As Integer = FontList.items.FindIdxByName(newfont.Name)
+                            If nameIdx = -1 Then
+                                bDone = True
                             Else
                                 Threading.Interlocked.Increment(idxcnt)
                                 'überprüfe "1" als neue char folge. falls 10, 100, etc sind, sollte etwas vom namen weggenommen werden, damit die nummer mit reinpasst.
@@ -1447,7 +1447,7 @@ Imports System.Threading
                                     If t_title_baseline.Length + idxcnt.ToString.Length > 25 Then
                                         t_title_baseline = Strings.Left(t_title_baseline, t_title_baseline.Length - 1)
                                         If t_title_baseline.Length = 0 Then
-                                            bFootFES = True
+                                            bDone = True
                                             bSkipfont = True
                                         End If
                                     End If
