@@ -978,7 +978,7 @@ Imports System.Threading
 #Region "Import Fonts"
 
     Sub FontImports()
-        Dim importstring As String = ""
+        Dim lastImportedID As String = ""
 
         OpenImportFontDialog.FileName = ""
         OpenImportFontDialog.Filter = "Font File (.TDF;.AFNT;.ATEF;.FIGLET;.ZIP;.FLF;.FIG;.TDFX)|*.TDF;*.AFNT;*.ATEF;*.FIGLET;*.FLF;*.FIG;*.ZIP;*.TDFX|All Files (*.*)|*.*"
@@ -1054,7 +1054,7 @@ Imports System.Threading
                             Dim fnt As AnsiFont = Nothing
                             If AddFontQueue.TryDequeue(fnt) Then
                                 If fnt IsNot Nothing Then
-                                    importstring = fnt.ID
+                                    lastImportedID = fnt.ID
                                     AddNewImportedFont(fnt)
                                 End If
                                 Application.DoEvents()
@@ -1078,9 +1078,9 @@ Imports System.Threading
                 Application.UseWaitCursor = False
                 oMain.Cursor = oldcursor
                 LoadFinished(oSettings.DefaultAskConfirmation)
-                If importstring = "" Then
+                If lastImportedID = "" Then
                 Else
-                    FontList.SelectItem(FontList.GetFontIndexByID(importstring), False)
+                    FontList.SelectItem(FontList.GetFontIndexByID(lastImportedID), False)
                 End If
 
             End If
