@@ -31,8 +31,8 @@ Public Class MyCursor
         Me._flash = True
 
         ' FlashLabel runs on its own thread and loops until _flash becomes False.
-        Dim histm As New System.Threading.Thread(AddressOf FlashLabel)
-        histm.Start()
+        Dim flashThread As New System.Threading.Thread(AddressOf FlashLabel)
+        flashThread.Start()
 
         Me.Text = "_"
         Me.UseCompatibleTextRendering = True
