@@ -211,9 +211,9 @@ End Class
         Me._Color = color
         ' The / operator divides in floating point, so each channel becomes 0 to 1 without
         ' truncation.
-        Dim red As Double = CDbl(color.R / 255)
-        Dim green As Double = CDbl(color.G / 255)
-        Dim blue As Double = CDbl(color.B / 255)
+        Dim red As Double = color.R / 255
+        Dim green As Double = color.G / 255
+        Dim blue As Double = color.B / 255
         Dim max As Double = Math.Max(red, Math.Max(green, blue))
         Dim min As Double = Math.Min(red, Math.Min(green, blue))
         Dim c As Double = max - min
@@ -224,12 +224,12 @@ End Class
         ' A gray has zero chroma, so hue and saturation stay 0 and only lightness is set.
         If Not c = 0 Then
             If red = max Then
-                _Hue = CDbl(60 * (green - blue)) / CDbl(c)
+                _Hue = (60 * (green - blue)) / c
 
             ElseIf green = max Then
-                _Hue = CDbl(120 + (60 * (blue - red)) / CDbl(c))
+                _Hue = 120 + (60 * (blue - red)) / c
             Else
-                _Hue = CDbl(240 + (60 * (red - green)) / CDbl(c))
+                _Hue = 240 + (60 * (red - green)) / c
             End If
             ' The red branch gives negative values when blue exceeds green. Adding 360 before Mod
             ' wraps them, so -30 becomes 330.
@@ -238,9 +238,9 @@ End Class
             ' For example, pure red gives c = 1 and lightness 0.5, so saturation = 1 / (2 - 1) = 1
             ' and hue 0.
             If _Lightness < 0.5 Then
-                _Saturation = CDbl(c) / (2 * _Lightness)
+                _Saturation = c / (2 * _Lightness)
             Else
-                _Saturation = CDbl(c) / (2 - (2 * _Lightness))
+                _Saturation = c / (2 - (2 * _Lightness))
             End If
         End If
 
