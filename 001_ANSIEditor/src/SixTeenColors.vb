@@ -851,7 +851,7 @@ Public Class SixTeenColors
             sSearchStr(6) = "%26"
         End If
         URI = Replace(URI, "%", sSearchStr(5))
-        For i As Integer = 0 To CType(sSearchStr.Length - 1, Integer)
+        For i As Integer = 0 To sSearchStr.Length - 1
             If i <> 5 Then URI = Replace(URI, CType(Chr(i + 32), String), sSearchStr(i))
         Next i
 
@@ -961,7 +961,7 @@ Public Class SixTeenColors
                                     "%7E" _
                                     }
         URI = Replace(URI, "%", sSearchStr(5))
-        For i As Integer = 0 To CType(sSearchStr.Length - 1, Integer)
+        For i As Integer = 0 To sSearchStr.Length - 1
             If i <> 5 Then URI = Replace(URI, CType(Chr(i + 32), String), sSearchStr(i))
         Next i
 
