@@ -66,7 +66,7 @@ Public Module SystemFontsMgr
         IO.File.WriteAllBytes(sFile, bArray)
     End Sub
     Public Function toRGB(ByVal c As System.Drawing.Color) As Long
-        Return (CLng(CLng(c.B) + (CLng(c.G) * CLng(256&) + CLng(c.R) * CLng(65536))))
+        Return (CLng(c.B) + (CLng(c.G) * 256& + CLng(c.R) * CLng(65536)))
     End Function
     Public Function toChar(ByVal val As Integer) As String
         If val >= 0 And val <= 255 Then
