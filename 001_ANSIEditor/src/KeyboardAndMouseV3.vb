@@ -836,7 +836,7 @@ Public Class KeyboardAndMouseV3
     Public Sub SimulateKeyPressEvent(ByVal k As Keys)
         'Press the key, then release it (KEYEVENTF_KEYUP = 2)
         Win32Imports.keybd_event(CByte(k), &H0, 0, &H0)
-        Win32Imports.keybd_event(CByte(k), &H0, 2, &H0)
+        Win32Imports.keybd_event(CByte(k), &H0, MsgKbdMouseConstStructW32.KEYEVENTF_KEYUP, &H0)
     End Sub
 
     ''' <summary>
@@ -1026,7 +1026,7 @@ Public Class KeyboardAndMouseV3
                 Dim keyDeviceA As New KeyPressEvent With {
                     .DeviceName = "Global Keyboard",
                     .DeviceHandle = IntPtr.Zero,
-                    .DeviceType = Win32Imports.GetDeviceType(&H1),
+                    .DeviceType = Win32Imports.GetDeviceType(MsgKbdMouseConstStructW32.DeviceType.RimTypekeyboard),
                     .Name = "Fake Keyboard. Some keys (ZOOM, MUTE, VOLUMEUP, VOLUMEDOWN) are sent to rawinput with a handle of zero.",
                     .Source = keyid.ToString(CultureInfo.InvariantCulture)
                 }
@@ -1061,7 +1061,7 @@ Public Class KeyboardAndMouseV3
                             Dim deviceselector As String = Marshal.PtrToStringAnsi(deviceName)
 
                             ' We are only interested in keyboard (1) or other input devices (2) that are likeley to support multiple keyboards.
-                            If rid.dwType = 1 OrElse rid.dwType = 2 Then
+                            If rid.dwType = MsgKbdMouseConstStructW32.DeviceType.RimTypekeyboard OrElse rid.dwType = MsgKbdMouseConstStructW32.DeviceType.RimTypeHid Then
                                 Dim deviceDescription As String = Win32Imports.GetDeviceDescription(deviceselector)
                                 Dim keyDevice As New KeyPressEvent With {
                                     .DeviceName = Marshal.PtrToStringAnsi(deviceName),
