@@ -135,14 +135,14 @@ Public Class ReColorMap
 			Dim tci As Byte = CType(selToCol.Tag, Byte)
 			' Mapping a colour to itself would change nothing, so it is refused.
 			If fci = tci Then
-				MsgBox("FROM and TO Colors are the same", 0 & 16, "Error")
+				MsgBox("FROM and TO Colors are the same", MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "Error")
 			Else
 				' add to list of mappings
 				AddMapItem(IIf(Me.rFore.Checked, eColorType.Foreground, eColorType.Background),
 					fci, tci)
 			End If
 		Else
-			MsgBox("Please select FROM and TO Colors", 0 & 16, "Error")
+			MsgBox("Please select FROM and TO Colors", MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "Error")
 		End If
 	End Sub
 
