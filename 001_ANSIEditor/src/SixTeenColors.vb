@@ -235,12 +235,12 @@ Public Class SixTeenColors
                                 Dim args() As String = FileProcessing.WriteFile(SaveFileDialog1.FileName, myDataBuffer, True, 0, False, True, False, 0, 100, 1, 1)
                                 Dim oFi As New FileInfo(args(1))
                                 If oFi.Exists = True Then
-                                    MsgBox("Pack file saved at '" & oFi.FullName & "', Size:" & oFi.Length.ToString, 0, "Pack Saved")
+                                    MsgBox("Pack file saved at '" & oFi.FullName & "', Size:" & oFi.Length.ToString, MsgBoxStyle.OkOnly, "Pack Saved")
                                 End If
 
 
                             Catch ex As exception
-                                MsgBox("Error Saving Pack File.", 0 + 48, "Error")
+                                MsgBox("Error Saving Pack File.", MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, "Error")
                             End Try
 
                         End If
@@ -264,10 +264,10 @@ Public Class SixTeenColors
                                 Dim args() As String = FileProcessing.WriteFile(SaveFileDialog1.FileName, myDataBuffer, True, 0, False, True, False, 0, 100, 1, 1)
                                 Dim oFi As New FileInfo(args(1))
                                 If oFi.Exists = True Then
-                                    MsgBox("File saved at '" & oFi.FullName & "', Size:" & oFi.Length.ToString, 0, "File Saved")
+                                    MsgBox("File saved at '" & oFi.FullName & "', Size:" & oFi.Length.ToString, MsgBoxStyle.OkOnly, "File Saved")
                                 End If
                             Catch ex As exception
-                                MsgBox("Error Saving File.", 0 + 48, "Error")
+                                MsgBox("Error Saving File.", MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, "Error")
                             End Try
 
                         End If
