@@ -227,16 +227,16 @@ Public Class SettingsTemplate
 
     Public Function ReadVariousSet(ByVal n As String, ByVal def As Object) As Object
         Try
-            Dim iRetValue As String = CStr(def)
+            Dim sRetValue As String = CStr(def)
             Dim sKey As String = "Software\\SampleVendor.example\\" & _Title & "\\" & _SubTitle
             Dim rdKey As RegistryKey = GetRegistryKey(sKey)
             If Not rdKey Is Nothing Then
                 ' A missing value yields def as a string. Any exception instead returns def
                 ' unchanged, as the original object.
-                iRetValue = CStr(rdKey.GetValue(n, CStr(def)))
+                sRetValue = CStr(rdKey.GetValue(n, CStr(def)))
                 rdKey.Close()
             End If
-            Return iRetValue
+            Return sRetValue
         Catch cEx As Exception
             GlobalSupport.GlobalSupport_General.HandleException(GetCurrentClassAndMethod(cEx.InnerException, Me, System.Reflection.MethodBase.GetCurrentMethod.GetParameters) & _
                                                                 ",  Method " & (New StackFrame(0)).GetMethod().Name & " , Stack: " & System.Reflection.MethodBase.GetCurrentMethod().Name, cEx, "")
