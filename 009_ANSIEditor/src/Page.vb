@@ -2879,7 +2879,7 @@ Partial Public Class Page
 
         Dim oHwnd As IntPtr = Win32Imports.GetWindowDC(Handle)
 
-        Win32Imports.SendMessage(Handle, WinHttpRequestOption_MaxResponseHeaderSize, CType(oHwnd, Integer), 0)
+        Win32Imports.SendMessage(Handle, eMessages.WM_PAINT, CType(oHwnd, Integer), 0)
 
         Win32Imports.ReleaseDC(Handle, oHwnd)
         ' Pumps messages so the frame can paint while the loader is still running on this
