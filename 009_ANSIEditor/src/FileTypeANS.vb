@@ -432,7 +432,7 @@ Partial Public Class FileTypeANS
                                     ' itself, offsets 0 to 4. The 128-byte test makes sure the
                                     ' whole record lies inside the buffer before it is parsed.
                                     Dim iDoshardspc As Integer = If(CurChr = 83, 1, 0)
-                                    If UBound(data) >= iLoop + 128 - iDoshardspc Then 'test for EOF
+                                    If UBound(data) >= iLoop + SauceMeta.RecordLength - iDoshardspc Then 'test for EOF
                                         sStr = ""
                                         For iLoop2 = 1 - iDoshardspc To 5 - iDoshardspc
                                             sStr += Chr(data(iLoop + iLoop2))

@@ -254,7 +254,7 @@ Partial Public Class FileTypeASC
                     ' sauce record found first char 1A, Dec 26 or Letter S
                     z = CInt(IIf(b = &H53, 1, 0)) ''  adjust for the letter S if we have it
                     ' Check there is room for a sauce record in what is left of this file
-                    If (UBound(yFile) >= (iLoop + 128 - z)) Then
+                    If (UBound(yFile) >= (iLoop + SauceMeta.RecordLength - z)) Then
                         temp = ""
                         'check for the SAUCE00 or 'Sauce00' id
                         For jj = 1 - z To 5 - z

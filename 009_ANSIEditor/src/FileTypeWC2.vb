@@ -188,7 +188,7 @@ Partial Public Class FileTypeWC2
                         ' S is drawn as text.
                         If iCar = 26 Or iCar = 83 Then
                             Dim iOffset As Integer = CInt(IIf(iCar = 83, 1, 0))
-                            If UBound(aFile) >= iLoop + 128 - iOffset Then
+                            If UBound(aFile) >= iLoop + SauceMeta.RecordLength - iOffset Then
                                 iSAUCE = ""
                                 For t = 1 - iOffset To 5 - iOffset
                                     iSAUCE &= Chr(aFile(iLoop + t))
