@@ -362,9 +362,9 @@ PrepareCharCache:
       ' 2.
       If ChunkData.AFNT.MAIN.UPPEREQLOWER = 1 Then
         Select Case ChunkData.AFNT.MAIN.ALLCASE
-          Case 1
+          Case eLetterCase.UpperCase
             rv = {&H41S, &H42S, &H43S, &H58S, &H59S, &H5AS, &H31S, &H32S, &H33S, &H21S, &H3FS, &H5CS}
-          Case 2
+          Case eLetterCase.LowerCase
             rv = {&H61S, &H62S, &H63S, &H78S, &H79S, &H7AS, &H31S, &H32S, &H33S, &H21S, &H3FS, &H5CS}
           Case Else
             ' No need to change
