@@ -435,7 +435,7 @@ Public Class FileTypeIDF
                         c = oScr(x, y)
                         aNbg = CByte(c.BackColor)
                         afTch = CByte(c.ForeColor)
-                        aTch = CByte(c.DosChar)
+                        aTch = c.DosChar
                         If aTch = hardspc Or aTch = endchar Then aTch = spcchar
 
                         ' ADF Compression Checking

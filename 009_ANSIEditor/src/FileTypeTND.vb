@@ -336,9 +336,9 @@ Public Class FileTypeTND
     End Function
     Private Function GetColorType(iColor As Int64, ByRef lst As List(Of System.Drawing.Color)) As Integer
         Dim c As System.Drawing.Color
-        Dim iRed As Integer = CInt((iColor >> 16) And CInt(&HFF))
-        Dim iGreen As Integer = CInt((iColor >> 8) And CInt(&HFF))
-        Dim iBlue As Integer = CInt((iColor) And CInt(&HFF))
+        Dim iRed As Integer = CInt((iColor >> 16) And &HFF)
+        Dim iGreen As Integer = CInt((iColor >> 8) And &HFF)
+        Dim iBlue As Integer = CInt((iColor) And &HFF)
         c = System.Drawing.Color.FromArgb(&HFF, iRed, iGreen, iBlue)
         If Not lst.Contains(c) Then
             lst.Add(c)
@@ -350,9 +350,9 @@ Public Class FileTypeTND
         Return CLng(c.B) + CLng(c.G) * 256 + CLng(c.R) * 65536
     End Function
     Private Function fromRGB(ByVal c As Int64) As System.Drawing.Color
-        Dim iRed As Integer = CInt((c >> 16) And CInt(&HFF))
-        Dim iGreen As Integer = CInt((c >> 8) And CInt(&HFF))
-        Dim iBlue As Integer = CInt((c) And CInt(&HFF))
+        Dim iRed As Integer = CInt((c >> 16) And &HFF)
+        Dim iGreen As Integer = CInt((c >> 8) And &HFF)
+        Dim iBlue As Integer = CInt((c) And &HFF)
         Dim oColor As System.Drawing.Color = System.Drawing.Color.FromArgb(&HFF, iRed, iGreen, iBlue)
         Return oColor
     End Function

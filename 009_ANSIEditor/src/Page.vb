@@ -2541,7 +2541,7 @@ Partial Public Class Page
 
         Else
 
-            Dim CI As Long = CType(FontCharBuffer.CalcPosition(c, fc, bc), Long)
+            Dim CI As Long = FontCharBuffer.CalcPosition(c, fc, bc)
             Dim chrbuff As Bitmap = FntChrBuffer(CI)
 
             If chrbuff Is Nothing Then
@@ -2674,8 +2674,7 @@ Partial Public Class Page
                             ' The cache key combines character, foreground and background. A
                             ' cell bitmap is rendered once per combination and reused for
                             ' every later cell with the same key.
-                            Dim ci As Long = CType(FontCharBuffer.CalcPosition(srcLine.DosChar, FC, BC),
-                                                   Long)
+                            Dim ci As Long = FontCharBuffer.CalcPosition(srcLine.DosChar, FC, BC)
 
                             Dim chrbuff As Bitmap = FntChrBuffer(ci)
 
