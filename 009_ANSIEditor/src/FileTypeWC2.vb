@@ -332,9 +332,7 @@ Partial Public Class FileTypeWC2
                 ' Only bytes outside an escape sequence reach the canvas. CR and the 26 byte
                 ' are dropped, and LF moves to column MinX of the next row.
                 If bSend And iChar = 0 Then
-                    Dim iTest As Integer = CInt(iCar)
-
-                    Select Case iTest
+                    Select Case iCar
                         Case 10 'linefeed
                             Ypos += 1
                             If Ypos > ocan.Scr.Height - 1 Then
