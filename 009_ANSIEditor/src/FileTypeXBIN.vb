@@ -68,8 +68,7 @@ Partial Public Class FileTypeXBIN
             Return Color.FromArgb(255, c.R, c.G, c.B)
         End Operator
         Public Overloads Shared Narrowing Operator CType(c As Color) As Col
-            Dim taco As New Col(c)
-            Return taco
+            Return New Col(c)
         End Operator
 
     End Structure
@@ -94,8 +93,7 @@ Partial Public Class FileTypeXBIN
             Return tcc
         End Operator
         Public Overloads Shared Narrowing Operator CType(c As Color()) As Pal
-            Dim taco As New Pal(c)
-            Return taco
+            Return New Pal(c)
         End Operator
     End Structure
 
