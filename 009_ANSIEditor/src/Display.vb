@@ -179,7 +179,7 @@ Public MustInherit Class BitmapFont
         posCursor.X = Me.Padding
         posCursor.Y = Me.Padding
 
-        Dim karte As Bitmap
+        Dim glyph As Bitmap
         ' Here txt is not normalised. A CR has no glyph and is skipped, and LF alone moves the
         ' cursor to the next line.
         For Each c As Char In txt
@@ -191,8 +191,8 @@ Public MustInherit Class BitmapFont
                     posCursor.X += SpaceWidth
                 Case Else
                     If dictwidth.ContainsKey(c) Then
-                        karte = dictimg(c)
-                        g.DrawImage(karte, New Rectangle(posCursor.X, posCursor.Y, karte.Width, karte.Height), karte.GetBounds(GraphicsUnit.Pixel), GraphicsUnit.Pixel)
+                        glyph = dictimg(c)
+                        g.DrawImage(glyph, New Rectangle(posCursor.X, posCursor.Y, glyph.Width, glyph.Height), glyph.GetBounds(GraphicsUnit.Pixel), GraphicsUnit.Pixel)
                         posCursor.X += Me.LetterSpacing + dictwidth(c)
                     End If
             End Select
