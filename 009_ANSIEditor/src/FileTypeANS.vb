@@ -1405,7 +1405,7 @@ Ende:
         TimeMeassure.RecordStart(System.Reflection.MethodBase.GetCurrentMethod.Name)
         Dim ilastXPos As Integer = XPos
         Dim ilastYPos As Integer = Ypos
-        Dim lord As Boolean = (sChar <> "-3")
+        Dim bMoveRight As Boolean = (sChar <> "-3")
         Dim iReturn As Boolean = True
         ' Only columns MinX to maxX - 1 are written, but the cursor moves even outside that range.
         ' "-1" writes a space, "-2" only advances and "-3" moves back one cell. The stored colour
@@ -1416,7 +1416,7 @@ Ende:
                     can.Scr(XPos, Ypos).Update(32, CByte(ForeColor + Bold), BackColor)
                 Case "-2" 'ignore
                 Case "-3" ' CursorBack (BS) 
-                    lord = False
+                    bMoveRight = False
                 Case Else
                     If sChar.Length = 1 Then
                         can.Scr(XPos, Ypos).Update(CByte(Asc(sChar)), CByte(ForeColor + Bold), BackColor)
@@ -1432,7 +1432,7 @@ Ende:
                     End If
             End Select
         End If
-        If lord Then
+        If bMoveRight Then
             XPos += 1
             ' Writing the last column wraps to MinX of the next row and grows the screen when that
             ' row is new.
