@@ -1481,7 +1481,7 @@ Ende:
     Public Function GetBytes(ByVal oCan As ICanvas, Optional ByVal opt As Object = Nothing) As Byte() Implements IFileFormat.GetBytes
         ' The paint timer is paused during the export and released only if it was running before.
         ' UnsavedChanges is put back after the export, so saving bytes does not change it.
-        Dim ass As Boolean = GlobalSupport_Variables.oPaintSettings.PauseTimer
+        Dim bPauseTimer As Boolean = GlobalSupport_Variables.oPaintSettings.PauseTimer
         If Not GlobalSupport_Variables.oPaintSettings.PauseTimer Then GlobalSupport_Variables.oPaintSettings.PauseTimer = True
         Dim oldUn As Boolean = oCan.UnsavedChanges
         oCan.UnsavedChanges = False
@@ -1500,7 +1500,7 @@ Ende:
             aBy = BinFunctions.MergeByteArrays(aBy, oSauce.toByteArray())
         End If
         oCan.UnsavedChanges = oldUn
-        If Not ass Then GlobalSupport_Variables.oPaintSettings.PauseTimer = False
+        If Not bPauseTimer Then GlobalSupport_Variables.oPaintSettings.PauseTimer = False
         Return aBy
     End Function
     Public Function GetBytes(ByVal oScr As IScreenCharPage, Optional ByVal opt As Object = Nothing) As Byte() Implements IFileFormat.GetBytes
