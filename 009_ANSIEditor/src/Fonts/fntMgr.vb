@@ -566,10 +566,10 @@ Public Class FntMgr
         Dim cfont As SystemFont = CurrFont
         If scr.bHasCustomFnt Then cfont = CType(scr.CustomFont, SystemFont)
 
-        Dim dirtyVal0 As Byte
+        Dim curDosChar As Byte
         Dim ColsMax As Long = scr.ColumnsUsed(True)
         Dim RowsMax As Long = scr.LinesUsed(False)
-        dirtyVal0 = 0
+        curDosChar = 0
 
         Dim curBackColor As Integer
         Dim curForeColor As Integer = 7
@@ -593,17 +593,17 @@ Public Class FntMgr
             For y As Long = 0 To RowsMax - 1
                 For x As Long = 0 To ColsMax - 1
 
-                    dirtyVal0 = scr.Scr(x, y).DosChar
+                    curDosChar = scr.Scr(x, y).DosChar
                     curForeColor = scr.Scr(x, y).ForeColor(False)
                     curBackColor = scr.Scr(x, y).BackColor
 
-                    imgChar = imgCharArray(curForeColor, curBackColor, dirtyVal0)
+                    imgChar = imgCharArray(curForeColor, curBackColor, curDosChar)
 
                     If imgChar Is Nothing Then
                         ' Padding 0 makes the glyph bitmap exactly one cell, so it can be drawn
                         ' unscaled at the cell origin.
-                        imgChar = CharToImage(dirtyVal0, CType(curForeColor, Short), CType(curBackColor, Short), 0, If(scr.bHasCustomFnt, scr.CustomFont, Nothing), If(scr.bHasCustomPal, scr.CustomPal, Nothing))
-                        imgCharArray(curForeColor, curBackColor, dirtyVal0) = imgChar
+                        imgChar = CharToImage(curDosChar, CType(curForeColor, Short), CType(curBackColor, Short), 0, If(scr.bHasCustomFnt, scr.CustomFont, Nothing), If(scr.bHasCustomPal, scr.CustomPal, Nothing))
+                        imgCharArray(curForeColor, curBackColor, curDosChar) = imgChar
                     End If
 
                     gr.DrawImageUnscaled(imgChar, New Point(x * cfont.Width, y * cfont.Height))
@@ -622,10 +622,10 @@ Public Class FntMgr
     Public Function DocumentToBitmap(scr As Document, Optional nocolors As Boolean = False) As Bitmap
         ' The bitmap is sized from ColumnsUsed and LinesUsed. A zero for either makes the Bitmap
         ' constructor throw.
-        Dim dirtyVal0 As Byte
+        Dim curDosChar As Byte
         Dim ColsMax As Long = scr.ColumnsUsed()
         Dim RowsMax As Long = scr.LinesUsed()
-        dirtyVal0 = 0
+        curDosChar = 0
 
         Dim curBackColor As Integer
         Dim curForeColor As Integer = 7
@@ -649,15 +649,15 @@ Public Class FntMgr
             For y As Integer = 0 To scr.Height - 1
                 For x As Integer = 0 To scr.Width - 1
 
-                    dirtyVal0 = scr(y)(x).DosChar
+                    curDosChar = scr(y)(x).DosChar
                     curForeColor = scr(y)(x).ForeColor(False)
                     curBackColor = scr(y)(x).BackColor
 
-                    imgChar = imgCharArray(curForeColor, curBackColor, dirtyVal0)
+                    imgChar = imgCharArray(curForeColor, curBackColor, curDosChar)
 
                     If imgChar Is Nothing Then
-                        imgChar = CharToImage(dirtyVal0, CType(curForeColor, Short), CType(curBackColor, Short), 0)
-                        imgCharArray(curForeColor, curBackColor, dirtyVal0) = imgChar
+                        imgChar = CharToImage(curDosChar, CType(curForeColor, Short), CType(curBackColor, Short), 0)
+                        imgCharArray(curForeColor, curBackColor, curDosChar) = imgChar
                     End If
 
                     gr.DrawImageUnscaled(imgChar, New Point(x * CurrFont.Width, y * CurrFont.Height))
