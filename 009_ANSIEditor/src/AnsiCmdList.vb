@@ -45,9 +45,9 @@ Public Class AnsiCmdList
     ''' DELEGATE Variables
     ''' </summary>
     Dim del As MulticastDelegate = Nothing
-    Dim da As [Delegate] = Nothing
-    Dim dproa As [Delegate] = Nothing
-    Dim dstata As [Delegate] = Nothing
+    Dim loadFinishedDelegate As [Delegate] = Nothing
+    Dim progressDelegate As [Delegate] = Nothing
+    Dim stateChangedDelegate As [Delegate] = Nothing
 
     Friend Sub FireLoadFinished(sender As Object, e As EventArgs)
         Dim oresult As Object = Nothing
@@ -56,12 +56,12 @@ Public Class AnsiCmdList
         For i As Integer = 0 To UBound(allcmds, 2)
             Console.WriteLine(allcmds(0, i).ToString.PadLeft(3, " "c) & " " & allcmds(1, i).ToString.PadLeft(25, " "c) & " " & allcmds(2, i).ToString.PadLeft(6, " "c))
         Next
-        If da IsNot Nothing Then
+        If loadFinishedDelegate IsNot Nothing Then
             Try
                 ' The delegate is called with three arguments (this list, sender, e) and must
                 ' accept exactly those. Any exception, including a signature mismatch, is
                 ' caught so that the callback never stops the load.
-                oresult = da.DynamicInvoke(Me, sender, e)
+                oresult = loadFinishedDelegate.DynamicInvoke(Me, sender, e)
             Catch ex As Exception
             End Try
         End If
@@ -69,18 +69,18 @@ Public Class AnsiCmdList
 
     Friend Sub FireProgres(sender As Object, e As EventArgs)
         Dim oresult As Object = Nothing
-        If dproa IsNot Nothing Then
+        If progressDelegate IsNot Nothing Then
             Try
-                oresult = dproa.DynamicInvoke(Me, sender, e)
+                oresult = progressDelegate.DynamicInvoke(Me, sender, e)
             Catch ex As Exception
             End Try
         End If
     End Sub
     Friend Sub FireStateChanged(sender As Object, e As eStatus)
         Dim oresult As Object = Nothing
-        If dstata IsNot Nothing Then
+        If stateChangedDelegate IsNot Nothing Then
             Try
-                oresult = dstata.DynamicInvoke(Me, sender, e)
+                oresult = stateChangedDelegate.DynamicInvoke(Me, sender, e)
             Catch ex As Exception
             End Try
         End If
@@ -92,9 +92,9 @@ Public Class AnsiCmdList
             afile = Nothing
             Me.Clear()
         End If
-        da = d
-        dproa = prgsd
-        dstata = stsd
+        loadFinishedDelegate = d
+        progressDelegate = prgsd
+        stateChangedDelegate = stsd
         ' A fresh count table per load, so the counts cover only this file. It must exist
         ' before Load, because each new command increments it.
         cmdcounts = New CmdList
