@@ -384,8 +384,7 @@ Namespace Fonts
         End Sub
 
         Public Function Clone() As SmushPoint
-            Dim tmp As New SmushPoint(_near, _far)
-            Return tmp
+            Return New SmushPoint(_near, _far)
         End Function
 
         Public Function toBytes() As Byte()
