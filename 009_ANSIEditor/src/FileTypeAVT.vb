@@ -411,7 +411,7 @@ Public Class FileTypeAVT
         Dim Res As Long, Cnt As Long
         Res = 0
         Cnt = 0
-        For i = CType(strHex.Length, Integer) To 1 Step -1
+        For i = strHex.Length To 1 Step -1
             ' InStr is 1-based, so subtracting 1 gives the digit value, or -1 for a non-hex char.
             Cnt = InStr("0123456789ABCDEF", UCase(Mid(strHex, i, 1))) - 1
             If Cnt >= 0 Then

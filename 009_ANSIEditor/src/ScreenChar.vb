@@ -475,10 +475,10 @@ Imports System.Runtime.Serialization
     ''' </summary>
     Private Sub New(ByVal info As SerializationInfo, ByVal ctxt As StreamingContext)
         Me.New()
-        _DosChar = CByte(info.GetByte("DC"))
-        _ForeColor = CInt(info.GetInt32("FC"))
-        _BackColor = CInt(info.GetInt32("BC"))
-        _Blink = CBool(info.GetBoolean("BL"))
+        _DosChar = info.GetByte("DC")
+        _ForeColor = info.GetInt32("FC")
+        _BackColor = info.GetInt32("BC")
+        _Blink = info.GetBoolean("BL")
     End Sub
 
     <Security.Permissions.SecurityPermission(System.Security.Permissions.SecurityAction.LinkDemand, Flags:=System.Security.Permissions.SecurityPermissionFlag.SerializationFormatter)> _

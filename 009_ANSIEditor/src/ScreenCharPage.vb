@@ -1245,17 +1245,17 @@ Public Class ScreenCharPage
     Private Sub New(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal ctxt As System.Runtime.Serialization.StreamingContext)
         'sub for de-serializing
         MyBase.New()
-        _DefaultChar = CByte(info.GetByte("DC"))
-        _DefaultForeColor = CByte(info.GetByte("DFC"))
-        _DefaultBackColor = CByte(info.GetByte("DBC"))
-        _NeverSaved = CBool(info.GetBoolean("NSAVED"))
-        _UnsavedChanges = CBool(info.GetBoolean("CHANGES"))
-        _ColumnsUsed = CInt(info.GetInt32("NCOLS"))
-        _LinesUsed = CInt(info.GetInt32("NROWS"))
-        _trapUndo = CBool(info.GetBoolean("TRAPU"))
-        _HardSpace = CByte(info.GetByte("HRDSPC"))
-        _EndMarker = CByte(info.GetByte("EM"))
-        Dim icnt As Integer = CInt(info.GetInt32("Count"))
+        _DefaultChar = info.GetByte("DC")
+        _DefaultForeColor = info.GetByte("DFC")
+        _DefaultBackColor = info.GetByte("DBC")
+        _NeverSaved = info.GetBoolean("NSAVED")
+        _UnsavedChanges = info.GetBoolean("CHANGES")
+        _ColumnsUsed = info.GetInt32("NCOLS")
+        _LinesUsed = info.GetInt32("NROWS")
+        _trapUndo = info.GetBoolean("TRAPU")
+        _HardSpace = info.GetByte("HRDSPC")
+        _EndMarker = info.GetByte("EM")
+        Dim icnt As Integer = info.GetInt32("Count")
         MyBase.Capacity = icnt
         If icnt = 0 Then Exit Sub
         For l As Integer = 0 To icnt - 1
