@@ -216,7 +216,7 @@ Public Class FileTypeAVT
                             Dim SauceNumInc As Integer = IIf(DoubleChar = 83, 1, 0)
                             ' Chr(26) could be first char <SAUCE>
                             ' Chr(83) = 1st Char of D/M SAUCE without <CHR(26)>
-                            If UBound(aAnsi, 1) >= iLoop + (128 - SauceNumInc) Then
+                            If UBound(aAnsi, 1) >= iLoop + (SauceMeta.RecordLength - SauceNumInc) Then
                                 ' End of File. Test if has SAUCE
                                 sCode = ""
                                 ' With a 26 this reads offsets 1 to 5; with an 83 it reads offsets

@@ -165,7 +165,7 @@ Public Class FileTypeBIN
                     ' 128 bytes must remain, e.g. 26 at index 1000 needs a UBound of 1128 or more.
                     If b = 26 Or b = 83 Then
                         Dim isize As Integer = IIf(b = 83, 1, 0)
-                        If UBound(aData) >= iLoop + 128 - isize Then
+                        If UBound(aData) >= iLoop + SauceMeta.RecordLength - isize Then
                             sChar = ""
                             For i = (1 - isize) To (5 - isize)
                                 sChar &= Chr(aData(iLoop + i))

@@ -174,7 +174,7 @@ Public Class FileTypePCB
                             ' The whole 128-byte record must fit. For byte 26 at iLoop the
                             ' record spans iLoop+1 to iLoop+128, and for "S" it spans iLoop to
                             ' iLoop+127. A shorter tail is drawn as text.
-                            If UBound(aFile) >= (iLoop + 128 - bsi) Then
+                            If UBound(aFile) >= (iLoop + SauceMeta.RecordLength - bsi) Then
                                 sCode = ""
                                 For z = 1 - bsi To 5 - bsi
                                     sCode &= Chr(aFile(iLoop + z))

@@ -427,12 +427,12 @@ Partial Public Class FileTypeXBIN
                 End If
                 If Win32Imports.GetInputState <> 0 Then Application.DoEvents()
             Loop
-            If a.Length >= iPos + 128 Then '128 = length of SAUCE record
+            If a.Length >= iPos + SauceMeta.RecordLength Then '128 = length of SAUCE record
                 Dim iSauce As Integer = a(iPos)
                 Dim strSauce As String = ""
                 If iSauce = 26 Or iSauce = 83 Then
                     Dim iPlus As Integer = IIf(iSauce = 83, 1, 0)
-                    If UBound(a) >= iPos + 128 - iPlus Then
+                    If UBound(a) >= iPos + SauceMeta.RecordLength - iPlus Then
                         strSauce = ""
                         For c As Integer = 1 - iPlus To 5 - iPlus
                             strSauce += CStr(Chr(a(iPos + c)))
