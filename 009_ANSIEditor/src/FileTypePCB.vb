@@ -217,7 +217,7 @@ Public Class FileTypePCB
                             ' An "@" that starts no recognised code is drawn literally. The
                             ' current byte then falls through to normal drawing below.
                             If bCheckChar Then
-                                If Not SetChar(ChrW(64), ocan) Then
+                                If Not SetChar(ChrW(e_control.AT), ocan) Then
                                     ' Moving iLoop past UBound ends the loop when SetChar
                                     ' returns False.
                                     iLoop = UBound(aFile) + 1
@@ -256,7 +256,7 @@ Public Class FileTypePCB
                         ' as text. The current byte is then drawn by the normal path because
                         ' iLast is 0 again.
                         If bShowChar Then ' Last char was probably an Import
-                            If Not SetChar(ChrW(64), ocan) Then
+                            If Not SetChar(ChrW(e_control.AT), ocan) Then
                                 iLoop = UBound(aFile) + 1
                             Else
                                 If Not SetChar("X", ocan) Then
