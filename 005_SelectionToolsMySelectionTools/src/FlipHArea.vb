@@ -26,20 +26,20 @@ Public Class FlipHArea
         ' The snapshot is required: writing in place would overwrite cells before they are
         ' read for the opposite side.
         Dim H_flipSCP As New ScreenCharPage(p.Scr, MyArea) ' copy of the selection from the current canvas
-        Dim vi As Integer = 0 'start at 0 position so we can fill from leftmost position to the right
-        Dim hi As Integer = 0 'start at the top of the charpage sample
-        ' col walks rows and hi is the page row, always col - Y1, so rows keep their order.
-        For col As Integer = MyArea.Y1 To MyArea.Y2 ' read each line in the screen selection
-            vi = 0 'set to the first position in the character page
-            ' Page column vi lands on screen column X2 - vi. With X1=3, X2=6, page column 0
+        Dim pageCol As Integer = 0 'start at 0 position so we can fill from leftmost position to the right
+        Dim pageRow As Integer = 0 'start at the top of the charpage sample
+        ' pageRow is always row - Y1, so rows keep their order.
+        For row As Integer = MyArea.Y1 To MyArea.Y2 ' read each line in the screen selection
+            pageCol = 0 'set to the first position in the character page
+            ' pageCol lands on screen column X2 - pageCol. With X1=3, X2=6, page column 0
             ' goes to 6 and column 3 to 3.
             For x As Integer = MyArea.X2 To MyArea.X1 Step -1 'copies the charpage by reading from the cursor position and moving left on the screen
-                p.Scr.ScreenChar(x, col).Clone(H_flipSCP.ScreenChar(vi, hi)) 'clone the char page position to the mirrored screen position
-                p.Scr.ScreenChar(x, col).Update(HorizontalFlipChars.Flip(p.Scr.ScreenChar(x, col).DosChar)) 'mirror the character itself
-                points.Add(New Drawing.Point(x, col)) 'add the position to the points collection
-                vi += 1 'move to the right, left on the screen
+                p.Scr.ScreenChar(x, row).Clone(H_flipSCP.ScreenChar(pageCol, pageRow)) 'clone the char page position to the mirrored screen position
+                p.Scr.ScreenChar(x, row).Update(HorizontalFlipChars.Flip(p.Scr.ScreenChar(x, row).DosChar)) 'mirror the character itself
+                points.Add(New Drawing.Point(x, row)) 'add the position to the points collection
+                pageCol += 1 'move to the right, left on the screen
             Next
-            hi += 1
+            pageRow += 1
         Next
         If points.Count > 0 Then
             p.Scr.RedrawCollection(points, p.CursorLocation)

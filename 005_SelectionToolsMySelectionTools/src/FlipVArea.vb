@@ -26,18 +26,18 @@ Public Class FlipVArea
         ' Snapshot taken before any write, since the loop overwrites rows it still needs to
         ' read.
         Dim V_flipSCP As New ScreenCharPage(p.Scr, MyArea) ' copy of the selection space from the canvas
-        Dim vi As Integer = 0 'start at position 0 so we can copy to the right side of the selection area
-        Dim hi As Integer = 0 'start at the top of the charpage sample
+        Dim pageCol As Integer = 0 'start at position 0 so we can copy to the right side of the selection area
+        Dim pageRow As Integer = 0 'start at the top of the charpage sample
         For line As Integer = MyArea.Y2 To MyArea.Y1 Step -1 'reads from the bottom up
-            vi = 0 'set to the beginning of the selection area
-            ' Columns keep their order: vi is always x - X1.
+            pageCol = 0 'set to the beginning of the selection area
+            ' Columns keep their order: pageCol is always x - X1.
             For x As Integer = MyArea.X1 To MyArea.X2 'copies the charpage by reading from the cursor location and moving right
-                p.Scr.ScreenChar(x, line).Clone(V_flipSCP.ScreenChar(vi, hi)) 'clones the charpage into that screenchar
+                p.Scr.ScreenChar(x, line).Clone(V_flipSCP.ScreenChar(pageCol, pageRow)) 'clones the charpage into that screenchar
                 p.Scr.ScreenChar(x, line).Update(VerticalFlipChars.Flip(p.Scr.ScreenChar(x, line).DosChar)) 'mirror the character itself
                 points.Add(New Drawing.Point(x, line)) 'adds the locations to collection for redraw
-                vi += 1 'move the the right
+                pageCol += 1 'move the the right
             Next
-            hi += 1 'go to the next row
+            pageRow += 1 'go to the next row
         Next
         If points.Count > 0 Then
             p.Scr.RedrawCollection(points, Nothing)
