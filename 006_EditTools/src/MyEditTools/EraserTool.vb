@@ -185,8 +185,8 @@ Namespace MyEditTools
 			' and up.
 			PaintXL = CInt(ScreenX - Math.Floor(BrushSize / 2) + BrushXOfs)
 			PaintYL = CInt(ScreenY - Math.Floor(BrushSize / 2) + BrushYOfs)
-			PaintXH = CInt(PaintXL + (BrushSize - 1) - BrushXWidth)
-			PaintYH = CInt(PaintYL + (BrushSize - 1) - BrushYHeight)
+			PaintXH = PaintXL + (BrushSize - 1) - BrushXWidth
+			PaintYH = PaintYL + (BrushSize - 1) - BrushYHeight
 
 			If PaintXL < 0 Then
 				PaintXL = 0

@@ -204,10 +204,10 @@ Public Class FillTool
                     End If
 
                     If isBackColor Then
-                        NewBC = CType(NewCol, Short)
+                        NewBC = NewCol
                         NewFC = CType(page.Scr.ScreenChar(x, y).ForeColor, Short)
                     Else
-                        NewFC = CType(NewCol, Short)
+                        NewFC = NewCol
                         NewBC = CType(page.Scr.ScreenChar(x, y).BackColor, Short)
                     End If
                     ' Only cells that really change are updated and redrawn. Filling with the
