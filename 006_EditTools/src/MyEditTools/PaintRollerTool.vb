@@ -295,7 +295,7 @@ Public Class PaintRollerTool
 
     Public Overrides Sub MouseEventHandler(sender As Object, evtType As Integer, pos As System.Drawing.Point, button As System.Windows.Forms.MouseButtons, c As IScreenCharPage, ByRef s As IPaintSettings)
         Dim oldFC, oldBC As Short
-        Dim LinePos As Integer
+        Dim iBrushSize As Integer
 
         Dim BrushOffsetLeft As Integer
         Dim BrushOffsetTop As Integer
@@ -317,7 +317,7 @@ Public Class PaintRollerTool
 
         oldFC = 0
         oldBC = 0
-        LinePos = 1
+        iBrushSize = 1
         BrushOffsetLeft = 0
         BrushOffsetTop = 0
         BrushOffsetRight = 0
@@ -328,16 +328,16 @@ Public Class PaintRollerTool
         Dim FirstBrushLine As Integer = 0
         Dim LastBrushLine As Integer = 0
 
-        LinePos = CInt(txtBrushSize.Value)
+        iBrushSize = CInt(txtBrushSize.Value)
 
         ' The square is centred on the cell under the mouse. A size of 3 at column 10 covers
         ' columns 9..11. With an even size the extra cell falls on the left and top: a size of 4
         ' at column 10 covers 8..11.
-        FirstBrushChar = ptCurrPos.X - Math.Floor(LinePos / 2) + BrushOffsetLeft
-        FirstBrushLine = ptCurrPos.Y - Math.Floor(LinePos / 2) + BrushOffsetTop
+        FirstBrushChar = ptCurrPos.X - Math.Floor(iBrushSize / 2) + BrushOffsetLeft
+        FirstBrushLine = ptCurrPos.Y - Math.Floor(iBrushSize / 2) + BrushOffsetTop
 
-        LastBrushChar = FirstBrushChar + LinePos - 1 - BrushOffsetRight
-        LastBrushLine = FirstBrushLine + LinePos - 1 - BrushOffsetBottom
+        LastBrushChar = FirstBrushChar + iBrushSize - 1 - BrushOffsetRight
+        LastBrushLine = FirstBrushLine + iBrushSize - 1 - BrushOffsetBottom
 
         If FirstBrushChar < 0 Then
             FirstBrushChar = 0
