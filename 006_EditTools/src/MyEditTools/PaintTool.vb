@@ -198,12 +198,12 @@ Public Class PaintTool
     Public Overrides Sub ToolDeSelected(p As ANSI_Editor.ICanvas, ByRef s As ANSI_Editor.IPaintSettings)
     End Sub
     Private Sub ToolPanel_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles ToolPanel.Paint
-        Dim btn As New SolidBrush(Color.Black)
-        Dim btnf As New SolidBrush(Color.White)
+        Dim headerBrush As New SolidBrush(Color.Black)
+        Dim textBrush As New SolidBrush(Color.White)
         ' This is the header strip at rows 63 to 78, just above pChars at 80.
         Dim pnlS As New Rectangle(0, 63, e.ClipRectangle.Width, 15)
-        e.Graphics.FillRectangle(btn, pnlS)
-        e.Graphics.DrawString("Select Character", New Font("Arial Narrow", 11, FontStyle.Regular, GraphicsUnit.Pixel), btnf, New Point(pnlS.Left + 2, pnlS.Top))
+        e.Graphics.FillRectangle(headerBrush, pnlS)
+        e.Graphics.DrawString("Select Character", New Font("Arial Narrow", 11, FontStyle.Regular, GraphicsUnit.Pixel), textBrush, New Point(pnlS.Left + 2, pnlS.Top))
     End Sub
     Private Sub charselection(sender As Object, e As EventArgs)
         Handler_PaintCharacterChanged(PaintCharacter, CInt(sender.tag))
@@ -257,9 +257,9 @@ Public Class PaintTool
         ' rendering error keeps the old preview, but the character is still assigned.
         If Not Me.paintcharlabel.Text.ToString = newVal.ToString Then
             Try
-                Dim tmp As Bitmap = ANSI_Editor.Fonts.FntMgr.CharToImage(newVal, 0, 7, 3, customFnt)
-                GlobalSupport_Media.ChangeImageColor(tmp, ANSI_Editor.Fonts.FntMgr.aColors(7), Color.Transparent)
-                Me.paintchar.Image = GlobalSupport_Media.ResizeImage(tmp, New Point(40, 60), True, System.Drawing.Drawing2D.SmoothingMode.Default, Drawing2D.InterpolationMode.NearestNeighbor)
+                Dim charImage As Bitmap = ANSI_Editor.Fonts.FntMgr.CharToImage(newVal, 0, 7, 3, customFnt)
+                GlobalSupport_Media.ChangeImageColor(charImage, ANSI_Editor.Fonts.FntMgr.aColors(7), Color.Transparent)
+                Me.paintchar.Image = GlobalSupport_Media.ResizeImage(charImage, New Point(40, 60), True, System.Drawing.Drawing2D.SmoothingMode.Default, Drawing2D.InterpolationMode.NearestNeighbor)
                 Me.paintcharlabel.Text = newVal.ToString
 
             Catch ex As Exception
