@@ -27,7 +27,7 @@ Public Module Globals
 
         'mark the first field as 1, space for an algorythm looking up, down, left and right, then easier to program
         CheckedArea(x, y) = 1
-        Dim CheckNext As New Point(x, y)
+        Dim startCell As New Point(x, y)
         Dim nextDirection As eDirection = Up
         Dim FillDone As Boolean = False
         Dim Over As Boolean = False
@@ -75,7 +75,7 @@ Public Module Globals
 
         'then go right until the char has a different color
         Over = False
-        x = CheckNext.X
+        x = startCell.X
         While (Over = False)
             x += 1
             If x > page.PageSize.Width - 1 Then
@@ -166,7 +166,7 @@ Public Module Globals
             ElseIf nextDirection = upAgain Then
                 ' Filling ends after two sweeps in a row that add no cell; any growth resets
                 ' StartFilled and starts another sweep.
-                If y = CheckNext.Y Then
+                If y = startCell.Y Then
                     'otherwise check if there is an area left
                     If Not FoundFieldAgain Then
                         If StartFilled Then
