@@ -507,7 +507,7 @@ Partial Public Class SpecialButton
         Else
             ' Produces "Color [A=255,R=10,G=20,B=30]"; the leading "A=" is what
             ' ConvertStringToColor checks to choose numeric parsing.
-            res += "A=" + (CType(clr.A, System.Byte)).ToString() + ",R=" + (CType(clr.R, System.Byte)).ToString() + ",G=" + (CType(clr.G, System.Byte)).ToString() + ",B=" + (CType(clr.B, System.Byte)).ToString()
+            res += "A=" + clr.A.ToString() + ",R=" + clr.R.ToString() + ",G=" + clr.G.ToString() + ",B=" + clr.B.ToString()
         End If
 
         res += "]"
