@@ -342,8 +342,7 @@ Partial Public Class SpecialButton
             End If
 
         Catch ex As NullReferenceException
-            Dim msg As String = ex.ToString()
-            MessageBox.Show(msg, "Image null reference", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show(ex.ToString(), "Image null reference", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             ' After the error, the image is placed at the middle of the inner box.
             iPoint.Y = sY + sH / 2
             iPoint.X = sX + sW / 2
@@ -425,8 +424,7 @@ Partial Public Class SpecialButton
                 g.Dispose()
             End If
         Catch ex As NullReferenceException
-            Dim msg As String = ex.ToString()
-            MessageBox.Show(msg, "meh Button Error")
+            MessageBox.Show(ex.ToString(), "meh Button Error")
             tPoint.Y = 0
             tPoint.X = 0
         End Try

@@ -290,8 +290,7 @@ Label1:
             ' The blend replaces the brush's two-color gradient. This changes the brush passed in
             ' by the caller.
             If _GradientStyle <> GradientStyles.None Then
-                Dim cb As ColorBlend = GetColorBlend()
-                b.InterpolationColors = cb
+                b.InterpolationColors = GetColorBlend()
             End If
 
             If fill Then e.Graphics.FillPath(b, gp)
