@@ -171,14 +171,14 @@ Partial Public Class SpecialButton
         End If
 
         'zwei Randfarben Berechnen
-        Dim dr = CInt(Math.Round((255 - c.R) / 2, 0))
+        Dim lightR = CInt(Math.Round((255 - c.R) / 2, 0))
         ' The light tone adds half the distance to white and the dark tone removes half the value.
         ' For R=100, light is 100+78 = 178 and dark is 100-50 = 50.
-        Dim dg = CInt(Math.Round((255 - c.G) / 2, 0))
-        Dim db = CInt(Math.Round((255 - c.B) / 2, 0))
-        Dim dba = CInt(Math.Round(c.R / 2, 0))
-        Dim dga = CInt(Math.Round(c.G / 2, 0))
-        Dim dbb = CInt(Math.Round(c.B / 2, 0))
+        Dim lightG = CInt(Math.Round((255 - c.G) / 2, 0))
+        Dim lightB = CInt(Math.Round((255 - c.B) / 2, 0))
+        Dim darkR = CInt(Math.Round(c.R / 2, 0))
+        Dim darkG = CInt(Math.Round(c.G / 2, 0))
+        Dim darkB = CInt(Math.Round(c.B / 2, 0))
 
         'Schwarz fällt etwas auf - werden wir ersetzen
         Dim iSize = Math.Min(Math.Max(1, CInt(Math.Round(Math.Min(r.Width, r.Height) / 20, 0))), 3)
@@ -186,9 +186,9 @@ Partial Public Class SpecialButton
         ' iSize is a twentieth of the shorter side, clamped to 1..3. A 100x30 button gives 2. The
         ' light tone is capped at 254.
         Using lightPen As New Pen(Color.FromArgb(c.A,
-                                                           Math.Min(254, c.R + dr),
-                                                           Math.Min(254, c.G + dg),
-                                                           Math.Min(254, c.B + db)), iSize)
+                                                           Math.Min(254, c.R + lightR),
+                                                           Math.Min(254, c.G + lightG),
+                                                           Math.Min(254, c.B + lightB)), iSize)
             ' With centred pens, lines on r's edges spread iSize/2 past them. Lines at X+Width or
             ' Y+Height fall outside r's last pixel row or column.
             lightPen.Alignment = Drawing2D.PenAlignment.Center
@@ -232,9 +232,9 @@ Partial Public Class SpecialButton
         ' The dark tone is drawn after the light one, so it wins wherever the two overlap at
         ' corners. Its floor of 1 keeps every channel above pure black.
         Using darkPen As New Pen(Color.FromArgb(c.A,
-                                                           Math.Max(1, c.R - dba),
-                                                           Math.Max(1, c.G - dga),
-                                                           Math.Max(1, c.B - dbb)), iSize)
+                                                           Math.Max(1, c.R - darkR),
+                                                           Math.Max(1, c.G - darkG),
+                                                           Math.Max(1, c.B - darkB)), iSize)
             darkPen.Alignment = Drawing2D.PenAlignment.Center
             Select Case _lsp
                 Case eLightSourcePosition.TopLeft
