@@ -25,7 +25,7 @@ Partial Public Class SpecialButton
         ' Falls back to the base Text when this class's Text is empty.
         If sText = "" Then sText = MyBase.Text
         e.Graphics.TextRenderingHint = _TextRenderingHint
-        Dim p2 As Pen = Nothing
+        Dim borderPen As Pen = Nothing
         Dim imgSrc As Rectangle = Rectangle.Empty
         Dim Img As Bitmap = Nothing
         ' An image from the ImageList is preferred; Image is used only when no valid index
@@ -89,7 +89,7 @@ Partial Public Class SpecialButton
         Dim pengap3 As Integer = 4
         Dim penalign As System.Drawing.Drawing2D.PenAlignment = System.Drawing.Drawing2D.PenAlignment.Center
         Dim lgBrush As Drawing2D.LinearGradientBrush = Nothing
-        Dim colClr1, colClr2, colClr3 As Color
+        Dim borderColor, fillColorA, fillColorB As Color
 
         ' check border
         CheckedBorder3DPaint(e)
@@ -98,10 +98,10 @@ Partial Public Class SpecialButton
         If Me._Active Then
             Select Case _State
                 Case States.Normal
-                    colClr2 = _NormalColorA
-                    colClr3 = _NormalColorB
+                    fillColorA = _NormalColorA
+                    fillColorB = _NormalColorB
 
-                    colClr1 = _NormalBorderColor
+                    borderColor = _NormalBorderColor
 
 
                     ' The checked colors replace the normal ones only in the Normal state;
@@ -109,9 +109,9 @@ Partial Public Class SpecialButton
                     ' checked.
                     If _ControlStyle = eControlStyle.RadioButton Or _ControlStyle = eControlStyle.CheckBox Then ' radio button or checkbox
                         If _Checked Then
-                            colClr2 = _CheckedColorA
-                            colClr3 = _CheckedColorB
-                            colClr1 = _CheckedBorderColor
+                            fillColorA = _CheckedColorA
+                            fillColorB = _CheckedColorB
+                            borderColor = _CheckedBorderColor
 
                         End If
                     End If
@@ -119,22 +119,22 @@ Partial Public Class SpecialButton
                     If _GradientStyle = GradientStyles.None Then
                         If MyBase.BackColor.Equals(Color.Transparent) Then bHasTransparentBackground = True
 
-                        lgBrush = New LinearGradientBrush(rect, colClr2, colClr2, lgm)
+                        lgBrush = New LinearGradientBrush(rect, fillColorA, fillColorA, lgm)
                     Else
-                        lgBrush = New LinearGradientBrush(rect, colClr2, colClr3, lgm)
+                        lgBrush = New LinearGradientBrush(rect, fillColorA, fillColorB, lgm)
 
                     End If
                     Select Case _ButtonStyle
                         Case ButtonStyles.Rectangle
                             ' With a width of zero or less there is no border pen, and every
-                            ' later draw checks p2 for Nothing.
-                            p2 = IIf(_Borderwidth <= 0, Nothing, New Pen(colClr1, _Borderwidth))
-                            If p2 IsNot Nothing Then p2.Alignment = penalign
+                            ' later draw checks borderPen for Nothing.
+                            borderPen = IIf(_Borderwidth <= 0, Nothing, New Pen(borderColor, _Borderwidth))
+                            If borderPen IsNot Nothing Then borderPen.Alignment = penalign
                             e.Graphics.FillRectangle(lgBrush, rect)
                             ' The chrome effect goes after the fill and before the border, so
                             ' the border stays on top.
                             ChromeEffectPaint(e)
-                            If p2 IsNot Nothing Then e.Graphics.DrawRectangle(p2, RectF2Rect(rect))
+                            If borderPen IsNot Nothing Then e.Graphics.DrawRectangle(borderPen, RectF2Rect(rect))
 
                             If Me.Focused And _ShowFocus Then
                                 ' The focus box is inset by 2 * border width and shrunk by 3 *
@@ -146,11 +146,11 @@ Partial Public Class SpecialButton
 
                         Case ButtonStyles.Glass, ButtonStyles.Chrome, ButtonStyles.RoundedCorners
                             If Me.Focused And _ShowFocus Then
-                                p2 = IIf(_Borderwidth <= 0, Nothing, New Pen(colClr1, _Borderwidth))
-                                If p2 IsNot Nothing Then p2.Alignment = penalign
+                                borderPen = IIf(_Borderwidth <= 0, Nothing, New Pen(borderColor, _Borderwidth))
+                                If borderPen IsNot Nothing Then borderPen.Alignment = penalign
                                 ' A focused rounded button passes the focus border color; an
                                 ' unfocused one passes ForeColor instead.
-                                DrawRoundRect(e, lgBrush, p2, RectF2Rect(rect), True, _FocusBorderColor, True)
+                                DrawRoundRect(e, lgBrush, borderPen, RectF2Rect(rect), True, _FocusBorderColor, True)
                                 ' Rounded styles shrink the focus box by 2 * (2 * width), not
                                 ' 3 * width. With a border width of 1 on a 100x30 rect at 0,0,
                                 ' the box is at (2,2) and is 96x26.
@@ -162,9 +162,9 @@ Partial Public Class SpecialButton
                                 focusPen.Dispose()
                             Else
                                 ChromeEffectPaint(e)
-                                p2 = IIf(_Borderwidth <= 0, Nothing, New Pen(colClr1, _Borderwidth))
-                                If p2 IsNot Nothing Then p2.Alignment = penalign
-                                DrawRoundRect(e, lgBrush, p2, RectF2Rect(rect), False, Me.ForeColor, True)
+                                borderPen = IIf(_Borderwidth <= 0, Nothing, New Pen(borderColor, _Borderwidth))
+                                If borderPen IsNot Nothing Then borderPen.Alignment = penalign
+                                DrawRoundRect(e, lgBrush, borderPen, RectF2Rect(rect), False, Me.ForeColor, True)
                             End If
                             If Me._ButtonStyle = ButtonStyles.Chrome Then
                                 ' The overlay image is stretched from its full pixel bounds
@@ -198,10 +198,10 @@ Partial Public Class SpecialButton
                             e.Graphics.FillRectangle(lgBrush, rect)
                             ChromeEffectPaint(e)
 
-                            p2 = IIf(_Borderwidth <= 0, Nothing, New Pen(_NormalBorderColor, _Borderwidth))
-                            If p2 IsNot Nothing Then p2.Alignment = penalign
+                            borderPen = IIf(_Borderwidth <= 0, Nothing, New Pen(_NormalBorderColor, _Borderwidth))
+                            If borderPen IsNot Nothing Then borderPen.Alignment = penalign
 
-                            If p2 IsNot Nothing Then e.Graphics.DrawRectangle(p2, RectF2Rect(rect))
+                            If borderPen IsNot Nothing Then e.Graphics.DrawRectangle(borderPen, RectF2Rect(rect))
 
                             Dim rctfocus As Rectangle = New Rectangle(rect.Left + pengap * _Borderwidth, rect.Top + pengap * _Borderwidth, rect.Width - pengap3 * _Borderwidth, rect.Height - pengap3 * _Borderwidth)
                             ' The hover border is drawn after the normal border, so the hover
@@ -215,9 +215,9 @@ Partial Public Class SpecialButton
 
 
                         Case ButtonStyles.Glass, ButtonStyles.Chrome, ButtonStyles.RoundedCorners
-                            p2 = IIf(_Borderwidth <= 0, Nothing, New Pen(_HoverBorderColor, _Borderwidth))
-                            If p2 IsNot Nothing Then p2.Alignment = penalign
-                            DrawRoundRect(e, lgBrush, p2, RectF2Rect(rect), False, _HoverBorderColor, True)
+                            borderPen = IIf(_Borderwidth <= 0, Nothing, New Pen(_HoverBorderColor, _Borderwidth))
+                            If borderPen IsNot Nothing Then borderPen.Alignment = penalign
+                            DrawRoundRect(e, lgBrush, borderPen, RectF2Rect(rect), False, _HoverBorderColor, True)
                             If Me.Focused And _ShowFocus Then
                                 Dim rctfocus As Rectangle = New Rectangle(rect.Left + pengap * _Borderwidth, rect.Top + pengap * _Borderwidth, rect.Width - pengap * (pengap * _Borderwidth), rect.Height - pengap * (pengap * _Borderwidth))
                                 Dim focusPen As Pen = New Pen(SystemColors.ControlText, 1)
@@ -249,17 +249,17 @@ Partial Public Class SpecialButton
 
 
                     ' One clicked pen serves both the rectangle and the rounded styles.
-                    p2 = IIf(_Borderwidth <= 0, Nothing, New Pen(_ClickedBorderColor, _Borderwidth))
-                    If p2 IsNot Nothing Then p2.Alignment = penalign
+                    borderPen = IIf(_Borderwidth <= 0, Nothing, New Pen(_ClickedBorderColor, _Borderwidth))
+                    If borderPen IsNot Nothing Then borderPen.Alignment = penalign
 
                     Select Case _ButtonStyle
                         Case ButtonStyles.Rectangle
 
                             e.Graphics.FillRectangle(lgBrush, rect)
                             ChromeEffectPaint(e)
-                            If p2 IsNot Nothing Then e.Graphics.DrawRectangle(p2, RectF2Rect(rect))
+                            If borderPen IsNot Nothing Then e.Graphics.DrawRectangle(borderPen, RectF2Rect(rect))
                         Case ButtonStyles.Glass, ButtonStyles.Chrome, ButtonStyles.RoundedCorners
-                            DrawRoundRect(e, lgBrush, p2, RectF2Rect(rect), False, _HoverBorderColor, True)
+                            DrawRoundRect(e, lgBrush, borderPen, RectF2Rect(rect), False, _HoverBorderColor, True)
                             If Me._ButtonStyle = ButtonStyles.Chrome Then
                                 e.Graphics.DrawImage(CType(resources.GetObject("chrome"), Image), RectF2Rect(rect), RectF2Rect(CType(resources.GetObject("chrome"), Image).GetBounds(GraphicsUnit.Pixel)), GraphicsUnit.Pixel)
                             ElseIf Me._ButtonStyle = ButtonStyles.Glass Then
@@ -380,15 +380,15 @@ Partial Public Class SpecialButton
             End If
 
 
-            p2 = IIf(_Borderwidth <= 0, Nothing, New Pen(_DisabledBorderColor, _Borderwidth))
-            If p2 IsNot Nothing Then p2.Alignment = penalign
+            borderPen = IIf(_Borderwidth <= 0, Nothing, New Pen(_DisabledBorderColor, _Borderwidth))
+            If borderPen IsNot Nothing Then borderPen.Alignment = penalign
 
             Select Case _ButtonStyle
                 Case ButtonStyles.Rectangle
                     e.Graphics.FillRectangle(lgBrush, rect)
-                    If p2 IsNot Nothing Then e.Graphics.DrawRectangle(p2, RectF2Rect(rect))
+                    If borderPen IsNot Nothing Then e.Graphics.DrawRectangle(borderPen, RectF2Rect(rect))
                 Case ButtonStyles.Glass, ButtonStyles.Chrome, ButtonStyles.RoundedCorners
-                    DrawRoundRect(e, lgBrush, p2, RectF2Rect(rect), False, Me.ForeColor, True)
+                    DrawRoundRect(e, lgBrush, borderPen, RectF2Rect(rect), False, Me.ForeColor, True)
                     If Me._ButtonStyle = ButtonStyles.Chrome Then
                         e.Graphics.DrawImage(CType(resources.GetObject("chrome"), Image), RectF2Rect(rect), RectF2Rect(CType(resources.GetObject("chrome"), Image).GetBounds(GraphicsUnit.Pixel)), GraphicsUnit.Pixel)
                     ElseIf Me._ButtonStyle = ButtonStyles.Glass Then
@@ -446,7 +446,7 @@ Partial Public Class SpecialButton
             End If
         End If
         If lgBrush IsNot Nothing Then lgBrush.Dispose()
-        If p2 IsNot Nothing Then p2.Dispose()
+        If borderPen IsNot Nothing Then borderPen.Dispose()
         ' This uses Checked and Enabled, not _Checked and _Active. It is drawn last so it sits
         ' on top of fills, images and text.
         If (Me.Checked) And (_CheckedBorder3D) And (Me.Enabled) Then
