@@ -260,7 +260,7 @@ Public Class FontsTests
         Assert.Equal(1, FntMgr.AteFontsCount)
         Dim fl As ATEFL = FntMgr.GetATEFontFL(ate.ID)
         Assert.Equal("INDEXED", fl.sName)
-        Assert.Equal(eAnsiFontTypes.AnsiFont, CType(fl.eTyp, eAnsiFontTypes))
+        Assert.Equal(eAnsiFontTypes.AnsiFont, fl.eTyp)
         ' Saving again updates the row (minus the rows changed) instead of adding one.
         Assert.Equal(-1, FntMgr.UpdateAteFont(ate))
         Assert.Equal(1, FntMgr.AteFontsCount)
@@ -302,8 +302,8 @@ Public Class FontsTests
             Dim a As AnsiFontCharacter = fig.AnsiFont.Characters(AscW("A"c) - 33)
             Assert.True(a.Defined, src)
             Assert.Equal(2, a.MaxWidth)
-            Assert.Equal(CInt(AscW("\"c)), CInt(CType(a.CharData(0)(1), ScreenChar).DosChar))
-            Assert.Equal(CInt(AscW("|"c)), CInt(CType(a.CharData(1)(0), ScreenChar).DosChar))
+            Assert.Equal(AscW("\"c), CInt(CType(a.CharData(0)(1), ScreenChar).DosChar))
+            Assert.Equal(AscW("|"c), CInt(CType(a.CharData(1)(0), ScreenChar).DosChar))
             Assert.False(fig.AnsiFont.Characters(AscW("B"c) - 33).Defined)
         Next
     End Sub
