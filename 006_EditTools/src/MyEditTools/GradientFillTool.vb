@@ -248,24 +248,24 @@ Partial Public Class GradientFillTool
             If Not SuppressMaxColorsError Then MsgBox("Maximum of 10 Colors reached.", MsgBoxStyle.OkOnly, "Gradient Limit")
             Exit Sub
         End If
-        Dim p As New Button
-        p.Name = "gcol_" & pGradientColors.Controls.Count
-        p.AutoSize = False
-        p.Size = New Point(20, pGradientColors.Height - 1)
-        p.Margin = New Padding(0)
-        p.Text = ""
+        Dim colorButton As New Button
+        colorButton.Name = "gcol_" & pGradientColors.Controls.Count
+        colorButton.AutoSize = False
+        colorButton.Size = New Point(20, pGradientColors.Height - 1)
+        colorButton.Margin = New Padding(0)
+        colorButton.Text = ""
         ' Tag holds the palette index; ToolSelected compares against it as text.
-        p.Tag = bCol
-        p.BackColor = Col
-        p.TabStop = False
-        pGradientColors.Controls.Add(p)
+        colorButton.Tag = bCol
+        colorButton.BackColor = Col
+        colorButton.TabStop = False
+        pGradientColors.Controls.Add(colorButton)
         GradientColors.Add(bCol)
         ' Loads passed in as PreDefinedGradients skip the per-colour update; the preset path
         ' raises a single update after the whole ramp is in.
         If Not Sender.Name = "PreDefinedGradients" Then TriggerTrackedPropertiesUpdate()
 
-        p.Cursor = Cursors.Hand
-        AddHandler p.MouseDown, AddressOf GradientBuild_RemColor
+        colorButton.Cursor = Cursors.Hand
+        AddHandler colorButton.MouseDown, AddressOf GradientBuild_RemColor
         If TypeOf Sender Is AnsiColorDropDownBox Then
             ' Clearing the selection means picking the same colour again is still a change.
             Sender.selectedIndex = -1
