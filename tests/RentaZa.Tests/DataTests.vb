@@ -23,7 +23,7 @@ Public Class DataTests
         root.CreateSubdirectory("a")
         root.CreateSubdirectory("b")
         IO.File.WriteAllText(IO.Path.Combine(root.FullName, "file.txt"), "x")
-        Dim t As LinqToTee.ILinqTree(Of IO.DirectoryInfo) = New FileSystemTreeAdapter(root)
+        Dim t As LinqToTree.ILinqTree(Of IO.DirectoryInfo) = New FileSystemTreeAdapter(root)
         Assert.Equal({"a", "b"}, t.Children().Select(Function(d) d.Name).OrderBy(Function(n) n).ToArray())
         Assert.Equal(root.Parent.FullName, t.Parent.FullName)
         root.Delete(True)

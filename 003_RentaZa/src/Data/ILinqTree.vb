@@ -1,4 +1,4 @@
-Namespace Global.LinqToTee
+Namespace Global.LinqToTree
 ''' <summary>
 ''' A node of a tree seen through an adapter: its parent and its direct children
 ''' (the adapters in Data/LinqToTee.vb implement it for controls, folders and the WPF visual tree).

@@ -1,11 +1,11 @@
-Imports LinqToTee
+Imports LinqToTree
 
 Namespace Data
 ''' <summary>
 ''' Represent the Visual Tree's result as IEnumerable(Of DependencyObject)
 ''' </summary>
 Public Class VisualTreeAdapter
-    Implements LinqToTee.ILinqTree(Of System.Windows.DependencyObject)
+    Implements LinqToTree.ILinqTree(Of System.Windows.DependencyObject)
 
 
     Dim _item As System.Windows.DependencyObject
@@ -40,7 +40,7 @@ End Class
 '''    dirInfo.ToTree(Function(dir) dir.GetDirectories).GetDescendants(1).Select(Function(x) CreateDirectoryNode(x))
 ''' </remarks>
 Public Class FileSystemTreeAdapter
-    Implements LinqToTee.ILinqTree(Of System.IO.DirectoryInfo)
+    Implements LinqToTree.ILinqTree(Of System.IO.DirectoryInfo)
 
 
     Dim _dir As System.IO.DirectoryInfo
@@ -52,7 +52,7 @@ Public Class FileSystemTreeAdapter
     ''' As an iterator, this reads the folder only when enumeration starts, and again on each
     ''' enumeration.
     ''' </summary>
-    Public Iterator Function GetDescendants() As IEnumerable(Of System.IO.DirectoryInfo) Implements LinqToTee.ILinqTree(Of System.IO.DirectoryInfo).GetDescendants
+    Public Iterator Function GetDescendants() As IEnumerable(Of System.IO.DirectoryInfo) Implements LinqToTree.ILinqTree(Of System.IO.DirectoryInfo).GetDescendants
         Dim dirs As System.IO.DirectoryInfo() = Nothing
         Try
             ' Any exception, such as access denied, is swallowed and leaves dirs as Nothing.

@@ -2,7 +2,7 @@ Imports System.Windows
 Imports System.Windows.Forms
 Imports System.Windows.Media
 Imports System.IO
-Imports LinqToTee
+Imports LinqToTree
 
 Namespace Data
 
