@@ -540,7 +540,7 @@ Public Class VolumeControl
         End If
 
         Try
-            Dim Img() As Byte = Convert.FromBase64String(CType(s, String))
+            Dim Img() As Byte = Convert.FromBase64String(s)
             Dim mStream As MemoryStream
 
             mStream = New MemoryStream()
