@@ -450,19 +450,19 @@ Public Class VolumeControl
         End If
         ' The bar area must be a multiple of 40 so that every half-slot is whole pixels. Example:
         ' width 258, no mute: 258 mod 40 = 18.
-        Dim e1 As Integer = (Me.Width - ExtraWidth) Mod 40
+        Dim widthRemainder As Integer = (Me.Width - ExtraWidth) Mod 40
         If Me.Dock <> System.Windows.Forms.DockStyle.None Then
             ' A docked control cannot set its own width, so the remainder is kept as padding that
             ' OnPaint and OnMouseClick subtract.
-            ExtraPad = e1
+            ExtraPad = widthRemainder
             SizeOkay = True
         Else
             ExtraPad = 0
-            If e1 <> 0 Then
+            If widthRemainder <> 0 Then
                 SizeOkay = False
                 ' Undocked, the width is trimmed down to the multiple (258 becomes 240). This
                 ' raises SizeChanged again, and that pass finds remainder 0.
-                Me.Width = Me.Width - e1
+                Me.Width = Me.Width - widthRemainder
             Else
                 SizeOkay = True
             End If
