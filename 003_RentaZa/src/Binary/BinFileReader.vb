@@ -127,13 +127,13 @@ Namespace Binary
 
                 If ReadFile Then
                     ReDim m_Data(li_size - 1)
-                    fs.Read(m_Data, 0, CInt(li_size))
+                    fs.Read(m_Data, 0, li_size)
                     fs.Close()
                     fs.Dispose()
                     fi = Nothing
 
                     m_Length = CLng(m_Data.Length)
-                    m_EOF = CLng(m_Length)
+                    m_EOF = m_Length
                     m_CurrentPosition = CLng(0)
 
                     ' Raised only after a successful load, with the position already reset to 0.
@@ -265,7 +265,7 @@ Namespace Binary
 
         Public Function ReadDouble() As Double
             'MS double precision, little endian, 8 bytes in one complete store
-            Return CDbl(ReadFloat64())
+            Return ReadFloat64()
         End Function
         Public Function ReadDoubleLE() As Double
             Return ReadFloat64()
@@ -279,7 +279,7 @@ Namespace Binary
         End Function
         Public Function ReadDoubleRev() As Double
             'MS double precision, big endian, 8 bytes in one complete store
-            Return CDbl(ReadFloat64Rev())
+            Return ReadFloat64Rev()
         End Function
         Public Function ReadDoubleBE() As Double
             Return ReadFloat64Rev()
@@ -312,7 +312,7 @@ Namespace Binary
             'Big Endian Data of a 64bit double, file belonging to anon INTEL Proc. Machine
             Dim _byte() As Byte
             _byte = ReadBytes(8)
-            Return CDbl(BitConverter.ToDouble(BinFunctions.ConvertHexToByteArray(BinFunctions.FlipHex(BinFunctions.ConvertByteArrayToHex(_byte, ""))), 0))
+            Return BitConverter.ToDouble(BinFunctions.ConvertHexToByteArray(BinFunctions.FlipHex(BinFunctions.ConvertByteArrayToHex(_byte, ""))), 0)
         End Function
 
         Function ReadFixFlippedSingle() As Double
@@ -339,7 +339,7 @@ Namespace Binary
             'Reading a double precision 64bit Double
             Dim _byte() As Byte
             _byte = ReadBytes(8)
-            Return CDbl(BitConverter.ToDouble(_byte, 0))
+            Return BitConverter.ToDouble(_byte, 0)
         End Function
         ''' <summary>
         ''' startpos and numbytes index the destination array. The source is the current position,
