@@ -680,7 +680,7 @@ Namespace Binary
 
             bte1 = ReadByte 'Get the 1. Byte for EOString Check
             j = j + 1
-            Dim kleinerFFFE As Boolean = False
+            Dim isUnicode As Boolean = False
 
             'initialize time for the loop
             EOString = False
@@ -695,7 +695,7 @@ Namespace Binary
             ' A leading zero byte is consumed and not added to the text. Reading goes on with the
             ' next byte.
             If bte1 = 0 Then ' First Check ASCII (Probably) no unicode decoding
-                kleinerFFFE = False
+                isUnicode = False
             Else
                 bte2 = ReadByte 'Get the 2. Byte for FFFE check
                 j = j + 1
@@ -705,13 +705,13 @@ Namespace Binary
                 ' A nonzero first byte followed by FF FE or FE FF marks a string of two-byte
                 ' characters. These three header bytes are not added to the text.
                 If (((bte2 = &HFF) And (bte3 = &HFE)) Or (bte2 = &HFE And bte3 = &HFF)) Then 'Unicode Stringheader
-                    kleinerFFFE = True ' We are reading (probably) a unicode string
+                    isUnicode = True ' We are reading (probably) a unicode string
                     I = I - 2
                     ' With FF FE, each pair below is merged with the first-read byte high. With FE
                     ' FF, the first-read byte is low.
                     BigEndian = IIf(bte3 = 254, True, False) ' TRUE EndianSwapON (probably) with Header checked.
                 Else 'No unicode header...
-                    kleinerFFFE = False
+                    isUnicode = False
                     ' The two extra header bytes come off the remaining count. For example, length
                     ' 5 leaves I = 2 here, so the loop reads exactly two more bytes.
                     I = I - 2
@@ -749,7 +749,7 @@ Namespace Binary
                 j = j + 1
                 bte = bte1
                 I = I - 1
-                If kleinerFFFE Then
+                If isUnicode Then
                     bte2 = ReadByte 'Get the second for the AsHighLow merge
                     j = j + 1
                     'Unicode Conversion with EndianSwap:
