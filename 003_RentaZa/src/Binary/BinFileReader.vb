@@ -670,7 +670,7 @@ Namespace Binary
             Dim EOString As Boolean
             Dim BigEndian As Byte
             Dim leng As Integer
-            Dim Dummy As Boolean
+            Dim zeroTerminated As Boolean
             leng = I
             BigEndian = 0
             bte = 0
@@ -684,10 +684,10 @@ Namespace Binary
 
             'initialize time for the loop
             EOString = False
-            Dummy = False
+            zeroTerminated = False
 
             If I = -1 Then 'Reading until EOString
-                Dummy = True
+                zeroTerminated = True
             Else
                 I = I - 1
             End If
@@ -758,18 +758,18 @@ Namespace Binary
                     I = I - 1
                     ' In the two-byte branch, bte combines the pair, so only a 00 00 pair
                     ' ends an unbounded string.
-                    If (Not Dummy) Or (Dummy And bte <> 0) Then
+                    If (Not zeroTerminated) Or (zeroTerminated And bte <> 0) Then
                         'Merge if Littleendian OR Bigendian
                         'both byte but not as string ending
                         ReadString = ReadString + IIf(BigEndian, ChrW(bte1 * 256 + bte2), ChrW(bte1 + bte2 * 256))
                     End If
                 Else
-                    If (Not Dummy) Or (Dummy And bte <> 0) Then
+                    If (Not zeroTerminated) Or (zeroTerminated And bte <> 0) Then
                         ReadString = ReadString & Chr(bte1)
                     End If
                 End If
-                If Dummy And bte = 0 Then EOString = True
-                If Not Dummy And I <= 0 Then EOString = True
+                If zeroTerminated And bte = 0 Then EOString = True
+                If Not zeroTerminated And I <= 0 Then EOString = True
             Loop
         End Function
 
