@@ -222,8 +222,7 @@ Namespace Binary
             ' Seek clamps at m_EOF. Once the position equals m_EOF, each further call returns the
             ' last byte again and the position stays put. With an empty buffer the index is -1 and
             ' the access throws.
-            Dim l As Long = Seek() - 1
-            Return m_Data(l)
+            Return m_Data(Seek() - 1)
         End Function
         Public Function ReadChar() As Char
             ' Chr maps through the system ANSI code page, so bytes above 127 depend on it.
@@ -244,10 +243,8 @@ Namespace Binary
         Public Function ReadBytes(ByVal numbytes As Integer) As Byte()
             Dim I As Integer = 0
             Dim result() As Byte = New Byte((numbytes) - 1) {}
-            Dim _byte As Byte = 0
             Do While (m_CurrentPosition < m_EOF) And (I < numbytes)
-                _byte = ReadByte()
-                result(I) = _byte
+                result(I) = ReadByte()
                 I = I + 1
             Loop
             If (I < numbytes) Then
@@ -491,8 +488,7 @@ Namespace Binary
 
         Public Sub WriteByte(ByVal bte As Byte)
             If m_CurrentPosition >= m_EOF Then Resize(m_CurrentPosition + 1)
-            Dim l As Long = Seek() - 1
-            m_Data(l) = bte
+            m_Data(Seek() - 1) = bte
         End Sub
 
         Public Sub WriteChar(ByVal c As Char)
