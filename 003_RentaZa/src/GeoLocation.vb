@@ -48,8 +48,8 @@ Public Structure GeoLocation
     ''' <param name="loc">The PointF to convert</param>
     ''' <returns>GeoLocation with X as Latitude and Y as Longitude</returns>
     Public Shared Narrowing Operator CType(ByVal loc As Drawing.PointF) As GeoLocation
-        ' Uses the PointF constructor. The inner CType does not change the value.
-        Dim retValue As New GeoLocation(CType(loc, Drawing.PointF))
+        ' Uses the PointF constructor.
+        Dim retValue As New GeoLocation(loc)
         Return retValue
     End Operator
     ''' <summary>
@@ -58,7 +58,7 @@ Public Structure GeoLocation
     ''' <param name="loc">The Point to convert</param>
     ''' <returns>GeoLocation with X as Latitude and Y as Longitude</returns>
     Public Shared Narrowing Operator CType(ByVal loc As Drawing.Point) As GeoLocation
-        Dim retValue As New GeoLocation(CType(loc, Drawing.Point))
+        Dim retValue As New GeoLocation(loc)
         Return retValue
     End Operator
 
