@@ -49,8 +49,7 @@ Public Structure GeoLocation
     ''' <returns>GeoLocation with X as Latitude and Y as Longitude</returns>
     Public Shared Narrowing Operator CType(ByVal loc As Drawing.PointF) As GeoLocation
         ' Uses the PointF constructor.
-        Dim retValue As New GeoLocation(loc)
-        Return retValue
+        Return New GeoLocation(loc)
     End Operator
     ''' <summary>
     ''' Convert a Point into a GeoLocation
@@ -58,8 +57,7 @@ Public Structure GeoLocation
     ''' <param name="loc">The Point to convert</param>
     ''' <returns>GeoLocation with X as Latitude and Y as Longitude</returns>
     Public Shared Narrowing Operator CType(ByVal loc As Drawing.Point) As GeoLocation
-        Dim retValue As New GeoLocation(loc)
-        Return retValue
+        Return New GeoLocation(loc)
     End Operator
 
     ''' <summary>
@@ -70,8 +68,7 @@ Public Structure GeoLocation
     Public Shared Widening Operator CType(ByVal loc As GeoLocation) As Drawing.PointF
         ' Narrowing to Single keeps only about seven significant digits, so 123.456789 may become
         ' 123.4568.
-        Dim retValue As Drawing.PointF = New Drawing.PointF(CSng(loc.Latitude), CSng(loc.Longitude))
-        Return retValue
+        Return New Drawing.PointF(CSng(loc.Latitude), CSng(loc.Longitude))
     End Operator
 
     ''' <summary>
@@ -81,8 +78,7 @@ Public Structure GeoLocation
     ''' <returns>Point with rounded Latitude as X and rounded Longitude as Y</returns>
     Public Shared Widening Operator CType(ByVal loc As GeoLocation) As Drawing.Point
         ' Math.Round rounds half to even, so a latitude of 2.5 gives X = 2.
-        Dim retValue As Drawing.Point = New Drawing.Point(CInt(System.Math.Round(loc.Latitude, 0)), CInt(System.Math.Round(loc.Longitude, 0)))
-        Return retValue
+        Return New Drawing.Point(CInt(System.Math.Round(loc.Latitude, 0)), CInt(System.Math.Round(loc.Longitude, 0)))
     End Operator
 
     Public Shared Operator =(ByVal loc1 As GeoLocation, ByVal loc2 As GeoLocation) As Boolean
@@ -227,8 +223,7 @@ Public Structure GeoLocation
     End Function
 
     Public Overloads Function GetHashCode(ByVal x As GeoLocation) As Integer Implements IEqualityComparer(Of GeoLocation).GetHashCode
-        Dim h As Double = x.Latitude
-        Return h.GetHashCode Or x.Longitude.GetHashCode
+        Return x.Latitude.GetHashCode Or x.Longitude.GetHashCode
     End Function
 
     Public Overloads Function Equals(ByVal x As GeoLocation, ByVal y As GeoLocation) As Boolean Implements IEqualityComparer(Of GeoLocation).Equals
