@@ -521,8 +521,7 @@ Namespace Media
         ''' <returns></returns>
         ''' <remarks>This method handles data loss but isn't friendly to structured exception handling</remarks>
         Public Shared Narrowing Operator CType(c As Color) As RGB
-            Dim r = New RGB(c.R, c.G, c.B)
-            Return r
+            Return New RGB(c.R, c.G, c.B)
         End Operator
         ''' <summary>
         ''' Converts System.Int32 to RGB
@@ -532,8 +531,7 @@ Namespace Media
         ''' <remarks>This method handles data loss but isn't friendly to structured exception handling</remarks>
         Public Shared Narrowing Operator CType(c As Int32) As RGB
             ' The top (alpha) byte of c is dropped.
-            Dim r = New RGB(Color.FromArgb(c))
-            Return r
+            Return New RGB(Color.FromArgb(c))
         End Operator
         ''' <summary>
         ''' Converts ColorRGB to RGB
@@ -542,8 +540,7 @@ Namespace Media
         ''' <returns></returns>
         ''' <remarks>This method handles data loss but isn't friendly to structured exception handling</remarks>
         Public Shared Narrowing Operator CType(c As ColorRGB) As RGB
-            Dim r = New RGB(c)
-            Return r
+            Return New RGB(c)
         End Operator
 
         ''' <summary>
@@ -599,8 +596,7 @@ Namespace Media
 #Region "Shared Methods"
 
         Public Shared Function fromColor(c As Color) As RGB
-            Dim r = New RGB(c.R, c.G, c.B)
-            Return r
+            Return New RGB(c.R, c.G, c.B)
         End Function
         ''' <summary>
         ''' Creates a new RGB color from a Hue Saturation Value (HSV) triple
@@ -709,8 +705,7 @@ Namespace Media
             G1 = System.Math.Round(((CLng(s) \ 16 And 15) * 16.0), 0)
             B1 = System.Math.Round(((CLng(s) And 15) * 16.0), 0)
 
-            Dim clr As New RGB(R1, G1, B1)
-            Return clr
+            Return New RGB(R1, G1, B1)
 
 
         End Function
@@ -735,8 +730,7 @@ Namespace Media
             G1 = (CLng(s) \ 256) And &HFF
             B1 = (CLng(s) And &HFF)
 
-            Dim clr As New RGB(R1, G1, B1)
-            Return clr
+            Return New RGB(R1, G1, B1)
 
 
         End Function
