@@ -588,16 +588,16 @@ Public Module ColorRoutines
         Dim GreenNum = Split(RGBValues(2), "=")
         Dim RedNum = Split(RGBValues(1), "=")
 
-        Dim StripHexOne = LastNum(1)
-        Dim StripHexTwo = GreenNum(1)
-        Dim StripHexThree = RedNum(1)
+        Dim BlueText = LastNum(1)
+        Dim GreenText = GreenNum(1)
+        Dim RedText = RedNum(1)
         ' Drops the last character of the blue part, the closing "]" in the form above.
-        Dim CleanStringOne = Left(StripHexOne, StripHexOne.length() - 1)
+        Dim BlueTextTrimmed = Left(BlueText, BlueText.length() - 1)
 
         With ColorStringToRGB
-            .R = StripHexThree
-            .G = StripHexTwo
-            .B = CleanStringOne
+            .R = RedText
+            .G = GreenText
+            .B = BlueTextTrimmed
         End With
     End Function
 #End Region
