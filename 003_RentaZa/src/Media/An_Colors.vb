@@ -504,10 +504,8 @@ Public Module ColorRoutines
     ' DELTA
     Public Function ColorDelta(ByVal C As ColorRGB) As Integer
 
-        Dim Diff As Integer
         ' Ranges 0..255 when the channels are in 0..255.
-        Diff = ColorMax(C) - ColorMin(C)
-        Return Diff
+        Return ColorMax(C) - ColorMin(C)
     End Function
 
 #End Region
