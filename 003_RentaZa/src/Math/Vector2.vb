@@ -65,8 +65,7 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
     Public Shared ReadOnly Property Null As Vector2
         Get
-            Dim result As New Vector2(0.0, 0.0)
-            Return result
+            Return New Vector2(0.0, 0.0)
         End Get
     End Property
 
@@ -78,8 +77,7 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
     Public Shared ReadOnly Property Unit As Vector2
         Get
             ' Both components are 1, so the length is √2, about 1.414.
-            Dim result As New Vector2(1.0, 1.0)
-            Return result
+            Return New Vector2(1.0, 1.0)
         End Get
     End Property
 
@@ -93,8 +91,7 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
             ' Randomize reseeds from the system timer on every read. Rnd returns a value in [0,
             ' 1), so each component lands in [-1, 1).
             Randomize()
-            Dim result As New Vector2((2 * Rnd() - 1), (2 * Rnd() - 1))
-            Return result
+            Return New Vector2((2 * Rnd() - 1), (2 * Rnd() - 1))
         End Get
     End Property
 
@@ -135,8 +132,7 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
     Public Shared ReadOnly Property VectorNull As Vector2
         Get
-            Dim result As New Vector2(0.0, 0.0)
-            Return result
+            Return New Vector2(0.0, 0.0)
         End Get
     End Property
 
@@ -147,8 +143,7 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
     Public Shared ReadOnly Property VectorUnit As Vector2
         Get
-            Dim result As New Vector2(1.0, 1.0)
-            Return result
+            Return New Vector2(1.0, 1.0)
         End Get
     End Property
 
@@ -251,32 +246,25 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
     End Operator
 
     Public Shared Operator +(A As Vector2, B As Vector2) As Vector2
-        Dim result As New Vector2(A.X + B.X, A.Y + B.Y)
-        Return result
+        Return New Vector2(A.X + B.X, A.Y + B.Y)
     End Operator
     Public Shared Operator +(A As Vector2, B As Double) As Vector2
-        Dim result As New Vector2(A.X + B, A.Y + B)
-        Return result
+        Return New Vector2(A.X + B, A.Y + B)
     End Operator
     Public Shared Operator -(A As Vector2, B As Vector2) As Vector2
-        Dim result As New Vector2(A.X - B.X, A.Y - B.Y)
-        Return result
+        Return New Vector2(A.X - B.X, A.Y - B.Y)
     End Operator
     Public Shared Operator -(A As Vector2, B As Double) As Vector2
-        Dim result As New Vector2(A.X - B, A.Y - B)
-        Return result
+        Return New Vector2(A.X - B, A.Y - B)
     End Operator
     Public Shared Operator -(A As Vector2) As Vector2
-        Dim result As New Vector2(-A.X, -A.Y)
-        Return result
+        Return New Vector2(-A.X, -A.Y)
     End Operator
     Public Shared Operator *(A As Vector2, B As Vector2) As Vector2
-        Dim result As New Vector2(A.X * B.X, A.Y * B.Y)
-        Return result
+        Return New Vector2(A.X * B.X, A.Y * B.Y)
     End Operator
     Public Shared Operator *(A As Vector2, B As Double) As Vector2
-        Dim result As New Vector2(A.X * B, A.Y * B)
-        Return result
+        Return New Vector2(A.X * B, A.Y * B)
     End Operator
     ''' <summary>
     ''' Divides component by component. A zero in either component of B returns (0, 0) instead of an
@@ -284,8 +272,7 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
     ''' </summary>
     Public Shared Operator /(A As Vector2, B As Vector2) As Vector2
         If (B.X <> 0.0 And B.Y <> 0.0) Then
-            Dim result As New Vector2(A.X / B.X, A.Y / B.Y)
-            Return result
+            Return New Vector2(A.X / B.X, A.Y / B.Y)
         End If
         Return Null
     End Operator
@@ -294,8 +281,7 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
     ''' </summary>
     Public Shared Operator /(A As Vector2, B As Double) As Vector2
         If B <> 0.0 Then
-            Dim result As New Vector2(A.X / B, A.Y / B)
-            Return result
+            Return New Vector2(A.X / B, A.Y / B)
         End If
         Return Null
     End Operator
@@ -310,12 +296,10 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
     ''' Declared Narrowing, so under Option Strict it needs an explicit CType.
     ''' </summary>
     Public Shared Narrowing Operator CType(v As Drawing.Point) As Vector2
-        Dim result As New Vector2(v)
-        Return result
+        Return New Vector2(v)
     End Operator
     Public Shared Narrowing Operator CType(v As Drawing.PointF) As Vector2
-        Dim result As New Vector2(v)
-        Return result
+        Return New Vector2(v)
     End Operator
     ''' <summary>
     ''' CInt rounds to the nearest integer, with halves going to the even neighbour (2.5 becomes 2,
@@ -345,8 +329,7 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
             .X = CInt(v.X)
             .Y = CInt(v.Y)
         End With
-        Dim result As New Drawing.Size(pt)
-        Return result
+        Return New Drawing.Size(pt)
     End Operator
     ''' <summary>
     ''' The value passes through an integer Point first, so fractions are rounded away: (1.6, 2.4)
@@ -358,16 +341,14 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
             .X = CInt(v.X)
             .Y = CInt(v.Y)
         End With
-        Dim result As New Drawing.SizeF(pt)
-        Return result
+        Return New Drawing.SizeF(pt)
     End Operator
 
     ''' <summary>
     ''' Delegates to Multiply, so this also overwrites the current vector.
     ''' </summary>
     Public Function Scale(B As Double) As Vector2
-        Dim result As Vector2 = Multiply(B)
-        Return result
+        Return Multiply(B)
     End Function
     ''' <summary>
     ''' Changes this vector in place as well as returning it. For a zero-length vector the result
@@ -382,13 +363,11 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
         Return result
     End Function
     Public Function DotProduct(B As Vector2) As Double
-        Dim result As Double = Me Or B
-        Return result
+        Return Me Or B
     End Function
 
     Public Function Dot(B As Vector2) As Double
-        Dim result As Double = Me Or B
-        Return result
+        Return Me Or B
     End Function
     ''' <summary>
     ''' The result is in radians, from 0 to π. When either vector is (0, 0) the method returns
@@ -396,8 +375,7 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
     ''' </summary>
     Public Function Angle(B As Vector2) As Double
         If Me <> Null AndAlso B <> Null Then
-            Dim result As Double = (System.Math.Acos(System.Math.Min(1.0, System.Math.Max(-1.0, VectorDotProduct(VectorNormalize(Me), VectorNormalize(B))))))
-            Return result
+            Return (System.Math.Acos(System.Math.Min(1.0, System.Math.Max(-1.0, VectorDotProduct(VectorNormalize(Me), VectorNormalize(B))))))
         End If
         Return Nothing
     End Function
@@ -559,36 +537,30 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
         Return result
     End Function
     Public Function ToPointF() As Drawing.PointF
-        Dim result As New Drawing.PointF(CSng(X), CSng(Y))
-        Return result
+        Return New Drawing.PointF(CSng(X), CSng(Y))
     End Function
 
     Public Shared Function VectorAdd(A As Vector2, B As Vector2) As Vector2
-        Dim result As Vector2 = A + B
-        Return result
+        Return A + B
     End Function
     Public Shared Function VectorAdd(A As Vector2, B As Double) As Vector2
-        Dim result As Vector2 = A + B
-        Return result
+        Return A + B
     End Function
     Public Shared Function VectorAngle(A As Vector2, B As Vector2) As Double
         If A <> Null AndAlso B <> Null Then
-            Dim result As Double = (System.Math.Acos(System.Math.Min(1.0, System.Math.Max(-1.0, VectorDotProduct(VectorNormalize(A), VectorNormalize(B))))))
-            Return result
+            Return (System.Math.Acos(System.Math.Min(1.0, System.Math.Max(-1.0, VectorDotProduct(VectorNormalize(A), VectorNormalize(B))))))
         End If
         Return Nothing
     End Function
     Public Shared Function VectorDivide(A As Vector2, B As Vector2) As Vector2
         If B.X <> 0.0 AndAlso B.Y <> 0.0 Then
-            Dim result As Vector2 = (A / B)
-            Return result
+            Return (A / B)
         End If
         Return Nothing
     End Function
     Public Shared Function VectorDivide(A As Vector2, B As Double) As Vector2
         If B <> 0.0 Then
-            Dim result As Vector2 = (A / B)
-            Return result
+            Return (A / B)
         End If
         Return Nothing
     End Function
@@ -596,53 +568,43 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
         Return ((A.X * B.Y) - (B.X * A.Y))
     End Function
     Public Shared Function VectorDotProduct(A As Vector2, B As Vector2) As Double
-        Dim result As Double = A Or B
-        Return result
+        Return A Or B
     End Function
     Public Shared Function VectorInput(XVal As Double, YVal As Double) As Vector2
-        Dim result As New Vector2(XVal, YVal)
-        Return result
+        Return New Vector2(XVal, YVal)
     End Function
     ''' <summary>
     ''' Performs the same blend as Interpolate without changing A.
     ''' </summary>
     Public Shared Function VectorInterpolate(A As Vector2, B As Vector2, Alpha As Single) As Vector2
-        Dim result As New Vector2(A.X + Alpha * (B.X - A.X), A.Y + Alpha * (B.Y - A.Y))
-        Return result
+        Return New Vector2(A.X + Alpha * (B.X - A.X), A.Y + Alpha * (B.Y - A.Y))
     End Function
     ''' <summary>
     ''' Returns Nothing, which is (0, 0), if either component is zero. (2, 4) gives (0.5, 0.25).
     ''' </summary>
     Public Shared Function VectorInvert(A As Vector2) As Vector2
         If A.X <> 0.0 AndAlso A.Y <> 0.0 Then
-            Dim result As New Vector2(1 / A.X, 1 / A.Y)
-            Return result
+            Return New Vector2(1 / A.X, 1 / A.Y)
         End If
         Return Nothing
     End Function
     Public Shared Function VectorMagnitude(A As Vector2) As Double
-        Dim result As Double = System.Math.Sqrt((A.X ^ 2) + (A.Y ^ 2))
-        Return result
+        Return System.Math.Sqrt((A.X ^ 2) + (A.Y ^ 2))
     End Function
     Public Shared Function VectorModulus(A As Vector2) As Double
-        Dim result As Double = ((A.X ^ 2) + (A.Y ^ 2)) ^ 0.5
-        Return result
+        Return ((A.X ^ 2) + (A.Y ^ 2)) ^ 0.5
     End Function
     Public Shared Function VectorMultiply(A As Vector2, B As Vector2) As Vector2
-        Dim result As Vector2 = A * B
-        Return result
+        Return A * B
     End Function
     Public Shared Function VectorMultiply(A As Vector2, B As Double) As Vector2
-        Dim result As Vector2 = A * B
-        Return result
+        Return A * B
     End Function
     Public Shared Function VectorNegate(A As Vector2) As Vector2
-        Dim result As Vector2 = VectorNegative(A)
-        Return result
+        Return VectorNegative(A)
     End Function
     Public Shared Function VectorNegative(A As Vector2) As Vector2
-        Dim result As Vector2 = -A
-        Return result
+        Return -A
     End Function
     ''' <summary>
     ''' Returns Nothing, which is (0, 0), for a zero-length vector. The scale factor goes through
@@ -650,8 +612,7 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
     ''' </summary>
     Public Shared Function VectorNormalize(A As Vector2) As Vector2
         If VectorModulus(A) <> 0.0 Then
-            Dim result As Vector2 = VectorScale(A, CSng(1.0 / VectorModulus(A)))
-            Return result
+            Return VectorScale(A, CSng(1.0 / VectorModulus(A)))
         End If
         Return Nothing
     End Function
@@ -659,16 +620,13 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
     ''' B is Single, so a Double argument loses precision before the multiply.
     ''' </summary>
     Public Shared Function VectorScale(A As Vector2, B As Single) As Vector2
-        Dim result As Vector2 = A * B
-        Return result
+        Return A * B
     End Function
     Public Shared Function VectorSubtract(A As Vector2, B As Vector2) As Vector2
-        Dim result As Vector2 = A - B
-        Return result
+        Return A - B
     End Function
     Public Shared Function VectorSubtract(A As Vector2, B As Double) As Vector2
-        Dim result As Vector2 = A - B
-        Return result
+        Return A - B
     End Function
 
     ''' <summary>
@@ -707,13 +665,11 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
     ''' −360 to 360. (1, 0) to (0, 1) gives 90.
     ''' </summary>
     Public Shared Function VectorAngleBetween(v1 As Vector2, v2 As Vector2) As Double
-        Dim result As Double = 180 * (System.Math.Atan2(v2.Y, v2.X) - System.Math.Atan2(v1.Y, v1.X)) / System.Math.PI
-        Return result
+        Return 180 * (System.Math.Atan2(v2.Y, v2.X) - System.Math.Atan2(v1.Y, v1.X)) / System.Math.PI
     End Function
 
     Public Overloads Function Equals(other As Vector2) As Boolean Implements IEquatable(Of Vector2).Equals
-        Dim r As Boolean = Me = other
-        Return r
+        Return Me = other
     End Function
 
     Public Overrides Function Equals(obj As Object) As Boolean
