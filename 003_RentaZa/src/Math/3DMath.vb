@@ -322,8 +322,7 @@ Namespace Math
                 Case RotationDirection.RightHand
                     rotation = TransformationRightHandRotateArbitraryAxis(ScaleOrientation, Angle)
             End Select
-            Dim result As Vector = VectorMath.VectorMatrixDotProductToVector(Scale, rotation)
-            Return result
+            Return VectorMath.VectorMatrixDotProductToVector(Scale, rotation)
         End Function
 
 #End Region
@@ -410,13 +409,11 @@ Namespace Math
         End Function
 
         Public Function RadianToDegree(AngleRadian As Single) As Single
-            Dim result As Single = CSng(AngleRadian * 180.0F / Pi)
-            Return result
+            Return CSng(AngleRadian * 180.0F / Pi)
         End Function
 
         Public Function DegreeToRadian(AngleDegree As Single) As Single
-            Dim result As Single = CSng(AngleDegree * Pi / 180)
-            Return result
+            Return CSng(AngleDegree * Pi / 180)
         End Function
 
 #End Region
@@ -524,8 +521,7 @@ Namespace Math
 
         Public Function ArcCot(Number As Double) As Double
             ' The range is 0 to Pi, exclusive, and ArcCot(0) is Pi/2.
-            Dim result As Double = System.Math.Atan(Number) + 2 * System.Math.Atan(1)
-            Return result
+            Return System.Math.Atan(Number) + 2 * System.Math.Atan(1)
         End Function
 
         Public Function acosEx(x As Single) As Single

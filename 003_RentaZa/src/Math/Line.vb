@@ -337,8 +337,7 @@ Partial Public Class Line
     ''' <returns>Vector2</returns>
     Public Shared Narrowing Operator CType(ByVal l As Line) As Vector2
         ' Built from (-dy, dx) of P1 to P2, so a line from 0,0 to 3,1 gives (-1, 3).
-        Dim retV As New Vector2(-(l.P2.Y - l.P1.Y), l.P2.X - l.P1.X)
-        Return retV
+        Return New Vector2(-(l.P2.Y - l.P1.Y), l.P2.X - l.P1.X)
     End Operator
 #End Region
 

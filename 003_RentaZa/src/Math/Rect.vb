@@ -81,8 +81,7 @@ Public Structure Rect
     <System.ComponentModel.Browsable(True), System.ComponentModel.NotifyParentProperty(True), System.ComponentModel.RefreshProperties(System.ComponentModel.RefreshProperties.Repaint), System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Always)>
     Public Property Location As Point
         Get
-            Dim out As New Point(_X, _Y)
-            Return out
+            Return New Point(_X, _Y)
         End Get
         Set(value As Point)
             _X = value.X
@@ -353,12 +352,10 @@ Public Structure Rect
         ' Reads left from pnts(0).X, top from pnts(1).Y, right from pnts(2).X and bottom from
         ' pnts(3).Y. This matches the corner order produced by the Point() widening, so the
         ' conversion round-trips. Fewer than four points throws IndexOutOfRangeException.
-        Dim r As New Rect(CInt(System.Math.Round(pnts(0).X, 0)), CInt(System.Math.Round(pnts(1).Y, 0)), CInt(System.Math.Round(pnts(2).X, 0)), CInt(System.Math.Round(pnts(3).Y, 0)))
-        Return r
+        Return New Rect(CInt(System.Math.Round(pnts(0).X, 0)), CInt(System.Math.Round(pnts(1).Y, 0)), CInt(System.Math.Round(pnts(2).X, 0)), CInt(System.Math.Round(pnts(3).Y, 0)))
     End Operator
     Public Overloads Shared Narrowing Operator CType(ByVal pnts As Point()) As Rect
-        Dim r As New Rect(pnts(0).X, pnts(1).Y, pnts(2).X, pnts(3).Y)
-        Return r
+        Return New Rect(pnts(0).X, pnts(1).Y, pnts(2).X, pnts(3).Y)
     End Operator
     Public Overloads Shared Narrowing Operator CType(ByVal r As Rectangle) As Rect
         Return New Rect(r)
@@ -389,8 +386,7 @@ Public Structure Rect
     Public Overloads Shared Widening Operator CType(ByVal r As Rect) As RectangleF
         Dim pnt As PointF = New PointF(r.X, r.Y)
         Dim res As PointF = New PointF(r.Width, r.Height)
-        Dim rectF As RectangleF = New RectangleF(pnt, New SizeF(res))
-        Return rectF
+        Return New RectangleF(pnt, New SizeF(res))
     End Operator
 #End Region
 

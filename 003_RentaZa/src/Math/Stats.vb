@@ -6,8 +6,7 @@ Public Class Stats
         Public ResidualErr As Double
         Public PearsonsR As Double
         Public Overrides Function ToString() As String
-            Dim out As String = "SampleSize       = " & samplecount & vbCrLf & "Formula used     =   y=" & regSlope & "x + " & regYInt & vbCrLf & "Residual Error   = " & ResidualErr & vbCrLf & "Pearsons R value = " & PearsonsR
-            Return out
+            Return "SampleSize       = " & samplecount & vbCrLf & "Formula used     =   y=" & regSlope & "x + " & regYInt & vbCrLf & "Residual Error   = " & ResidualErr & vbCrLf & "Pearsons R value = " & PearsonsR
         End Function
     End Class
     ''' <summary>

@@ -142,9 +142,8 @@ Public Structure Vector
     Public Shared Widening Operator CType(v As Vector) As System.Drawing.Point
         ' CInt rounds half to even (2.5 gives 2, 3.5 gives 4) and throws OverflowException outside
         ' the Integer range.
-        Dim p As New System.Drawing.Point(CInt(v.X), CInt(v.Y))
 
-        Return p
+        Return New System.Drawing.Point(CInt(v.X), CInt(v.Y))
     End Operator
 End Structure
 End Namespace

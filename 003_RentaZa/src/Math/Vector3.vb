@@ -154,24 +154,21 @@ Namespace Math
         <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced), System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
         Public Shared ReadOnly Property VectorForward As Vector3
             Get
-                Dim VectorOut As New Vector3(0.0, 0.0, 1.0)
-                Return VectorOut
+                Return New Vector3(0.0, 0.0, 1.0)
             End Get
         End Property
 
         <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced), System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
         Public Shared ReadOnly Property VectorLeft As Vector3
             Get
-                Dim VectorOut As New Vector3(1.0, 0.0, 0.0)
-                Return VectorOut
+                Return New Vector3(1.0, 0.0, 0.0)
             End Get
         End Property
 
         <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced), System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
         Public Shared ReadOnly Property VectorNull As Vector3
             Get
-                Dim VectorOut As New Vector3(0.0, 0.0, 0.0)
-                Return VectorOut
+                Return New Vector3(0.0, 0.0, 0.0)
             End Get
         End Property
 
@@ -181,16 +178,14 @@ Namespace Math
         <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced), System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
         Public Shared ReadOnly Property VectorUnit As Vector3
             Get
-                Dim VectorOut As New Vector3(1.0, 1.0, 1.0)
-                Return VectorOut
+                Return New Vector3(1.0, 1.0, 1.0)
             End Get
         End Property
 
         <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced), System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
         Public Shared ReadOnly Property VectorUp As Vector3
             Get
-                Dim VectorOut As New Vector3(0.0, 1.0, 0.0)
-                Return VectorOut
+                Return New Vector3(0.0, 1.0, 0.0)
             End Get
         End Property
 #End Region
@@ -516,8 +511,7 @@ Namespace Math
         Public Shared Widening Operator CType(v As Vector3) As System.Drawing.Point
             ' Z is dropped. X and Y are converted to Integer with VB rounding, so 2.5 becomes 2
             ' and 3.5 becomes 4, and values outside the Integer range throw OverflowException.
-            Dim T As New System.Drawing.Point(v.X, v.Y)
-            Return T
+            Return New System.Drawing.Point(v.X, v.Y)
         End Operator
 #End Region
 

@@ -252,8 +252,7 @@ Public Structure Vector4
     ''' Adds two vectors. Also use operator [A + B]
     ''' </summary>
     Public Shared Function VectorAdd(A As Vector4, B As Vector4) As Vector4
-        Dim Result As Vector4 = VectorInput(A.X + B.X, A.Y + B.Y, A.Z + B.Z, A.S + B.S)
-        Return Result
+        Return VectorInput(A.X + B.X, A.Y + B.Y, A.Z + B.Z, A.S + B.S)
     End Function
     ''' <summary>
     ''' Check out if any two vector are equal. Also use operator [A = B]
@@ -281,15 +280,13 @@ Public Structure Vector4
     ''' Create a new vector from the supplied X, Y, Z and S components.
     ''' </summary>
     Public Shared Function VectorInput(X#, Y#, Z#, S#) As Vector4
-        Dim Result As Vector4 = New Vector4(X, Y, Z, S)
-        Return Result
+        Return New Vector4(X, Y, Z, S)
     End Function
     ''' <summary>
     ''' Initialize vector by copy all elements of source vector to this vector, and automatically rename to 4D vector.
     ''' </summary>
     Public Shared Function VectorInput(v As Vectrix) As Vector4
-        Dim Result As Vector4 = New Vector4(v.X, v.Y, v.Z, v.S)
-        Return Result
+        Return New Vector4(v.X, v.Y, v.Z, v.S)
     End Function
     ''' <summary>
     '''  Interpolates between two vectors using a linear function and a scalar value.
@@ -297,8 +294,7 @@ Public Structure Vector4
     Public Shared Function VectorInterpolate(ByVal A As Vector4, ByVal B As Vector4, ByVal Alpha As Double) As Vector4
         ' Alpha 0 returns A and Alpha 1 returns B; values outside 0..1 extrapolate. Example: A.X =
         ' 2, B.X = 6, Alpha = 0.25 gives X = 3.
-        Dim Result As Vector4 = VectorInput(A.X + Alpha * (B.X - A.X), A.Y + Alpha * (B.Y - A.Y), A.Z + Alpha * (B.Z - A.Z), A.S + Alpha * (B.S - A.S))
-        Return Result
+        Return VectorInput(A.X + Alpha * (B.X - A.X), A.Y + Alpha * (B.Y - A.Y), A.Z + Alpha * (B.Z - A.Z), A.S + Alpha * (B.S - A.S))
     End Function
     ''' <summary>
     ''' Inverts a vector.
@@ -306,8 +302,7 @@ Public Structure Vector4
     Public Shared Function VectorInvert(A As Vector4) As Vector4
         ' Double division by zero gives Infinity, or NaN for 0/0, instead of raising. A zero
         ' component therefore passes through silently.
-        Dim Result As Vector4 = VectorInput(1 / A.X, 1 / A.Y, 1 / A.Z, 1 / A.S)
-        Return Result
+        Return VectorInput(1 / A.X, 1 / A.Y, 1 / A.Z, 1 / A.S)
     End Function
 
     ''' <summary>
@@ -328,8 +323,7 @@ Public Structure Vector4
     ''' Multiplies two vectors. Also use operator [A * B]
     ''' </summary>
     Public Shared Function VectorMultiply(A As Vector4, B As Vector4) As Vector4
-        Dim Result As Vector4 = VectorInput(A.X * B.X, A.Y * B.Y, A.Z * B.Z, A.S * B.S)
-        Return Result
+        Return VectorInput(A.X * B.X, A.Y * B.Y, A.Z * B.Z, A.S * B.S)
     End Function
     ''' <summary>
     ''' Print out the vector in string format
@@ -353,22 +347,19 @@ Public Structure Vector4
         Randomize()
 
         ' Rnd returns a Single in [0, 1), so each component lies in [-1, 1).
-        Dim Result As Vector4 = VectorInput(CDbl(2 * Rnd() - 1), CDbl(2 * Rnd() - 1), CDbl(2 * Rnd() - 1), CDbl(2 * Rnd() - 1))
-        Return Result
+        Return VectorInput(CDbl(2 * Rnd() - 1), CDbl(2 * Rnd() - 1), CDbl(2 * Rnd() - 1), CDbl(2 * Rnd() - 1))
     End Function
     ''' <summary>
     ''' Multiplies a vector on a scalar. Also use operator [A * B]
     ''' </summary>
     Public Shared Function VectorScale(A As Vector4, B#) As Vector4
-        Dim Result As Vector4 = VectorInput(A.X * B, A.Y * B, A.Z * B, A.S * B)
-        Return Result
+        Return VectorInput(A.X * B, A.Y * B, A.Z * B, A.S * B)
     End Function
     ''' <summary>
     ''' Subtracts two vectors. Also use operator [A - B]
     ''' </summary>
     Public Shared Function VectorSubtract(A As Vector4, B As Vector4) As Vector4
-        Dim Result As Vector4 = VectorInput(A.X - B.X, A.Y - B.Y, A.Z - B.Z, A.S - B.S)
-        Return Result
+        Return VectorInput(A.X - B.X, A.Y - B.Y, A.Z - B.Z, A.S - B.S)
     End Function
 
     ' for array function, return nothing, because it's the property of array.

@@ -76,9 +76,8 @@ Public Module VectorMath
     '''     Create a null vector.
     ''' </summary>
     Public Function VectorNull() As Vector
-        Dim v As Vector = VectorInput(0, 0, 0)
 
-        Return v
+        Return VectorInput(0, 0, 0)
     End Function
 
     ''' <summary>
@@ -87,27 +86,24 @@ Public Module VectorMath
     Public Function VectorUnit() As Vector
         ' Every component is 1, so the length is √3 ≈ 1.732; normalize it where length 1 is
         ' required.
-        Dim v As Vector = VectorInput(1, 1, 1)
 
-        Return v
+        Return VectorInput(1, 1, 1)
     End Function
 
     ''' <summary>
     '''     Create a forward-facing vector.
     ''' </summary>
     Public Function VectorForward() As Vector
-        Dim v As Vector = VectorInput(0, 0, 1)
 
-        Return v
+        Return VectorInput(0, 0, 1)
     End Function
 
     ''' <summary>
     '''     Create an upward-facing vector.
     ''' </summary>
     Public Function VectorUp() As Vector
-        Dim v As Vector = VectorInput(0, 1, 0)
 
-        Return v
+        Return VectorInput(0, 1, 0)
     End Function
 
     ''' <summary>
@@ -115,9 +111,8 @@ Public Module VectorMath
     ''' </summary>
     Public Function VectorLeft() As Vector
         ' Positive X is what this library calls left.
-        Dim v As Vector = VectorInput(1, 0, 0)
 
-        Return v
+        Return VectorInput(1, 0, 0)
     End Function
 
     ''' <summary>
@@ -174,18 +169,16 @@ Public Module VectorMath
     ''' </summary>
     Public Function VectorMaxValue(ByVal A As Vector) As Single
         ' Components are Double; the result is narrowed to Single.
-        Dim f As Single = CSng(System.Math.Max(A.Z, System.Math.Max(A.X, A.Y)))
 
-        Return f
+        Return CSng(System.Math.Max(A.Z, System.Math.Max(A.X, A.Y)))
     End Function
 
     ''' <summary>
     '''     Find the minimum value of a vector.
     ''' </summary>
     Public Function VectorMinValue(ByVal A As Vector) As Single
-        Dim f As Single = CSng(System.Math.Min(A.Z, System.Math.Min(A.X, A.Y)))
 
-        Return f
+        Return CSng(System.Math.Min(A.Z, System.Math.Min(A.X, A.Y)))
     End Function
 
     ''' <summary>
@@ -196,9 +189,8 @@ Public Module VectorMath
     Public Function VectorComponentAlong(ByVal A As Vector, ByVal B As Vector) As Vector
         ' B is normalized here, so only its direction matters; A is not, so the result scales with
         ' A. Example: A = (3,4,0), B = (2,0,0) gives (3,0,0). A zero B yields the zero vector.
-        Dim v As Vector = VectorScale(VectorNormalize(B), VectorDotProduct(A, VectorNormalize(B)))
 
-        Return v
+        Return VectorScale(VectorNormalize(B), VectorDotProduct(A, VectorNormalize(B)))
     End Function
 
     ''' <summary>
@@ -236,9 +228,8 @@ Public Module VectorMath
     ''' </summary>
     Public Function VectorModulus(ByVal A As Vector) As Single
         ' Raising to 0.5 is the square root; e.g. (3,4,0) gives 5.
-        Dim f As Single = CSng(System.Math.Pow(System.Math.Pow(A.X, 2) + System.Math.Pow(A.Y, 2) + System.Math.Pow(A.Z, 2), 0.5))
 
-        Return f
+        Return CSng(System.Math.Pow(System.Math.Pow(A.X, 2) + System.Math.Pow(A.Y, 2) + System.Math.Pow(A.Z, 2), 0.5))
     End Function
 
     ''' <summary>
@@ -337,9 +328,8 @@ Public Module VectorMath
     ''' </summary>
     ''' <param name="B">Directional vector.</param>
     Public Function VectorTranslate(ByVal A As Vector, ByVal B As Vector) As Vector
-        Dim v As Vector = VectorAdd(A, B)
 
-        Return v
+        Return VectorAdd(A, B)
     End Function
 
     ''' <summary>
@@ -405,9 +395,8 @@ Public Module VectorMath
     '''     Find the vector component of A that is perpendicular to B.
     ''' </summary>
     Public Function VectorComponentOrthogonal(ByVal A As Vector, ByVal B As Vector) As Vector
-        Dim v As Vector = VectorSubtract(A, VectorComponentAlong(A, B))
 
-        Return v
+        Return VectorSubtract(A, VectorComponentAlong(A, B))
     End Function
 
     ''' <summary>
@@ -429,9 +418,8 @@ Public Module VectorMath
     '''     Find the distance between 2 vectors.
     ''' </summary>
     Public Function VectorDistance(ByVal A As Vector, ByVal B As Vector) As Single
-        Dim f As Single = VectorModulus(VectorSubtract(A, B))
 
-        Return f
+        Return VectorModulus(VectorSubtract(A, B))
     End Function
 
     ''' <summary>
@@ -454,18 +442,16 @@ Public Module VectorMath
     ''' <param name="A">Vector to action.</param>
     ''' <param name="B">Matrix to transform the Vector by the inverse of.</param>
     Public Function VectorMatrixDivide(ByVal A As Vector, ByVal B As Matrix) As Vector
-        Dim v As Vector = VectorMatrixDotProductToVector(A, MatrixMath.MatrixInvert(B))
 
-        Return v
+        Return VectorMatrixDotProductToVector(A, MatrixMath.MatrixInvert(B))
     End Function
 
     ''' <summary>
     '''     Find the dot product of 2 vectors.
     ''' </summary>
     Public Function VectorDotProduct(ByVal A As Vector, ByVal B As Vector) As Single
-        Dim f As Single = CSng(A.X * B.X + A.Y * B.Y + A.Z * B.Z)
 
-        Return f
+        Return CSng(A.X * B.X + A.Y * B.Y + A.Z * B.Z)
     End Function
 
     ''' <summary>
@@ -474,9 +460,8 @@ Public Module VectorMath
     Public Function VectorDivide(ByVal A As Vector, ByVal B As Vector) As Single
         ' Returns a scalar, the sum of A's components divided by B's. Example: (2,6,9) and (1,2,3)
         ' give 2 + 3 + 3 = 8.
-        Dim f As Single = VectorDotProduct(A, VectorInvert(B))
 
-        Return f
+        Return VectorDotProduct(A, VectorInvert(B))
     End Function
 
     ''' <summary>
