@@ -327,7 +327,7 @@ Partial Public Class Line
     ''' <param name="L2">Line</param>
     ''' <returns>Boolean</returns>
     Public Shared Operator <>(ByVal l1 As Line, ByVal L2 As Line) As Boolean
-        Return Not CBool(l1 = L2)
+        Return Not (l1 = L2)
     End Operator
 
     ''' <summary>
@@ -571,7 +571,7 @@ Partial Public Class Line
     Public Shared Function Dist2(ByVal lp1 As Drawing.Point, ByVal lp2 As Drawing.Point) As Double
         ' Squared distance, so 0,0 to 3,4 gives 25. The differences are Integer subtractions and
         ' can overflow before conversion.
-        Return CDbl(System.Math.Pow(System.Math.Abs(lp1.X - lp2.X), 2) + System.Math.Pow(System.Math.Abs(lp1.Y - lp2.Y), 2))
+        Return System.Math.Pow(System.Math.Abs(lp1.X - lp2.X), 2) + System.Math.Pow(System.Math.Abs(lp1.Y - lp2.Y), 2)
     End Function
 
     ''' <summary>
