@@ -4,16 +4,16 @@ Namespace Math
             SetIdentity()
             Dim sc As New ScaleTrans(scale)
             ' The angles feed the axes as written: roll drives X, pitch drives Y and yaw drives Z.
-            Dim pi As New RotateTrans(VectorMath.Axis.X, angle.roll)
-            Dim yaw As New RotateTrans(VectorMath.Axis.Y, angle.pitch)
-            Dim roll As New RotateTrans(VectorMath.Axis.Z, angle.yaw)
+            Dim rotateX As New RotateTrans(VectorMath.Axis.X, angle.roll)
+            Dim rotateY As New RotateTrans(VectorMath.Axis.Y, angle.pitch)
+            Dim rotateZ As New RotateTrans(VectorMath.Axis.Z, angle.yaw)
             Dim tl As New TranslateTrans(origin)
             ' Matrix products do not commute. The order scale, X, Y, Z, translate fixes how the
             ' transforms combine, and reordering changes the result.
             Dim m As Matrix4 = Me * sc
-            m *= pi
-            m *= yaw
-            m *= roll
+            m *= rotateX
+            m *= rotateY
+            m *= rotateZ
             m *= tl
             Input(m)
         End Sub
