@@ -112,9 +112,9 @@ Public Module OrientationMath
         ' Reseeds on every call, so each component is uniform in [-pi, pi). For example, Rnd =
         ' 0.75 gives 0.5 * pi.
         Randomize()
-        Output.Roll = (2 * Rnd() - 1) * 3.14159265358979
-        Output.Pitch = (2 * Rnd() - 1) * 3.14159265358979
-        Output.Yaw = (2 * Rnd() - 1) * 3.14159265358979
+        Output.Roll = (2 * Rnd() - 1) * Pi
+        Output.Pitch = (2 * Rnd() - 1) * Pi
+        Output.Yaw = (2 * Rnd() - 1) * Pi
         Return Output
     End Function
 
