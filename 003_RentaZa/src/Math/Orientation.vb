@@ -102,9 +102,7 @@ Public Module OrientationMath
     End Function
 
     Public Function OrientationNull() As Orientation
-        Dim Output As Orientation
-        Output = OrientationInput(0, 0, 0)
-        Return Output
+        Return OrientationInput(0, 0, 0)
     End Function
 
     Public Function OrientationRandom() As Orientation
@@ -119,10 +117,8 @@ Public Module OrientationMath
     End Function
 
     Public Function OrientationReverse(ByVal A As Orientation) As Orientation
-        Dim Output As Orientation
         ' Round-trips through a vector, so the result's Roll is always 0.
-        Output = VectorToOrientation(VectorScale(OrientationToVector(A), -1))
-        Return Output
+        Return VectorToOrientation(VectorScale(OrientationToVector(A), -1))
     End Function
 
     Public Function OrientationAngle(ByVal A As Orientation, ByVal B As Orientation) As Single
@@ -134,9 +130,7 @@ Public Module OrientationMath
     End Function
 
     Public Function OrientationModulus(ByVal A As Orientation) As Single
-        Dim Output As Single
-        Output = VectorAngle(OrientationToVector(OrientationNull), OrientationToVector(A))
-        Return Output
+        Return VectorAngle(OrientationToVector(OrientationNull), OrientationToVector(A))
     End Function
 
     Public Function OrientationScale(ByVal A As Orientation, ByVal B As Single) As Orientation
@@ -173,10 +167,8 @@ Public Module OrientationMath
     End Function
 
     Public Function OrientationPrint(ByVal A As Orientation) As String
-        Dim Output As String
         ' Each comma is followed by a tab. For example, (1, 2, 3) gives "1,<tab>2,<tab>3".
-        Output = String.Format("{0},{1}{2},{1}{3}", A.Roll, vbTab, A.Pitch, A.Yaw)
-        Return Output
+        Return String.Format("{0},{1}{2},{1}{3}", A.Roll, vbTab, A.Pitch, A.Yaw)
     End Function
 
     Public Function OrientationCompare(ByVal A As Orientation, ByVal B As Orientation) As Boolean

@@ -119,9 +119,7 @@ Public Structure Vector4
         Get
             ' All four components are 0, S included. Constructors from 3D vectors set S to 1, so
             ' those results never equal this value.
-            Dim Result As Vector4
-            Result = New Vector4(0, 0, 0, 0)
-            Return Result
+            Return New Vector4(0, 0, 0, 0)
         End Get
     End Property
 
@@ -134,9 +132,7 @@ Public Structure Vector4
         Get
             ' All four components, S included, are 1. This is not a vector of length 1; its length
             ' is 2.
-            Dim Result As Vector4
-            Result = New Vector4(1, 1, 1, 1)
-            Return Result
+            Return New Vector4(1, 1, 1, 1)
         End Get
     End Property
 #End Region
