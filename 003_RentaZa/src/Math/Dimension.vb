@@ -222,8 +222,7 @@ Public Class Dimension
     End Operator
     Public Shared Widening Operator CType(ByVal s As Dimension) As System.Drawing.Size
         ' Width becomes Size.Width and Height becomes Size.Height, through the Point conversion.
-        Dim l As Point = CType(s, Point)
-        Return New Size(l)
+        Return New Size(CType(s, Point))
     End Operator
 
     ''' <summary>

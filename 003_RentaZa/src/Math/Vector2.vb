@@ -680,8 +680,7 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
     ''' Vectors equal under = have equal components and so get equal hash codes.
     ''' </summary>
     Public Overrides Function GetHashCode() As Integer
-        Dim q As Double = Me.X
-        Return q.GetHashCode() Xor Me.Y.GetHashCode()
+        Return Me.X.GetHashCode() Xor Me.Y.GetHashCode()
     End Function
 
     ''' <summary>
