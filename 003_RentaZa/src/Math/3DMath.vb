@@ -383,14 +383,12 @@ Namespace Math
         End Function
 
         Public Function OrientationToVector(A As Orientation) As Vector
-            Dim result As Vector
             Dim transform As Matrix = MatrixMath.MatrixIdentity()
             ' Pitch is applied before yaw to the forward axis +Z. Matrix products do not commute,
             ' so swapping these two lines changes the result.
             transform = MatrixMath.MatrixDotProduct(transform, TransformationRotate(1, CSng(A.Pitch)))
             transform = MatrixMath.MatrixDotProduct(transform, TransformationRotate(2, CSng(A.Yaw)))
-            result = VectorMath.VectorMatrixDotProductToVector(VectorMath.VectorInput(0, 0, 1), transform)
-            Return result
+            Return VectorMath.VectorMatrixDotProductToVector(VectorMath.VectorInput(0, 0, 1), transform)
         End Function
 
         Public Function VectorToOrientation(A As Vector) As Orientation

@@ -123,10 +123,8 @@ Public Module OrientationMath
 
     Public Function OrientationAngle(ByVal A As Orientation, ByVal B As Orientation) As Single
         Dim Middle As Vector
-        Dim Output As Single
         Middle = OrientationToVector(A)
-        Output = VectorAngle(Middle, OrientationToVector(B))
-        Return Output
+        Return VectorAngle(Middle, OrientationToVector(B))
     End Function
 
     Public Function OrientationModulus(ByVal A As Orientation) As Single
