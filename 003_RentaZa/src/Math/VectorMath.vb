@@ -373,9 +373,8 @@ Public Module VectorMath
     ''' </summary>
     Public Function VectorAngle2(a As Vector, b As Vector) As Double
         If Not VectorCompare(a, VectorNull()) AndAlso Not VectorCompare(b, VectorNull()) Then
-            Dim result = System.Math.Acos(VectorDotProduct(VectorNormalize(a), VectorNormalize(b)))
             ' Acos yields 0..π, e.g. 120° comes back as 120° expressed in radians.
-            Return result
+            Return System.Math.Acos(VectorDotProduct(VectorNormalize(a), VectorNormalize(b)))
         End If
         Return 0
     End Function
