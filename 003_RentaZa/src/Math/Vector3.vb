@@ -467,18 +467,15 @@ Namespace Math
         End Operator
 
         Public Shared Narrowing Operator CType(v As Vector) As Vector3
-            Dim l As New Vector3 With {.X = v.X, .Y = v.Y, .Z = v.Z}
-            Return l
+            Return New Vector3 With {.X = v.X, .Y = v.Y, .Z = v.Z}
         End Operator
 
         Public Shared Narrowing Operator CType(v As Vectrix) As Vector3
-            Dim l As New Vector3 With {.X = v.X, .Y = v.Y, .Z = v.Z}
-            Return l
+            Return New Vector3 With {.X = v.X, .Y = v.Y, .Z = v.Z}
         End Operator
 
         Public Shared Narrowing Operator CType(v As Vector4) As Vector3
-            Dim l As New Vector3 With {.X = v.X, .Y = v.Y, .Z = v.Z}
-            Return l
+            Return New Vector3 With {.X = v.X, .Y = v.Y, .Z = v.Z}
         End Operator
 
         Public Shared Narrowing Operator CType(o As Orientation) As Vector3
@@ -492,8 +489,7 @@ Namespace Math
 
         Public Shared Widening Operator CType(v As Vector3) As Vectrix
             ' The fourth component S is set to 0.
-            Dim L As New Vectrix With {.X = v.X, .Y = v.Y, .Z = v.Z, .S = 0}
-            Return L
+            Return New Vectrix With {.X = v.X, .Y = v.Y, .Z = v.Z, .S = 0}
         End Operator
 
         Public Shared Widening Operator CType(v As Vector3) As Orientation
