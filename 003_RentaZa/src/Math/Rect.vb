@@ -507,8 +507,7 @@ Public Structure Rect
         Return Not (l > r.r Or r.l > Me.r Or t > r.b Or r.t > b)
     End Function
     Public Overrides Function ToString() As String
-        Dim str As String = "{0},{1} width:{2}, height:{3}"
-        Return String.Format(str, Me.X, Me.Y, Me.w, Me.h)
+        Return String.Format("{0},{1} width:{2}, height:{3}", Me.X, Me.Y, Me.w, Me.h)
     End Function
     ''' <summary>
     ''' Only the four edges are compared; Radius and isRounded do not affect equality.
