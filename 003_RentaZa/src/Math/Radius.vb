@@ -162,10 +162,9 @@ Public Structure Radius
 
 	Public Overrides Function Equals(ByVal other As Object) As Boolean
 		If TypeOf other Is Radius Then
-			Dim num As Radius = CType(other, Radius)
 			' Equality goes through the public getters, so two values with the same corners are
 			' equal.
-			Return num = Me
+			Return CType(other, Radius) = Me
 		End If
 		Return False
 	End Function
@@ -287,8 +286,7 @@ Public Structure Radius
 
 		Public Overrides Function ConvertTo(ByVal context As ITypeDescriptorContext, ByVal culture As CultureInfo, ByVal value As Object, ByVal destinationType As Type) As Object
 			If destinationType Is GetType(String) Then
-				Dim converted As Radius = CType(value, Radius)
-				Return converted.ToString
+				Return CType(value, Radius).ToString
 			End If
 			Return MyBase.ConvertTo(context, culture, value, destinationType)
 		End Function
@@ -306,8 +304,7 @@ Public Structure Radius
 					If Not IsNumeric(parts(0).Trim) OrElse Not IsNumeric(parts(1).Trim) OrElse Not IsNumeric(parts(2).Trim) OrElse Not IsNumeric(parts(3).Trim) Then
 						Throw New InvalidCastException
 					End If
-					Dim blank As Radius = New Radius
-					Dim parsed As Radius = blank
+					Dim parsed As Radius = New Radius
 					' CInt rounds half to even, so "2.5" gives 2 and "3.5" gives 4.
 					parsed.TopRight = CInt(parts(0))
 					parsed.TopLeft = CInt(parts(1))
@@ -321,8 +318,7 @@ Public Structure Radius
 				If Not IsNumeric(parts(0).Trim) Then
 					Throw New InvalidCastException
 				End If
-				Dim blankAll As Radius = New Radius
-				Dim parsedAll As Radius = blankAll
+				Dim parsedAll As Radius = New Radius
 				' A single number goes through All, which sets every corner and the flag.
 				parsedAll.All = CInt(parts(0))
 				Return parsedAll
