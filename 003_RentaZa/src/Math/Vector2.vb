@@ -708,8 +708,7 @@ Public Structure Vector2 : Implements IEquatable(Of Vector2)
                 If value Is Nothing Then
                     Return "0, 0"
                 Else
-                    Dim vct As Vector2 = CType(value, Vector2)
-                    Return vct.ToString()
+                    Return CType(value, Vector2).ToString()
                 End If
             End If
             Return MyBase.ConvertTo(context, culture, value, destinationType)

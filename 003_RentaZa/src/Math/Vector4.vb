@@ -504,10 +504,8 @@ Public Structure Vector4
             If destinationType Is GetType(String) Then
                 If value Is Nothing Then Return "{X:0 Y:0 Z:0 W:0}"
 
-                Dim _4DVector4 As Vector4
                 ' DirectCast throws when value is not a Vector4.
-                _4DVector4 = DirectCast(value, Vector4)
-                Return _4DVector4.ToString
+                Return DirectCast(value, Vector4).ToString
             End If
 
             Return MyBase.ConvertTo(context, culture, value, destinationType)
