@@ -386,8 +386,8 @@ Namespace Math
             Dim transform As Matrix = MatrixMath.MatrixIdentity()
             ' Pitch is applied before yaw to the forward axis +Z. Matrix products do not commute,
             ' so swapping these two lines changes the result.
-            transform = MatrixMath.MatrixDotProduct(transform, TransformationRotate(1, CSng(A.Pitch)))
-            transform = MatrixMath.MatrixDotProduct(transform, TransformationRotate(2, CSng(A.Yaw)))
+            transform = MatrixMath.MatrixDotProduct(transform, TransformationRotate(TransformRotate.Pitch, CSng(A.Pitch)))
+            transform = MatrixMath.MatrixDotProduct(transform, TransformationRotate(TransformRotate.Yaw, CSng(A.Yaw)))
             Return VectorMath.VectorMatrixDotProductToVector(VectorMath.VectorInput(0, 0, 1), transform)
         End Function
 

@@ -58,9 +58,9 @@ Public Structure Orientation
         Dim Output, Movement As Matrix
         Output = MatrixIdentity()
         ' CSng narrows the Double angles to single precision for the matrix code.
-        Movement = TransformationRotate(1, CSng(o.Pitch))
+        Movement = TransformationRotate(TransformRotate.Pitch, CSng(o.Pitch))
         Output = MatrixDotProduct(Output, Movement)
-        Movement = TransformationRotate(2, CSng(o.Yaw))
+        Movement = TransformationRotate(TransformRotate.Yaw, CSng(o.Yaw))
         Output = MatrixDotProduct(Output, Movement)
 
         Return VectorMatrixDotProductToVector(VectorInput(0, 0, 1), Output)

@@ -104,8 +104,8 @@ Public Structure Vector
     Public Shared Narrowing Operator CType(o As Orientation) As Vector
         Dim m As Matrix = MatrixMath.MatrixIdentity()
         ' Forward (0,0,1) is rotated by Pitch, then Yaw; Roll is not used.
-        m = MatrixMath.MatrixDotProduct(m, MathSupport.TransformationRotate(1, CSng(o.Pitch)))
-        m = MatrixMath.MatrixDotProduct(m, MathSupport.TransformationRotate(2, CSng(o.Yaw)))
+        m = MatrixMath.MatrixDotProduct(m, MathSupport.TransformationRotate(MathSupport.TransformRotate.Pitch, CSng(o.Pitch)))
+        m = MatrixMath.MatrixDotProduct(m, MathSupport.TransformationRotate(MathSupport.TransformRotate.Yaw, CSng(o.Yaw)))
         Return VectorMath.VectorMatrixDotProductToVector(VectorInput(0, 0, 1), m)
     End Operator
 

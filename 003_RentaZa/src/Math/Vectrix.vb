@@ -48,8 +48,8 @@ Public Structure Vectrix
         ' (axis argument 2), and applies the result to (0,0,1). Roll is not used. Matrix products
         ' do not commute, so swapping these steps changes the result.
         Dim om As Matrix = MatrixIdentity()
-        om = MatrixDotProduct(om, TransformationRotate(1, o.Pitch))
-        om = MatrixDotProduct(om, TransformationRotate(2, o.Yaw))
+        om = MatrixDotProduct(om, TransformationRotate(TransformRotate.Pitch, o.Pitch))
+        om = MatrixDotProduct(om, TransformationRotate(TransformRotate.Yaw, o.Yaw))
         Return CType(VectorMatrixDotProductToVector(VectorInput(0, 0, 1), om), Vectrix)
     End Operator
 #End Region
