@@ -1394,8 +1394,7 @@ Namespace Math
                     If (value Is Nothing) Then
                         Return "0, 0, 0"
                     End If
-                    Dim v As Vector3 = CType(value, Vector3)
-                    Return v.ToString
+                    Return CType(value, Vector3).ToString
                 End If
                 Return MyBase.ConvertTo(context, culture, value, destinationType)
             End Function
@@ -1419,8 +1418,7 @@ Namespace Math
                             a = terms(0)
                             b = terms(1)
                             c = terms(2)
-                            Dim v As New Vector3(a, b, c)
-                            Return v
+                            Return New Vector3(a, b, c)
                         Catch ex As Exception
                             Return Vector3.VectorNull
                         End Try
