@@ -223,32 +223,32 @@ Public Module MatrixMath
     ''' <param name="A">The input to invert.</param>
     ''' <returns>Matrix</returns>
     Public Function MatrixInvert(ByVal A As Matrix) As Matrix
-        ' Step1 holds the cofactors. Each entry is the 3x3 minor left after removing that entry's
+        ' Cofactors holds the cofactors. Each entry is the 3x3 minor left after removing that entry's
         ' row and column. Signs alternate in a checkerboard, starting positive at A.X.
-        Dim Step1 As Matrix
+        Dim Cofactors As Matrix
         'Prepares the matrix for transposition using cross multiplication of determinants
-        Step1.A.X = Matrix3By3Determinant(A.B.Y, A.B.Z, A.B.S, A.C.Y, A.C.Z, A.C.S, A.D.Y, A.D.Z, A.D.S)
-        Step1.A.Y = -Matrix3By3Determinant(A.B.X, A.B.Z, A.B.S, A.C.X, A.C.Z, A.C.S, A.D.X, A.D.Z, A.D.S)
-        Step1.A.Z = Matrix3By3Determinant(A.B.X, A.B.Y, A.B.S, A.C.X, A.C.Y, A.C.S, A.D.X, A.D.Y, A.D.S)
-        Step1.A.S = -Matrix3By3Determinant(A.B.X, A.B.Y, A.B.Z, A.C.X, A.C.Y, A.C.Z, A.D.X, A.D.Y, A.D.Z)
-        Step1.B.X = -Matrix3By3Determinant(A.A.Y, A.A.Z, A.A.S, A.C.Y, A.C.Z, A.C.S, A.D.Y, A.D.Z, A.D.S)
-        Step1.B.Y = Matrix3By3Determinant(A.A.X, A.A.Z, A.A.S, A.C.X, A.C.Z, A.C.S, A.D.X, A.D.Z, A.D.S)
-        Step1.B.Z = -Matrix3By3Determinant(A.A.X, A.A.Y, A.A.S, A.C.X, A.C.Y, A.C.S, A.D.X, A.D.Y, A.D.S)
-        Step1.B.S = Matrix3By3Determinant(A.A.X, A.A.Y, A.A.Z, A.C.X, A.C.Y, A.C.Z, A.D.X, A.D.Y, A.D.Z)
-        Step1.C.X = Matrix3By3Determinant(A.A.Y, A.A.Z, A.A.S, A.B.Y, A.B.Z, A.B.S, A.D.Y, A.D.Z, A.D.S)
-        Step1.C.Y = -Matrix3By3Determinant(A.A.X, A.A.Z, A.A.S, A.B.X, A.B.Z, A.B.S, A.D.X, A.D.Z, A.D.S)
-        Step1.C.Z = Matrix3By3Determinant(A.A.X, A.A.Y, A.A.S, A.B.X, A.B.Y, A.B.S, A.D.X, A.D.Y, A.D.S)
-        Step1.C.S = -Matrix3By3Determinant(A.A.X, A.A.Y, A.A.Z, A.B.X, A.B.Y, A.B.Z, A.D.X, A.D.Y, A.D.Z)
-        Step1.D.X = -Matrix3By3Determinant(A.A.Y, A.A.Z, A.A.S, A.B.Y, A.B.Z, A.B.S, A.C.Y, A.C.Z, A.C.S)
-        Step1.D.Y = Matrix3By3Determinant(A.A.X, A.A.Z, A.A.S, A.B.X, A.B.Z, A.B.S, A.C.X, A.C.Z, A.C.S)
-        Step1.D.Z = -Matrix3By3Determinant(A.A.X, A.A.Y, A.A.S, A.B.X, A.B.Y, A.B.S, A.C.X, A.C.Y, A.C.S)
-        Step1.D.S = Matrix3By3Determinant(A.A.X, A.A.Y, A.A.Z, A.B.X, A.B.Y, A.B.Z, A.C.X, A.C.Y, A.C.Z)
+        Cofactors.A.X = Matrix3By3Determinant(A.B.Y, A.B.Z, A.B.S, A.C.Y, A.C.Z, A.C.S, A.D.Y, A.D.Z, A.D.S)
+        Cofactors.A.Y = -Matrix3By3Determinant(A.B.X, A.B.Z, A.B.S, A.C.X, A.C.Z, A.C.S, A.D.X, A.D.Z, A.D.S)
+        Cofactors.A.Z = Matrix3By3Determinant(A.B.X, A.B.Y, A.B.S, A.C.X, A.C.Y, A.C.S, A.D.X, A.D.Y, A.D.S)
+        Cofactors.A.S = -Matrix3By3Determinant(A.B.X, A.B.Y, A.B.Z, A.C.X, A.C.Y, A.C.Z, A.D.X, A.D.Y, A.D.Z)
+        Cofactors.B.X = -Matrix3By3Determinant(A.A.Y, A.A.Z, A.A.S, A.C.Y, A.C.Z, A.C.S, A.D.Y, A.D.Z, A.D.S)
+        Cofactors.B.Y = Matrix3By3Determinant(A.A.X, A.A.Z, A.A.S, A.C.X, A.C.Z, A.C.S, A.D.X, A.D.Z, A.D.S)
+        Cofactors.B.Z = -Matrix3By3Determinant(A.A.X, A.A.Y, A.A.S, A.C.X, A.C.Y, A.C.S, A.D.X, A.D.Y, A.D.S)
+        Cofactors.B.S = Matrix3By3Determinant(A.A.X, A.A.Y, A.A.Z, A.C.X, A.C.Y, A.C.Z, A.D.X, A.D.Y, A.D.Z)
+        Cofactors.C.X = Matrix3By3Determinant(A.A.Y, A.A.Z, A.A.S, A.B.Y, A.B.Z, A.B.S, A.D.Y, A.D.Z, A.D.S)
+        Cofactors.C.Y = -Matrix3By3Determinant(A.A.X, A.A.Z, A.A.S, A.B.X, A.B.Z, A.B.S, A.D.X, A.D.Z, A.D.S)
+        Cofactors.C.Z = Matrix3By3Determinant(A.A.X, A.A.Y, A.A.S, A.B.X, A.B.Y, A.B.S, A.D.X, A.D.Y, A.D.S)
+        Cofactors.C.S = -Matrix3By3Determinant(A.A.X, A.A.Y, A.A.Z, A.B.X, A.B.Y, A.B.Z, A.D.X, A.D.Y, A.D.Z)
+        Cofactors.D.X = -Matrix3By3Determinant(A.A.Y, A.A.Z, A.A.S, A.B.Y, A.B.Z, A.B.S, A.C.Y, A.C.Z, A.C.S)
+        Cofactors.D.Y = Matrix3By3Determinant(A.A.X, A.A.Z, A.A.S, A.B.X, A.B.Z, A.B.S, A.C.X, A.C.Z, A.C.S)
+        Cofactors.D.Z = -Matrix3By3Determinant(A.A.X, A.A.Y, A.A.S, A.B.X, A.B.Y, A.B.S, A.C.X, A.C.Y, A.C.S)
+        Cofactors.D.S = Matrix3By3Determinant(A.A.X, A.A.Y, A.A.Z, A.B.X, A.B.Y, A.B.Z, A.C.X, A.C.Y, A.C.Z)
         ' Transposing the cofactors gives the adjugate. Scaling before or after the transpose
         ' gives the same result. The identity gives cofactors equal to the identity and a
         ' determinant of 1, so it returns itself. With a determinant of 0, 1 / 0 in Single
         ' arithmetic gives infinity, so entries come out infinite or NaN and no exception is
         ' raised.
-        MatrixInvert = MatrixTranspose(MatrixScale(Step1, 1 / MatrixDeterminant(A)))
+        MatrixInvert = MatrixTranspose(MatrixScale(Cofactors, 1 / MatrixDeterminant(A)))
     End Function
 
     ''' <summary>
