@@ -1660,7 +1660,7 @@ Public Class ANSIViewer
     ''' by ResetCanvas to stop the swap.
     ''' </summary>
     Public Class BlinkingAnsi
-        Dim _Enabled As Boolean = CType(False, Boolean)
+        Dim _Enabled As Boolean = False
         Public Property Enabled() As Boolean
             Get
                 Return _Enabled
@@ -1689,7 +1689,7 @@ Public Class ANSIViewer
                 _BlinkingImage = value
             End Set
         End Property
-        Dim _bBlinkingOn As Boolean = CType(False, Boolean)
+        Dim _bBlinkingOn As Boolean = False
 
         Public Property bBlinkingOn() As Boolean
             Get

@@ -704,7 +704,7 @@ Public Class BinFileReader
     ''' <remarks></remarks>
     Public Function ReadFloat64Rev() As Double
         Dim bytes() As Byte = Me.ReadBytes(8)
-        Return CDbl(BitConverter.ToDouble(ConvertHexToByteArray(FlipHex(ConvertByteArrayToHex(bytes))), 0))
+        Return BitConverter.ToDouble(ConvertHexToByteArray(FlipHex(ConvertByteArrayToHex(bytes))), 0)
     End Function
 
 #End Region
@@ -754,7 +754,7 @@ Public Class BinFileReader
     ''' <remarks></remarks>
     Public Function ReadFloat64() As Double
         Dim bytes() As Byte = Me.ReadBytes(8)
-        Return CDbl(BitConverter.ToDouble(bytes, 0))
+        Return BitConverter.ToDouble(bytes, 0)
     End Function
 
 #End Region

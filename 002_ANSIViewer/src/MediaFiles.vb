@@ -863,7 +863,7 @@ Module MediaFiles
 
             Dim iStride As Integer = bmapData.Stride * destBmp.Height
 
-            Dim Percent As Double, dist As Point = CType(Nothing, Point)
+            Dim Percent As Double, dist As Point = Nothing
 
             ReDim asBytesDest(iStride - 1)
             ReDim asBytes(iStride - 1)
