@@ -190,7 +190,7 @@ Public Class MediaControl
         m_filename = fName
 
         Me.currentState = PlayState.Stopped
-        Me.currentVolume = 0
+        Me.currentVolume = VolumeFull
 
         MC.State = MediaControlBar.MediaControlState.Stopped
 
@@ -1455,7 +1455,7 @@ Public Class MediaControl
     Private isAudioOnly As Boolean = False
     Friend isFullScreen As Boolean = False
     Private FsDrain As IntPtr = IntPtr.Zero
-    Private currentVolume As Integer = 0
+    Private currentVolume As Integer = VolumeFull
     Private currentState As PlayState = PlayState.Stopped
     Private currentPlaybackRate As Double = 1.0
 #End Region

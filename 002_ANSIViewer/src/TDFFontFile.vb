@@ -319,7 +319,7 @@ Public Class TDFFontFile
 
       Dim atype As eAnsiFontTypes = eAnsiFontTypes.AnsiFont
       ' Every type other than 2 is treated as plain text without colour.
-      If font_type <> 2 Then atype = eAnsiFontTypes.AsciiFont
+      If font_type <> TDFFont.eFontType.Color Then atype = eAnsiFontTypes.AsciiFont
       Dim newAnsiFont As New AnsiFont(fontname, "", atype)
 
       Dim newFont As New TDFFont(fontname, letter_spacing, font_type)
@@ -440,7 +440,7 @@ Public Class TDFFontFile
               ' Only type 2 stores an attribute byte after each character. The high nibble is the
               ' background and the low nibble is the foreground. For example, &H1E gives back 1
               ' and fore 14.
-              If font_type = 2 Then
+              If font_type = TDFFont.eFontType.Color Then
                 attributes1 = oBin.ReadByte
                 bBackColor = Math.Floor(attributes1 / 16)
                 bForeColor = attributes1 Mod 16
@@ -448,7 +448,7 @@ Public Class TDFFontFile
               ' TDFFont keeps the raw byte, while AnsiFont gets the mapped glyph.
               abc = h
 
-              If font_type = 0 Then
+              If font_type = TDFFont.eFontType.Outline Then
                 If h >= 64 And h <= 79 Then
                   ' Type 0 maps bytes 64 to 79 through the selected outline style.
                   h = oOutMaps(oSettings.DefaultOutlineStyle)(h - 64)
