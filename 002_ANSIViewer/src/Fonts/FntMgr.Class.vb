@@ -464,7 +464,7 @@ ORDER BY SystemName DESC, SubTypeName DESC,
         ''' combination once.
         ''' </summary>
         Public Function AnsiCanvasToBitmap(scr As ICanvas, Optional nocolors As Boolean = False) As Bitmap
-            Dim prevchar As Byte = 0
+            Dim cellChar As Byte = 0
             Dim prevbackcolor As Byte = 0
             Dim bm As Bitmap = Nothing
             Dim fi As FntMgr.FontImgSet = CurrFont
@@ -478,14 +478,14 @@ ORDER BY SystemName DESC, SubTypeName DESC,
             Dim h As Long = scr.LinesUsed()
             Dim y As Long
             Dim lastx, lasty As Integer : lastx = 0 : lasty = 0
-            Dim prevcolfore As Integer = 7
-            Dim dosi As Integer = 0
+            Dim cellFore As Integer = 7
+            Dim cellBack As Integer = 0
             Const esc As String = Chr(27)
             Dim imgw As Integer = (w * charWid)
             Dim imgh As Integer = (h * charHt)
             ' Cache indexed by foreground, background and character: 16 x 16 x 256 = 65536 slots,
             ' so colours must stay within 0-15.
-            Dim carr0(15, 15, 255) As Bitmap        'Character images array
+            Dim charImages(15, 15, 255) As Bitmap        'Character images array
             Dim bmp As Bitmap = Nothing
 
             bm = New Bitmap(imgw, imgh, Imaging.PixelFormat.Format32bppArgb)
@@ -494,24 +494,24 @@ ORDER BY SystemName DESC, SubTypeName DESC,
                 For y = 0 To h - 1
                     For x = 0 To w - 1
 
-                        prevchar = scr.oScreen(y)(x).DosChar
-                        prevcolfore = scr.oScreen(y)(x).ForeColor
-                        dosi = scr.oScreen(y)(x).BackColor
-                        bmp = carr0(prevcolfore, dosi, prevchar)
+                        cellChar = scr.oScreen(y)(x).DosChar
+                        cellFore = scr.oScreen(y)(x).ForeColor
+                        cellBack = scr.oScreen(y)(x).BackColor
+                        bmp = charImages(cellFore, cellBack, cellChar)
                         If bmp Is Nothing Then
                             ' Padding 0 makes each cached image exactly one cell, so it is drawn
                             ' unscaled at the cell origin.
-                            bmp = CharToImage(prevchar, prevcolfore, dosi, 0, If(scr.bHasCustomFnt, scr.CustomFont, Nothing), If(scr.bHasCustomPal, scr.CustomPal, Nothing))
-                            carr0(prevcolfore, dosi, prevchar) = bmp
+                            bmp = CharToImage(cellChar, cellFore, cellBack, 0, If(scr.bHasCustomFnt, scr.CustomFont, Nothing), If(scr.bHasCustomPal, scr.CustomPal, Nothing))
+                            charImages(cellFore, cellBack, cellChar) = bmp
                         End If
                         g.DrawImageUnscaled(bmp, New Point(x * charWid, y * charHt))
                     Next
                 Next
             End Using
-            For Each cb As Bitmap In carr0
+            For Each cb As Bitmap In charImages
                 If Not cb Is Nothing Then cb.Dispose()
             Next
-            carr0 = Nothing
+            charImages = Nothing
             Return bm
         End Function
         ''' <summary>
@@ -519,7 +519,7 @@ ORDER BY SystemName DESC, SubTypeName DESC,
         ''' palette.
         ''' </summary>
         Public Function DocumentToBitmap(scr As Document, Optional nocolors As Boolean = False) As Bitmap
-            Dim prevchar As Byte = 0
+            Dim cellChar As Byte = 0
             Dim prevbackcolor As Byte = 0
             Dim bm As Bitmap = Nothing
             Dim charHt As Integer = CurrFont.Height
@@ -529,12 +529,12 @@ ORDER BY SystemName DESC, SubTypeName DESC,
             Dim h As Long = scr.LinesUsed()
             Dim y As Integer
             Dim lastx, lasty As Integer : lastx = 0 : lasty = 0
-            Dim prevcolfore As Integer = 7
-            Dim dosi As Integer = 0
+            Dim cellFore As Integer = 7
+            Dim cellBack As Integer = 0
             Const esc As String = Chr(27)
             Dim imgw As Integer = (w * charWid)
             Dim imgh As Integer = (h * charHt)
-            Dim carr0(15, 15, 255) As Bitmap        'Character images array
+            Dim charImages(15, 15, 255) As Bitmap        'Character images array
             Dim bmp As Bitmap = Nothing
 
             bm = New Bitmap(imgw, imgh, Imaging.PixelFormat.Format32bppArgb)
@@ -545,22 +545,22 @@ ORDER BY SystemName DESC, SubTypeName DESC,
                 For y = 0 To scr.Height - 1
                     For x = 0 To scr.Width - 1
 
-                        prevchar = scr(y)(x).DosChar
-                        prevcolfore = scr(y)(x).ForeColor
-                        dosi = scr(y)(x).BackColor
-                        bmp = carr0(prevcolfore, dosi, prevchar)
+                        cellChar = scr(y)(x).DosChar
+                        cellFore = scr(y)(x).ForeColor
+                        cellBack = scr(y)(x).BackColor
+                        bmp = charImages(cellFore, cellBack, cellChar)
                         If bmp Is Nothing Then
-                            bmp = CharToImage(prevchar, prevcolfore, dosi, 0)
-                            carr0(prevcolfore, dosi, prevchar) = bmp
+                            bmp = CharToImage(cellChar, cellFore, cellBack, 0)
+                            charImages(cellFore, cellBack, cellChar) = bmp
                         End If
                         g.DrawImageUnscaled(bmp, New Point(x * CurrFont.Width, y * CurrFont.Height))
                     Next
                 Next
             End Using
-            For Each cb As Bitmap In carr0
+            For Each cb As Bitmap In charImages
                 If Not cb Is Nothing Then cb.Dispose()
             Next
-            carr0 = Nothing
+            charImages = Nothing
             Return bm
         End Function
         ''' <summary>
@@ -775,7 +775,7 @@ ORDER BY SystemName DESC, SubTypeName DESC,
             Dim iRetVal As Integer = -4
             If Not ATE Is Nothing Then
                 Dim sSql As String = ""
-                Dim sslu As String = ""
+                Dim sSqlNoImages As String = ""
                 Dim eMethod As eDBUpdateMethod = eDBUpdateMethod.Undetermined
                 Dim sFN As String = ATEFont.GetFontFileName(ATE.ID)
                 Try
@@ -794,7 +794,7 @@ ORDER BY SystemName DESC, SubTypeName DESC,
                                 " [DateChanged] = @datechanged, [FontTyp] = @fonttyp, [CharList] = @charlist, " & _
                                 " [SmallPreview] = @smallpreview, [PreviewImage] = @previewimage " & _
                                 "WHERE [CLSID] = @clsid; "
-                    sslu = "Update [Index] Set [Name] = @name, [CreatedBy] = @createdby, [DateCreated] = @datecreated, " & _
+                    sSqlNoImages = "Update [Index] Set [Name] = @name, [CreatedBy] = @createdby, [DateCreated] = @datecreated, " & _
                                 " [DateChanged] = @datechanged, [FontTyp] = @fonttyp, [CharList] = @charlist " & _
                                 "WHERE [CLSID] = @clsid; "
                 Else
@@ -830,7 +830,7 @@ ORDER BY SystemName DESC, SubTypeName DESC,
                 End If
                 ' On the update path, when previews are not refreshed or fail to render, the
                 ' statement without image columns keeps the stored previews.
-                If bProblem And eMethod = eDBUpdateMethod.Update Then sSql = sslu
+                If bProblem And eMethod = eDBUpdateMethod.Update Then sSql = sSqlNoImages
                 Try
                     Using SQLConn As SqlCeConnection = New SqlCeConnection(My.MySettings.Default("ATE_FontIndexConnectionString"))
                         If SQLConn.State = ConnectionState.Closed Then
