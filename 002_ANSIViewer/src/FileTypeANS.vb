@@ -180,9 +180,9 @@ Public Class FileTypeANS
             DrawingGraphics.Clear(Color.Black)
         End If
         ' Screen starts with one row and grows only through ChkYPos.
-        Dim ickies As Integer = 1
-        Screen = New ArrayList(ickies)
-        For cnt As Integer = 1 To ickies : Screen.Add(CreateNewLine()) : Next
+        Dim iStartLines As Integer = 1
+        Screen = New ArrayList(iStartLines)
+        For cnt As Integer = 1 To iStartLines : Screen.Add(CreateNewLine()) : Next
         hasBlinking = False
         bHasSauce = False
         Me.oSauce = New SauceMeta
