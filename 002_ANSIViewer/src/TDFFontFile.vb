@@ -391,8 +391,8 @@ Public Class TDFFontFile
 
 
           Dim bInput As Byte = 0
-          Dim h As Byte = 0
-          Dim abc As Byte = 0
+          Dim bGlyph As Byte = 0
+          Dim bRawChar As Byte = 0
           Dim yVal As Byte = 1
           Dim bFinished As Boolean = False
           Dim bBackColor As Byte = 0
@@ -435,7 +435,7 @@ Public Class TDFFontFile
 
             If bFinished = False Then
 
-              h = bInput
+              bGlyph = bInput
 
               ' Only type 2 stores an attribute byte after each character. The high nibble is the
               ' background and the low nibble is the foreground. For example, &H1E gives back 1
@@ -446,19 +446,19 @@ Public Class TDFFontFile
                 bForeColor = attributes1 Mod 16
               End If
               ' TDFFont keeps the raw byte, while AnsiFont gets the mapped glyph.
-              abc = h
+              bRawChar = bGlyph
 
               If font_type = TDFFont.eFontType.Outline Then
-                If h >= 64 And h <= 79 Then
+                If bGlyph >= 64 And bGlyph <= 79 Then
                   ' Type 0 maps bytes 64 to 79 through the selected outline style.
-                  h = oOutMaps(oSettings.DefaultOutlineStyle)(h - 64)
+                  bGlyph = oOutMaps(oSettings.DefaultOutlineStyle)(bGlyph - 64)
                 End If
               End If
 
               ' An &H26 in the last column is drawn as a space.
-              If h = &H26 Then
+              If bGlyph = &H26 Then
                 If x = cWidth Then
-                  h = &H20
+                  bGlyph = &H20
                 End If
               End If
 
@@ -469,9 +469,9 @@ Public Class TDFFontFile
                   If x <= cWidth Then
                     newFont.Chars(i).CharData(x - 1, yVal - 1).BackColor = bBackColor
                     newFont.Chars(i).CharData(x - 1, yVal - 1).ForeColor = bForeColor
-                    newFont.Chars(i).CharData(x - 1, yVal - 1).Character = abc
+                    newFont.Chars(i).CharData(x - 1, yVal - 1).Character = bRawChar
 
-                    newAnsiFont.Characters(i).CharData(yVal - 1)(x - 1) = New ScreenChar(h, bForeColor, bBackColor, False, False)
+                    newAnsiFont.Characters(i).CharData(yVal - 1)(x - 1) = New ScreenChar(bGlyph, bForeColor, bBackColor, False, False)
                   End If
                 End If
               End If
