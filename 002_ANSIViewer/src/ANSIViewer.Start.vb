@@ -25,7 +25,7 @@ Partial Public Class ANSIViewer
         iAnimSpeed = 14400
         iAnsiFramesBufferSize = 25
         BlinkTimerCallBack = New Threading.TimerCallback(AddressOf BlinkTimer_Tick)
-        newTimerCallBack = New Threading.TimerCallback(AddressOf newTimer_Tick)
+        FrameTimerCallBack = New Threading.TimerCallback(AddressOf FrameTimer_Tick)
         BlinkTimer = New Threading.Timer(BlinkTimerCallBack, Nothing, -1, 500)
 
         ' The export menu of the picture.

@@ -5,7 +5,7 @@ Imports System.Runtime.CompilerServices
 Imports System.IO
 
 Public Class ANSIViewer
-    Private Shared Event1 As New Threading.ManualResetEvent(True)
+    Private Shared EventIcons As New Threading.ManualResetEvent(True)
     Private Shared EventView As New Threading.ManualResetEvent(True)
     Public MainThreadID As Integer
     Public WithEvents oMRU As clsMRU
@@ -38,8 +38,8 @@ Public Class ANSIViewer
     Private CurrentFrame As Bitmap
     Private FPS As Single
     Private BlinkTimerCallBack As Threading.TimerCallback
-    Private newTimerCallBack As Threading.TimerCallback
-    Private newTimer As Threading.Timer
+    Private FrameTimerCallBack As Threading.TimerCallback
+    Private FrameTimer As Threading.Timer
     Private BlinkTimer As Threading.Timer
     Private iAnsiFramesBufferSize As Integer
     Private lstSpeed As List(Of ToolStripMenuItem)
@@ -679,9 +679,9 @@ Public Class ANSIViewer
             lstCSI = CSI.GetFiles
         End If
 
-        ' Blocks until the previous icon pass from LoadLV1Images has set Event1, so the items
+        ' Blocks until the previous icon pass from LoadLV1Images has set EventIcons, so the items
         ' being listed are not read and replaced at the same time.
-        Event1.WaitOne()
+        EventIcons.WaitOne()
         Dim Cnt As Integer = lstCSI.Count
         If Cnt > 0 Then
             Dim FileLi As New FileListItemComparer(Me.lv1.sortColumn, Me.lv1.Sorting)
@@ -793,7 +793,7 @@ Public Class ANSIViewer
 
     End Sub
     ''' <summary>
-    ''' Event1 is reset before the icon thread starts and set again by ExecDoLoadLv once every item
+    ''' EventIcons is reset before the icon thread starts and set again by ExecDoLoadLv once every item
     ''' has an icon index.
     ''' </summary>
     Friend Sub LoadLV1Images()
@@ -801,7 +801,7 @@ Public Class ANSIViewer
         Dim LoadThreadStart As New System.Threading.ThreadStart(AddressOf DoLoadLv)
         LoadThread = New System.Threading.Thread(LoadThreadStart)
         LoadThread.TrySetApartmentState(System.Threading.ApartmentState.STA)
-        Event1.Reset()
+        EventIcons.Reset()
 
         LoadThread.Start()
     End Sub
@@ -817,7 +817,7 @@ Public Class ANSIViewer
         For Each li As ListViewItem In lv1.Items
             li.ImageIndex = SystemImageListManager.GetIconIndex(li.Tag, False, False)
         Next
-        Event1.Set()
+        EventIcons.Set()
     End Sub
 
     Public Sub navclick(ByVal sender As Object, ByVal e As EventArgs)
@@ -879,8 +879,8 @@ Public Class ANSIViewer
                     System.Threading.Thread.Sleep(10)
                     Application.DoEvents()
                 Loop
-                If Not newTimer Is Nothing Then
-                    newTimer.Change(-1, 300)
+                If Not FrameTimer Is Nothing Then
+                    FrameTimer.Change(-1, 300)
                 End If
                 ' Drains frames left from the previous file, so the frame timer cannot show a
                 ' stale picture after the next file starts.
@@ -937,7 +937,7 @@ Public Class ANSIViewer
         ' With clearCanvas set, the direct tick below sends a Nothing image to the picture box,
         ' which blanks it even though the frame queue is empty.
         clearCanvas = True
-        newTimer_Tick(Nothing)
+        FrameTimer_Tick(Nothing)
 
     End Sub
     Public Sub lv1_selch(ByVal sender As Object, ByVal e As EventArgs)
@@ -1290,7 +1290,7 @@ Public Class ANSIViewer
                                     AddHandler CType(oAns, FileTypeANS).FrameCreated, AddressOf FrameUpd
                                     AddHandler CType(oAns, FileTypeANS).LoadFinished, AddressOf LoadFinished
                                     CurrentFrame = Nothing
-                                    newTimer = New Threading.Timer(newTimerCallBack, Nothing, 100, CInt(Math.Round(1000 / FPS, 0)))
+                                    FrameTimer = New Threading.Timer(FrameTimerCallBack, Nothing, 100, CInt(Math.Round(1000 / FPS, 0)))
                                 End If
                             End If
                         End If
@@ -1559,7 +1559,7 @@ Public Class ANSIViewer
             If Not frame Is Nothing Then
                 FramesQueue.Enqueue(frame)
                 ' Back-pressure: once more than iAnsiFramesBufferSize frames wait, the loader is
-                ' paused. newTimer_Tick resumes it when the queue drops below that size again.
+                ' paused. FrameTimer_Tick resumes it when the queue drops below that size again.
                 If FramesQueue.Count > iAnsiFramesBufferSize Then
                     CType(oAns, FileTypeANS).Pause = True
                 End If
@@ -1572,7 +1572,7 @@ Public Class ANSIViewer
     ''' the picture update goes through FireAsync. ResetCanvas also calls it directly to clear the
     ''' view.
     ''' </summary>
-    Private Sub newTimer_Tick(state As Object)
+    Private Sub FrameTimer_Tick(state As Object)
         If FramesQueue.Count > 0 Then
 
             ' The loop repeats until a dequeue succeeds. Count was checked just before, so at
