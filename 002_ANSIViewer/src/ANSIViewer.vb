@@ -53,7 +53,7 @@ Public Class ANSIViewer
     Private mmGetBitmap As System.Reflection.MethodInfo
     Private oParams() As Object
     Private WithEvents oAns As Object
-    Dim testTime As Date
+    Dim EmptyDate As Date
     Private WithEvents oTDFList As TDFList
     Private oThread As Threading.Thread
     Public ReadOnly Property Target As ComponentModel.ISynchronizeInvoke
@@ -711,7 +711,7 @@ Public Class ANSIViewer
                     End If
                     If i.IsDisk Then
                         .SubItems.Add("")
-                    ElseIf i.LastWriteTime = testTime Then
+                    ElseIf i.LastWriteTime = EmptyDate Then
                         .SubItems.Add("")
                     Else
                         .SubItems.Add(i.LastWriteTime.ToString("u"))
@@ -946,29 +946,29 @@ Public Class ANSIViewer
 
     End Sub
     Public Sub lv1_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-        Dim li As CShItem = lv1.SelectedItems(0).Tag
+        Dim csi As CShItem = lv1.SelectedItems(0).Tag
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            SelectionChange(li)
+            SelectionChange(csi)
         End If
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            If (li.IsDisk Or li.IsFolder Or li.IsFileSystem) Then
+            If (csi.IsDisk Or csi.IsFolder Or csi.IsFileSystem) Then
 
             End If
         End If
     End Sub
     Friend Sub lv1_DoubleClick(ByVal sender As Object, ByVal e As EventArgs)
-        Dim li As CShItem = lv1.SelectedItems(0).Tag
+        Dim csi As CShItem = lv1.SelectedItems(0).Tag
         ' Folders open in the tree. Other items open with their shell association, and a failure
         ' to start is ignored.
-        If li.IsFolder Then
+        If csi.IsFolder Then
             Me.Cursor = Cursors.WaitCursor
-            ExpTree1.ExpandANode(li)
+            ExpTree1.ExpandANode(csi)
 
-            oSettings.sLastBrowsedFolder = li.Path
+            oSettings.sLastBrowsedFolder = csi.Path
         Else
             Try
-                sCurrFile = li.Path
-                Process.Start(li.Path)
+                sCurrFile = csi.Path
+                Process.Start(csi.Path)
             Catch ex As Exception
             End Try
         End If
@@ -1261,8 +1261,8 @@ Public Class ANSIViewer
                                     ' mark.
                                     Dim x(abImage.Length - 4) As Byte
                                     Array.ConstrainedCopy(abImage, 3, x, 0, abImage.Length - 3)
-                                    Dim utf16 As New System.Text.UTF8Encoding()
-                                    sUtf = utf16.GetString(x)
+                                    Dim utf8 As New System.Text.UTF8Encoding()
+                                    sUtf = utf8.GetString(x)
                                     abImage = enc.GetBytes(sUtf)
                                 End If
                                 ' Chr gives each byte the character that Asc in StringToImage turns back into it.
@@ -1469,13 +1469,13 @@ Public Class ANSIViewer
                         oTDFLIstFile.ShowErrorMessages = False
                         AddHandler oTDFLIstFile.ReadError, AddressOf TDFReadError
                         Dim lstTDF As List(Of TDFFont) = oTDFLIstFile.TDFList
-                        Dim AfCount As AnsiFonts = oTDFLIstFile.ImportTDF("")
+                        Dim lstAnsiFonts As AnsiFonts = oTDFLIstFile.ImportTDF("")
 
                         ' A font file that yields no fonts shows the error image instead of an
                         ' empty list.
-                        If AfCount.Count > 0 Then
-                            Dim delVideo As New delTDFListCreate(AddressOf TDFListCreate)
-                            Me.FireAsync(delVideo, oTDFLIstFile)
+                        If lstAnsiFonts.Count > 0 Then
+                            Dim delTDFList As New delTDFListCreate(AddressOf TDFListCreate)
+                            Me.FireAsync(delTDFList, oTDFLIstFile)
                         Else
                             Me.FireAsync(update, My.Resources.ErrorLoadingFile, False)
                         End If
