@@ -69,12 +69,12 @@ Public Class FileTypeWC2
         Dim Params() As String
         Dim ParamState As Integer = 0
         Dim Loc As Integer
-        Dim Be As Boolean
+        Dim bPrint As Boolean
         Dim bp As Boolean
 
         Dim Ch As Integer
         Dim tmp As String
-        Dim sPrivCode As String = ""
+        Dim sSauceID As String = ""
 
         ForeColor = 7
         BackColor = 0
@@ -96,7 +96,7 @@ Public Class FileTypeWC2
                 iLoop = 1
 
                 While iLoop <= UBound(aAnsi)
-                    Be = True
+                    bPrint = True
                     Ch = aAnsi(iLoop)
 
                     Select Case ParamState
@@ -104,7 +104,7 @@ Public Class FileTypeWC2
                             ' ESC opens a sequence and is not printed.
                             If Ch = 27 Then
                                 ParamState = 1
-                                Be = False
+                                bPrint = False
                             End If
                             ' A SAUCE tag is accepted after an end-of-file byte (26), where the
                             ' next five bytes must read "SAUCE", or at an "S" byte, where the five
@@ -112,12 +112,12 @@ Public Class FileTypeWC2
                             ' remain, counting from the "S".
                             If Ch = 26 Or Ch = &H53 Then
                                 If UBound(aAnsi) >= iLoop + 128 - CInt(IIf(Ch = &H53, 1, 0)) Then
-                                    sPrivCode = ""
+                                    sSauceID = ""
                                     For i = 1 - CInt(IIf(Ch = &H53, 1, 0)) To 5 - CInt(IIf(Ch = &H53, 1, 0))
-                                        sPrivCode += Chr(aAnsi(iLoop + i))
+                                        sSauceID += Chr(aAnsi(iLoop + i))
                                     Next
-                                    If sPrivCode = "SAUCE" Then
-                                        Be = False
+                                    If sSauceID = "SAUCE" Then
+                                        bPrint = False
                                         oRet = New SauceMeta()
                                         ' Moves iLoop onto the "S": one step after byte 26, no
                                         ' step when already on "S". GetFromByteArray returns the
@@ -133,12 +133,12 @@ Public Class FileTypeWC2
                         Case 1
                             If Ch = Asc("[") Then
                                 ParamState = 2
-                                Be = False
+                                bPrint = False
                             Else
                                 If SetChar(Chr(27)) = False Then
                                     iLoop = UBound(aAnsi) + 1
                                 Else
-                                    Be = True
+                                    bPrint = True
                                     ParamState = 0
                                 End If
                             End If
@@ -167,7 +167,7 @@ Public Class FileTypeWC2
 
                                     If Ch = 27 Then
                                         ParamState = 1
-                                        Be = False
+                                        bPrint = False
                                     End If
                                 End While
                             End If
@@ -221,12 +221,12 @@ Public Class FileTypeWC2
                                     End If
                                 End If
 
-                                Be = False
+                                bPrint = False
                                 ParamState = 0
                             End If
                     End Select
 
-                    If Be And ParamState = 0 Then
+                    If bPrint And ParamState = 0 Then
                         Select Case Ch
                             ' Line feed moves down a row, adding rows when needed, and returns to
                             ' MinX. Carriage return and byte 26 print nothing.
