@@ -215,7 +215,7 @@ Module MediaFiles
         Dim iCurrX As Integer = 0
         Dim w As Integer
 
-        Dim Chr As AnsiFontCharacter = Nothing
+        Dim CurrChar As AnsiFontCharacter = Nothing
         ' Initialize.
         icurrElem = 0
         icntElem = 0
@@ -231,21 +231,21 @@ Module MediaFiles
         For w = icurrElem To icntElem
             bValid = Fnt.Characters(w).Defined
             If bValid Then
-                Chr = Fnt.Characters(w)
+                CurrChar = Fnt.Characters(w)
 
                 ' The first character on a line sets its starting height.
-                If ich = 0 Then ich = Chr.MaxHeight
+                If ich = 0 Then ich = CurrChar.MaxHeight
 
 
-                If (iCurrX + SelCharWidth + (Chr.MaxWidth * SelCharWidth) + (Fnt.LetterSpacing * SelCharWidth) > iw - SelCharWidth) Then
+                If (iCurrX + SelCharWidth + (CurrChar.MaxWidth * SelCharWidth) + (Fnt.LetterSpacing * SelCharWidth) > iw - SelCharWidth) Then
 
                     ich2 = ich2 + ((ich + 1) * SelCharHeight)
                     icw = icw + (ich + 1)
                     iCurrX = 0
                     ich = 0
                 End If
-                If ich < Chr.MaxHeight Then ich = Chr.MaxHeight
-                iCurrX = iCurrX + (SelCharWidth + (Chr.MaxWidth * SelCharWidth) + (Fnt.LetterSpacing * SelCharWidth))
+                If ich < CurrChar.MaxHeight Then ich = CurrChar.MaxHeight
+                iCurrX = iCurrX + (SelCharWidth + (CurrChar.MaxWidth * SelCharWidth) + (Fnt.LetterSpacing * SelCharWidth))
             End If
         Next
 
@@ -265,15 +265,15 @@ Module MediaFiles
         For i = 0 To charlist.Length - 1
             ' Characters is indexed from code 33: '!' (33) is index 0 and '~' (126) is index 93. A
             ' byte below 33 has no slot.
-            Dim chr As AnsiFontCharacter = fnt.Characters(charlist(i) - (32 + 1))
-            If chr.Defined Then
+            Dim CurrChar As AnsiFontCharacter = fnt.Characters(charlist(i) - (32 + 1))
+            If CurrChar.Defined Then
                 If ImageWidth > 0 Then
                     ' Spacing goes only between defined characters, never before the first.
                     ImageWidth += (fnt.LetterSpacing * FntMgr.CurrFont.Width)
                 End If
-                ImageWidth += (chr.MaxWidth * FntMgr.CurrFont.Width)
-                If (chr.MaxHeight * FntMgr.CurrFont.Height) > ImageHeight Then
-                    ImageHeight = chr.MaxHeight * FntMgr.CurrFont.Height
+                ImageWidth += (CurrChar.MaxWidth * FntMgr.CurrFont.Width)
+                If (CurrChar.MaxHeight * FntMgr.CurrFont.Height) > ImageHeight Then
+                    ImageHeight = CurrChar.MaxHeight * FntMgr.CurrFont.Height
                 End If
             End If
         Next
@@ -301,21 +301,21 @@ Module MediaFiles
         Try
 
             Dim imgSize As Size = DetermineImageSize(fnt, charlist)
-            Dim dim2 As Size = PixelSizeToCharSize(imgSize)
+            Dim charSize As Size = PixelSizeToCharSize(imgSize)
             Dim inFC As Byte = 7
             Dim inBC As Byte = 0
 
             ' No defined character gives width 0 and a Nothing result.
-            If dim2.Width > 0 Then
+            If charSize.Width > 0 Then
 
-                Dim myScreen2 As New ArrayList(dim2.Height)
+                Dim myScreen2 As New ArrayList(charSize.Height)
                 Dim sc() As ScreenChar
                 Dim i As Integer
-                For i = 0 To dim2.Height - 1
-                    sc = New ScreenChar(dim2.Width - 1) {}
+                For i = 0 To charSize.Height - 1
+                    sc = New ScreenChar(charSize.Width - 1) {}
                     myScreen2.Add(sc)
                     Dim j As Integer
-                    For j = 0 To dim2.Width - 1
+                    For j = 0 To charSize.Width - 1
                         myScreen2(i)(j) = New ScreenChar()
                     Next
                 Next
