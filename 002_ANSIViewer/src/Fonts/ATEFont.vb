@@ -549,9 +549,9 @@ Public Class ATEFont
         Dim y As Integer
         Dim Render As Integer = 0
         Dim bNewLineOut As Boolean = False
-        Dim cBak As Integer = 0
+        Dim CurBold As Integer = 0
         Dim fFore As Integer
-        Dim bkBack As Integer
+        Dim NewBold As Integer
         Dim iLastPos As Long = 0
 
         xValue = scr(0).length
@@ -599,15 +599,15 @@ Public Class ATEFont
                 Else
                     NewAttr = scr(y)(x).Blink
                     fFore = scr(y)(x).ForeColor
-                    bkBack = 0
+                    NewBold = 0
                     If fFore > 7 Then
                         fFore = fFore - 8
-                        bkBack = 8
+                        NewBold = 8
                     End If
                     If fFore <> CurFore Then
                         iSkipSpaces = iSkipSpaces + 2
                     End If
-                    If bkBack <> cBak Then
+                    If NewBold <> CurBold Then
                         iSkipSpaces = iSkipSpaces + 4
                     End If
 
@@ -621,9 +621,9 @@ Public Class ATEFont
                     CurFore = scr(y)(x).ForeColor
                     If CurFore > 7 Then
                         CurFore = CurFore - 8
-                        cBak = 8
+                        CurBold = 8
                     Else
-                        cBak = 0
+                        CurBold = 0
                     End If
 
                     CurBack = scr(y)(x).BackColor
@@ -635,7 +635,7 @@ Public Class ATEFont
                         bOutBytePos = bOutBytePos + 1
                         Art(bOutBytePos) = 91
                         bOutBytePos = bOutBytePos + 1
-                        Art(bOutBytePos) = IIf(cBak <> 0, 49, 48)
+                        Art(bOutBytePos) = IIf(CurBold <> 0, 49, 48)
                         bOutBytePos = bOutBytePos + 1
                         Art(bOutBytePos) = 59
                         bOutBytePos = bOutBytePos + 1
@@ -675,7 +675,7 @@ Public Class ATEFont
                         bOutBytePos = bOutBytePos + 1
                         Art(bOutBytePos) = 91
                         bOutBytePos = bOutBytePos + 1
-                        Art(bOutBytePos) = IIf(cBak <> 0, 49, 48)
+                        Art(bOutBytePos) = IIf(CurBold <> 0, 49, 48)
                         bOutBytePos = bOutBytePos + 1
                         Art(bOutBytePos) = 59
                         bOutBytePos = bOutBytePos + 1
