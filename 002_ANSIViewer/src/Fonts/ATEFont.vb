@@ -821,9 +821,9 @@ Public Class ATEFont
         If ChunkData.AFNT.MAIN.UPPEREQLOWER = 1 Then
             'Convert the ImageChars to the Same Case (Uppercase/Lowercase)
             Select Case ChunkData.AFNT.MAIN.ALLCASE
-                Case 1 'Uppercase
+                Case eLetterCase.UpperCase
                     ImageChars = {AscW("A"), AscW("B"), AscW("C"), AscW("X"), AscW("Y"), AscW("Z"), AscW("1"), AscW("2"), AscW("3"), AscW("!"), AscW("?"), AscW("\")}
-                Case 2 'lowercase
+                Case eLetterCase.LowerCase
                     ImageChars = {AscW("a"), AscW("b"), AscW("c"), AscW("x"), AscW("y"), AscW("z"), AscW("1"), AscW("2"), AscW("3"), AscW("!"), AscW("?"), AscW("\")}
             End Select
 
@@ -1406,7 +1406,7 @@ Public Class ATEFont
             'Set Defaults
             _MAIN = New AFNT_MAIN
             _MAIN.FILLER = StrDup(13, Chr(0))
-            _MAIN.FONTTYPE = 1
+            _MAIN.FONTTYPE = eAnsiFontTypes.AnsiFont
             _MAIN.ID = Guid.NewGuid.ToString("N")
             _MAIN.NAME = Space(25)
             _MAIN.CREATEDBY = Space(35)
@@ -1419,7 +1419,7 @@ Public Class ATEFont
             _MAIN.BASELINEHEIGHT = 5
             _MAIN.ALLOWOVERLAP = 0
             _MAIN.UPPEREQLOWER = 0
-            _MAIN.ALLCASE = 0
+            _MAIN.ALLCASE = eLetterCase.NotApplicable
 
 
             For i As Integer = 0 To _CHARS.Length - 1
@@ -1511,13 +1511,13 @@ Public Class ATEFont
         Public DATECREATED As String = DateToStrDate(Now())
         <VBFixedString(15)>
         Public LASTCHANGED As String = DateToStrDate(Now())
-        Public FONTTYPE As Byte = 1
+        Public FONTTYPE As Byte = eAnsiFontTypes.AnsiFont
         Public EMPTYLINEHEIGHT As Byte = 1
         Public LETTERSPACING As Byte = 1
         Public LINESPACING As Byte = 1
         Public SPACEWIDTH As Byte = 3
         Public BASELINEHEIGHT As Byte = 5
-        Public ALLCASE As Byte = 0
+        Public ALLCASE As Byte = eLetterCase.NotApplicable
         Public ALLOWOVERLAP As Byte = 0
         Public UPPEREQLOWER As Byte = 0
         <VBFixedString(13)>
