@@ -63,14 +63,14 @@ Public Class Screen
     End Sub
 
     Public Sub AddNewLine()
-        Dim comp(_Columns - 1) As ScreenChar
+        Dim newRow(_Columns - 1) As ScreenChar
         Dim i As Integer
         For i = 0 To _Columns - 1
-            comp(i) = New ScreenChar
+            newRow(i) = New ScreenChar
         Next
         ' Grows capacity by one at most; callers adding many rows should set Rows instead.
         If MyBase.Count = MyBase.Capacity Then MyBase.Capacity += 1
-        Add(comp)
+        Add(newRow)
     End Sub
 
     Public Overrides Sub Clear()
