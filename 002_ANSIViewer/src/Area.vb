@@ -106,8 +106,7 @@ Public Class Area
         If _Y1 > _Y2 Then
             Y = _Y2
         End If
-        Dim result As New Rectangle(X, Y, Width, Height)
-        Return result
+        Return New Rectangle(X, Y, Width, Height)
     End Function
 #End Region
 

@@ -467,8 +467,7 @@ Public Class FileTypeXBIN
 	Function BytesToHead(ByVal bte() As Byte) As XBINHead
 		'convert a head from bytes
 
-		Dim xbin As New XBINHead(bte)
-		Return xbin
+		Return New XBINHead(bte)
 
 	End Function
 

@@ -937,8 +937,7 @@ Public Class ATEFont
         Return ret
     End Operator
     Public Shared Widening Operator CType(ByVal f As ATEFont) As TDFFont
-        Dim ret As New TDFFont(CType(f, AnsiFont))
-        Return ret
+        Return New TDFFont(CType(f, AnsiFont))
     End Operator
     Public Shared Narrowing Operator CType(ByVal f As AnsiFont) As ATEFont
         Return New ATEFont(f)
