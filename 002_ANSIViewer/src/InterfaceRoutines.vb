@@ -15,17 +15,17 @@ Public Module InterfaceRoutines
     End Function
 
     Public Function hasProperty(ByVal PropertyName As String, ByVal obj As Windows.Forms.Control, Optional ByVal FullTypeName As String = "") As Boolean
-        Dim objectType As System.Reflection.PropertyInfo = Nothing
+        Dim propInfo As System.Reflection.PropertyInfo = Nothing
 
         ' then make sure input parameters make sense
         If obj Is Nothing Then
             Return False
         End If
         ' Only public instance properties are found here. True needs both a getter and a setter.
-        objectType = obj.GetType.GetProperty(PropertyName)
-        If Not objectType Is Nothing Then
+        propInfo = obj.GetType.GetProperty(PropertyName)
+        If Not propInfo Is Nothing Then
             ' a property can be Read-Only, Write-Only or both, test that here:
-            If objectType.CanRead And objectType.CanWrite Then
+            If propInfo.CanRead And propInfo.CanWrite Then
                 Return True
             Else
                 Return False
@@ -236,8 +236,8 @@ Public Module InterfaceRoutines
         ' Points are "x;y" pairs separated by "|". Each pair needs both values or the parse
         ' throws.
         If s = "" Or s Is Nothing Then Return Nothing
-        Dim obja() As String = Split(s, "|")
-        Dim arrd() As String
+        Dim sPairs() As String = Split(s, "|")
+        Dim sXY() As String
         Dim GraphPath As Drawing2D.GraphicsPath
         Dim lastPt, midPt, firstPt As PointF
         Dim lstPt As New List(Of PointF)
@@ -248,9 +248,9 @@ Public Module InterfaceRoutines
         ' look for pipes to separate point pairs, then for X and Y seperator ";"
 
         GraphPath = New Drawing2D.GraphicsPath
-        For i = 0 To obja.Length - 1
-            arrd = Split(obja(i), ";")
-            lstPt.Add(New PointF(CType(arrd(0), Single), CType(arrd(1), Single)))
+        For i = 0 To sPairs.Length - 1
+            sXY = Split(sPairs(i), ";")
+            lstPt.Add(New PointF(CType(sXY(0), Single), CType(sXY(1), Single)))
         Next
 
         lastPt = New PointF(0, 0)
