@@ -311,7 +311,7 @@ Public Module InterfaceRoutines
                 oPen.Dispose()
             Finally
                 If oPen IsNot Nothing Then
-                    DirectCast(oPen, IDisposable).Dispose()
+                    oPen.Dispose()
                 End If
                 oBrush.Dispose()
                 GraphPath.Dispose()
