@@ -246,9 +246,9 @@ Namespace Fonts
             Dim tmpB() As Byte
             ReDim tmpByte(buffSize - 1)
 
-            For maxH As Integer = 0 To Me.MaxHeight - 1
-                For maxW As Integer = 0 To Me.MaxWidth - 1
-                    tmpB = CType(Me.CharData(maxH)(maxW), ScreenChar).toBytes
+            For iRow As Integer = 0 To Me.MaxHeight - 1
+                For iCol As Integer = 0 To Me.MaxWidth - 1
+                    tmpB = CType(Me.CharData(iRow)(iCol), ScreenChar).toBytes
                     For tmpidx = 0 To 7
                         tmpByte(bytidx) = tmpB(tmpidx)
                         bytidx += 1
@@ -272,16 +272,16 @@ Namespace Fonts
             Dim tmpB() As Byte
             ReDim tmpByte(buffSize - 1)
 
-            For maxW As Integer = 0 To Me.MaxWidth - 1
+            For iCol As Integer = 0 To Me.MaxWidth - 1
 
-                tmpB = _VSmushPoints(maxW).toBytes
+                tmpB = _VSmushPoints(iCol).toBytes
                 For tmpidx = 0 To 7
                     tmpByte(bytidx) = tmpB(tmpidx)
                     bytidx += 1
                 Next
             Next
-            For maxH As Integer = 0 To Me.MaxHeight - 1
-                tmpB = _HSmushPoints(maxH).toBytes
+            For iRow As Integer = 0 To Me.MaxHeight - 1
+                tmpB = _HSmushPoints(iRow).toBytes
                 For tmpidx = 0 To 7
                     tmpByte(bytidx) = tmpB(tmpidx)
                     bytidx += 1
