@@ -209,7 +209,7 @@ Public Class FileTypeXBIN
 			Dim bte As Byte = 32 'char for screen
 			Dim attDef As Byte = 0 'att for screen
 
-			Dim ii As Integer = 0
+			Dim iBlink As Integer = 0
 
 
 			Dim att As CharAttribute = Nothing
@@ -244,15 +244,15 @@ Public Class FileTypeXBIN
 								'set temp fcol, bcol and blink
 								ccDef = att.ForeColor
 								attDef = att.BackColor
-								ii = 0
+								iBlink = 0
 								'is blink mode disabled and backcol > 7 then set bcol = bcol -8 and use bright
 								If attDef > 7 And bNonBlink Then
 									attDef = attDef - 8
-									ii = 5
+									iBlink = 5
 								End If
 
 								'set values
-								Screen(iPosY)(iPosX) = New ScreenChar(bte, ccDef, attDef, IIf(ii = 5, True, False), False)
+								Screen(iPosY)(iPosX) = New ScreenChar(bte, ccDef, attDef, IIf(iBlink = 5, True, False), False)
 
 								iPosX += 1
 								'end of line reached, carriage return and check EOI
@@ -273,11 +273,11 @@ Public Class FileTypeXBIN
 							'set temp fcol, bcol and blink
 							ccDef = att.ForeColor
 							attDef = att.BackColor
-							ii = 0
+							iBlink = 0
 							'is blink mode disabled and backcol > 7 then set bcol = bcol -8 and use bright
 							If attDef > 7 And bNonBlink Then
 								attDef = attDef - 8
-								ii = 5
+								iBlink = 5
 							End If
 
 							For i As Integer = 1 To cInfo.Repeat
@@ -288,7 +288,7 @@ Public Class FileTypeXBIN
 								iOffset += 1
 
 								'set values
-								Screen(iPosY)(iPosX) = New ScreenChar(bte, ccDef, attDef, IIf(ii = 5, True, False), False)
+								Screen(iPosY)(iPosX) = New ScreenChar(bte, ccDef, attDef, IIf(iBlink = 5, True, False), False)
 
 								iPosX += 1
 								'end of line reached, carriage return and check EOI
@@ -315,13 +315,13 @@ Public Class FileTypeXBIN
 								'set temp fcol, bcol and blink
 								ccDef = att.ForeColor
 								attDef = att.BackColor
-								ii = 0
+								iBlink = 0
 								'is blink mode disabled and backcol > 7 then set bcol = bcol -8 and use bright
 								If attDef > 7 And bNonBlink Then
 									attDef = attDef - 8
-									ii = 5
+									iBlink = 5
 								End If
-								Screen(iPosY)(iPosX) = New ScreenChar(bte, ccDef, attDef, IIf(ii = 5, True, False), False)
+								Screen(iPosY)(iPosX) = New ScreenChar(bte, ccDef, attDef, IIf(iBlink = 5, True, False), False)
 
 								iPosX += 1
 								'end of line reached, carriage return and check EOI
@@ -348,17 +348,17 @@ Public Class FileTypeXBIN
 							'set temp fcol, bcol and blink
 							ccDef = att.ForeColor
 							attDef = att.BackColor
-							ii = 0
+							iBlink = 0
 							'is blink mode disabled and backcol > 7 then set bcol = bcol -8 and use bright
 							If attDef > 7 And bNonBlink Then
 								attDef = attDef - 8
-								ii = 5
+								iBlink = 5
 							End If
 
 							For i As Integer = 1 To cInfo.Repeat
 
 								'set values
-								Screen(iPosY)(iPosX) = New ScreenChar(bte, ccDef, attDef, IIf(ii = 5, True, False), False)
+								Screen(iPosY)(iPosX) = New ScreenChar(bte, ccDef, attDef, IIf(iBlink = 5, True, False), False)
 
 								iPosX += 1
 								'end of line reached, carriage return and check EOI
@@ -386,13 +386,13 @@ Public Class FileTypeXBIN
 					'set temp fcol, bcol and blink
 					ccDef = att.ForeColor
 					attDef = att.BackColor
-					ii = 0
+					iBlink = 0
 					'is blink mode disabled and backcol > 7 then set bcol = bcol -8 and use bright
 					If attDef > 7 And bNonBlink Then
 						attDef = attDef - 8
-						ii = 5
+						iBlink = 5
 					End If
-					Screen(iPosY)(iPosX) = New ScreenChar(bte, ccDef, attDef, IIf(ii = 5, True, False), False)
+					Screen(iPosY)(iPosX) = New ScreenChar(bte, ccDef, attDef, IIf(iBlink = 5, True, False), False)
 
 					iPosX += 1
 					'end of line reached, carriage return and check EOI
