@@ -184,7 +184,7 @@ Public Class FigletFont
                         End If
                         AnsiFont.Characters(j - 33).Defined = hasdata
                         AnsiFont.Characters(j - 33).MaxHeight = charheight
-                        AnsiFont.Characters(j - 33).MaxWidth = CInt(charwidth)
+                        AnsiFont.Characters(j - 33).MaxWidth = charwidth
                     End If
                 Next
                 ' Runs once, after every glyph is stored, and only when the header was recognised.
