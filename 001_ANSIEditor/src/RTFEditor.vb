@@ -17,7 +17,7 @@ Partial Public Class RTFEditor
     Public UndoStack As New Collection
     Public RedoStack As New Collection
     ''' <summary>
-    ''' False until Form1_Load, so the text set while the form is built is not recorded.
+    ''' False until RTFEditor_Load, so the text set while the form is built is not recorded.
     ''' </summary>
     Public trapUndo As Boolean
 
@@ -138,11 +138,11 @@ Partial Public Class RTFEditor
     End Sub
 
 #Region "Form resize functions"
-    Private Sub Form1_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub RTFEditor_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         'sent when the user resizes the form
         ResizeRichText()
     End Sub
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub RTFEditor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Text = "untitled.rtf"
         rt.Top = 25
         rt.Left = 5
@@ -280,7 +280,7 @@ Partial Public Class RTFEditor
 #End Region
 #Region "Bold etc functions"
 
-    Private Sub RichTextBox1_TextChanged(sender As Object, e As EventArgs) Handles rt.TextChanged
+    Private Sub rt_TextChanged(sender As Object, e As EventArgs) Handles rt.TextChanged
         Changed = True
     End Sub
 

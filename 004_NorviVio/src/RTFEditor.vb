@@ -5,12 +5,12 @@ Public Class RTFEditor
         Me.Close()
     End Sub
 
-    Private Sub Form1_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub RTFEditor_Resize(sender As Object, e As EventArgs) Handles Me.Resize
 
         ResizeRichText()
     End Sub
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub RTFEditor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Text = "untitled.rtf"
         ResizeRichText()
     End Sub
@@ -112,7 +112,7 @@ Public Class RTFEditor
         End If
     End Sub
 
-    Private Sub RichTextBox1_TextChanged(sender As Object, e As EventArgs) Handles rt.TextChanged
+    Private Sub rt_TextChanged(sender As Object, e As EventArgs) Handles rt.TextChanged
         Changed = True
     End Sub
 
