@@ -50,7 +50,7 @@ Partial Public Class ANSIViewer
         ' A form on an X server without a window manager is never activated; me_Activate runs once.
         AddHandler Shown, AddressOf me_Activate
         AddHandler FormClosing, AddressOf me_FormClosing
-        AddHandler VisibleChanged, AddressOf Form1_VisibleChanged
+        AddHandler VisibleChanged, AddressOf ANSIViewer_VisibleChanged
         AddHandler lv1.HandleCreated, AddressOf lv1_HandleCreated
         AddHandler lv1.ColumnClick, AddressOf ColumnClick
         AddHandler mnuRefreshTree.Click, AddressOf mnuRefreshTree_Click

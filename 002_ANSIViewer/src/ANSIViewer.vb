@@ -136,7 +136,7 @@ Public Class ANSIViewer
         SystemImageListManager.SetListViewImageList(Me.lv1, True, False)
     End Sub
 
-    Private Sub Form1_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ANSIViewer_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         SystemImageListManager.SetListViewImageList(Me.lv1, False, False)
         SystemImageListManager.SetListViewImageList(Me.lv1, True, False)
     End Sub

@@ -727,10 +727,10 @@ Public Class MediaControl
 #Region "Private Methods"
 
     ''' <summary>
-    ''' Despite its name, this runs when the control is disposed. It closes the media so nothing
+    ''' Runs when the control is disposed. It closes the media so nothing
     ''' keeps playing afterwards.
     ''' </summary>
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    Private Sub MediaControl_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         If m_UseMCI Then
             Try
                 mMediaControl.mediaCloseAll()
