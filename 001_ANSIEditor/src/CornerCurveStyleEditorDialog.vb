@@ -128,7 +128,7 @@ Partial Public Class SpecialButton
             Dim br As LinearGradientBrush = New LinearGradientBrush(rc, BackColor, BackColor, LinearGradientMode)
             e.Graphics.FillRectangle(br, rc)
             e.Graphics.DrawRectangle(New Pen(Color.Black, 1), rc)
-            e.Graphics.Dispose()
+            br.Dispose()
 
         End Sub
 

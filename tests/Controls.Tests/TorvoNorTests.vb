@@ -62,6 +62,16 @@ Public Class SpecialButtonTests
     End Sub
 
     <Fact>
+    Public Sub CornerCurveDialogPaintLeavesTheGraphicsToItsOwner()
+        Dim t As Type = GetType(SpecialButton).GetNestedType("CornerCurveStyleEditorDialog", Reflection.BindingFlags.NonPublic)
+        Using dlg = CType(Activator.CreateInstance(t, True), Form), bmp As New Bitmap(dlg.Width, dlg.Height), g = Graphics.FromImage(bmp)
+            Raise(dlg, "OnPaint", New PaintEventArgs(g, dlg.ClientRectangle))
+            g.FillRectangle(Brushes.Red, 0, 0, 2, 2)
+            Assert.Equal(Color.Black.ToArgb(), bmp.GetPixel(dlg.ClientSize.Width - 1, 5).ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ImageListImageIsDrawnWhereImageAlignPutsIt()
         Dim red As New Bitmap(10, 10)
         Using g = Graphics.FromImage(red) : g.Clear(Color.Red) : End Using
