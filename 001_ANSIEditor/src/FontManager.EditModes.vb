@@ -42,6 +42,8 @@ Partial Public Class FontManager
                 ' without asking.
                 oSettings.FontsBackupLocation = SaveFileDialog3.FileName
                 oSettings.Save()
+            Else
+                Exit Sub
             End If
         End If
 

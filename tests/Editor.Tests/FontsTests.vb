@@ -284,6 +284,23 @@ Public Class FontsTests
     End Sub
 
     <Fact>
+    Public Sub FontManager_ACancelledBackupDialogMakesNoBackup()
+        If EditorHome.Window Is Nothing Then EditorHome.NewWindow()
+        oSettings.FontsCollectionPath = sDir
+        oSettings.FontsBackupLocation = ""
+        Dim shown As New List(Of String)
+        Dim fm As New FontManager
+        fm.Show()
+        Dim files = CType(CType(fm.Controls.Find("topMenu", True)(0), ToolStrip).Items("mnuFiles"), ToolStripDropDownItem)
+        EditorHome.AnswerDialogs(Sub(f)
+                                     shown.Add(f.Text)
+                                     f.DialogResult = DialogResult.Cancel
+                                 End Sub, Sub() files.DropDownItems("mnuBackup").PerformClick())
+        fm.Close()
+        Assert.Equal({"Specify File Location for Fonts Collection Backup"}, shown)
+    End Sub
+
+    <Fact>
     Public Sub FIGlet_AFontIsParsedFromItsFileAndFromAZip()
         Dim lines As New List(Of String) From {"flf2a$ 2 2 6 0 1", "made for the test"}
         For c As Integer = 32 To 127
