@@ -336,17 +336,31 @@ Public Class FontsTests
     <Fact>
     Public Sub FontLists_AreSavedAndLoadedAsAftsAndAfnt()
         Dim fonts As AnsiFonts = ImportTdf(TdfFile("list.tdf", TdfFont("ONE", Glyphs), TdfFont("TWO", Glyphs))).AFNTList
+        fonts(1).PreviewImage = New Bitmap(2, 2)
         Dim sList As String = Path.Combine(sDir, "fonts.afts")
         fonts.SaveList(sList)
         Dim back As New AnsiFonts
         back.LoadList(sList)
         Assert.Equal({"ONE", "TWO"}, back.Select(Function(f) f.Name).ToArray)
+        Assert.Equal(New Size(2, 2), back(1).PreviewImage.Size)
         Assert.Equal(68, CInt(CType(back(1).Characters(AscW("A"c) - 33).CharData(1)(1), ScreenChar).DosChar))
 
         Dim sOne As String = Path.Combine(sDir, "one.afnt")
         fonts.SaveSingleItem(sOne, 0)
         Assert.Equal("ONE", New AnsiFonts().LoadSingleItem(sOne).Name)
         Assert.Null(New AnsiFonts().LoadSingleItem(sList))
+    End Sub
+
+    <Fact>
+    Public Sub FontLists_AnItemThatIsNoFontIsNotMade()
+        ' A list file whose one item is a list of strings: its type is refused, not made and cast.
+        Dim ms As New MemoryStream
+        Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+        bf.Serialize(ms, New List(Of String) From {"no font"})
+        Dim z As Byte() = RentaZa.Binary.BinFunctions.CompressByte(ms.ToArray)
+        Dim sList As String = Path.Combine(sDir, "other.afts")
+        File.WriteAllBytes(sList, Text.Encoding.ASCII.GetBytes("AFTS").Concat(BitConverter.GetBytes(z.Length).Reverse).Concat(z).ToArray)
+        Assert.Throws(Of Runtime.Serialization.SerializationException)(Sub() Call New AnsiFonts().LoadList(sList))
     End Sub
 
     <Fact>

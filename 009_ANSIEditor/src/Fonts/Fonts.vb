@@ -105,6 +105,7 @@ Namespace Fonts
                     oMemS.Position = 0
 
                     Dim formatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                    formatter.Binder = New AnsiFontBinder
                     Dim oFont As Object = formatter.Deserialize(oMemS)
                     Me.Add(CType(oFont, AnsiFont))
 
@@ -332,6 +333,7 @@ Namespace Fonts
                 oMemS.Position = 0
 
                 Dim formatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                formatter.Binder = New AnsiFontBinder
                 Dim oFont As Object = formatter.Deserialize(oMemS)
                 Me.Add(CType(oFont, AnsiFont))
 
