@@ -1221,6 +1221,7 @@ Imports System.Threading
                                                                                                 ms.Write(dcmp, 0, dcmp.Length)
                                                                                                 ms.Position = 0
                                                                                                 bf = New BinaryFormatter
+                                                                                                bf.Binder = New AnsiFontBinder
                                                                                                 Dim subfnt As Object = bf.Deserialize(ms)
                                                                                                 AddFontQueue.Enqueue(CType(subfnt, AnsiFont))
                                                                                                 Interlocked.Decrement(fontIItemProc)
