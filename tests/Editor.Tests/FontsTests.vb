@@ -227,6 +227,20 @@ Public Class FontsTests
     End Sub
 
     <Fact>
+    Public Sub ATEF_ACharacterWithNoWidthIsWrittenAndReadBack()
+        ' '!' defined 0 wide and 2 high: its chunk holds the code and its two row smush entries.
+        Dim ate As New ATEFont
+        ate.Characters(0).MAXHEIGHT = 2
+        ate(0) = New ATEFont.CHAR_CHUNK(0, 2, 33)
+        Dim sFile As String = Path.Combine(sDir, "narrow.atef")
+        ate.WriteFontFile(sFile)
+        Dim back As New ATEFont
+        Assert.True(back.ReadFontFile(sFile))
+        Assert.Equal(2, back(0).SMUSHBLOCK.Length)
+        Assert.Empty(back(0).CHARBLOCK)
+    End Sub
+
+    <Fact>
     Public Sub TheDraw_AnAnsiFontExportsToTdfThatReadsBack()
         Dim ansi As AnsiFont = ImportTdf(TdfFile("src.tdf", TdfFont("EXPORT", Glyphs))).AFNTList(0)
         Dim sFile As String = Path.Combine(sDir, "out.tdf")

@@ -904,8 +904,10 @@ Namespace Fonts
         _CHUNKSIZE = CInt(maxWidth) * maxHeight * 8 + (CInt(maxWidth) + maxHeight) * 8 + 1
         _DOSCHAR = c
 
-        ' Allocate Memory for CHARBLOCK and SMUSHBLOCK: 2 Dimensional..
-        If maxWidth <> 0 And maxHeight <> 0 Then
+        ' Allocate Memory for CHARBLOCK and SMUSHBLOCK: 2 Dimensional.. A zero width or height
+        ' still has a chunk size (the code and the other side's smush entries), so the blocks are
+        ' made then too, empty where a side is 0, as toBytes and the reader use them.
+        If _CHUNKSIZE > 0 Then
           ReDim _CHARBLOCK(CInt(maxHeight) * maxWidth - 1)
           ' One entry per column plus one per row. Both loops below only set entries to -1, so
           ' their order does not define the layout.
