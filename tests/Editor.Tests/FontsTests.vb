@@ -107,6 +107,18 @@ Public Class FontsTests
     End Sub
 
     <Fact>
+    Public Sub CodePageFonts_APictureFromALaterRowHasThatRowOnTop()
+        ' Rows 1 and 2 of three: row 1 (red back) is the top of the picture, row 2 (blue) under it.
+        Dim scr As New ScreenCharPage(1, 3)
+        scr.ScreenChar(0, 1).Update(32, 7, 4)
+        scr.ScreenChar(0, 2).Update(32, 7, 1)
+        Dim bmp As Bitmap = CType(FntMgr.ScreenToImage(scr, 1, 3), Bitmap)
+        Assert.Equal(New Size(8, 32), bmp.Size)
+        Assert.Equal(FntMgr.Colors(4).ToArgb, bmp.GetPixel(0, 0).ToArgb)
+        Assert.Equal(FntMgr.Colors(1).ToArgb, bmp.GetPixel(0, 16).ToArgb)
+    End Sub
+
+    <Fact>
     Public Sub CodePageFonts_AnUnknownCodePageIsNotFound()
         Assert.Null(FntMgr.FindFontCharSet(999))
         Assert.Empty(MainModule.oFntMgr.FinFontCharSets(System:=7))

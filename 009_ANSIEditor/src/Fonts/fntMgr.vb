@@ -471,7 +471,7 @@ Public Class FntMgr
 
                 For y As Long = yoff To numlines - 1
                     For x As Integer = 0 To scr.Width - 1
-                        Dim rec As New Rectangle(x * curFnt.Width, y * curFnt.Height, curFnt.Width, curFnt.Height)
+                        Dim rec As New Rectangle(x * curFnt.Width, (y - yoff) * curFnt.Height, curFnt.Width, curFnt.Height)
                         ' Here DosChar 0 is drawn as a hard space, not the font's own HardSpace
                         ' value. The wave hatch goes over a colour-0 fill.
                         If scr(x, y).DosChar = 0 And ShowHardSpaces Then
