@@ -76,6 +76,32 @@ Public Class RuleTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub FontFiles_ReadBackTheViewersFonts_AndRefuseOtherTypes()
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), "ViewerFonts_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(sDir)
+        Try
+            File.WriteAllBytes(Path.Combine(sDir, "font.tdf"), Files.TheDrawFont())
+            Dim fonts As Fonts.AnsiFonts = New TDFFontFile(Path.Combine(sDir, "font.tdf")) With {.ShowErrorMessages = False, .ShoWDialogMessages = False}.ImportTDF()
+            fonts(0).PreviewImage = New Bitmap(4, 2)
+            fonts.SaveSingleItem(Path.Combine(sDir, "one.afnt"), 0)
+            fonts.SaveList(Path.Combine(sDir, "all.afts"))
+            Assert.Equal("TestFont", New Fonts.AnsiFonts().LoadSingleItem(Path.Combine(sDir, "one.afnt")).Name)
+            Dim back As New Fonts.AnsiFonts
+            back.LoadList(Path.Combine(sDir, "all.afts"))
+            Assert.True(back(0).Characters(AscW("A"c) - 33).Defined)
+            Assert.Equal(New Size(4, 2), back(0).PreviewImage.Size)
+            ' A list whose entry holds another type than a font is refused as it is read.
+            Dim m As New MemoryStream
+            Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(m, New List(Of String) From {"no font"})
+            Dim packed As Byte() = RentaZa.Binary.BinFunctions.CompressByte(m.ToArray())
+            File.WriteAllBytes(Path.Combine(sDir, "other.afts"), Encoding.ASCII.GetBytes("AFTS").Concat(BitConverter.GetBytes(packed.Length).Reverse()).Concat(packed).ToArray())
+            Assert.Throws(Of Runtime.Serialization.SerializationException)(Sub() back.LoadList(Path.Combine(sDir, "other.afts")))
+        Finally
+            Directory.Delete(sDir, True)
+        End Try
+    End Sub
+
     Public Shared ReadOnly Property ColourCodes As IEnumerable(Of Object())
         Get
             Return New List(Of Object()) From {

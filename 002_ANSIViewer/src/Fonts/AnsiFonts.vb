@@ -156,7 +156,7 @@ Namespace Fonts
 
                     newStream.Write(bi, 0, bi.Length)
                     newStream.Position = 0
-                    Dim formatter As New BinaryFormatter()
+                    Dim formatter As New BinaryFormatter() With {.Binder = New AnsiFontsBinder}
                     Dim f As Object = formatter.Deserialize(newStream)
 
                     Me.Add(f)
@@ -406,7 +406,7 @@ Namespace Fonts
                 Dim newStream As New MemoryStream
                 newStream.Write(bi, 0, bi.Length)
                 newStream.Position = 0
-                Dim formatter As New BinaryFormatter()
+                Dim formatter As New BinaryFormatter() With {.Binder = New AnsiFontsBinder}
                 Dim f As Object = formatter.Deserialize(newStream)
 
                 Me.Add(f)
@@ -549,6 +549,25 @@ Namespace Fonts
             End While
             Return sFile
 
+        End Function
+    End Class
+
+    ''' <summary>
+    ''' Lets a font (AFNT) or font list (AFTS) file bind only the types such a file holds: the font
+    ''' with its glyph list, glyphs, edge points, cells and setting enums, the ArrayList of glyph
+    ''' rows and the preview pictures. Any other type stops the read with a SerializationException.
+    ''' </summary>
+    Public Class AnsiFontsBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+
+        Private Shared ReadOnly FontFileTypes As Type() = {GetType(AnsiFont), GetType(AnsiFontCharacterList), GetType(AnsiFontCharacter), GetType(SmushPoint),
+            GetType(ScreenChar), GetType(eAnsiFontTypes), GetType(eLetterCase), GetType(ArrayList), GetType(Bitmap)}
+
+        Public Overrides Function BindToType(assemblyName As String, typeName As String) As Type
+            For Each t As Type In FontFileTypes
+                If t.FullName = typeName And t.Assembly.GetName().Name = assemblyName.Split(","c)(0) Then Return t
+            Next
+            Throw New System.Runtime.Serialization.SerializationException("A font file can't hold the type " & typeName & ".")
         End Function
     End Class
 End Namespace
