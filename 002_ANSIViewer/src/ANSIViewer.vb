@@ -1570,22 +1570,24 @@ Public Class ANSIViewer
     ''' <summary>
     ''' Consumer side of the animation queue. It runs on a thread-pool timer every 1000 / FPS ms, so
     ''' the picture update goes through FireAsync. ResetCanvas also calls it directly to clear the
-    ''' view.
+    ''' view. A tick with an empty queue sends nothing, so the last frame stays on screen as it is.
     ''' </summary>
     Private Sub FrameTimer_Tick(state As Object)
+        Dim bNewFrame As Boolean = False
         If FramesQueue.Count > 0 Then
 
             ' The loop repeats until a dequeue succeeds. Count was checked just before, so at
             ' least one frame is expected.
             Do Until FramesQueue.TryDequeue(CurrentFrame) = True
             Loop
+            bNewFrame = True
             If FramesQueue.Count < iAnsiFramesBufferSize Then
                 If oAns IsNot Nothing AndAlso CType(oAns, FileTypeANS).Pause Then
                     CType(oAns, FileTypeANS).Pause = False
                 End If
             End If
         End If
-        If Not CurrentFrame Is Nothing Or clearCanvas Then
+        If bNewFrame Or clearCanvas Then
             If clearCanvas Then
                 CurrentFrame = Nothing
                 clearCanvas = False

@@ -105,6 +105,34 @@ Public Class ViewerJobTests
             End Sub)
     End Sub
 
+    ''' <summary>True once the animation loader is done and its last frame has left the queue.</summary>
+    Private Function Played() As Boolean
+        Return TypeOf Field(Of Object)(f.Form, "oAns") Is FileTypeANS AndAlso Field(Of FileTypeANS)(f.Form, "oAns").State = FileTypeANS.eStatus.ImportCompleted AndAlso
+            Field(Of Concurrent.ConcurrentQueue(Of Bitmap))(f.Form, "FramesQueue").IsEmpty
+    End Function
+
+    <Fact>
+    Public Sub AnimationMode_OnceThePlayIsOverThePictureIsNotSentAgain()
+        File.WriteAllBytes(Path.Combine(f.Art, "lines.ans"), Files.Cp437("Top" & String.Concat(Enumerable.Repeat(vbCrLf, 40)) & "End"))
+        f.Ui(
+            Sub()
+                Dim chk As ToolStripMenuItem = Field(Of ToolStripMenuItem)(f.Form, "chkAnimationMode")
+                Dim pic As PictureBox = Field(Of PictureBox)(f.Form, "picView")
+                chk.PerformClick()
+                Try
+                    f.Form.SelectionChange(New CShItem(Path.Combine(f.Art, "lines.ans")))
+                    Assert.True(WaitFor(AddressOf Played))
+                    Pump(300)
+                    Dim shown As Image = pic.Image
+                    Pump(500)
+                    Assert.Same(shown, pic.Image)
+                Finally
+                    chk.PerformClick()
+                    f.Form.ResetCanvas()
+                End Try
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub PcbFile_IsDrawnWithItsColourCodes()
         f.Ui(
