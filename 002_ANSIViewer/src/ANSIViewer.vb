@@ -1064,8 +1064,8 @@ Public Class ANSIViewer
 
     ''' <summary>
     ''' Always runs on the UI thread through FireAsync. Callers pass a clone and dispose their own
-    ''' bitmap straight after queuing, so the bitmap received here is a separate copy. It is cloned
-    ''' again before it goes into picView.
+    ''' bitmap straight after queuing, so the bitmap received here is a separate copy; the blink images
+    ''' of BlinkTimer_Tick come as they are. It is cloned again before it goes into picView.
     ''' </summary>
     Private Sub UpdatePicView(ByVal img As Bitmap, ByVal isAnim As Boolean)
         Try
@@ -1095,10 +1095,10 @@ Public Class ANSIViewer
                 picView.Focus()
             End If
         Else
-            If bAnimMode And Not picView.Image Is Nothing Then
+            If bAnimMode And Not picView.Image Is Nothing And img IsNot BlinkAns.NormalImage And img IsNot BlinkAns.BlinkingImage Then
                 ' During playback the view follows the newest lines. For example, an image 2000 px
                 ' high in a 585 px panel scrolls to 2000 - 585 + 100 = 1515. Images shorter than
-                ' the panel stay at 0.
+                ' the panel stay at 0. A blink swap is no new frame and leaves the scroll as it is.
                 SplitContainer1.Panel2.AutoScrollPosition = New Point(0, Math.Max(0, picView.Image.Height - picView.Parent.Height + 100))
             End If
             picView.Invalidate()
@@ -1642,7 +1642,7 @@ Public Class ANSIViewer
     End Sub
     ''' <summary>
     ''' Thread-pool callback that swaps the two blink images. CurrentFrame tracks the image
-    ''' currently on screen.
+    ''' currently on screen. The swap is sent as an animation update, so it keeps the scroll.
     ''' </summary>
     Private Sub BlinkTimer_Tick(ByVal state As Object)
         If BlinkAns.Enabled = True Then
@@ -1650,10 +1650,10 @@ Public Class ANSIViewer
             Dim updt As New UpdatePic(AddressOf UpdatePicView)
             If BlinkAns.bBlinkingOn Then
                 CurrentFrame = CType(BlinkAns.BlinkingImage, Bitmap)
-                Me.FireAsync(updt, BlinkAns.BlinkingImage, False)
+                Me.FireAsync(updt, BlinkAns.BlinkingImage, True)
             Else
                 CurrentFrame = CType(BlinkAns.NormalImage, Bitmap)
-                Me.FireAsync(updt, BlinkAns.NormalImage, False)
+                Me.FireAsync(updt, BlinkAns.NormalImage, True)
             End If
         End If
     End Sub

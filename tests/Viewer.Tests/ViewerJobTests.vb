@@ -134,6 +134,32 @@ Public Class ViewerJobTests
     End Sub
 
     <Fact>
+    Public Sub BlinkingAnsi_TallerThanThePanelStaysWhereTheUserScrolled()
+        File.WriteAllBytes(Path.Combine(f.Art, "tall.ans"), Files.Cp437(Files.Esc & "5mBlink" & Files.Esc & "0m" & String.Concat(Enumerable.Repeat(vbCrLf, 80)) & "End"))
+        f.Ui(
+            Sub()
+                Dim chk As ToolStripMenuItem = Field(Of ToolStripMenuItem)(f.Form, "chkAnimationMode")
+                Dim panel As SplitterPanel = Field(Of SplitContainer)(f.Form, "SplitContainer1").Panel2
+                Dim pic As PictureBox = Field(Of PictureBox)(f.Form, "picView")
+                Try
+                    ' Shown as a still image, then played in animation mode.
+                    For Each anim As Boolean In {False, True}
+                        If anim Then chk.PerformClick()
+                        f.Form.SelectionChange(New CShItem(Path.Combine(f.Art, "tall.ans")))
+                        ' In animation mode the played frames are one 80 x 25 screen; the blink swap brings the whole picture.
+                        Assert.True(WaitFor(Function() Field(Of ANSIViewer.BlinkingAnsi)(f.Form, "BlinkAns").Enabled AndAlso (Not anim OrElse Played()) AndAlso pic.Image IsNot Nothing AndAlso pic.Image.Height > panel.Height))
+                        panel.AutoScrollPosition = New Point(0, 200)
+                        Pump(1200)
+                        Assert.Equal(-200, panel.AutoScrollPosition.Y)
+                    Next
+                Finally
+                    If chk.Checked Then chk.PerformClick()
+                    f.Form.ResetCanvas()
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PcbFile_IsDrawnWithItsColourCodes()
         f.Ui(
             Sub()
