@@ -34,8 +34,8 @@ Public Class FlipHArea
             ' pageCol lands on screen column X2 - pageCol. With X1=3, X2=6, page column 0
             ' goes to 6 and column 3 to 3.
             For x As Integer = MyArea.X2 To MyArea.X1 Step -1 'copies the charpage by reading from the cursor position and moving left on the screen
+                H_flipSCP.ScreenChar(pageCol, pageRow).Update(HorizontalFlipChars.Flip(H_flipSCP.ScreenChar(pageCol, pageRow).DosChar)) 'mirror the character itself in the copy, so the screen cell keeps its undo backup
                 p.Scr.ScreenChar(x, row).Clone(H_flipSCP.ScreenChar(pageCol, pageRow)) 'clone the char page position to the mirrored screen position
-                p.Scr.ScreenChar(x, row).Update(HorizontalFlipChars.Flip(p.Scr.ScreenChar(x, row).DosChar)) 'mirror the character itself
                 points.Add(New Drawing.Point(x, row)) 'add the position to the points collection
                 pageCol += 1 'move to the right, left on the screen
             Next

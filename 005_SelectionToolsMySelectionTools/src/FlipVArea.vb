@@ -32,8 +32,8 @@ Public Class FlipVArea
             pageCol = 0 'set to the beginning of the selection area
             ' Columns keep their order: pageCol is always x - X1.
             For x As Integer = MyArea.X1 To MyArea.X2 'copies the charpage by reading from the cursor location and moving right
+                V_flipSCP.ScreenChar(pageCol, pageRow).Update(VerticalFlipChars.Flip(V_flipSCP.ScreenChar(pageCol, pageRow).DosChar)) 'mirror the character itself in the copy, so the screen cell keeps its undo backup
                 p.Scr.ScreenChar(x, line).Clone(V_flipSCP.ScreenChar(pageCol, pageRow)) 'clones the charpage into that screenchar
-                p.Scr.ScreenChar(x, line).Update(VerticalFlipChars.Flip(p.Scr.ScreenChar(x, line).DosChar)) 'mirror the character itself
                 points.Add(New Drawing.Point(x, line)) 'adds the locations to collection for redraw
                 pageCol += 1 'move the the right
             Next

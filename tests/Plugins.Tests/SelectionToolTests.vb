@@ -119,4 +119,16 @@ Public Class SelectionToolTests
         Assert.Equal(3, Cell(p, 0, 2).ForeColor(False))
     End Sub
 
+    <Fact>
+    Public Sub UndoAfterAFlipBringsBackTheArea()
+        Dim p = PageWithRows()
+        p.Scr.ScreenChar(3, 1).Update(CByte(220), 4, 0) ' lower half block
+        Assert.True(Run(Of FlipHArea)(p, 0, 0, 3, 1))
+        p.Scr.Undo()
+        Assert.True(Run(Of FlipVArea)(p, 0, 0, 3, 1))
+        p.Scr.Undo()
+        Assert.Equal({65, 66, 67, 68}, {0, 1, 2, 3}.Select(Function(x) CInt(Cell(p, x, 0).DosChar)))
+        Assert.Equal({65, 66, 67, 220}, {0, 1, 2, 3}.Select(Function(x) CInt(Cell(p, x, 1).DosChar)))
+    End Sub
+
 End Class
