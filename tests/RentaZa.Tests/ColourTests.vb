@@ -28,6 +28,12 @@ Public Class ColourTests
     End Sub
 
     <Fact>
+    Public Sub Comparers_OrderColoursOneWay()
+        Dim red As New RGB(255, 0, 0), green As New RGB(0, 255, 0)
+        Assert.Equal({1, -1}, {red.Compare(red, green), red.Compare(green, red)})
+    End Sub
+
+    <Fact>
     Public Sub Complement_TurnsTheHueHalfWayRound()
         Dim c As ColorRGB = ColorRoutines.ColorComplement(ColorRoutines.ColorInput(255, 128, 0))
         Assert.Equal({0, 128, 255}, {c.R, c.G, c.B})

@@ -1242,15 +1242,15 @@ Namespace Media
         ''' 0=equal -1=less than 1=greater than</returns>
         ''' <remarks></remarks>
         Public Function Compare(x As RGB, y As RGB) As Integer Implements IComparer(Of RGB).Compare
-            ' Returns 0 when all channels match. It returns 1 when any channel of x exceeds the
-            ' same channel of y, otherwise -1.
+            ' Returns 0 when all channels match. It orders by R, then G, then B, as Sort does: 1
+            ' when x comes after y, otherwise -1.
             If x.R = y.R And x.G = y.G And x.B = y.B Then
                 Return 0
             ElseIf x.R > y.R Then
                 Return 1
-            ElseIf x.G > y.G Then
+            ElseIf x.R = y.R And x.G > y.G Then
                 Return 1
-            ElseIf x.B > y.B Then
+            ElseIf x.R = y.R And x.G = y.G And x.B > y.B Then
                 Return 1
             Else
                 Return -1
