@@ -31,6 +31,9 @@ Public Class ColourTests
     Public Sub Comparers_OrderColoursOneWay()
         Dim red As New RGB(255, 0, 0), green As New RGB(0, 255, 0)
         Assert.Equal({1, -1}, {red.Compare(red, green), red.Compare(green, red)})
+        Dim l As New List(Of RGB) From {New RGB(9, 9, 9), New RGB(200, 0, 0), New RGB(0, 0, 0), New RGB(0, 0, 90), New RGB(50, 50, 50)}
+        l.Sort(New RGB.RGBCompararByAvgAsc())
+        Assert.Equal({0, 27, 90, 150, 200}, l.Select(Function(c) c.R + c.G + c.B))
     End Sub
 
     <Fact>

@@ -1476,9 +1476,9 @@ Namespace Media
             Implements System.Collections.Generic.IComparer(Of RGB)
 
             Public Function Compare(p1 As RGB, p2 As RGB) As Integer
-                ' Returns 0 whenever Compare gives -1. Otherwise it returns 1 if p1's channel sum
-                ' is larger, else -1.
-                If (p1.Compare(p2) = -1) Then Return 0
+                ' Returns 0 when the channel sums are equal, 1 if p1's channel sum is larger, else
+                ' -1.
+                If Not p1.gt(p2) AndAlso Not p1.lt(p2) Then Return 0
                 If p1.gt(p2) Then Return 1
                 Return -1
             End Function
