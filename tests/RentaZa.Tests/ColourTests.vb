@@ -37,6 +37,13 @@ Public Class ColourTests
     End Sub
 
     <Fact>
+    Public Sub RGBA_ReadsBackTheValueItGives()
+        Dim back As New RGB(0, 0, 0)
+        back.RGBA = New RGB(255, 128, 0).RGBA
+        Assert.Equal({255, 128, 0}, {back.R, back.G, back.B})
+    End Sub
+
+    <Fact>
     Public Sub Complement_TurnsTheHueHalfWayRound()
         Dim c As ColorRGB = ColorRoutines.ColorComplement(ColorRoutines.ColorInput(255, 128, 0))
         Assert.Equal({0, 128, 255}, {c.R, c.G, c.B})

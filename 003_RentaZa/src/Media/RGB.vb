@@ -215,11 +215,11 @@ Namespace Media
                 End If
             End Get
             Set(value As Long)
-                ' Reads R from the third byte, G from the second and B from the low byte. The top
-                ' byte is ignored.
-                R = (value \ &H10000) And &HFF        '3rd byte
-                G = (value \ &H100) And &HFF            '2nd byte
-                B = (value \ &H1) And &HFF              '1st byte
+                ' Reads R from the low byte, G from the second and B from the third, as the getter
+                ' packs them. The top byte is ignored; shifts keep the bytes of a negative value.
+                R = value And &HFF                  '1st byte
+                G = (value >> &H8) And &HFF         '2nd byte
+                B = (value >> &H10) And &HFF        '3rd byte
             End Set
         End Property
 
