@@ -16,6 +16,14 @@ Public Class ColourTests
     End Sub
 
     <Fact>
+    Public Sub ColorLongToRGB_ReadsTheLongsOfColorRGBToLongAndColorHexToLong()
+        Dim c As ColorRGB = ColorRoutines.ColorLongToRGB(ColorRoutines.ColorRGBToLong(ColorRoutines.ColorInput(255, 128, 0)))
+        Assert.Equal({255, 128, 0}, {c.R, c.G, c.B})
+        c = ColorRoutines.ColorLongToRGB(ColorRoutines.ColorHexToLong("&HFF8000"))
+        Assert.Equal({255, 128, 0}, {c.R, c.G, c.B})
+    End Sub
+
+    <Fact>
     Public Sub RGB_ColourModelsAndHelpers()
         Dim red As New RGB(255, 0, 0)
         Assert.Equal(0.0, red.Hue)

@@ -240,10 +240,11 @@ Public Module ColorRoutines
     Public Function ColorLongToRGB(ByVal A As Long) As ColorRGB
         ' convert a long color to RGB
         With ColorLongToRGB
-            ' Reads the long as RRGGBB, with red in bits 16-23 and blue in the low byte.
-            .B = A And &HFF&
+            ' Reads the long as RGB() packs it in ColorRGBToLong and ColorHexToLong, BBGGRR, with
+            ' red in the low byte and blue in bits 16-23.
+            .R = A And &HFF&
             .G = (A And &HFF00&) / 256
-            .R = (A And &HFF0000) / 65536
+            .B = (A And &HFF0000) / 65536
         End With
     End Function
 
