@@ -30,6 +30,12 @@ Public Class MathTests
     End Sub
 
     <Fact>
+    Public Sub VectrixDivide_DividesEachComponentByItsCounterpart()
+        Dim q As Object = VectrixMath.VectrixDivide(VectrixMath.VectrixInput(2, 4, 6, 8), VectrixMath.VectrixInput(2, 2, 2, 2))
+        Assert.Equal("1, 2, 3, s: 4", q.ToString())
+    End Sub
+
+    <Fact>
     Public Sub OrientationToVector3_UsesPitchAndYawLikeMathSupport()
         Dim o As New Orientation With {.Pitch = 0.3, .Yaw = 1.1}
         Dim v As Vector3 = CType(o, Vector3)

@@ -109,10 +109,10 @@ Public Module VectrixMath
     ''' <summary>
     ''' Divide each component of vector A by its B conterpart
     ''' </summary>
-    Public Function VectrixDivide(ByVal A As Vectrix, ByVal B As Vectrix) As Single
-        ' Returns one number: the sum of A's components each divided by B's. Example: (2,4,6,8)
-        ' and (2,2,2,2) give 10, returned as Single.
-        VectrixDivide = VectrixDotProduct(A, VectrixInvert(B))
+    Public Function VectrixDivide(ByVal A As Vectrix, ByVal B As Vectrix) As Vectrix
+        ' A times the inverse of B, component by component. Example: (2,4,6,8) and (2,2,2,2)
+        ' give (1,2,3,4).
+        VectrixDivide = VectrixMultiply(A, VectrixInvert(B))
     End Function
 
     ''' <summary>
