@@ -56,6 +56,16 @@ Public Class EditToolTests
     End Sub
 
     <Fact>
+    Public Sub BlockFillWithAColourOnBlackBlocksKeepsTheBlocks()
+        Dim p = NewPage()
+        SetCells(p, 2, 2, 5, 2, 219, 0, 1)
+        Use(Of FillTool)(p, "SpaceIsBoundary", "False", "BlockFill", "True")
+        oPaintSettings.ForeColor = 4
+        Mouse(p, "OnMouseDown", 3, 2)
+        Assert.Equal({219, 4}, {CInt(Cell(p, 5, 2).DosChar), Cell(p, 5, 2).ForeColor(False)})
+    End Sub
+
+    <Fact>
     Public Sub ColorPickerTakesForeWithLeftAndBackWithRight()
         Dim p = NewPage()
         SetCells(p, 1, 1, 1, 1, 65, 9, 5)

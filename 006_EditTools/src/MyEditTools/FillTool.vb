@@ -153,7 +153,7 @@ Public Class FillTool
         Dim FillArray(,) As Integer
 
         ' FillCol is the colour of the clicked cell in the channel being filled. Block fill uses
-        ' it to choose its direction.
+        ' it and NewCol to choose its direction.
         Dim FillCol As Byte = 0
         Dim NewCol As Byte = 0
 
@@ -184,15 +184,15 @@ Public Class FillTool
         For y = 0 To page.PageSize.Height - 1
             For x = 0 To page.PageSize.Width - 1
                 If CheckedArea(x, y) = 1 Then
-                    ' For foreground fills only. When the clicked colour is 0, full blocks (219)
-                    ' become spaces (32). Otherwise spaces, hard spaces and end markers become
-                    ' blocks. Every other character is kept.
+                    ' For foreground fills only. When the clicked colour and the fill colour are
+                    ' both 0, full blocks (219) become spaces (32). Otherwise spaces, hard spaces
+                    ' and end markers become blocks. Every other character is kept.
                     If BlockFill And Not isBackColor Then
                         'BlockFill only For ForeColor Fills
-                        If FillCol = 0 And page.Scr.ScreenChar(x, y).DosChar = 219 Then
+                        If FillCol = 0 And NewCol = 0 And page.Scr.ScreenChar(x, y).DosChar = 219 Then
                             'Black Blocks to Space
                             NewDos = 32
-                        ElseIf Not FillCol = 0 And (page.Scr.ScreenChar(x, y).DosChar = 32 Or page.Scr.ScreenChar(x, y).DosChar = page.CustomFont.HardSpace Or page.Scr.ScreenChar(x, y).DosChar = page.CustomFont.EndMarker) Then
+                        ElseIf Not (FillCol = 0 And NewCol = 0) And (page.Scr.ScreenChar(x, y).DosChar = 32 Or page.Scr.ScreenChar(x, y).DosChar = page.CustomFont.HardSpace Or page.Scr.ScreenChar(x, y).DosChar = page.CustomFont.EndMarker) Then
                             'Spaces to Block
                             NewDos = 219
                         Else
