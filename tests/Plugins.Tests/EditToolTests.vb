@@ -24,6 +24,13 @@ Public Class EditToolTests
     End Sub
 
     <Fact>
+    Public Sub PaintToolReselectedKeepsItsCharacter()
+        Dim p = NewPage()
+        Use(Of PaintTool)(p, "PaintCharacter", "177")
+        Assert.Equal(177, Use(Of PaintTool)(p).PaintCharacter)
+    End Sub
+
+    <Fact>
     Public Sub EraserResetsTheCellsUnderTheBrush()
         Dim p = NewPage()
         SetCells(p, 0, 0, 9, 9, 65, 2, 3)

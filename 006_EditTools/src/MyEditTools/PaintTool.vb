@@ -130,7 +130,7 @@ Public Class PaintTool
         Dim newChar As Integer = -1
         If Not trackedvalues Is Nothing Then
             ' A tracked value is used only when it differs from the current character. In every
-            ' other case, 219 is selected.
+            ' other case the current character stays, or 219 is selected when there is none.
             If trackedvalues.ContainsKey("PaintCharacter") AndAlso CInt(trackedvalues("PaintCharacter")) <> PaintCharacter Then
                 'apply the new paintcharacter
                 newChar = CInt(trackedvalues("PaintCharacter"))
@@ -140,7 +140,7 @@ Public Class PaintTool
         If Not newChar = -1 Then
 
         Else
-            newChar = 219
+            newChar = If(PaintCharacter = -1, 219, PaintCharacter)
         End If
 
 
