@@ -31,6 +31,14 @@ Public Class EditToolTests
     End Sub
 
     <Fact>
+    Public Sub PaintToolOnACanvasWithoutFontUsesTheEditorFont()
+        Dim t = Use(Of PaintTool)(NewPage())
+        Dim h As Integer = t.Height
+        t.ToolSelected(New LightCanvas(80, 25), oPaintSettings)
+        Assert.Equal(h, t.Height)
+    End Sub
+
+    <Fact>
     Public Sub EraserResetsTheCellsUnderTheBrush()
         Dim p = NewPage()
         SetCells(p, 0, 0, 9, 9, 65, 2, 3)

@@ -120,9 +120,10 @@ Public Class PaintTool
 
         bCustonFnt = p.bHasCustomFnt
         bCustPal = p.bHasCustomPal
-        customFnt = p.CustomFont
+        ' A canvas without a font is drawn with the editor's font, as CharToImage does for Nothing.
+        customFnt = If(p.CustomFont, ANSI_Editor.Fonts.FntMgr.CurrFont)
         custPal = p.CustomPal
-        ' When there is no font, FontID keeps its previous value for the next comparison.
+        ' When the editor has no font either, FontID keeps its previous value for the next comparison.
         If Not customFnt Is Nothing Then
             FontID = customFnt.FontID
         End If
