@@ -182,6 +182,8 @@ Partial Public Class AnsiEditor
                     sZipPath = saveDial.FileName
                     oSettings.FontsBackupLocation = saveDial.FileName
                     oSettings.Save()
+                Else
+                    Exit Sub
                 End If
             End If
 
