@@ -564,8 +564,12 @@ Namespace Fonts
             GetType(ScreenChar), GetType(eAnsiFontTypes), GetType(eLetterCase), GetType(ArrayList), GetType(Bitmap)}
 
         Public Overrides Function BindToType(assemblyName As String, typeName As String) As Type
+            ' A field of a typed array (the glyph's SmushPoint() rows) comes by its array name.
             For Each t As Type In FontFileTypes
-                If t.FullName = typeName And t.Assembly.GetName().Name = assemblyName.Split(","c)(0) Then Return t
+                If t.Assembly.GetName().Name = assemblyName.Split(","c)(0) Then
+                    If t.FullName = typeName Then Return t
+                    If t.FullName & "[]" = typeName Then Return t.MakeArrayType
+                End If
             Next
             Throw New System.Runtime.Serialization.SerializationException("A font file can't hold the type " & typeName & ".")
         End Function
