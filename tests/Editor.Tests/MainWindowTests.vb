@@ -346,7 +346,12 @@ Friend Module EditorHome
     Friend Window As AnsiEditor
 
     Friend Sub NewWindow()
-        If Window IsNot Nothing Then Window.Dispose()
+        If Window IsNot Nothing Then
+            ' A disposed window keeps its key filter, which hands each key on to the newest window's
+            ' shared keyboard driver once more: it is deactivated first, as by the window system.
+            GetType(Form).GetMethod("OnDeactivate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Window, {EventArgs.Empty})
+            Window.Dispose()
+        End If
         Window = MainModule.StartEditor()
         oSettings.ShowSplash = False
         oSettings.DefaultEditorScreen = -1
