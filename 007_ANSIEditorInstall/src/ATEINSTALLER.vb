@@ -433,15 +433,15 @@ Imports IWshRuntimeLibrary
         sContent = "Windows Registry Editor Version 5.00" & vbCrLf & _
             "[HKEY_CLASSES_ROOT\.vobj]" & vbCrLf & _
             "@=""vobj_auto_file""" & vbCrLf & _
-            "[HKCU\Software\Microsoft\Windows\CurrentVersion\Explorer\FileExts\.vobj]" & vbCrLf & _
-            "[HKCU\Software\Microsoft\Windows\CurrentVersion\Explorer\FileExts\.vobj\OpenWithProgids]" & vbCrLf & _
+            "[HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\FileExts\.vobj]" & vbCrLf & _
+            "[HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\FileExts\.vobj\OpenWithProgids]" & vbCrLf & _
             """vobj_auto_file""=hex(0):" & vbCrLf & _
-            "[HKCU\Software\Microsoft\Windows\CurrentVersion\Explorer\FileExts\.vobj\UserChoice]" & vbCrLf & _
+            "[HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\FileExts\.vobj\UserChoice]" & vbCrLf & _
             """Progid""=""Applications\\VOBJTOOL.exe""" & vbCrLf & _
-            "[HKCU\Software\Classes\Applications\VOBJTOOL.exe]" & vbCrLf & _
-            "[HKCU\Software\Classes\Applications\VOBJTOOL.exe\shell]" & vbCrLf & _
-            "[HKCU\Software\Classes\Applications\VOBJTOOL.exe\shell\open]" & vbCrLf & _
-            "[HKCU\Software\Classes\Applications\VOBJTOOL.exe\shell\open\command]" & vbCrLf & _
+            "[HKEY_CURRENT_USER\Software\Classes\Applications\VOBJTOOL.exe]" & vbCrLf & _
+            "[HKEY_CURRENT_USER\Software\Classes\Applications\VOBJTOOL.exe\shell]" & vbCrLf & _
+            "[HKEY_CURRENT_USER\Software\Classes\Applications\VOBJTOOL.exe\shell\open]" & vbCrLf & _
+            "[HKEY_CURRENT_USER\Software\Classes\Applications\VOBJTOOL.exe\shell\open\command]" & vbCrLf & _
             "@=""\""<PATH>\"" \""%1\""""" & vbCrLf & _
             "[HKEY_CLASSES_ROOT\vobj_auto_file]" & vbCrLf & _
             "[HKEY_CLASSES_ROOT\vobj_auto_file\shell]" & vbCrLf & _

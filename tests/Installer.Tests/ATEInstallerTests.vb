@@ -158,6 +158,27 @@ Public Class ATEInstallerTests
     End Sub
 
     <Fact>
+    Public Sub RegisterVOBJViewer_MergesAFileThatNamesEachHiveInFull()
+        ' A stand-in regedit on the PATH keeps the file it is given and drops the empty temp file
+        ' whose name the installer extended.
+        Dim sBin As String = IO.Path.Combine(sRoot, "bin"), sKept As String = IO.Path.Combine(sRoot, "merged.reg")
+        Dim sPath As String = Environment.GetEnvironmentVariable("PATH")
+        IO.Directory.CreateDirectory(sBin)
+        IO.File.WriteAllText(IO.Path.Combine(sBin, "regedit"), "#!/bin/sh" & vbLf & "cp ""$2"" """ & sKept & """ && rm -f ""${2%.reg}""" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x """ & IO.Path.Combine(sBin, "regedit") & """").WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", sBin & IO.Path.PathSeparator & sPath)
+        Try
+            NewInstaller().RegisterVOBJViewer("C:\Tools\VOBJTOOL.exe")
+        Finally
+            Environment.SetEnvironmentVariable("PATH", sPath)
+        End Try
+
+        Dim aKeys As String() = IO.File.ReadAllLines(sKept).Where(Function(l) l.StartsWith("[")).ToArray
+        Assert.Equal(12, aKeys.Length)
+        Assert.All(aKeys, Sub(l) Assert.Matches("^\[HKEY_(CLASSES_ROOT|CURRENT_USER)\\", l))
+    End Sub
+
+    <Fact>
     Public Sub Rollback_Logs()
         NewInstaller().Rollback(New Hashtable)
 
