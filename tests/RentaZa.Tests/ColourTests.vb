@@ -8,6 +8,8 @@ Public Class ColourTests
         Assert.Equal({245, 235, 225}, {inv.R, inv.G, inv.B})
         Dim back As RGB = CType(ColorRoutines.ColorHexToRGB("#FF8000"), RGB)
         Assert.Equal(New RGB(255, 128, 0).ARGB, back.ARGB)
+        ' Without an alpha byte the colour is opaque.
+        Assert.Equal(1.0F, ColorRoutines.ColorAlphaFromColorHex("#FF8000"))
         ' VB's RGB() packs blue highest, so the hex text reads BBGGRR.
         Assert.Equal("80FF", ColorRoutines.ColorRGBToHex(ColorRoutines.ColorInput(255, 128, 0)))
         ' Sums are not clamped; subtracting a value is.

@@ -194,10 +194,12 @@ Public Module ColorRoutines
             A = A.Substring(1)
         End If
         ' For AARRGGBB only the alpha byte is kept: "#80FF0000" gives &H80 = 128, and 128 / 255 is
-        ' about 0.502.
+        ' about 0.502. RRGGBB has no alpha byte and is opaque, giving 1.
         If A.Length = 8 Then
             ' there are 4 channels in this color, remove the RGB bits
             A = A.Substring(0, 2)
+        ElseIf A.Length = 6 Then
+            A = "FF"
         End If
 
         If (A.Substring(0, 2).ToUpper() <> "&H") Then
