@@ -370,13 +370,15 @@ Public Class ANSIViewer
         Select Case MsgBox("Are you sure that you want to quit?", MsgBoxStyle.YesNo, "Quit Ansi Editor")
             Case MsgBoxResult.Yes
                 Try
-                    ' The canvas is reset on a separate thread with a 5-second cap (TickCount is
-                    ' in ms), after which it is aborted. DoEvents keeps the UI pumping meanwhile,
-                    ' so calls it makes through FireAsync can run.
-                    Dim UiThread As New System.Threading.Thread(AddressOf ResetCanvas)
+                    ' ResetCanvas changes controls, so a separate thread hands it to the UI thread
+                    ' through Invoke. DoEvents keeps the UI pumping meanwhile, so the reset and the
+                    ' calls it makes through FireAsync can run. The wait lasts while that thread is
+                    ' alive (it blocks in Invoke until the reset is done); one that is still waiting
+                    ' for the reset to start after 5 seconds (TickCount is in ms) is aborted.
+                    Dim UiThread As New System.Threading.Thread(Sub() Me.Invoke(New MethodInvoker(AddressOf ResetCanvas)))
                     Dim e0 As Long = Environment.TickCount + 5000 '5 seconds
                     UiThread.Start()
-                    Do While UiThread.ThreadState = Threading.ThreadState.Running
+                    Do While UiThread.IsAlive
                         If Environment.TickCount > e0 Then
                             UiThread.Abort()
                         End If

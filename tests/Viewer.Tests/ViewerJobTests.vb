@@ -235,6 +235,32 @@ Public Class ViewerJobTests
     End Sub
 
     <Fact>
+    Public Sub Quit_WithAFileShown_ClearsItOnTheWindowsThreadBeforeGoing()
+        f.Ui(
+            Sub()
+                Dim mc As MediaControl = Field(Of MediaControl)(f.Form, "MediaControl1")
+                f.Form.SelectionChange(New CShItem(Path.Combine(f.Art, "sound.wav")))
+                Assert.True(WaitFor(Function() mc.Visible))
+                Dim hiddenOn As Threading.Thread = Nothing
+                Dim hidden As EventHandler = Sub() hiddenOn = Threading.Thread.CurrentThread
+                AddHandler mc.VisibleChanged, hidden
+                ' The quit question is answered Yes. Only the closing handler runs: the window stays.
+                Using t As New Timer With {.Interval = 200}
+                    AddHandler t.Tick, Sub()
+                                           For Each w As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x IsNot f.Form).ToArray()
+                                               w.DialogResult = DialogResult.Yes
+                                           Next
+                                       End Sub
+                    t.Start()
+                    [Call](f.Form, "me_FormClosing", f.Form, New FormClosingEventArgs(CloseReason.UserClosing, False))
+                End Using
+                RemoveHandler mc.VisibleChanged, hidden
+                Assert.False(mc.Visible)
+                Assert.Same(Threading.Thread.CurrentThread, hiddenOn)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AudioFile_KeepsTheVolumeSetOnTheMediaControl()
         f.Ui(
             Sub()
