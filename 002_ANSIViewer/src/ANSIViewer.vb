@@ -780,8 +780,10 @@ Public Class ANSIViewer
                     .Tag = i
                 End With
                 lv1.Items.Add(li)
-                ' Keeps the window responsive while large folders are listed.
+                ' Keeps the window responsive while large folders are listed. A folder selected
+                ' meanwhile clears the list, this item with it, and lists itself: this one stops.
                 Application.DoEvents()
+                If li.ListView Is Nothing Then Exit For
             Next
             lv1.EndUpdate()
             LoadLV1Images()

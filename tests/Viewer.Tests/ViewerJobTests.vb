@@ -50,6 +50,28 @@ Public Class ViewerJobTests
     End Sub
 
     <Fact>
+    Public Sub FolderSelectedWhileALargeFolderIsListed_ListsOnlyItsOwnFiles()
+        Dim big As String = f.Art & "_big"
+        Directory.CreateDirectory(big)
+        For i As Integer = 0 To 99
+            File.WriteAllBytes(Path.Combine(big, "art" & i & ".ans"), Files.Cp437("Art " & i))
+        Next
+        Try
+            f.Ui(
+                Sub()
+                    ' The start folder's selection waits in the queue and runs inside the big folder's listing.
+                    lv1.BeginInvoke(New Action(Sub() [Call](f.Form, "AfterNodeSelect", f.Art, New CShItem(f.Art))))
+                    [Call](f.Form, "AfterNodeSelect", big, New CShItem(big))
+                    Pump(300)
+                    Assert.DoesNotContain(lv1.Items.Cast(Of ListViewItem)(), Function(li) li.Text.StartsWith("art"))
+                    Assert.Equal(Directory.GetFiles(f.Art).Length, lv1.Items.Count)
+                End Sub)
+        Finally
+            Directory.Delete(big, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AnsiFile_IsShownInItsColours()
         f.Ui(
             Sub()
