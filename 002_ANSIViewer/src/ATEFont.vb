@@ -1083,8 +1083,8 @@ Public Class ATEFont
         ANSI_Viewer.Bin.BinFunctions.UpdateByteArray(aReturn, bByteArray, j)
         j += bByteArray.Length
 
-        ' An empty path writes nothing. IO errors propagate and other errors are swallowed, and
-        ' FontSaved is raised in every case that does not throw.
+        ' An empty path writes nothing. A failed write throws, so FontSaved is raised only when the
+        ' font was written or no path was given.
         If sFile <> "" Then
             Try
                 'Writes all the bytes to the new file FileName. If the target file already exists, 
@@ -1095,6 +1095,7 @@ Public Class ATEFont
             Catch ex As IO.IOException
                 Throw ex
             Catch ex As Exception
+                Throw
             End Try
         End If
         RaiseEvent FontSaved(Me, EventArgs.Empty)
