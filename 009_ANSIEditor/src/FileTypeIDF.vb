@@ -441,7 +441,8 @@ Public Class FileTypeIDF
                         ' ADF Compression Checking
                         SeqRepeat = SeqCount(oScr.Item(y), x, Math.Min(_maxX, oScr.Width), hardspc, spcchar)
                     End If
-                    If (SeqRepeat > 3) Then
+                    ' A character 1 in colour 0 on 0 would read as the run code, so it goes in a run.
+                    If (SeqRepeat > 3) Or (aTch = 1 And aNbg = 0 And afTch = 0) Then
                         aBytes.AddRange(Bin.ConvertWordToByteLE(&H1))
                         aBytes.AddRange(Bin.ConvertWordToByteLE(CUShort(SeqRepeat)))
                         aBytes.Add(aTch)

@@ -157,7 +157,7 @@ Public Class FileTypeTND
                 XPos = 0
                 Ypos = 0
 
-                Dim iValue As Byte = 0
+                Dim iValue As Byte = 0, bChar As Boolean
 
                 Dim iColor As Long
                 Dim Colors As List(Of Color) = New List(Of Color)
@@ -165,6 +165,7 @@ Public Class FileTypeTND
                 Do While iLoop < abData.Length
                     iValue = abData(iLoop)
                     If iValue = &H1A Then Exit Do ' ESC of file
+                    bChar = iValue <> &H1 ' a colour command carries a character of any code
 
                     If iValue = &H1 Then
                         Ypos = Bin.BinFunctions.ConvertByteArrayToIntegerBE(Bin.BinFunctions.GetByteArraySection(abData, iLoop + 1, 4))
@@ -192,7 +193,7 @@ Public Class FileTypeTND
                         c2 = GetColorType(iColor, Colors)
                         iLoop += 9
                     End If
-                    If iValue <> &H1 And iValue <> &H2 And iValue <> &H4 And iValue <> &H6 Then
+                    If bChar Then
                         XPos += 1
                     End If
                     iLoop += 1
@@ -236,6 +237,7 @@ Public Class FileTypeTND
 
                     iValue = abData(iLoop)
                     If iValue = &H1A Then Exit Do ' ESC of file
+                    bChar = iValue <> &H1 ' a colour command carries a character of any code
 
                     If iValue = &H1 Then
                         Ypos = Bin.BinFunctions.ConvertByteArrayToIntegerBE(Bin.BinFunctions.GetByteArraySection(abData, iLoop + 1, 4))
@@ -269,7 +271,7 @@ Public Class FileTypeTND
                         iLoop += 9
                     End If
 
-                    If iValue <> &H1 And iValue <> &H2 And iValue <> &H4 And iValue <> &H6 Then
+                    If bChar Then
 
                         Try
                             ocan.Scr(XPos, Ypos).Update(iValue, c, c2, False)
@@ -436,7 +438,9 @@ Public Class FileTypeTND
                         ch = s.DosChar
                         If ch = hardspc Or ch = endchar Then ch = spcchar
                     End If
-                    If bFirst Or (Not lastFG = fg) And (Not lastBG = bg) Then
+                    ' A character with the code of a command (1, 2, 4, 6) or of the end of the file
+                    ' (26) goes in a colour command, as the loader reads it there.
+                    If bFirst Or (Not lastFG = fg) And (Not lastBG = bg) Or ch = 1 Or ch = 2 Or ch = 4 Or ch = 6 Or ch = 26 Then
                         bFirst = False
                         arr.Add(6)
                         arr.Add(ch)

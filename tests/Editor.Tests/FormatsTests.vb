@@ -157,6 +157,18 @@ Public Class FormatsTests
         Assert.Equal(32, CInt(p2.Scr(8, 0).DosChar))
     End Sub
 
+    <Theory>
+    <InlineData(".TND")>
+    <InlineData(".IDF")>
+    Public Sub CharactersWithTheCodesOfTheFormatOpenAgainTheSame(ext As String)
+        Dim p As Page = SamplePage()
+        ' TundraDraw's command codes and end of file in unchanged colours; iCE Draw's run code.
+        Write(p, 0, 3, "a" & Chr(1) & Chr(2) & Chr(4) & Chr(6) & Chr(26) & "b", 7, 0)
+        Write(p, 0, 4, Chr(1) & "c", 0, 0)
+        p.SaveToFile(F("codes" & ext), 0, True)
+        AssertSameCells(p, Open(F("codes" & ext)))
+    End Sub
+
     <Fact>
     Public Sub SavingOverAnExistingFileFollowsThePolicy()
         Dim p As Page = SamplePage()
