@@ -101,7 +101,7 @@ Public Class FileTypeADF
             Return Load(sFile)
         End If
 
-        Return oSauce
+        Return canvas.oSauce
     End Function
     Public Function Load(ByVal aFile As Byte(), Optional canvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
         FileName = "New.ADF"
@@ -112,7 +112,7 @@ Public Class FileTypeADF
             Return Load(aFile)
         End If
 
-        Return oSauce
+        Return canvas.oSauce
     End Function
 
     ''' <summary>

@@ -126,13 +126,13 @@ Public Class FileTypeIDF
         _FileName = sFile
         If Not canvas Is Nothing Then Load(canvas, sFile) Else _
             Return Load(sFile)
-        Return _oSauce
+        Return canvas.oSauce
     End Function
     Public Function Load(aFile As Byte(), Optional ByVal canvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
         FileName = "New.IDF"
         If Not canvas Is Nothing Then Load(canvas, aFile) Else _
             Return Load(aFile)
-        Return _oSauce
+        Return canvas.oSauce
     End Function
 
     Public Sub Load(ByVal ocan As ICanvas, ByVal oFile As Object) Implements IFileFormat.Load

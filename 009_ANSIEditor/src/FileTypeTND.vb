@@ -78,12 +78,12 @@ Public Class FileTypeTND
     Public Function Load(ByVal sFile As String, Optional canvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
         FileName = sFile
         If canvas IsNot Nothing Then Load(canvas, sFile) Else Return Load(sFile)
-        Return oSauce
+        Return canvas.oSauce
     End Function
     Public Function Load(ByVal aFile() As Byte, Optional canvas As ICanvas = Nothing) As ISauceMeta Implements IFileFormat.Load
         FileName = "New.TND"
         If canvas IsNot Nothing Then Load(canvas, aFile) Else Return Load(aFile)
-        Return oSauce
+        Return canvas.oSauce
     End Function
     Public Sub Load(ocan As ICanvas, oFile As Object) Implements IFileFormat.Load
 

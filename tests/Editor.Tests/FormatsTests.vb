@@ -273,6 +273,10 @@ Public Class FormatsTests
             Dim b As Byte() = File.ReadAllBytes(F("e" & ext))
             Assert.True(b(b.Length - 129) = 26 And b(b.Length - 130) <> 26, ext)
         Next
+        ' Loading into a canvas returns the record read.
+        Assert.Equal("My Title", New FileTypeADF().Load(F("e.adf"), New Page(80, 25)).Title)
+        Assert.Equal("My Title", New FileTypeIDF().Load(F("e.idf"), New Page(80, 25)).Title)
+        Assert.Equal("My Title", New FileTypeTND().Load(F("e.tnd"), New Page(80, 25)).Title)
         p.SaveToFile(F("s.ans"), 0, True)
 
         Dim p2 As Page = Open(F("s.ans"))
