@@ -192,7 +192,7 @@ Partial Public Class AnsiFontEditPanel
     ''' <summary>
     ''' Steps the selection back one place in a two-entry history. _PreviousPreviousChar is left as
     ''' it is, so a second revert lands on that same character again. This routine neither checks
-    ''' Mode, updates _SelectedCharIdx nor raises SelectedCharChanged.
+    ''' Mode nor raises SelectedCharChanged.
     ''' </summary>
     Public Sub RevertSelectChar()
         ' -1 means nothing is highlighted, so there is no box to restore.
@@ -214,6 +214,7 @@ Partial Public Class AnsiFontEditPanel
         If _SelectedChar = -1 Then
 
         Else
+            _SelectedCharIdx = _SelectedChar - 33
 
             DirectCast(ControlByName("c" & _SelectedChar.ToString, pLetters, 3), CheckBox).FlatAppearance.BorderColor = Color.Yellow
             DirectCast(ControlByName("c" & _SelectedChar.ToString, pLetters, 3), CheckBox).ForeColor = Color.Yellow

@@ -80,6 +80,7 @@ Imports System.Threading
                 DuplicateFont(selFont, FontList.SelectedFontIdx)
             Case ATEFontList.eAction.Edit
                 pFontEditor.Mode = AnsiFontEditPanel.eMode.Edit
+                bEditMode = True
             Case ATEFontList.eAction.ExportTDF
                 ExportTDF(selFont, FontList.SelectedFontIdx)
 
@@ -304,13 +305,15 @@ Imports System.Threading
                                    "Do you want to save them first?", MsgBoxStyle.YesNoCancel, "Save Changes")
 
                     Case MsgBoxResult.Yes
+                        SaveCharacter(pFontEditor.PreviousChar)
                     Case MsgBoxResult.Cancel
                         bProceed = False
+                        pFontEditor.RevertSelectChar()
                     Case Else
 
                 End Select
             End If
-            If bCopyCharMode Then
+            If bCopyCharMode And bProceed Then
                 Dim targetChar As String = Chr(pFontEditor.SelectedChar)
                 Dim sourceChar As String = Chr(pFontEditor.PreviousChar)
                 Dim idx As Integer = pFontEditor.WorkFont.Characters.FindListIndex(Chr(pFontEditor.SelectedChar))
@@ -875,19 +878,20 @@ Imports System.Threading
         If Canvas.Focused = False Then oMain.SetFocus()
     End Sub
 
-    Public Sub SaveCharacter()
+    Public Sub SaveCharacter(Optional ByVal charCode As Integer = -1)
         Application.UseWaitCursor = True
         If Win32Imports.GetInputState() Then Application.DoEvents()
         Dim w As Integer = Canvas.ColumnsUsed(True)
 
         Dim h As Integer = Canvas.LinesUsed(True)
         If Canvas.UnsavedChanges Then UnsavedFontChanges = True
-        Dim idx As Integer = pFontEditor.SelectedCharIdx
+        If charCode = -1 Then charCode = pFontEditor.SelectedChar
+        Dim idx As Integer = charCode - 33
 
 
         pFontEditor.WorkFont.Characters(idx).DeleteChar()
         If h = 0 Then
-            CType(InterfaceRoutines.controlByName("c" & pFontEditor.SelectedChar.ToString, pFontEditor.pLetters, 3), System.Windows.Forms.CheckBox).Checked = False
+            CType(InterfaceRoutines.controlByName("c" & charCode.ToString, pFontEditor.pLetters, 3), System.Windows.Forms.CheckBox).Checked = False
 
         Else
 
@@ -911,7 +915,7 @@ Imports System.Threading
             Next
 
             pFontEditor.WorkFont.Characters(idx).UpdateSmushPoints()
-            CType(InterfaceRoutines.controlByName("c" & pFontEditor.SelectedChar.ToString, pFontEditor.pLetters, 3), System.Windows.Forms.CheckBox).Checked = True
+            CType(InterfaceRoutines.controlByName("c" & charCode.ToString, pFontEditor.pLetters, 3), System.Windows.Forms.CheckBox).Checked = True
         End If
 
 

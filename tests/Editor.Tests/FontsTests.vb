@@ -327,6 +327,40 @@ Public Class FontsTests
     End Sub
 
     <Fact>
+    Public Sub FontEditor_YesSavesTheEditedCharacterBeforeTheNextIsShownAndCancelStaysOnIt()
+        EditorHome.NewWindow()
+        oSettings.FontsCollectionPath = sDir
+        EditorHome.Window.toolmnuFontManager_Click(Nothing, EventArgs.Empty)
+        Dim tp As TabStripPage = EditorHome.Window.ActiveTab.TabStripPage
+        Dim fnt As New AnsiFont("EDITED", "me")
+        tp.AddFont(fnt)
+        Dim pnl = CType(GetType(TabStripPage).GetProperty("pFontEditor", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(tp), AnsiFontEditPanel)
+        ' The font list's context menu: Edit this Font. Its first character, '!', is shown.
+        tp.ContextMenuSelection(Nothing, fnt, ATEFontList.eAction.Edit)
+        Assert.Equal(AscW("!"c), pnl.SelectedChar)
+        Dim shown As New List(Of String)
+        Dim press = Function(button As String) CType(Sub(f As Form)
+                                                          shown.Add(f.Text)
+                                                          f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = button).PerformClick()
+                                                      End Sub, Action(Of Form))
+        tp.Canvas.CharAtCursorPosition(AscW("X"c), True)
+        EditorHome.AnswerDialogs(press("Yes"), Sub() pnl.SelectedChar = AscW("A"c))
+        Assert.Equal({"Save Changes"}, shown)
+        Assert.True(pnl.WorkFont.Characters(0).Defined)
+        Assert.Equal(AscW("X"c), CInt(CType(pnl.WorkFont.Characters(0).CharData(0)(0), ScreenChar).DosChar))
+        Assert.False(pnl.WorkFont.Characters(AscW("A"c) - 33).Defined)
+
+        tp.Canvas.CharAtCursorPosition(AscW("Y"c), True)
+        EditorHome.AnswerDialogs(press("Cancel"), Sub() pnl.SelectedChar = AscW("B"c))
+        Assert.Equal(AscW("A"c), pnl.SelectedChar)
+        Assert.Equal(AscW("A"c) - 33, pnl.SelectedCharIdx)
+        tp.ActionTriggered(Nothing, AnsiFontEditPanel.eAction.SaveChar)
+        Assert.True(pnl.WorkFont.Characters(AscW("A"c) - 33).Defined)
+        Assert.False(pnl.WorkFont.Characters(AscW("B"c) - 33).Defined)
+        tp.ActionTriggered(Nothing, AnsiFontEditPanel.eAction.EndEdit)
+    End Sub
+
+    <Fact>
     Public Sub FIGlet_AFontIsParsedFromItsFileAndFromAZip()
         Dim lines As New List(Of String) From {"flf2a$ 2 2 6 0 1", "made for the test"}
         For c As Integer = 32 To 127
