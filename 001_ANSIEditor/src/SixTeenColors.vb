@@ -155,11 +155,12 @@ Public Class SixTeenColors
 
         'Update Years
         Dim ms As MemoryStream = HttpRequestExec("http://api.sixteencolors.net/v0/year?rows=0")
-        If ms Is Nothing Then
+        Dim years() As sPackYear = Nothing
+        If ms IsNot Nothing Then years = getYears(ms)
+        If years Is Nothing Then
             MsgBox("Unable to connect to SixteenColors.net API", MsgBoxStyle.Exclamation, "No Connection")
             Exit Sub
         End If
-        Dim years() As sPackYear = getYears(ms)
 
         lstYears.DataSource = Nothing
         lstYears.DataSource = years
@@ -441,8 +442,8 @@ Public Class SixTeenColors
 
                 lstPacks.SuspendLayout()
                 Dim ms As MemoryStream = HttpRequestExec("http://api.sixteencolors.net/v0/year/" & oYear.year.ToString & "?rows=0")
-                If Not ms Is Nothing Then
-                    packs = getPacks(ms)
+                If Not ms Is Nothing Then packs = getPacks(ms)
+                If Not packs Is Nothing Then
 
                     If Not dictCacheYears.ContainsKey(oYear.year) Then dictCacheYears.Add(oYear.year, packs)
 
@@ -517,8 +518,8 @@ Public Class SixTeenColors
 
                 lstItems.SuspendLayout()
                 Dim ms As MemoryStream = HttpRequestExec("http://api.sixteencolors.net/v0/pack/" & URLEncParamValue(oPack.name) & "?rows=0")
-                If Not ms Is Nothing Then
-                    oPackDetail = getPackDetail(ms)
+                If Not ms Is Nothing Then oPackDetail = getPackDetail(ms)
+                If Not oPackDetail Is Nothing Then
 
                     PackFileUrl = "http://sixteencolors.net" & URLENc(oPackDetail.pack_file_location)
 

@@ -150,6 +150,54 @@ Public Class SixteenColorsBrowserTests
         Assert.Equal({"File Saved", "Pack Saved"}, messages)
         Directory.Delete(dir, True)
     End Sub
+
+    <Fact>
+    Public Sub AnAnswerThatIsNoJsonIsReportedAsNoConnection()
+        Dim years = Ctl(Of ListBox)("lstYears"), packs = Ctl(Of ListBox)("lstPacks")
+        years.SelectedIndex = 0
+        packs.SelectedIndex = -1
+        ' The site answers every call with a web page instead of JSON.
+        server.Stop()
+        Dim site As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 80)
+        site.Start()
+        Dim answering As New Threading.Thread(
+            Sub()
+                Try
+                    Do
+                        Using c = site.AcceptTcpClient(), s = c.GetStream()
+                            Dim r As New StreamReader(s)
+                            While r.ReadLine() <> ""
+                            End While
+                            Dim page = Text.Encoding.ASCII.GetBytes("<html><body>Down for maintenance</body></html>")
+                            Dim head = Text.Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Type: text/html" & vbCrLf & "Content-Length: " & page.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+                            s.Write(head, 0, head.Length)
+                            s.Write(page, 0, page.Length)
+                        End Using
+                    Loop
+                Catch ex As Exception
+                End Try
+            End Sub) With {.IsBackground = True}
+        answering.Start()
+        Try
+            Ctl(Of CheckBox)("chkUseCache").Checked = False
+            Dim answer As Action(Of Form) = Sub(f)
+                                                If TypeOf f Is SixTeenColors Then Return
+                                                messages.Add(f.Text)
+                                                f.Close()
+                                            End Sub
+            EditorHome.AnswerDialogs(answer, Sub() packs.SelectedIndex = 0)
+            EditorHome.AnswerDialogs(answer, Sub() years.SelectedIndex = 1)
+            EditorHome.AnswerDialogs(answer, Sub()
+                                                 Using another As New SixTeenColors
+                                                     another.Show()
+                                                 End Using
+                                             End Sub)
+            Assert.Equal({"No Connection", "No Connection", "No Connection"}, messages)
+        Finally
+            site.Stop()
+            server.Start(80)
+        End Try
+    End Sub
 End Class
 
 Public Class XtrasLaunchTests
