@@ -64,6 +64,7 @@ Partial Public Class SpecialButton
 
     Protected Overrides Function ProcessMnemonic(ByVal charCode As Char) As Boolean
 
+        If Not (Enabled AndAlso Visible) Then Return False
         Try
             Dim pos As Integer = Text.IndexOf("&")
             If (pos > -1) And (pos < Text.Length) Then
