@@ -46,6 +46,10 @@ Public Class KeyboardTests
         Key(Keys.Up Or Keys.Shift)
         Key(Keys.Up Or Keys.Shift)
         Assert.Equal(New Rectangle(2, 1, 3, 2), CType(t.SelectedArea, Area).toDrawingRectangle)
+        ' Back right and down, the left and top edges follow the cursor.
+        Key(Keys.Right Or Keys.Shift)
+        Key(Keys.Down Or Keys.Shift)
+        Assert.Equal(New Rectangle(3, 2, 2, 1), CType(t.SelectedArea, Area).toDrawingRectangle)
 
         EditorHome.NewWindow()
         t = GlobalSupport.GlobalSupport_Variables.oEditTools.ToolByID(GlobalSupport.GlobalSupport_Variables.oPaintSettings.EditTool)

@@ -571,34 +571,35 @@ Public Class SelectTool
                 ' until the selection is finished.
                 SelectionFinished = False
                 If Not p Is Nothing Then
-                    ' An edge moves only if the cursor lies outside it on the left; otherwise X2
-                    ' follows the cursor. With X1=5 and X2=10, a cursor at 3 sets X1=3, at 7 sets
-                    ' X2=7 and at 12 sets X2=12. After X1 has moved left to 3, moving back right
-                    ' to 4 sets X2=4, so the area shrinks from the right. The tool sees a key both
-                    ' when it goes down, before the cursor moves, and when it comes up: a cursor
-                    ' that has not moved along an axis moves no edge on it.
+                    ' The edge the cursor was on follows it; the other edge holds the cell the
+                    ' selection started on. With X1=5 and X2=10 and the cursor on 10, a cursor at
+                    ' 7 sets X2=7 and at 3 sets X2=3, which swaps the edges to X1=3 and X2=5.
+                    ' After X1 has moved left to 3, moving back right to 4 sets X1=4, so the area
+                    ' shrinks from the left. The tool sees a key both when it goes down, before
+                    ' the cursor moves, and when it comes up: a cursor that has not moved along an
+                    ' axis moves no edge on it.
                     If p.CursorLocation.X = keyCursor.X Then
-                    ElseIf p.CursorLocation.X < _SelectedArea.BottomRight.X Then
-                        If p.CursorLocation.X < _SelectedArea.TopLeft.X Then
+                    ElseIf keyCursor.X < _SelectedArea.BottomRight.X Then
+                        If keyCursor.X = _SelectedArea.TopLeft.X Then
                             _SelectedArea.X1 = p.CursorLocation.X
                         Else
                             _SelectedArea.X2 = p.CursorLocation.X
                         End If
                     Else
-                        'cursor x > right corner
+                        'cursor was on the right corner
                         _SelectedArea.X2 = p.CursorLocation.X
                     End If
-                    ' Rows follow the same rule as columns. A cursor above the top edge moves Y1;
-                    ' any other position moves Y2.
+                    ' Rows follow the same rule as columns. A cursor that was on the top edge
+                    ' moves Y1; one on the bottom edge moves Y2.
                     If p.CursorLocation.Y = keyCursor.Y Then
-                    ElseIf p.CursorLocation.Y < _SelectedArea.BottomRight.Y Then
-                        If p.CursorLocation.Y < _SelectedArea.TopLeft.Y Then
+                    ElseIf keyCursor.Y < _SelectedArea.BottomRight.Y Then
+                        If keyCursor.Y = _SelectedArea.TopLeft.Y Then
                             _SelectedArea.Y1 = p.CursorLocation.Y
                         Else
                             _SelectedArea.Y2 = p.CursorLocation.Y
                         End If
                     Else
-                        'cursor y > bottom corner
+                        'cursor was on the bottom corner
                         _SelectedArea.Y2 = p.CursorLocation.Y
                     End If
                     keyCursor = p.CursorLocation
