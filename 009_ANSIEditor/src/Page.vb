@@ -1444,9 +1444,12 @@ Partial Public Class Page
                 Application.DoEvents()
             End If
 
-            ' The screen page is marked saved and unchanged before the new content arrives.
-            UnsavedChanges = False
-            _SCR.PageSaved()
+            ' The screen page is marked saved and unchanged before the new content arrives; a
+            ' missing file leaves it as it is.
+            If isAbsoluteURI(sFile) OrElse IO.File.Exists(sFile) Then
+                UnsavedChanges = False
+                _SCR.PageSaved()
+            End If
 
             If Win32Imports.GetInputState() <> 0 Then
                 Application.DoEvents()
@@ -1495,13 +1498,13 @@ Partial Public Class Page
 
             Else
 
-                ' For a missing file the canvas is left as it was and FileName is cleared.
-                ' Loaded is still raised with the requested name.
+                ' For a missing file the canvas, its name and its saved state are left as they
+                ' were. Loaded is still raised with the requested name.
                 bNotFound = True
 
             End If
 
-            If Not bNotFound Then FileName = sFile Else FileName = ""
+            If Not bNotFound Then FileName = sFile Else Exit Try
 
             If oSauce IsNot Nothing Then oSauce.Exists = True
 

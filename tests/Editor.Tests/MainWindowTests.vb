@@ -263,6 +263,11 @@ Public Class MainWindowTests
             Assert.Equal("saved", Row(0))
             Assert.True(MenuItem("toolmnuRecent").Available)
             Assert.Contains(MenuItem("toolmnuRecent").DropDownItems.Cast(Of ToolStripItem), Function(i) i.Text.Contains(Path.GetFileName(f)))
+            ' Loading a file that isn't there leaves the edits unsaved under the page's own name.
+            Type("X")
+            Win.ActiveCanvas.LoadFromFile(f & ".gone")
+            Assert.True(Win.ActiveCanvas.UnsavedChanges)
+            Assert.Equal(f, Win.ActiveCanvas.FileName)
         Finally
             File.Delete(f)
         End Try
