@@ -1326,9 +1326,9 @@ Partial Public Class Page
             .[Option](WinHttp.WinHttpRequestOption.WinHttpRequestOption_EnableHttp1_1) = True
 
             ' Resolve, connect, send and receive timeouts in milliseconds. With timeout 0
-            ' these are 20, 50, 50 and 30 ms; with timeout 1000 they are 1020, 1050, 1050 and
-            ' 1030 ms.
-            .SetTimeouts(20 + timeout, 50 + timeout, 50 + timeout, 30 + timeout)
+            ' these are 20, 50, 50 and 30 seconds; with timeout 1000 they are 21, 51, 51 and
+            ' 31 seconds.
+            .SetTimeouts(20000 + timeout, 50000 + timeout, 50000 + timeout, 30000 + timeout)
 
             ' The proxy configuration is bypassed and the host is contacted directly.
             .SetProxy(HTTPREQUEST_PROXYSETTING_DIRECT)

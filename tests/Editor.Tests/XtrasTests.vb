@@ -91,6 +91,25 @@ Public Class SixteenColorsBrowserTests
             Assert.True(pg.Visible, CStr(f(0)))
             Assert.Equal(CInt(f(4)), CInt(pg.Scr(CInt(f(2)), CInt(f(3))).DosChar))
         Next
+
+        ' A site that takes half a second to answer.
+        Dim slow As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        slow.Start()
+        Threading.ThreadPool.QueueUserWorkItem(Sub()
+                                                   Using c = slow.AcceptTcpClient(), s = c.GetStream(), r As New StreamReader(s)
+                                                       While r.ReadLine() <> ""
+                                                       End While
+                                                       Threading.Thread.Sleep(500)
+                                                       Dim art = File.ReadAllBytes(Path.Combine(Data, "1996", "nightink-01", "SUNSET.ANS"))
+                                                       Dim head = Text.Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Length: " & art.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+                                                       s.Write(head, 0, head.Length)
+                                                       s.Write(art, 0, art.Length)
+                                                   End Using
+                                               End Sub)
+        pg.LoadFromFile("http://127.0.0.1:" & CType(slow.LocalEndpoint, Net.IPEndPoint).Port & "/SLOW.ANS")
+        slow.Stop()
+        Assert.Equal("SLOW.ANS", pg.FileName)
+        Assert.Equal(219, CInt(pg.Scr(0, 0).DosChar))
     End Sub
 
     <Fact>
