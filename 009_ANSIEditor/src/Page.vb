@@ -3043,11 +3043,12 @@ Partial Public Class Page
                 If scrrest <> 0 Then
 
                     ' Scrolling up subtracts the remainder, so 37 pixels with 16-pixel cells
-                    ' becomes 32, the top of a whole row.
+                    ' becomes 32, the top of a whole row; scrolling down adds the rest of the
+                    ' row, so 37 becomes 48.
                     If se.OldValue > se.NewValue Then
                         se.NewValue -= scrrest
                     Else
-                        se.NewValue += scrrest
+                        se.NewValue += _FontSize.Height - scrrest
                     End If
 
                     ' The AutoScrollPosition getter returns negative offsets, but the setter
@@ -3067,7 +3068,7 @@ Partial Public Class Page
                     If se.OldValue > se.NewValue Then
                         se.NewValue -= scrrest
                     Else
-                        se.NewValue += scrrest
+                        se.NewValue += _FontSize.Width - scrrest
                     End If
 
                     AutoScrollPosition = New Point(se.NewValue, 0 - AutoScrollPosition.Y)

@@ -230,6 +230,20 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub Scrolling_StopsOnTheEdgeOfACell()
+        EditorHome.NewWindow()
+        Win.ActiveCanvas.ResizePage(New MySize(240, 500))
+        Application.DoEvents()
+        Dim page As Page = CType(Win.ActiveCanvas, Page)
+        ' As the scroll bars report a move: 37 px down with 16 px rows, 13 px right with 8 px columns.
+        For Each se As ScrollEventArgs In {New ScrollEventArgs(ScrollEventType.SmallIncrement, 0, 37, ScrollOrientation.VerticalScroll),
+                                           New ScrollEventArgs(ScrollEventType.SmallIncrement, 0, 13, ScrollOrientation.HorizontalScroll)}
+            GetType(Page).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(page, {se})
+        Next
+        Assert.Equal(New Point(-16, -48), page.AutoScrollPosition)
+    End Sub
+
+    <Fact>
     Public Sub Tabs_NewSwitchAndCloseKeepADocumentOpen()
         EditorHome.NewWindow()
         Dim first As ICanvas = Win.ActiveCanvas
