@@ -239,8 +239,8 @@ Public Class EditToolCollection
                     Dim sValue As String = ""
                     Dim IsList = False
                     Dim v = propvalue.GetType
-                    If v.IsGenericType AndAlso (v.Name.StartsWith("IList") OrElse v.Name.StartsWith("List") OrElse v.IsArray) Then
-                        If v.GetGenericArguments().Length > 0 Then
+                    If (v.IsGenericType OrElse v.IsArray) AndAlso (v.Name.StartsWith("IList") OrElse v.Name.StartsWith("List") OrElse v.IsArray) Then
+                        If v.IsArray OrElse v.GetGenericArguments().Length > 0 Then
                             IsList = True
                             Try
                                 sValue = String.Join(",", CType(propvalue, IEnumerable).Cast(Of Object))
@@ -268,7 +268,7 @@ Public Class EditToolCollection
                             ' caught here and leaves the method.
                             rv.Add(propname, If(v.IsEnum, [Enum].Parse(v, sValueLoaded), CTypeDynamic(sValueLoaded, v)))
                         Else
-                            Dim lenumeratedtype = v.GetGenericArguments()(0)
+                            Dim lenumeratedtype = If(v.IsArray, v.GetElementType, v.GetGenericArguments()(0))
                             ' Elements are split on commas, so an element whose text holds a
                             ' comma is split apart.
                             Dim lvalues = sValueLoaded.ToString.Split({","c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(s) s).ToList
@@ -316,8 +316,8 @@ Public Class EditToolCollection
                     Dim sValue As String = ""
                     Dim IsList = False
                     Dim v = propvalue.GetType
-                    If v.IsGenericType AndAlso (v.Name.StartsWith("IList") OrElse v.Name.StartsWith("List") OrElse v.IsArray) Then
-                        If v.GetGenericArguments().Length > 0 Then
+                    If (v.IsGenericType OrElse v.IsArray) AndAlso (v.Name.StartsWith("IList") OrElse v.Name.StartsWith("List") OrElse v.IsArray) Then
+                        If v.IsArray OrElse v.GetGenericArguments().Length > 0 Then
                             IsList = True
                             Try
                                 sValue = String.Join(",", CType(propvalue, IEnumerable).Cast(Of Object))

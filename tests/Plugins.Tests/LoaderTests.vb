@@ -60,6 +60,28 @@ Public Class LoaderTests
         Dim saved As Dictionary(Of String, Object) = oEditTools.GetSavedPropertiesForTool(g.ID)
         Assert.Equal(New Short() {4, 12, 14}, CType(saved("GradientColors"), List(Of Short)))
         Assert.Equal(EditTools.eGradientType.Radial, saved("GradientType"))
+
+        ' An array is saved as its items, as a list is.
+        Dim m As New MarksTool With {.Marks = {3, 7}}
+        oEditTools.SavePropertiesForTool(m)
+        m.Marks = {1}
+        Assert.Equal(New Short() {3, 7}, CType(oEditTools.GetSavedPropertiesForTool(m)("Marks"), Short()))
     End Sub
+
+    ''' <summary>A tool that tracks an array.</summary>
+    Public Class MarksTool
+        Inherits EditToolTemplate
+        Public Property Marks As Short()
+        Public Overrides ReadOnly Property ID As String
+            Get
+                Return "LoaderTests.MarksTool"
+            End Get
+        End Property
+        Public Overrides ReadOnly Property TrackedPropertes As String()
+            Get
+                Return {"Marks"}
+            End Get
+        End Property
+    End Class
 
 End Class
