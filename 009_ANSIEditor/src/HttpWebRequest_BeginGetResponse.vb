@@ -53,7 +53,7 @@ Public Class HttpWebRequest_BeginGetResponse
                 New Threading.WaitOrTimerCallback(AddressOf TimeoutCallback), request, h.DefaultTimeout, True)
 
             ' Blocks the caller until ReadCallBack reaches the end of the stream or a
-            ' WebException is caught in a callback.
+            ' WebException or IOException is caught in a callback.
             allDone.WaitOne()
 
             ' Release the HttpWebResponse resource.
@@ -116,6 +116,10 @@ Public Class HttpWebRequest_BeginGetResponse
             Console.WriteLine(vbLf & "Message:{0}", e.Message)
             Console.WriteLine(vbLf & "Status:{0}", e.Status)
             allDone.Set()
+        Catch e As IO.IOException
+            Console.WriteLine(vbLf & "RespCallback Exception raised!")
+            Console.WriteLine(vbLf & "Message:{0}", e.Message)
+            allDone.Set()
         End Try
 
     End Sub
@@ -164,6 +168,9 @@ Public Class HttpWebRequest_BeginGetResponse
             Console.WriteLine(vbLf & "ReadCallBack Exception raised!")
             Console.WriteLine(vbLf & "Message:{0}", e.Message)
             Console.WriteLine(vbLf & "Status:{0}", e.Status)
+        Catch e As IO.IOException
+            Console.WriteLine(vbLf & "ReadCallBack Exception raised!")
+            Console.WriteLine(vbLf & "Message:{0}", e.Message)
         End Try
         allDone.Set()
     End Sub 'ReadCallBack
