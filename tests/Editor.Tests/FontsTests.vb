@@ -412,6 +412,23 @@ Public Class FontsTests
     End Sub
 
     <Fact>
+    Public Sub FontLists_AFailedSaveKeepsTheOldFile()
+        Dim fonts As AnsiFonts = ImportTdf(TdfFile("keep.tdf", TdfFont("KEEP", Glyphs))).AFNTList
+        Dim sOne As String = Path.Combine(sDir, "keep.afnt")
+        Dim sList As String = Path.Combine(sDir, "keep.afts")
+        fonts.SaveSingleItem(sOne, 0)
+        fonts.SaveList(sList)
+        ' Font 1 is not there, and an empty entry can't be written: both saves fail and say so.
+        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() fonts.SaveSingleItem(sOne, 1))
+        fonts.Insert(0, Nothing)
+        Assert.ThrowsAny(Of Exception)(Sub() fonts.SaveList(sList))
+        Assert.Equal("KEEP", New AnsiFonts().LoadSingleItem(sOne).Name)
+        Dim back As New AnsiFonts
+        back.LoadList(sList)
+        Assert.Equal({"KEEP"}, back.Select(Function(f) f.Name).ToArray)
+    End Sub
+
+    <Fact>
     Public Sub FontLists_AnItemThatIsNoFontIsNotMade()
         ' A list file whose one item is a list of strings: its type is refused, not made and cast.
         Dim ms As New MemoryStream

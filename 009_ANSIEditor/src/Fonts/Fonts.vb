@@ -131,9 +131,9 @@ Namespace Fonts
                 If Not System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(sFileName)) Then
                     System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(sFileName))
                 End If
-                If System.IO.File.Exists(sFileName) Then System.IO.File.Delete(sFileName)
-
-                f = New System.IO.FileStream(sFileName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+                ' The list is written to a side file first, and the old file is only replaced once
+                ' that write succeeds.
+                f = New System.IO.FileStream(sFileName & ".tmp", System.IO.FileMode.Create, System.IO.FileAccess.Write)
 
                 Dim lngLoc As Long = 0
                 Dim bTmp As Byte() = New Byte() {&H41, &H46, &H54, &H53}
@@ -152,6 +152,8 @@ Namespace Fonts
                 Next
 
                 f.Close()
+                If System.IO.File.Exists(sFileName) Then System.IO.File.Delete(sFileName)
+                System.IO.File.Move(sFileName & ".tmp", sFileName)
 
             Catch ex As Exception
                 Try
@@ -232,9 +234,9 @@ Namespace Fonts
                 If Not System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(sFileName)) Then
                     System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(sFileName))
                 End If
-                If System.IO.File.Exists(sFileName) Then System.IO.File.Delete(sFileName)
-
-                f = New System.IO.FileStream(sFileName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+                ' The font is written to a side file first, and the old file is only replaced once
+                ' that write succeeds.
+                f = New System.IO.FileStream(sFileName & ".tmp", System.IO.FileMode.Create, System.IO.FileAccess.Write)
                 Dim lngLoc As Long = 0
 
                 Dim bTmp As Byte() = New Byte() {&H41, &H46, &H4E, &H54}
@@ -250,6 +252,8 @@ Namespace Fonts
                 f.Write(bfnt, 0, bfnt.Length)
 
                 f.Close()
+                If System.IO.File.Exists(sFileName) Then System.IO.File.Delete(sFileName)
+                System.IO.File.Move(sFileName & ".tmp", sFileName)
 
             Catch ex As Exception
                 Try
