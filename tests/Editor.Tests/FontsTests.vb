@@ -412,6 +412,20 @@ Public Class FontsTests
     End Sub
 
     <Fact>
+    Public Sub Remap_SwapsTwoColoursAndKeepsAForeAndABackMappingOfOneCell()
+        ' 'A': "AB" yellow on blue over "CD" red on black. Red and yellow swap, blue becomes green.
+        Dim fnt As AnsiFont = ImportTdf(TdfFile("remap.tdf", TdfFont("REMAP", Glyphs))).AFNTList(0)
+        fnt.ColorReMap(New List(Of IColorMapping) From {New ColorMapping(eColorType.ForeColor, 4, 14),
+                                                        New ColorMapping(eColorType.ForeColor, 14, 4),
+                                                        New ColorMapping(eColorType.BackColor, 1, 2)})
+        Dim a As AnsiFontCharacter = fnt.Characters(AscW("A"c) - 33)
+        Dim ab As ScreenChar = CType(a.CharData(0)(1), ScreenChar)
+        Dim cd As ScreenChar = CType(a.CharData(1)(1), ScreenChar)
+        Assert.Equal({4, 2}, {ab.ForeColor(False), ab.BackColor})
+        Assert.Equal({14, 0}, {cd.ForeColor(False), cd.BackColor})
+    End Sub
+
+    <Fact>
     Public Sub FontLists_AFailedSaveKeepsTheOldFile()
         Dim fonts As AnsiFonts = ImportTdf(TdfFile("keep.tdf", TdfFont("KEEP", Glyphs))).AFNTList
         Dim sOne As String = Path.Combine(sDir, "keep.afnt")

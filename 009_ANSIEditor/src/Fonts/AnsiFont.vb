@@ -33,10 +33,10 @@ Namespace Fonts
             Return szLetters
         End Function
         Public Sub ColorReMap(map As List(Of IColorMapping))
-            ' The comparisons below read from this snapshot, not from Me, so every mapping is
-            ' tested against the colours as they were before this call. A later mapping never
-            ' matches a colour an earlier one produced. With maps 4 to 1 and then 1 to 2, a fore
-            ' colour of 4 ends as 1, not 2.
+            ' Clone shares the cells with Me, so each cell's colours are read once before its
+            ' mappings, and every mapping is tested against the colours as they were before this
+            ' call. A later mapping never matches a colour an earlier one produced. With maps 4 to
+            ' 1 and then 1 to 2, a fore colour of 4 ends as 1, not 2.
             Dim targetFont As AnsiFont = Clone()
             '''''''''''''
             'build the replacement map - The target PRIOR back color becomes the new fore color and the target prior fore color takes the new back color
@@ -46,21 +46,24 @@ Namespace Fonts
                         ' Columns run to the character's MaxWidth, and rows run to the CharData
                         ' row count, so each row must hold at least MaxWidth cells.
                         For x As Integer = 0 To targetFont.Characters(i).MaxWidth - 1
+                            Dim oldFC As Integer = Characters(i).CharData(y)(x).ForeColor(False), oldBC As Integer = Characters(i).CharData(y)(x).BackColor
                             For newMap As Integer = 0 To map.Count - 1
                                 If map(newMap).ColorType = eColorType.ForeColor Then
                                     Dim withFC As Integer
                                     ' A fore mapping changes only the fore colour. The back colour
-                                    ' is written back from the snapshot.
-                                    If targetFont.Characters(i).CharData(y)(x).ForeColor(False) = map(newMap).FromColor Then
-                                        withFC = targetFont.Characters(i).CharData(y)(x).BackColor
+                                    ' is kept as the cell has it now, so a back mapping already
+                                    ' applied to it stays.
+                                    If oldFC = map(newMap).FromColor Then
+                                        withFC = Characters(i).CharData(y)(x).BackColor
                                         Characters(i).CharData(y)(x).Update(map(newMap).ToColor, withFC)
                                     End If
                                 Else '' is a back ground color
                                     Dim withBC As Integer
                                     ' A back mapping changes only the back colour. The fore colour
-                                    ' is written back from the snapshot.
-                                    If targetFont.Characters(i).CharData(y)(x).BackColor = map(newMap).FromColor Then
-                                        withBC = targetFont.Characters(i).CharData(y)(x).ForeColor(False)
+                                    ' is kept as the cell has it now, so a fore mapping already
+                                    ' applied to it stays.
+                                    If oldBC = map(newMap).FromColor Then
+                                        withBC = Characters(i).CharData(y)(x).ForeColor(False)
                                         Characters(i).CharData(y)(x).Update(withBC, map(newMap).ToColor)
                                     End If
                                 End If
