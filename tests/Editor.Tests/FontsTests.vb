@@ -253,6 +253,21 @@ Public Class FontsTests
     End Sub
 
     <Fact>
+    Public Sub ATEF_AnEmptyChunkTakesTheBytesItsSizeGives()
+        ' '!' has a chunk made without dimensions: only its header, tag and size 0.
+        Dim ate As New ATEFont
+        ate(0) = New ATEFont.CHAR_CHUNK
+        Assert.Equal({8, 0}, {ate(0).toBytes.Length, ate(0).toBytes(False).Length})
+        ' '"' is 1x1 and starts where the character table says.
+        ate.Characters(1).MAXWIDTH = 1 : ate.Characters(1).MAXHEIGHT = 1
+        ate(1) = New ATEFont.CHAR_CHUNK(1, 1, 34)
+        Dim b As Byte() = ate.ChunkData.toBytes
+        Dim at As Integer = 12 + CInt(ate.ChunkData.AFNT.GrossSize) + ate.Characters(1).BLOCKSTART
+        Assert.Equal("CHAR", Text.Encoding.ASCII.GetString(b, at, 4))
+        Assert.Equal(34, CInt(b(at + 8)))
+    End Sub
+
+    <Fact>
     Public Sub TheDraw_AnAnsiFontExportsToTdfThatReadsBack()
         Dim ansi As AnsiFont = ImportTdf(TdfFile("src.tdf", TdfFont("EXPORT", Glyphs))).AFNTList(0)
         Dim sFile As String = Path.Combine(sDir, "out.tdf")

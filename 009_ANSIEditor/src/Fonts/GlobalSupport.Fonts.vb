@@ -964,9 +964,10 @@ w_CHAR_VSmush_Setup_Loop:
 
       Public Function toBytes(Optional includeHeader As Boolean = True) As Byte()
         Dim gs() As Byte = {&H0S, &H0S, &H0S, &H0S}
-        ' When _CHUNKSIZE is 0 (parameterless constructor), these 4 zero bytes are returned
-        ' unchanged.
-        Dim ba() As Byte = gs
+        ' When _CHUNKSIZE is 0 (parameterless constructor), only the header is returned: the tag
+        ' and the size 0 in gs, the 8 bytes of GrossSize. Without the header nothing is returned,
+        ' as NetSize gives.
+        Dim ba() As Byte = If(includeHeader, MergeByteArrays(bCHAR, gs), New Byte() {})
         Dim bo As Long
         Dim i, stepSIZE As Long
 
