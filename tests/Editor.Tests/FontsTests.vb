@@ -119,6 +119,23 @@ Public Class FontsTests
     End Sub
 
     <Fact>
+    Public Sub CodePageFonts_ACellDrawnWithItsOwnPaletteTakesThatPalette()
+        Dim pal As Color() = CType(FntMgr.Colors.Clone, Color())
+        pal(0) = Color.FromArgb(255, 1, 2, 3)
+        Dim bmp As New Bitmap(8, 16)
+        Dim g As Graphics = Graphics.FromImage(bmp)
+        ' A space in grey on black: the editor's cell first, then the same cell in pal.
+        MainModule.oFntMgr.DrawChar(g, 32, 7, 0, 0, 0)
+        Assert.Equal(FntMgr.Colors(0).ToArgb, bmp.GetPixel(0, 0).ToArgb)
+        MainModule.oFntMgr.DrawChar(g, 32, 7, 0, 0, 0, CustomPal:=pal)
+        Assert.Equal(pal(0).ToArgb, bmp.GetPixel(0, 0).ToArgb)
+        MainModule.oFntMgr.DrawChar(g, 32, 7, 0, 0, 0)
+        Assert.Equal(FntMgr.Colors(0).ToArgb, bmp.GetPixel(0, 0).ToArgb)
+        g.Dispose()
+        bmp.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub CodePageFonts_AnUnknownCodePageIsNotFound()
         Assert.Null(FntMgr.FindFontCharSet(999))
         Assert.Empty(MainModule.oFntMgr.FinFontCharSets(System:=7))

@@ -794,11 +794,11 @@ Public Class FntMgr
             End Using
         Else
             ' fc and bc above 255 throw OverflowException here. The cache key holds only character
-            ' and colours, so the first bitmap built for a key is reused whatever CustomFont or
-            ' CustomPal later calls pass.
+            ' and colours, and the cache holds cells of CurrFont in the editor's colours, so a call
+            ' with CustomFont or CustomPal neither reads nor fills it.
             Dim pos As Long = FontCharBuffer.CalcPosition(cr, CType(fc, Byte), CType(bc, Byte))
 
-            Dim myBmp As Bitmap = FntChrBuffer.BufferedChar(pos)
+            Dim myBmp As Bitmap = If(CustomFont Is Nothing AndAlso CustomPal Is Nothing, FntChrBuffer.BufferedChar(pos), Nothing)
             Dim bNew As Boolean = myBmp Is Nothing
             Dim rw As New Rectangle(0, 0, curFnt.Width, curFnt.Height)
 
@@ -814,7 +814,7 @@ Public Class FntMgr
                 gg.DrawImage(curFnt.Item(fc), rw, curFnt.Bounds(cr), GraphicsUnit.Pixel)
                 gg.Dispose()
 
-                FntChrBuffer.BufferedChar(pos) = DirectCast(myBmp.Clone(), Bitmap)
+                If CustomFont Is Nothing AndAlso CustomPal Is Nothing Then FntChrBuffer.BufferedChar(pos) = DirectCast(myBmp.Clone(), Bitmap)
             End If
 
             g.DrawImage(myBmp, rec, rw, GraphicsUnit.Pixel)
