@@ -183,10 +183,10 @@ Namespace Fonts
             Try
                 ' Create the Directory First
                 If Not Directory.Exists(Path.GetDirectoryName(sFileName)) Then Directory.CreateDirectory(Path.GetDirectoryName(sFileName))
-                'First, delete the file if it exists.  
-                If File.Exists(sFileName) Then File.Delete(sFileName)
+                ' The list is written to a side file first, and the old file is only replaced once
+                ' that write succeeds.
                 ' Open the file
-                fs = New FileStream(sFileName, FileMode.Create, FileAccess.Write)
+                fs = New FileStream(sFileName & ".tmp", FileMode.Create, FileAccess.Write)
                 ' Write the 4 byte header for file identification
                 Dim pos As Long = 0
                 Dim bID() As Byte = New Byte() {Asc("A"), Asc("F"), Asc("T"), Asc("S")}
@@ -213,6 +213,8 @@ Namespace Fonts
 
                 Next
                 fs.Close()
+                If File.Exists(sFileName) Then File.Delete(sFileName)
+                File.Move(sFileName & ".tmp", sFileName)
             Catch ex As Exception
                 Try : fs.Close() : Catch exc2 As Exception : End Try
                 Try : fs.Dispose() : Catch exc2 As Exception : End Try
@@ -291,10 +293,10 @@ Namespace Fonts
             Try
                 ' Create the Directory First
                 If Not Directory.Exists(Path.GetDirectoryName(sFileName)) Then Directory.CreateDirectory(Path.GetDirectoryName(sFileName))
-                'First, delete the file if it exists.  
-                If File.Exists(sFileName) Then File.Delete(sFileName)
+                ' The font is written to a side file first, and the old file is only replaced once
+                ' that write succeeds.
                 ' Open the file
-                fs = New FileStream(sFileName, FileMode.Create, FileAccess.Write)
+                fs = New FileStream(sFileName & ".tmp", FileMode.Create, FileAccess.Write)
                 ' Write the 4 byte header for file identification
                 Dim pos As Long = 0
                 Dim bID() As Byte = New Byte() {Asc("A"), Asc("F"), Asc("N"), Asc("T")}
@@ -314,6 +316,8 @@ Namespace Fonts
                 fs.Write(bOut, 0, bOut.Length)
 
                 fs.Close()
+                If File.Exists(sFileName) Then File.Delete(sFileName)
+                File.Move(sFileName & ".tmp", sFileName)
             Catch ex As Exception
                 Try : fs.Close() : Catch exc2 As Exception : End Try
                 If fs IsNot Nothing Then fs.Dispose()
