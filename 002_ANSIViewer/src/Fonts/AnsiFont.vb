@@ -35,10 +35,10 @@ Namespace Fonts
             Return New Size(w, h)
         End Function
         ''' <summary>
-        ''' Colours are matched on the copy but written to this font, so a cell recoloured by one
-        ''' mapping is not matched again by a later one, as long as the copy holds its own cells. A
-        ''' foreground mapping keeps the cell's background, and a background mapping keeps its
-        ''' foreground.
+        ''' Each cell's colours are read once, before its mappings, and matched against those (the
+        ''' copy shares its cells with this font), so a cell recoloured by one mapping is not
+        ''' matched again by a later one. A foreground mapping keeps the cell's background, and a
+        ''' background mapping keeps its foreground.
         ''' </summary>
         Public Sub ColorReMap(ByVal map As List(Of ColorMapping))
             Dim copy = Me.Clone
@@ -46,14 +46,15 @@ Namespace Fonts
                 If copy.Characters(a).Defined Then
                     For b = 0 To copy.Characters(a).CharData.Count - 1
                         For c = 0 To copy.Characters(a).MaxWidth - 1
+                            Dim oldFC As Byte = CType(Characters(a).CharData(b)(c), ScreenChar).ForeColor, oldBC As Byte = CType(Characters(a).CharData(b)(c), ScreenChar).BackColor
                             For d = 0 To map.Count - 1
                                 If map(d).ColorType = eColorType.ForeColor Then
-                                    If CType(copy.Characters(a).CharData(b)(c), ScreenChar).ForeColor = map(d).FromColor Then
+                                    If oldFC = map(d).FromColor Then
                                         Dim Bkg = CType(Characters(a).CharData(b)(c), ScreenChar).BackColor
                                         CType(Characters(a).CharData(b)(c), ScreenChar).Update(map(d).ToColor, Bkg)
                                     End If
                                 Else
-                                    If CType(copy.Characters(a).CharData(b)(c), ScreenChar).BackColor = map(d).FromColor Then
+                                    If oldBC = map(d).FromColor Then
                                         Dim Frg = CType(Characters(a).CharData(b)(c), ScreenChar).ForeColor
                                         CType(Characters(a).CharData(b)(c), ScreenChar).Update(Frg, map(d).ToColor)
 
