@@ -465,7 +465,10 @@ Public Class ATEFont
             Dim i As Long
             Dim j As Long
             Dim k As Long
-            Dim aReturn() As Byte = {0, 0, 0, 0}
+            ' When _CHUNKSIZE is 0 (parameterless constructor), only the header is returned: the tag
+            ' and the size 0, the 8 bytes of GrossSize. Without the header nothing is returned, as
+            ' NetSize gives.
+            Dim aReturn() As Byte = If(includeHeader, Bin.BinFunctions.MergeByteArrays(bCHAR, New Byte() {0, 0, 0, 0}), New Byte() {})
             If _CHUNKSIZE > 0 Then
                 ReDim aReturn(CInt(_CHUNKSIZE + IIf(includeHeader, 8, 0) - 1))
                 k = 0

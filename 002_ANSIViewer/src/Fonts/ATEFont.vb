@@ -1762,7 +1762,10 @@ Public Class ATEFont
         End Function
 
         Public Function toBytes(Optional ByVal includeHeader As Boolean = True) As Byte()
-            Dim ReturnData() As Byte = {0, 0, 0, 0}
+            ' When _CHUNKSIZE is 0 (parameterless constructor), only the header is returned: the tag
+            ' and the size 0, the 8 bytes of GrossSize. Without the header nothing is returned, as
+            ' NetSize gives.
+            Dim ReturnData() As Byte = If(includeHeader, MergeByteArrays(ATEFont.bCHAR, New Byte() {0, 0, 0, 0}), New Byte() {})
             'Buffer index counters
             Dim tBlockPos As Long
             Dim tChBlkIdx As Long
