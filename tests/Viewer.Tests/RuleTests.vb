@@ -86,11 +86,24 @@ Public Class RuleTests
             fonts(0).PreviewImage = New Bitmap(4, 2)
             fonts.SaveSingleItem(Path.Combine(sDir, "one.afnt"), 0)
             fonts.SaveList(Path.Combine(sDir, "all.afts"))
+            ' Saves that fail (no font 1, an empty entry) keep the files saved before them.
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() fonts.SaveSingleItem(Path.Combine(sDir, "one.afnt"), 1))
+            fonts.Insert(0, Nothing)
+            Assert.ThrowsAny(Of Exception)(Sub() fonts.SaveList(Path.Combine(sDir, "all.afts")))
             Assert.Equal("TestFont", New Fonts.AnsiFonts().LoadSingleItem(Path.Combine(sDir, "one.afnt")).Name)
             Dim back As New Fonts.AnsiFonts
             back.LoadList(Path.Combine(sDir, "all.afts"))
             Assert.True(back(0).Characters(AscW("A"c) - 33).Defined)
             Assert.Equal(New Size(4, 2), back(0).PreviewImage.Size)
+            ' 'A' is yellow on blue over white on red: yellow and white swap, blue becomes green.
+            back(0).ColorReMap(New List(Of ColorMapping) From {New ColorMapping(MainModule.eColorType.ForeColor, 14, 15),
+                                                               New ColorMapping(MainModule.eColorType.ForeColor, 15, 14),
+                                                               New ColorMapping(MainModule.eColorType.BackColor, 1, 2)})
+            Dim a As Fonts.AnsiFontCharacter = back(0).Characters(AscW("A"c) - 33)
+            Assert.Equal({15, 2, 14, 4}, {CInt(a.CharData(0)(0).ForeColor), CInt(a.CharData(0)(0).BackColor), CInt(a.CharData(1)(0).ForeColor), CInt(a.CharData(1)(0).BackColor)})
+            ' A character chunk made without dimensions is its header alone, the 8 bytes GrossSize gives.
+            Dim empty As New Fonts.ATEFont.CHAR_CHUNK
+            Assert.Equal({8, 0}, {empty.toBytes.Length, empty.toBytes(False).Length})
             ' A list whose entry holds another type than a font is refused as it is read.
             Dim m As New MemoryStream
             Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(m, New List(Of String) From {"no font"})
