@@ -104,6 +104,15 @@ Public Class RuleTests
             ' A character chunk made without dimensions is its header alone, the 8 bytes GrossSize gives.
             Dim empty As New Fonts.ATEFont.CHAR_CHUNK
             Assert.Equal({8, 0}, {empty.toBytes.Length, empty.toBytes(False).Length})
+            ' A character 0 wide and 2 high, as the editor writes it, is read back.
+            If MainModule.oSettings Is Nothing Then MainModule.oSettings = New Settings
+            Dim ate As New Fonts.ATEFont
+            ate.Characters(0).MAXHEIGHT = 2
+            ate(0) = New Fonts.ATEFont.CHAR_CHUNK(0, 2, 33)
+            ate.WriteFontFile(Path.Combine(sDir, "narrow.atef"))
+            Dim narrow As New Fonts.ATEFont
+            Assert.True(narrow.ReadFontFile(Path.Combine(sDir, "narrow.atef")))
+            Assert.Equal(2, narrow(0).SMUSHBLOCK.Length)
             ' A list whose entry holds another type than a font is refused as it is read.
             Dim m As New MemoryStream
             Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(m, New List(Of String) From {"no font"})

@@ -1714,7 +1714,9 @@ Public Class ATEFont
             Dim sH As Integer
             _CHUNKSIZE = CInt(maxWidth) * maxHeight * 8 + (CInt(maxWidth) + maxHeight) * 8 + 1
             _DOSCHAR = c
-            If maxWidth <> 0 And maxHeight <> 0 Then
+            ' A zero width or height still has a chunk size (the code and the other side's smush
+            ' entries), so the blocks are made then too, empty where a side is 0.
+            If _CHUNKSIZE > 0 Then
                 ReDim _CHARBLOCK(CInt(maxHeight) * maxWidth - 1)
                 ReDim _SMUSHBLOCK(CInt(maxHeight) + maxWidth - 1)
                 iCharIdx = 0
