@@ -16,7 +16,11 @@ Public Class BinaryTests
         r.Flush()
         Assert.Equal(New Byte() {&HAB, &HCD, 0, 0, 0, 1, &H80, &H3F, &H3F, &H80, 0, 0}, IO.File.ReadAllBytes(f))
         IO.File.Delete(f)
-        Assert.False(New BinFileReader(f).ReadFile())
+        Dim gone As New BinFileReader(f)
+        Assert.False(gone.ReadFile())
+        ' Nothing was loaded, so Flush has nothing to write and says so instead of returning.
+        Assert.Throws(Of ArgumentNullException)(Sub() gone.Flush())
+        Assert.False(IO.File.Exists(f))
     End Sub
 
     <Fact>
