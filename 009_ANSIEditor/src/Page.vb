@@ -1542,56 +1542,63 @@ Partial Public Class Page
 
         isLoading = True
 
-        If Win32Imports.GetInputState() <> 0 Then
-            Application.DoEvents()
-        End If
+        Try
 
-        Threading.Thread.Sleep(1000)
+            If Win32Imports.GetInputState() <> 0 Then
+                Application.DoEvents()
+            End If
 
-        If Win32Imports.GetInputState() <> 0 Then
-            Application.DoEvents()
-        End If
+            Threading.Thread.Sleep(1000)
 
-        UnsavedChanges = False
-        _SCR.PageSaved()
+            If Win32Imports.GetInputState() <> 0 Then
+                Application.DoEvents()
+            End If
 
-        If Win32Imports.GetInputState() <> 0 Then
-            Application.DoEvents()
-        End If
+            UnsavedChanges = False
+            _SCR.PageSaved()
 
-        Dim FileTypes As New FileExtensions
+            If Win32Imports.GetInputState() <> 0 Then
+                Application.DoEvents()
+            End If
 
-        Dim ftyp As eFileTypes = eFileTypes.UNKNOWN
+            Dim FileTypes As New FileExtensions
 
-        ' The name serves only for its extension and must not be Nothing. An unknown extension
-        ' falls through to the ANSI parser in Open.
-        If FileTypes.ContainsKey(IO.Path.GetExtension(FileName.ToUpper)) Then
+            Dim ftyp As eFileTypes = eFileTypes.UNKNOWN
 
-            ftyp = FileTypes(IO.Path.GetExtension(FileName.ToUpper))
+            ' The name serves only for its extension and must not be Nothing. An unknown extension
+            ' falls through to the ANSI parser in Open.
+            If FileTypes.ContainsKey(IO.Path.GetExtension(FileName.ToUpper)) Then
 
-        End If
-
-        If ftyp = eFileTypes.TEXT Then
-
-            ' That will be for ASCII default. Now we go to ANSI
-            If Array.FindLastIndex(bte, Function(b As Byte) b = 27) <> -1 Then
-
-                ftyp = eFileTypes.ANSI
+                ftyp = FileTypes(IO.Path.GetExtension(FileName.ToUpper))
 
             End If
 
-        End If
+            If ftyp = eFileTypes.TEXT Then
 
-        Me.Open(bte, ftyp)
-        ' Me. is needed because the parameter has the same name as the property.
-        Me.FileName = FileName
+                ' That will be for ASCII default. Now we go to ANSI
+                If Array.FindLastIndex(bte, Function(b As Byte) b = 27) <> -1 Then
 
-        If oSauce IsNot Nothing Then oSauce.Exists = True
+                    ftyp = eFileTypes.ANSI
 
-        _SCR.NeverSaved = False
-        ColumnsUsed(True)
+                End If
 
-        isLoading = False
+            End If
+
+            Me.Open(bte, ftyp)
+            ' Me. is needed because the parameter has the same name as the property.
+            Me.FileName = FileName
+
+            If oSauce IsNot Nothing Then oSauce.Exists = True
+
+            _SCR.NeverSaved = False
+            ColumnsUsed(True)
+
+        ' A loader's exception still reaches the caller, but only after isLoading is cleared.
+        Finally
+
+            isLoading = False
+
+        End Try
 
         Invalidate()
 

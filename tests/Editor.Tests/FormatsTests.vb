@@ -407,6 +407,17 @@ Public Class FormatsTests
         Assert.Equal("XSAUCE", Chars(p, 0, 6))
     End Sub
 
+    <Fact>
+    Public Sub BrokenBytesLeaveThePageReadyForTheNextFile()
+        ' An ArtWorx palette holds values of 0 to 63: 255 makes its loader throw.
+        Dim p As New Page(80, 25)
+        Assert.ThrowsAny(Of Exception)(Sub() p.LoadFromBytes(Enumerable.Repeat(CByte(255), 4449).ToArray, "bad.adf"))
+        Assert.False(p.isLoading)
+        File.WriteAllText(F("next.txt"), Chr(27) & "[1;33mAB")
+        p.LoadFromFile(F("next.txt"))
+        Assert.Equal("AB", Chars(p, 0, 2))
+    End Sub
+
     Private Shared Function Chars(p As Page, y As Integer, n As Integer) As String
         Dim s As String = ""
         For x As Integer = 0 To n - 1
