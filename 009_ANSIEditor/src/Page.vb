@@ -2733,6 +2733,7 @@ Partial Public Class Page
                     Dim mLine As New Rectangle(0, iy, visibleRecAbs.Width, mLineRec.Height)
                     g.DrawImage(LineBMP, mLine, New Rectangle(0, 0, visibleRecAbs.Width, mLine.Height),
                                 GraphicsUnit.Pixel)
+                    LineBMP.Dispose()
 
                 End If
 

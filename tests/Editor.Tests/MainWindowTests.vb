@@ -229,6 +229,34 @@ Public Class MainWindowTests
         Next
     End Sub
 
+    ''' <summary>The C library's count of its heap: bytes in use are uordblks plus hblkhd.</summary>
+    Private Structure HeapCounts
+        Public arena, ordblks, smblks, hblks, hblkhd, usmblks, fsmblks, uordblks, fordblks, keepcost As IntPtr
+    End Structure
+
+    Private Declare Function mallinfo2 Lib "libc.so.6" () As HeapCounts
+
+    Private Shared Function HeapInUse() As Long
+        Dim m As HeapCounts = mallinfo2()
+        Return m.uordblks.ToInt64 + m.hblkhd.ToInt64
+    End Function
+
+    <Fact>
+    Public Sub Painting_ThePageOftenHoldsNoMoreMemory()
+        EditorHome.NewWindow()
+        Dim page As Control = CType(Win.ActiveCanvas, Control)
+        Using bmp As New Bitmap(page.Width, page.Height)
+            page.DrawToBitmap(bmp, New Rectangle(0, 0, page.Width, page.Height))
+            Dim before As Long = HeapInUse()
+            ' Each paint draws every visible row of the page through a picture of its own.
+            For i As Integer = 1 To 20
+                page.DrawToBitmap(bmp, New Rectangle(0, 0, page.Width, page.Height))
+            Next
+            Dim grown As Long = HeapInUse() - before
+            Assert.True(grown < 10000000, grown & " bytes more")
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Scrolling_StopsOnTheEdgeOfACell()
         EditorHome.NewWindow()
