@@ -681,9 +681,9 @@ Public Class ANSIViewer
             lstCSI = CSI.GetFiles
         End If
 
-        ' Blocks until the previous icon pass from LoadLV1Images has set EventIcons, so the items
-        ' being listed are not read and replaced at the same time.
-        EventIcons.WaitOne()
+        ' A previous icon pass from LoadLV1Images that still waits in the queue runs here: it runs on
+        ' this thread, so waiting for it to set EventIcons would never end.
+        If Not EventIcons.WaitOne(0) Then ExecDoLoadLv()
         Dim Cnt As Integer = lstCSI.Count
         If Cnt > 0 Then
             Dim FileLi As New FileListItemComparer(Me.lv1.sortColumn, Me.lv1.Sorting)

@@ -72,6 +72,18 @@ Public Class ViewerJobTests
     End Sub
 
     <Fact>
+    Public Sub FolderSelectedBeforeTheLastListingsIconsAreSet_IsListed()
+        ' The second selection runs before the icon pass that the first one queued.
+        Dim done As IAsyncResult = f.Form.BeginInvoke(New Action(
+            Sub()
+                [Call](f.Form, "AfterNodeSelect", f.Art, New CShItem(f.Art))
+                [Call](f.Form, "AfterNodeSelect", f.Art, New CShItem(f.Art))
+            End Sub))
+        Assert.True(done.AsyncWaitHandle.WaitOne(10000), "the window hangs")
+        f.Ui(Sub() Assert.Equal(Directory.GetFiles(f.Art).Length, lv1.Items.Count))
+    End Sub
+
+    <Fact>
     Public Sub AnsiFile_IsShownInItsColours()
         f.Ui(
             Sub()
