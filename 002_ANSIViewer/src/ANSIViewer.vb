@@ -1069,16 +1069,20 @@ Public Class ANSIViewer
     ''' <summary>
     ''' Always runs on the UI thread through FireAsync. Callers pass a clone and dispose their own
     ''' bitmap straight after queuing, so the bitmap received here is a separate copy; the blink images
-    ''' of BlinkTimer_Tick come as they are. It is cloned again before it goes into picView.
+    ''' of BlinkTimer_Tick come as they are. It is cloned again before it goes into picView; then the
+    ''' copy and the picture it replaces are disposed, the blink images are kept for the next swap.
     ''' </summary>
     Private Sub UpdatePicView(ByVal img As Bitmap, ByVal isAnim As Boolean)
         Try
             SyncLock (picView)
+                Dim old As Image = picView.Image
                 If img IsNot Nothing Then
                     picView.Image = img.Clone
                 Else
                     picView.Image = Nothing
                 End If
+                If old IsNot Nothing Then old.Dispose()
+                If img IsNot Nothing And img IsNot BlinkAns.NormalImage And img IsNot BlinkAns.BlinkingImage Then img.Dispose()
             End SyncLock
         Catch ex As Exception
             Console.WriteLine(ex.Message)
@@ -1524,6 +1528,7 @@ Public Class ANSIViewer
         Me.FireAsync(update, My.Resources.ErrorLoadingFile, False)
     End Sub
     Private Sub TDFListCreate(ByVal tdfs As TDFFontFile)
+        If picView.Image IsNot Nothing Then picView.Image.Dispose()
         picView.Image = Nothing
         oTDFList = New TDFList(tdfs)
         oTDFList.Name = "TDFList1"

@@ -108,6 +108,17 @@ Public Class ViewerJobTests
     End Sub
 
     <Fact>
+    Public Sub NextFile_ReleasesThePictureItReplaces()
+        f.Ui(
+            Sub()
+                Dim first As Image = View(f, "plain.asc")
+                View(f, "board.pcb")
+                ' A disposed image has no size to give.
+                Assert.Throws(Of ArgumentException)(Function() first.Width)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AnimationMode_PlaysTheFileFrameByFrame()
         f.Ui(
             Sub()
