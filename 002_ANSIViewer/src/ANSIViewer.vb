@@ -603,7 +603,14 @@ Public Class ANSIViewer
                         Case "GIF"
                             Me.picView.Image.Save(f, Imaging.ImageFormat.Gif)
                         Case "ICO"
-                            Me.picView.Image.Save(f, Imaging.ImageFormat.Icon)
+                            ' GDI+ has no icon encoder: the file gets the icon header and one 32-bit
+                            ' entry (a side of 256 px or more counts as 0) whose image, at offset 22,
+                            ' is the picture as PNG.
+                            Using ms As New MemoryStream, bw As New BinaryWriter(File.Create(f))
+                                Me.picView.Image.Save(ms, Imaging.ImageFormat.Png)
+                                bw.Write(New Byte() {0, 0, 1, 0, 1, 0, CByte(If(Me.picView.Image.Width > 255, 0, Me.picView.Image.Width)), CByte(If(Me.picView.Image.Height > 255, 0, Me.picView.Image.Height)), 0, 0, 1, 0, 32, 0})
+                                bw.Write(CInt(ms.Length)) : bw.Write(22) : bw.Write(ms.ToArray())
+                            End Using
                         Case "JPG"
                             Me.picView.Image.Save(f, Imaging.ImageFormat.Jpeg)
                         Case "PNG"

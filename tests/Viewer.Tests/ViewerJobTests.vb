@@ -368,6 +368,32 @@ Public Class ViewerJobTests
     End Sub
 
     <Fact>
+    Public Sub ExportAsIco_WritesAnIconHoldingThePicture()
+        Dim ico As String = Path.Combine(f.Art, "view.ico")
+        f.Ui(
+            Sub()
+                Dim img As Image = View(f, "plain.asc")
+                Field(Of SaveFileDialog)(f.Form, "ExportFileDialog1").FileName = ico
+                ' The save dialog, showing that name, is answered with its Save button.
+                Using t As New Timer With {.Interval = 200}
+                    AddHandler t.Tick, Sub()
+                                           For Each w As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x IsNot f.Form).ToArray()
+                                               w.Controls.OfType(Of Button)().First(Function(x) x.Text = "Save").PerformClick()
+                                           Next
+                                       End Sub
+                    t.Start()
+                    f.Form.ExportFile("ICO")
+                End Using
+                ' The icon header with one entry, whose image (size at 14, offset at 18) is the picture.
+                Dim b As Byte() = File.ReadAllBytes(ico)
+                Assert.Equal({0, 0, 1, 0, 1, 0}, b.Take(6).Select(Function(x) CInt(x)).ToArray())
+                Using png As Image = Image.FromStream(New MemoryStream(b, BitConverter.ToInt32(b, 18), BitConverter.ToInt32(b, 14)))
+                    Assert.Equal(img.Size, png.Size)
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ViewMode_IsKeptForTheNextRun()
         f.Ui(
             Sub()
