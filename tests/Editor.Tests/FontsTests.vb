@@ -142,8 +142,10 @@ Public Class FontsTests
         Assert.Empty(MainModule.oFntMgr.FinFontCharSets(SubTypeNamePatt:="^CP866"))
     End Sub
 
-    <Fact>
-    Public Sub SystemFontManager_TheExportedGlyphPictureHoldsTheGlyph()
+    <Theory>
+    <InlineData("A.png")>
+    <InlineData("A.ico")>
+    Public Sub SystemFontManager_TheExportedGlyphPictureHoldsTheGlyph(sName As String)
         ' Edit Glyphs loads the shipped 8x16 font, and a click on 'A' opens it in the glyph editor.
         Dim cse As New CharSetEditor
         cse.LoadFont(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CodePageFonts", "PC437_8x16.FNT"))
@@ -155,7 +157,7 @@ Public Class FontsTests
             Assert.Contains(CByte(1), glyph)
             ' The export button saves the current character: Yes to its question, the file named in
             ' the Save As dialog, then OK to the message, answered from a timer in the modal loops.
-            Dim sFile As String = Path.Combine(sDir, "A.png")
+            Dim sFile As String = Path.Combine(sDir, sName)
             EditorHome.AnswerDialogs(Sub(f)
                                          If f.Text = "Save As" Then
                                              Dim ctls = f.Controls.Cast(Of Control)
@@ -166,7 +168,13 @@ Public Class FontsTests
                                          End If
                                      End Sub,
                                      Sub() CType(ec.Controls.Find("btnExportBmp", True)(0), Button).PerformClick())
-            Using bmp As New Bitmap(sFile)
+            Dim bs As Byte() = File.ReadAllBytes(sFile)
+            ' An icon: the icon header with one entry, whose image (size at 14, offset at 18) is the picture.
+            If sName.EndsWith(".ico") Then
+                Assert.Equal({0, 0, 1, 0, 1, 0}, bs.Take(6).Select(Function(x) CInt(x)).ToArray())
+                bs = bs.Skip(BitConverter.ToInt32(bs, 18)).Take(BitConverter.ToInt32(bs, 14)).ToArray()
+            End If
+            Using bmp As New Bitmap(New MemoryStream(bs))
                 Assert.Equal(ed.Size, bmp.Size)
                 ' Each glyph pixel is a cell in the picture, as in the editor, from the top left: the
                 ' first and the last pixel of cell i, so the last column and row are whole too.

@@ -454,13 +454,21 @@ Public Class FormatsTests
         Assert.True(New FileInfo(F(sOut)).Length > 0)
     End Sub
 
-    <Fact>
-    Public Sub PictureExportImportsBackAsTheSameCells()
+    <Theory>
+    <InlineData("pic.png")>
+    <InlineData("pic.ico")>
+    Public Sub PictureExportImportsBackAsTheSameCells(sOut As String)
         Dim p As Page = SamplePage()
-        Dim r As String() = FileProcessing.ExportFile(p, F("pic.png"), 0, True, eExportTypes.Picture)
+        Dim r As String() = FileProcessing.ExportFile(p, F(sOut), 0, True, eExportTypes.Picture)
         Assert.NotEqual("-4", r(0))
         Dim p2 As New Page(80, 25)
-        Using bmp As New Bitmap(F("pic.png"))
+        Dim b As Byte() = File.ReadAllBytes(F(sOut))
+        ' An icon: the icon header with one entry, whose image (size at 14, offset at 18) is the picture.
+        If sOut.EndsWith(".ico") Then
+            Assert.Equal({0, 0, 1, 0, 1, 0}, b.Take(6).Select(Function(x) CInt(x)).ToArray())
+            b = b.Skip(BitConverter.ToInt32(b, 18)).Take(BitConverter.ToInt32(b, 14)).ToArray()
+        End If
+        Using bmp As New Bitmap(New MemoryStream(b))
             Bitmap2AnsModule.ConvertBitmapToAnsi(p2.Scr, bmp)
         End Using
         ' The picture holds the used columns only.

@@ -187,7 +187,17 @@ Public Module GlobalSupport_Files
                                 Throw New Exception
                         End Select
                         Try
-                            img2.Save(OutFileName, fte)
+                            If fte.Equals(System.Drawing.Imaging.ImageFormat.Icon) Then
+                                ' GDI+ has no icon encoder: an icon header and one 32-bit entry (a
+                                ' side of 256 px or more counts as 0) whose image, at offset 22, is the PNG.
+                                Using ms As New MemoryStream, bw As New BinaryWriter(File.Create(OutFileName))
+                                    img2.Save(ms, System.Drawing.Imaging.ImageFormat.Png)
+                                    bw.Write(New Byte() {0, 0, 1, 0, 1, 0, CByte(If(img2.Width > 255, 0, img2.Width)), CByte(If(img2.Height > 255, 0, img2.Height)), 0, 0, 1, 0, 32, 0})
+                                    bw.Write(CInt(ms.Length)) : bw.Write(22) : bw.Write(ms.ToArray())
+                                End Using
+                            Else
+                                img2.Save(OutFileName, fte)
+                            End If
                         Finally
                             If bCreateThumbs Then img2.Dispose()
                         End Try
