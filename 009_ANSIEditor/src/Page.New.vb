@@ -21,6 +21,7 @@ Partial Public Class Page
         _PageSize = New MySize(w, h)
         FontSize = New MySize(Fonts.FntMgr.CurrFont.Width, Fonts.FntMgr.CurrFont.Height)
         _MinCanvasSize = New MySize(1, 1)
+        _FileName = ""
         BlinkTimer = New Timer
         Size = New Size(w * _FontSize.Width, h * _FontSize.Height)
         NewPage()

@@ -345,6 +345,17 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub Export_OfANewPage_OffersItsDialog()
+        EditorHome.NewWindow()
+        Dim shown As Boolean = False
+        EditorHome.AnswerDialogs(Sub(f)
+                                     shown = True
+                                     f.Controls.OfType(Of Button).First(Function(b) b.Text = "Cancel").PerformClick()
+                                 End Sub, Sub() Win.ExportFile("PNG"))
+        Assert.True(shown)
+    End Sub
+
+    <Fact>
     Public Sub Settings_AreSavedAndReadBack()
         EditorHome.NewWindow()
         Dim old As Integer = oSettings.MruSize
