@@ -286,17 +286,7 @@ Public Module FileProcessing
                             Case Else
                                 Throw New Exception()
                         End Select
-                        If fmt.Equals(ImageFormat.Icon) Then
-                            ' GDI+ has no icon encoder: an icon header and one 32-bit entry (a side of
-                            ' 256 px or more counts as 0) whose image, at offset 22, is the PNG.
-                            Using ms As New MemoryStream, bw As New BinaryWriter(File.Create(OutFileName))
-                                p_b.Save(ms, ImageFormat.Png)
-                                bw.Write(New Byte() {0, 0, 1, 0, 1, 0, CByte(If(p_b.Width > 255, 0, p_b.Width)), CByte(If(p_b.Height > 255, 0, p_b.Height)), 0, 0, 1, 0, 32, 0})
-                                bw.Write(CInt(ms.Length)) : bw.Write(22) : bw.Write(ms.ToArray())
-                            End Using
-                        Else
-                            p_b.Save(OutFileName, fmt)
-                        End If
+                        If fmt.Equals(ImageFormat.Icon) Then SaveAsIcon(p_b, OutFileName) Else p_b.Save(OutFileName, fmt)
                         Finally
                             If bCreateThumbs Then p_b.Dispose()
                         End Try

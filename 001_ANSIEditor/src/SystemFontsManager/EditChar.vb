@@ -359,13 +359,7 @@ Public Class EditChar
           Case ".jpg"
             bmpSnap.Save(SaveShot.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
           Case ".ico"
-            ' GDI+ has no icon encoder: an icon header and one 32-bit entry (a side of 256 px or
-            ' more counts as 0) whose image, at offset 22, is the snapshot as PNG.
-            Using ms As New MemoryStream, bw As New BinaryWriter(File.Create(SaveShot.FileName))
-              bmpSnap.Save(ms, System.Drawing.Imaging.ImageFormat.Png)
-              bw.Write(New Byte() {0, 0, 1, 0, 1, 0, CByte(If(bmpSnap.Width > 255, 0, bmpSnap.Width)), CByte(If(bmpSnap.Height > 255, 0, bmpSnap.Height)), 0, 0, 1, 0, 32, 0})
-              bw.Write(CInt(ms.Length)) : bw.Write(22) : bw.Write(ms.ToArray())
-            End Using
+            GlobalSupport.SaveAsIcon(bmpSnap, SaveShot.FileName)
           Case ".tif"
             bmpSnap.Save(SaveShot.FileName, System.Drawing.Imaging.ImageFormat.Tiff)
           Case ".wmf"

@@ -7,6 +7,18 @@ Public Module GlobalSupport_Files
     Public Const CopyBufferSize As Integer = 65536
 
     ''' <summary>
+    ''' GDI+ has no icon encoder: writes an icon header and one 32-bit entry (a side of 256 px or
+    ''' more counts as 0) whose image, at offset 22, is img as PNG.
+    ''' </summary>
+    Public Sub SaveAsIcon(img As Image, sFile As String)
+        Using ms As New MemoryStream, bw As New BinaryWriter(File.Create(sFile))
+            img.Save(ms, System.Drawing.Imaging.ImageFormat.Png)
+            bw.Write(New Byte() {0, 0, 1, 0, 1, 0, CByte(If(img.Width > 255, 0, img.Width)), CByte(If(img.Height > 255, 0, img.Height)), 0, 0, 1, 0, 32, 0})
+            bw.Write(CInt(ms.Length)) : bw.Write(22) : bw.Write(ms.ToArray())
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Returns three strings: (0) a status code, (1) the path written, or "" when skipped, and (2)
     ''' a message. Codes are "0" new, "1" forced overwrite, "2" setting overwrite, "3" setting skip,
     ''' "4"/"5" manual overwrite/skip, "6" new file renamed, "7" existing file renamed, "-4"
@@ -187,17 +199,7 @@ Public Module GlobalSupport_Files
                                 Throw New Exception
                         End Select
                         Try
-                            If fte.Equals(System.Drawing.Imaging.ImageFormat.Icon) Then
-                                ' GDI+ has no icon encoder: an icon header and one 32-bit entry (a
-                                ' side of 256 px or more counts as 0) whose image, at offset 22, is the PNG.
-                                Using ms As New MemoryStream, bw As New BinaryWriter(File.Create(OutFileName))
-                                    img2.Save(ms, System.Drawing.Imaging.ImageFormat.Png)
-                                    bw.Write(New Byte() {0, 0, 1, 0, 1, 0, CByte(If(img2.Width > 255, 0, img2.Width)), CByte(If(img2.Height > 255, 0, img2.Height)), 0, 0, 1, 0, 32, 0})
-                                    bw.Write(CInt(ms.Length)) : bw.Write(22) : bw.Write(ms.ToArray())
-                                End Using
-                            Else
-                                img2.Save(OutFileName, fte)
-                            End If
+                            If fte.Equals(System.Drawing.Imaging.ImageFormat.Icon) Then SaveAsIcon(img2, OutFileName) Else img2.Save(OutFileName, fte)
                         Finally
                             If bCreateThumbs Then img2.Dispose()
                         End Try
